@@ -1,0 +1,15 @@
+namespace ComctlLib
+{
+#pragma warning disable 108
+
+    using System;
+    using System.Runtime;
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    ///    <para>Delegate for OLEGiveFeedback event notification.</para>
+    /// </summary>
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void IStatusBarEvents_OLEGiveFeedbackEventHandler([System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref int Effect, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref bool DefaultCursors) ;
+}

@@ -1,0 +1,14 @@
+namespace ComctlLib
+{
+#pragma warning disable 108
+
+    using System;
+    using System.Runtime;
+
+    /// <summary>
+    ///    <para>Delegate for Click event notification.</para>
+    /// </summary>
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void ITabStripEvents_ClickEventHandler();
+}

@@ -1,0 +1,10 @@
+namespace ComctlLib {
+    using System;
+    using System.Runtime.InteropServices;
+    
+    
+    // Delegates for the ITabStrip events.
+    [TypeLibType(((System.Int16)(16)))]
+    [ComVisible(false)]
+    public delegate void ITabStripEvents_KeyDownEventHandler(ref short KeyCode, short Shift);
+}

@@ -1,0 +1,11 @@
+namespace ComctlLib {
+    using System.Runtime.InteropServices;
+    
+    
+    /// <summary>
+    /// Handlers may change KeyAscii through the reference so the control sees the new key code.
+    /// </summary>
+    [TypeLibType(((System.Int16)(16)))]
+    [ComVisible(false)]
+    public delegate void ITabStripEvents_KeyPressEventHandler(ref short KeyAscii);
+}

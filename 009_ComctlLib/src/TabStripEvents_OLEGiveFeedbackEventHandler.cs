@@ -1,0 +1,11 @@
+namespace ComctlLib {
+    using System.Runtime.InteropServices;
+    
+    
+    /// <summary>
+    /// Setting DefaultCursors lets the handler keep or replace the drag cursors.
+    /// </summary>
+    [TypeLibType(((System.Int16)(16)))]
+    [ComVisible(false)]
+    public delegate void ITabStripEvents_OLEGiveFeedbackEventHandler([In, Out] ref int Effect, [In, Out] ref bool DefaultCursors);
+}

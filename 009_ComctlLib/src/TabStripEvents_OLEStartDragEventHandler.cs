@@ -1,0 +1,11 @@
+namespace ComctlLib {
+    using System.Runtime.InteropServices;
+    
+    
+    /// <summary>
+    /// The handler narrows AllowedEffects by writing back through the reference.
+    /// </summary>
+    [TypeLibType(((System.Int16)(16)))]
+    [ComVisible(false)]
+    public delegate void ITabStripEvents_OLEStartDragEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref int AllowedEffects);
+}

@@ -1,0 +1,7 @@
+namespace WebClientCtrl
+{
+using System.Runtime.InteropServices;
+
+[ComVisible(false), TypeLibType(TypeLibTypeFlags.FHidden)]
+public delegate void _DWebClientEvents_ConnectEventHandler();
+}

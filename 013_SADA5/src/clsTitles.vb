@@ -1,0 +1,504 @@
+Option Strict Off
+Option Explicit On
+Public Class clsTitles
+	
+	Private mDefaultFontStyle As System.Drawing.FontStyle
+	Private mDefaultFontFamily As System.Drawing.FontFamily
+	
+	Private msKey As String
+	
+	'Fonts
+	
+	Private mclsXTitle As clsPrimaryTitles
+					Private mMainTitleFont As System.Drawing.Font
+					Private mXTitleFont As System.Drawing.Font
+					Private mYTitleFont As System.Drawing.Font
+					Private mZTitleFont As System.Drawing.Font
+					Private mMetaDataFont As System.Drawing.Font
+					Private mclsXTitleYPosition As clsGraphicalViews
+					Private mclsXTitleXPosition As clsGraphicalViews
+					Private mclsXTitleTitle As clsPrimaryTitles
+		Private mbXTitleIsAnalysisDependent As Boolean
+	Private mclsYTitleYPosition As clsGraphicalViews
+	Private mclsYTitleXPosition As clsGraphicalViews
+	Private mclsYTitle As clsPrimaryTitles
+		Private mbYTitleIsAnalysisDependent As Boolean
+	Private mclsZTitle As clsPrimaryTitles
+	Private mclsMainTitle As clsPrimaryTitles
+		Private mbMainTitleIsAnalysisDependent As Boolean
+	Private msResultsGalleryMainTitle As String
+	Private msResultsGalleryXTitle As String
+	Private msResultsGalleryYTitle As String
+	Private msResultsGalleryZTitle As String
+Private mclsMetaData As clsPrimaryTitles
+Private mbMetaDataIsAnalysisDependent As Boolean
+
+Public Property MetaDataIsAnalysisDependent() As Boolean
+	Get
+		
+		MetaDataIsAnalysisDependent = mbMetaDataIsAnalysisDependent
+		
+		
+	End Get
+	Set(ByVal Value As Boolean)
+		
+		
+		mbMetaDataIsAnalysisDependent = False
+		
+	End Set
+End Property
+
+	
+''' <summary>
+''' Switches the main, X and Y titles off analysis dependence and loads the results gallery text
+''' into their concentration based slot. The Z title has no such flag and only receives its text.
+''' Metadata is left as it is.
+''' </summary>
+Public Sub ApplyResultsGalleryTitleToAllTitles()
+		
+		
+		MainTitleIsAnalysisDependent = False
+		Maintitle.AnalysisDependent = False
+		Maintitle.ConcentrationBased = ResultsGalleryMainTitle
+		
+		XTitleIsAnalysisDependent = False
+		XTitle.AnalysisDependent = False
+		XTitle.ConcentrationBased = ResultsGalleryXTitle
+	
+		YTitleIsAnalysisDependent = False
+		YTitle.AnalysisDependent = False
+		YTitle.ConcentrationBased = ResultsGalleryYTitle
+	
+	
+		ZTitle.ConcentrationBased = ResultsGalleryZTitle
+		
+	End Sub
+	
+	
+	
+	
+	Public Property Key() As String
+		Get
+			Key = msKey
+		End Get
+		Set(ByVal m_Value As String)
+			msKey = m_Value
+		End Set
+	End Property
+	
+	Public Property ResultsGalleryMainTitle() As String
+		Get
+			ResultsGalleryMainTitle = msResultsGalleryMainTitle
+		End Get
+		Set(ByVal m_Value As String)
+			msResultsGalleryMainTitle = m_Value
+		End Set
+	End Property
+	
+	Public Property ResultsGalleryXTitle() As String
+		Get
+			ResultsGalleryXTitle = msResultsGalleryXTitle
+		End Get
+		Set(ByVal m_Value As String)
+			msResultsGalleryXTitle = m_Value
+		End Set
+	End Property
+	
+	Public Property ResultsGalleryYTitle() As String
+		Get
+			ResultsGalleryYTitle = msResultsGalleryYTitle
+		End Get
+		Set(ByVal m_Value As String)
+			msResultsGalleryYTitle = m_Value
+		End Set
+	End Property
+	
+	Public Property ResultsGalleryZTitle() As String
+		Get
+			ResultsGalleryZTitle = msResultsGalleryZTitle
+		End Get
+		Set(ByVal m_Value As String)
+			msResultsGalleryZTitle = m_Value
+		End Set
+	End Property
+	
+	
+	Public ReadOnly Property YTitleYPosition() As clsGraphicalViews
+		Get
+			YTitleYPosition = mclsYTitleYPosition
+		End Get
+	End Property
+	
+	Public ReadOnly Property XTitleYPosition() As clsGraphicalViews
+		Get
+			XTitleYPosition = mclsXTitleYPosition
+		End Get
+	End Property
+	
+	Public ReadOnly Property XTitleXPosition() As clsGraphicalViews
+		Get
+			XTitleXPosition = mclsXTitleXPosition
+		End Get
+	End Property
+	
+	Public ReadOnly Property YTitleXPosition() As clsGraphicalViews
+		Get
+			YTitleXPosition = mclsYTitleXPosition
+		End Get
+	End Property
+	
+	
+	
+	Public Property MainTitleFont() As System.Drawing.Font
+		Get
+			MainTitleFont = mMainTitleFont
+		End Get
+		Set(ByVal Value As System.Drawing.Font)
+			mMainTitleFont = Value
+		End Set
+	End Property
+	
+	Public Property XTitleFont() As System.Drawing.Font
+		Get
+			XTitleFont = mXTitleFont
+		End Get
+		Set(ByVal Value As System.Drawing.Font)
+			mXTitleFont = Value
+		End Set
+	End Property
+	
+	Public Property YTitleFont() As System.Drawing.Font
+		Get
+			YTitleFont = mYTitleFont
+		End Get
+		Set(ByVal Value As System.Drawing.Font)
+			mYTitleFont = Value
+		End Set
+	End Property
+	
+	Public Property ZTitleFont() As System.Drawing.Font
+		Get
+			ZTitleFont = mZTitleFont
+		End Get
+		Set(ByVal Value As System.Drawing.Font)
+			mZTitleFont = Value
+		End Set
+	End Property
+	
+	Public Property MetaDataFont() As System.Drawing.Font
+		Get
+			MetaDataFont = mMetaDataFont
+		End Get
+		Set(ByVal Value As System.Drawing.Font)
+			mMetaDataFont = Value
+		End Set
+	End Property
+
+		
+	''' <summary>
+	''' alFontStyle is a combination of FontStyle flags; for example, 3 gives bold and italic. The
+	''' size is taken in points. The other Create methods below follow the same rules.
+	''' </summary>
+	Public Sub CreateMetaDataFontByPropertyValues(ByVal asFamilyName As String, ByVal alFontSize As Integer, ByVal alFontStyle As Integer)
+		Dim lnFontStyle As Drawing.FontStyle
+		
+		'sets the fonts according to the values passed from the
+		'option settings on the main form.
+		
+		lnFontStyle = CType(alFontStyle, Drawing.FontStyle)
+		
+		mMetaDataFont = New Drawing.Font(asFamilyName, CType(alFontSize, Single), lnFontStyle)
+		
+	End Sub
+	
+	Public Sub CreateXTitleFontByPropertyValues(ByVal asFamilyName As String, ByVal alFontSize As Integer, ByVal alFontStyle As Integer)
+		Dim lnFontStyle As Drawing.FontStyle
+		
+		'sets the fonts according to the values passed from the
+		'option settings on the main form.
+		
+		lnFontStyle = CType(alFontStyle, Drawing.FontStyle)
+		
+		mXTitleFont = New Drawing.Font(asFamilyName, CType(alFontSize, Single), lnFontStyle)
+		
+	End Sub
+	
+	Public Sub CreateYTitleFontByPropertyValues(ByVal asFamilyName As String, ByVal alFontSize As Integer, ByVal alFontStyle As Integer)
+		Dim lnFontStyle As Drawing.FontStyle
+		
+		'sets the fonts according to the values passed from the
+		'option settings on the main form.
+		
+		lnFontStyle = CType(alFontStyle, Drawing.FontStyle)
+		
+		mYTitleFont = New Drawing.Font(asFamilyName, CType(alFontSize, Single), lnFontStyle)
+		
+	End Sub
+	
+	Public Sub CreateZTitleFontByPropertyValues(ByVal asFamilyName As String, ByVal alFontSize As Integer, ByVal alFontStyle As Integer)
+		Dim lnFontStyle As Drawing.FontStyle
+		
+		'sets the fonts according to the values passed from the
+		'option settings on the main form.
+		
+		lnFontStyle = CType(alFontStyle, Drawing.FontStyle)
+		
+		mZTitleFont = New Drawing.Font(asFamilyName, CType(alFontSize, Single), lnFontStyle)
+		
+	End Sub
+	
+	Public Sub CreateMainTitleFontByPropertyValues(ByVal asFamilyName As String, ByVal alFontSize As Integer, ByVal alFontStyle As Integer)
+		Dim lnFontStyle As Drawing.FontStyle
+		
+		'sets the fonts according to the values passed from the
+		'option settings on the main form.
+		
+		lnFontStyle = CType(alFontStyle, Drawing.FontStyle)
+		
+		mMainTitleFont = New Drawing.Font(asFamilyName, CType(alFontSize, Single), lnFontStyle)
+		
+	End Sub
+	
+	Public ReadOnly Property XTitle() As clsPrimaryTitles
+		Get
+			XTitle = mclsXTitle
+		End Get
+	End Property
+	
+	Public ReadOnly Property MetaData() As clsPrimaryTitles
+		Get
+			MetaData = mclsMetaData
+		End Get
+	End Property
+	
+	Public ReadOnly Property YTitle() As clsPrimaryTitles
+		Get
+			YTitle = mclsYTitle
+		End Get
+	End Property
+	
+	
+	Public ReadOnly Property Maintitle() As clsPrimaryTitles
+		Get
+			Maintitle = mclsMainTitle
+		End Get
+	End Property
+	
+	
+		Public Property MainTitleIsAnalysisDependent() As Boolean
+		Get
+			MainTitleIsAnalysisDependent = mbMainTitleIsAnalysisDependent
+		End Get
+		Set(ByVal Value As Boolean)
+			mbMainTitleIsAnalysisDependent = Value
+		End Set
+	End Property
+	
+	Public Property YTitleIsAnalysisDependent() As Boolean
+		Get
+			YTitleIsAnalysisDependent = mbYTitleIsAnalysisDependent
+		End Get
+		Set(ByVal Value As Boolean)
+			mbYTitleIsAnalysisDependent = Value
+		End Set
+	End Property
+	
+	Public Property XTitleIsAnalysisDependent() As Boolean
+		Get
+			XTitleIsAnalysisDependent = mbXTitleIsAnalysisDependent
+		End Get
+		Set(ByVal Value As Boolean)
+			mbXTitleIsAnalysisDependent = Value
+		End Set
+	End Property
+
+	
+	Public ReadOnly Property ZTitle() As clsPrimaryTitles
+		Get
+			ZTitle = mclsZTitle
+		End Get
+	End Property
+	
+	''' <summary>
+	''' Defaults are Arial 12 point bold for the X, Y and Z titles only. The main title and metadata
+	''' fonts stay Nothing until they are set or created.
+	''' </summary>
+	Public Sub New()
+		
+		
+		mDefaultFontFamily = New System.Drawing.FontFamily("Arial")
+		mDefaultFontStyle = Drawing.FontStyle.Bold
+		
+		
+		mXTitleFont = New System.Drawing.Font(mDefaultFontFamily, 12, mDefaultFontStyle)
+		
+		
+		mYTitleFont = New System.Drawing.Font(mDefaultFontFamily, 12, mDefaultFontStyle)
+		mZTitleFont = New System.Drawing.Font(mDefaultFontFamily, 12, mDefaultFontStyle)
+		mclsXTitle = New clsPrimaryTitles
+		mclsYTitle = New clsPrimaryTitles
+		mclsZTitle = New clsPrimaryTitles
+		mclsMainTitle = New clsPrimaryTitles
+		mclsMetaData = New clsPrimaryTitles
+		mclsXTitleXPosition = New clsGraphicalViews
+		mclsXTitleYPosition = New clsGraphicalViews
+		mclsYTitleXPosition = New clsGraphicalViews
+		mclsYTitleYPosition = New clsGraphicalViews
+	End Sub
+
+
+	''' <summary>
+	''' Chooses which stored main title text fits the picture type and analysis. Types 55 to 61
+	''' assign nothing and return Nothing.
+	''' </summary>
+	Public Function ResolveMainTitle(ByVal alPictureContent As Integer, ByVal aclsAnalysisTypes As clsAnalysisTypes, ByVal alEcologicalDecisionBasis As Integer) As String
+		
+		Dim lsMainTitle As String
+		
+		Dim liSelectedAnalysis As Integer
+		
+		
+		Dim lclsSADAConst As New clsSADAConstants
+		liSelectedAnalysis = aclsAnalysisTypes.SelectedAnalysis
+		Dim lclsPictureTypes As clsPictureTypes
+		
+		
+		lclsPictureTypes = lclsSADAConst.PictureTypes
+		
+		
+		Select Case alPictureContent
+			
+			Case 45, 47, 50, 51, 53
+				lsMainTitle = Maintitle.ConcentrationBased
+			
+			Case 1, 3, 7, 8, 11, 13, 14, 15, 16, 20, 23, 24, 30, 31, 36, 37, 39, 41, 42, 46, 48, 49, 52
+				lsMainTitle = Maintitle.ConcentrationBased
+				
+			Case 2, 5, 6, 34, 38, 43, 44
+				lsMainTitle = Maintitle.ConcentrationBased
+				
+				
+			Case 17, 18
+				
+				' For types 17 and 18 the title stays Nothing unless analysis 2 or 3 is selected.
+				If liSelectedAnalysis = 2 Then
+					
+					lsMainTitle = Maintitle.HumanHealthBased
+				End If
+				
+				' Analysis 3 here always takes the first ecology title, whatever the decision
+				' basis.
+				If liSelectedAnalysis = 3 Then lsMainTitle = Maintitle.EcologyBased(1)
+			Case 32, 33
+				
+				' The second ecology title is used for every analysis.
+				lsMainTitle = Maintitle.EcologyBased(2)
+			Case 9, 10, 12, 19, 40, 54
+				
+				' Analysis values outside 1 to 3 get no title here unless the analysis is custom.
+				If liSelectedAnalysis = 1 Then lsMainTitle = Maintitle.ConcentrationBased
+				If liSelectedAnalysis = 2 Then lsMainTitle = Maintitle.HumanHealthBased
+				If liSelectedAnalysis = 3 Then
+					
+					' Under analysis 3, a decision basis other than 1 or 2 leaves the title
+					' Nothing.
+					If alEcologicalDecisionBasis = 1 Then lsMainTitle = Maintitle.EcologyBased(1)
+					If alEcologicalDecisionBasis = 2 Then lsMainTitle = Maintitle.EcologyBased(2)
+					
+					
+				End If
+				
+				' This check runs last, so a custom analysis overrides any title picked above.
+				' That title is looked up with the analysis number less 5 as a string key.
+				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then lsMainTitle = Maintitle(CStr(liSelectedAnalysis - 5))
+				
+			Case 55
+				
+			Case 56, 57
+				
+			Case 58, 59
+				
+			Case 60, 61
+				
+			Case Else
+				
+				lsMainTitle = Maintitle.ConcentrationBased
+		End Select
+		
+		lclsPictureTypes = Nothing
+		
+		ResolveMainTitle = lsMainTitle
+	End Function
+	
+	
+	Public Function ResolveXAxisTitle(ByVal alPictureContent As Integer, ByVal aclsAnalysisTypes As clsAnalysisTypes, ByVal alEcologicalDecisionBasis As Integer) As String
+		
+		Dim lsXAxisTitle As String
+		
+		Dim liSelectedAnalysis As Integer
+		liSelectedAnalysis = aclsAnalysisTypes.SelectedAnalysis
+		
+		Dim lclsSADAConstants As clsSADAConstants
+		
+		lclsSADAConstants = New clsSADAConstants
+		
+		' Only types 12 and 40 depend on the analysis; every other type uses the concentration
+		' based X title.
+		Select Case alPictureContent
+			
+			Case 12, 40
+				If liSelectedAnalysis = 1 Then lsXAxisTitle = XTitle.ConcentrationBased
+				If liSelectedAnalysis = 2 Then lsXAxisTitle = XTitle.HumanHealthBased
+				If liSelectedAnalysis = 3 Then
+					If alEcologicalDecisionBasis = 1 Then lsXAxisTitle = XTitle.EcologyBased(1)
+					If alEcologicalDecisionBasis = 2 Then lsXAxisTitle = XTitle.EcologyBased(2)
+				End If
+				
+				'customized analyses are treated as though there based upon
+				'concentration because they have to specify their own title for the
+				'altogether arbitrary criteria that are employed
+				
+				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
+					lsXAxisTitle = XTitle(CStr(liSelectedAnalysis - 5))
+				End If
+				
+			Case Else
+				lsXAxisTitle = XTitle.ConcentrationBased
+		End Select
+		
+		lclsSADAConstants = Nothing
+		
+		ResolveXAxisTitle = lsXAxisTitle
+		
+	End Function
+	
+	''' <summary>
+	''' The Y and Z titles are always held in the concentration based slot, whatever the analysis.
+	''' </summary>
+	Public Sub UpdateYAxisTitle(ByVal asNewYAxisTitle As String)
+		
+		YTitle.ConcentrationBased = asNewYAxisTitle
+		
+	End Sub
+	
+	Public Function ResolveYAxisTitle() As String
+		
+		ResolveYAxisTitle = YTitle.ConcentrationBased
+		
+		
+	End Function
+	
+	
+	
+	Public Sub UpdateZAxisTitle(ByVal asNewZAxisTitle As String)
+		
+		ZTitle.ConcentrationBased = asNewZAxisTitle
+		
+	End Sub
+	
+	Public Function ResolveZAxisTitle() As String
+		ResolveZAxisTitle = ZTitle.ConcentrationBased
+
+
+	End Function
+End Class

@@ -1,0 +1,23 @@
+Public Class frmAbout
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Public Sub ShowTheForm()
+        Dim sTemp As String
+        sTemp = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
+        lblExactVersionNumber.Text = "This version of SADA 5 is " & sTemp & "."
+        Me.ShowDialog()
+    End Sub
+
+    Private Sub cmdLicenseAgreements_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLicenseAgreements.Click
+        Dim loForm As New frmLicenseAgreements
+        loForm.ShowDialog(Me)
+        loForm = Nothing
+    End Sub
+End Class

@@ -1,0 +1,516 @@
+Option Strict Off
+Option Explicit On
+
+Partial Friend Class frmControlPanel
+	Inherits System.Windows.Forms.Form
+	
+	''' <summary>
+	''' Checks the settings of the wizard step given by alPictureContent before the wizard moves on.
+	''' abOk is the result. It is True on return only when every check for that step passed. Steps
+	''' with no checks of their own also return True. The first failed check ends the sub with abOk
+	''' False, and each delegated check reports through that same abOk.
+	''' </summary>
+	Public Sub CheckStepFormParameters(ByRef alPictureContent As Integer, ByRef aclsStepForms As clsStepForms, ByRef aclsSiteBoundaries As clsDataSpatialExtent, ByRef abThreeDimensional As Boolean, ByRef abAutoFitVariogramValues As Boolean, ByRef aclsMediaData As clsMediaData, ByRef alChemicalID As Integer, ByRef alNumberOfContaminants As Integer, ByRef acolLayerDesigns As colLayerDesigns, ByRef alComboIndexToInterpolationMethodArray() As Integer, ByRef aclsStoredModelResults As clsStoredModelResults, ByRef alCorrelationModelStructureIDIndex() As Integer, ByRef alCutoffCounter As Integer, ByRef aclsAnalysistypes As clsAnalysisTypes, ByRef adbSADAFile As DAO.Database, ByRef aclsSelectionState As clsSelectionState, ByRef aclsResult As clsResult, ByRef aclsMARSIMMSampleDesign As clsMARSSIMSampleDesign, ByRef acolVariographySets As colVariographySets, ByRef abUseOnlySelectedData As Boolean, ByRef asLayerDesignComboBoxToClassArray() As String, ByRef abOk As Boolean, ByRef alComboIndexToStoredModelChemicalID() As Integer, ByRef aclsGUISelectedInformationSet As clsInformationSet, ByRef aclsGUISelectedGeospatialParameters As clsGeospatialParameters, ByRef asContaminantnames() As String, ByRef acolGeospatialParameters As colGeospatialParameters, ByRef alDataSubType As Integer, ByRef acolInformationSets As colInformationSets, ByRef aclsPictureProperties As clsPictureProperties)
+		
+		Dim lIndex As Integer
+        Dim bEverySampleHasNondetectsFlagged As Boolean
+		Dim lErrCode As Integer
+		Dim clsErrorReport As clsErrorReport
+		Dim lGeospatialParametersIndex As Integer
+		Dim lContaminantIndex As Integer
+        Dim lCorrelationModelIndex As Integer
+		Dim clsGeospatialParameters As clsGeospatialParameters
+		Dim clsGridDefinition As clsGridDefinition
+		Dim clsLayer As clsLayer
+		Dim clsSADAConstants As clsSADAConstants
+		Dim clsVariographySet As clsVariographySet
+		Dim locList1 As clsDataLocationList
+		Dim dDistance As Double
+		Dim dDirectionDegrees As Double
+		Dim dTilt As Double
+		Dim dHorizontalRange As Double
+		Dim dMinorRange As Double
+		Dim dVerticalRange As Double
+		Dim dInnerHoleDiameter As Double
+		Dim dOuterHoleDiameter As Double
+		Dim dPercentTolerance As Double
+		Dim dContaminantThreshold As Double
+		Dim dPercentTolerance2 As Double
+		Dim dTotalNumberOfAnalytes As Double
+		Dim adCumulativeProbability() As Double
+		Dim adWIndicatorCutoffs() As Double
+		Dim adSampledValue() As Double
+		Dim adOrdinaryRank() As Double
+		Dim adIndicatorCutoffs() As Double
+        Dim dCoAnalyte1IndicatorCutoff As Double
+        Dim dCorrelationCoefficient As Double
+		Dim dCoAnalyte2IndicatorCutoff As Double
+		Dim dCoAnalyte3IndicatorCutoff As Double
+		Dim dCoAnalyte4IndicatorCutoff As Double
+		Dim dCoAnalyte5IndicatorCutoff As Double
+		Dim dCoAnalyte6IndicatorCutoff As Double
+		Dim dCoAnalyte7IndicatorCutoff As Double
+		Dim dCoAnalyte8IndicatorCutoff As Double
+		Dim dCoAnalyte9IndicatorCutoff As Double
+		Dim dCoAnalyte10IndicatorCutoff As Double
+		Dim lModelCorrelationModelStructure As Integer
+		Dim lObservationID As Integer
+		Dim lChemicalID As Integer
+		Dim lSampledValueCounter As Integer
+        Dim lSampleDesign As Integer
+		Dim lNewErrCode As Integer
+		Dim lnlIndex As Integer
+		Dim lComboIndexToInterpolationMethod As Integer
+		Dim lStartCutoff As Integer
+        Dim bThisComponentIsKnownToHaveEmptyExtents As Boolean
+        Dim clsSimpleSpatialModelResult As clsSimpleSpatialModelResult
+        Dim sNonFatalError As String
+        Dim bUserSelectedPercentileMapping As Boolean
+        Dim bUserSelectedUncertaintyAOCMappings As Boolean
+        Dim bUserSelectedProbabilityTheoremApproach As Boolean
+        Dim lChemicalIDSubCheck1 As Integer
+        Dim lChemicalIDSubCheck2 As Integer
+        Dim bProceedWithCheck As Boolean
+        Dim lNewPictureContent As Integer
+        Dim alIgnoredForms(10) As Boolean
+        
+        clsSADAConstants = New clsSADAConstants
+		
+		clsErrorReport = New clsErrorReport
+
+		clsErrorReport.ErrorLocation = "CheckForm"
+
+		' abOk starts False so that an error raised before the checks begin leaves the step marked
+		' as failed.
+		abOk = False
+		' lChemicalID comes from the GUI-selected information set and is used only for the
+		' variography lookup in step 36. Every other lookup here uses the alChemicalID argument.
+		lChemicalID = aclsGUISelectedInformationSet.ChemicalID
+        ' In some cases interview is reset to something higher and then the user selects a data quality objective approach
+        ' In terms of establishing whether estimation has occurred, don't let it reset it
+        If aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 Then
+            lNewPictureContent = 26
+        Else
+            ' lNewPictureContent carries the sample choice into the grid, geospatial and
+            ' sample-design checks, and picks the branch under step 13. alPictureContent picks the
+            ' outer branch, so the two numbers can differ.
+            lNewPictureContent = aclsSelectionState.GUISelectedSampleChoice
+        End If
+        aclsStepForms.SetCorrelationModelingParameters.grdVariographyParameters.Row = 0 ' This appears to prevent a CR/LP VB bug
+
+
+        aclsStepForms.SetCorrelationModelingParameters.grdCorrelationModelParameters.Col = 0
+		
+		' abOk is True from here on. Each check below is handed it, and the step stops as soon as
+		' one leaves it False.
+		abOk = True
+		
+        ' This call just moves to the half-way point in the calculations if the user wants to do a partial run
+        HalfwayCheck(abOk)
+
+        ' If HalfwayCheck cleared abOk, no step check runs and the sub returns with abOk False.
+        If abOk Then
+            clsGeospatialParameters = New clsGeospatialParameters
+            ' The empty-extents form is checked for every step, before the step's own checks, so
+            ' its failure is reported first.
+            aclsStepForms.SetEmptyFileExtents.CheckForm(aclsSiteBoundaries, abOk)
+            If abOk = False Then Exit Sub
+            If abOk Then
+                With clsSADAConstants.PictureTypes
+                    'Check model specifications for Particular Form
+                    Select Case alPictureContent
+                        Case 53
+                        Case 20
+                        Case 4, 19
+                        Case 18
+                        Case 32
+                        Case 41
+                            'Notice that there is no work is done in this code block
+                        Case 42
+                        Case 2
+                        Case 11
+                        Case 1
+                            ' A logarithm needs values above zero, so one value at or below zero
+                            ' turns the log plot off. This is not a failure: abOk stays True and
+                            ' the step goes on.
+                            If aclsPictureProperties.ShowDataPlotWithLogValues = True Then
+                                ' Observations are numbered from 1. With no data the loop does not
+                                ' run and the log option stays on.
+                                For lObservationID = 1 To acolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData
+                                    If gcolInformationSets.PrimaryInformationSet.StandardSampledData.SampledValue(lObservationID) <= 0 Then
+                                        MsgBox("You may not plot the log normal values as some data values are less than or equal to zero.  SADA is now turning off this option.")
+                                        ' Events are switched off around the checkbox change so
+                                        ' the form's handler does not react to this reset. They
+                                        ' are switched back on right after.
+                                        aclsStepForms.ChooseData.mbThisFormIsPermittedToRespondToEvents = False
+                                        aclsStepForms.ChooseData.chkShowLogValues.CheckState = CheckState.Unchecked
+                                        aclsStepForms.ChooseData.mbThisFormIsPermittedToRespondToEvents = True
+                                        aclsPictureProperties.ShowDataPlotWithLogValues = False
+                                        ' One message is enough, so the rest of the data is not
+                                        ' scanned.
+                                        Exit For
+                                    End If
+                                Next lObservationID
+                            End If
+                        Case 43
+                        Case 38
+                        Case 44
+                        Case 34
+                        Case 48
+                        Case 52
+                            aclsStepForms.StepBoreHoleSmoothing.CheckParameters(abOk)
+                            If abOk = False Then Exit Sub
+                        Case 49
+                            ' The stored simple model result is taken at index alChemicalID, so
+                            ' that ID must be a valid index into SimpleSpatialModelResults.
+                            aclsStepForms.StepMapAlgebra.CheckForm(abOk, adbSADAFile, clsSADAConstants, aclsStoredModelResults.SimpleSpatialModelResults(alChemicalID), aclsSelectionState.MapAlgebraSelectedFunctionID)
+                            If abOk = False Then Exit Sub
+                        Case 36
+                            ' Only data subtype 2 needs the helper-data check; other subtypes go
+                            ' straight to the model checks.
+                            If alDataSubType = 2 Then
+                                ' Geospatial parameters are looked up with the chemical ID turned
+                                ' into text, the same key every call in this sub uses.
+                                CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                If abOk = False Then Exit Sub
+                            End If
+                            clsVariographySet = acolVariographySets.Item(lChemicalID, lChemicalID)
+                            ' Notice that you load the interpolation based on selection state not the GuiSelected choice here
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' lIndex is read only after the load call, so the correlation check
+                            ' sees the choice as the load left it.
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            ' Indicator cutoffs are checked against the variography set whose two
+                            ' indexes are both alChemicalID, together with the sampled values and
+                            ' Include flags of the GUI-selected information set.
+                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                            If abOk = False Then Exit Sub
+                            ' This is the last of the model checks, so it runs only once the
+                            ' correlation model and the cutoffs have passed.
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 46
+                            ' In the simulation step, the scheme and the grid are checked before
+                            ' the correlation model. Every correlation and cutoff check below uses
+                            ' the simulation choice instead of the interpolation choice.
+                            aclsStepForms.ChooseSimulationScheme.CheckSimulationForm(abOk)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            ' Notice that you load the simulation based on selection state not the GuiSelected choice here
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedSimulationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' lIndex is taken from the simulation choice, after the load call, for
+                            ' the same reason as in step 36.
+                            lIndex = aclsSelectionState.GUISelectedSimulationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedSimulationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                            If abOk = False Then Exit Sub
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 12
+                            If alDataSubType = 2 Then
+                                CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                If abOk = False Then Exit Sub
+                            End If
+                            ' First check for pctl mapping with uncertainty mappings error
+                            CheckThatUserIsUsingPercentileMappingWithUncertaintyAOCMappings(aclsSelectionState, abOk, clsSADAConstants)
+                            If abOk = False Then Exit Sub
+                            ' Only check this if we have a contaminant surface or if this analysis is not a single blank contaminant
+                            If alChemicalID <= alNumberOfContaminants Then
+                                ' Decision framework parameters can only be uncertainty or standard deviation mapping
+                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                                If abOk = False Then Exit Sub
+                                aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
+                                If abOk = False Then Exit Sub
+                                aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                                If abOk = False Then Exit Sub
+                                ' VERY IMPORTANT NOTE CARRYOVER FROM: Case sadaHowManySamplesDoYouWantToModel
+                                ' This call looks at information stored in the variogram sets and load the structure from one of these sets into the stepform
+                                ' SET THE ORDER OF THE INPUT ARGUMENTS FOR EXACTLY AS THEY ARE AT THE STEPFORM
+                                DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                                ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
+                                lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                                ' Check that correlation model paramters satisfy all of our check criteria - set to 'Ok'
+                                CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                                If abOk = False Then Exit Sub
+                                CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                                If abOk = False Then Exit Sub
+                                ' Notice that in the call below we make sure to pick up information from the previous form
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                If abOk = False Then Exit Sub
+                            End If
+                            ' This runs for every chemical ID. For a contaminant it is the second
+                            ' ecological-framework check, and for IDs above alNumberOfContaminants
+                            ' it is the first. Cost and grid checks apply to both.
+                            aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.ChooseCostValues.CheckParameters(abOk)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 40
+                            ' Decision framework parameters can only be uncertainty or standard deviation mapping
+                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                            aclsStepForms.ChooseCostValues.CheckParameters(abOk)
+                            If abOk = False Then Exit Sub
+                        Case 37
+                            ' NOte you can also perform LISA grid for the resulting data.  Since this is the same algorithm
+                            ' Then add the LISA check
+                            aclsStepForms.SetLISAParameters.CheckForm(abOk)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 5
+                            aclsStepForms.SetCorrelationModelingParameters.CheckConeForm(abThreeDimensional, abAutoFitVariogramValues, abOk, clsSADAConstants)
+                            If abOk = False Then Exit Sub
+                        Case 8
+                            ' Here the grid is checked before the interpolation form, while step
+                            ' 12 checks the grid last.
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                            If abOk = False Then Exit Sub
+
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 17
+                            ' Model checks run only for IDs up to alNumberOfContaminants. Higher
+                            ' IDs get just the grid check below.
+                            If alChemicalID <= alNumberOfContaminants Then
+                                aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                                If abOk = False Then Exit Sub
+                                DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                                lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                                CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                                If abOk = False Then Exit Sub
+                                CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                                If abOk = False Then Exit Sub
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                If abOk = False Then Exit Sub
+                            End If
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 9
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                            If abOk = False Then Exit Sub
+                            ' In this step the interpolation form is checked only after the
+                            ' correlation model and the cutoffs.
+                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                            If abOk = False Then Exit Sub
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 23
+                            If alDataSubType = 2 Then
+                                CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                If abOk = False Then Exit Sub
+                            End If
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' This is the only branch that stops right after loading the
+                            ' correlation parameters, before lIndex is read.
+                            If abOk = False Then Exit Sub
+                            ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            ' Steps 23, 14 and 24 have no indicator-cutoff check, so the
+                            ' geospatial check follows the correlation check directly.
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 14
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 16
+                        Case 10
+                            If alDataSubType = 2 Then
+                                CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                If abOk = False Then Exit Sub
+                            End If
+                            ' First check for pctl mapping with uncertainty mappings error
+                            CheckThatUserIsUsingPercentileMappingWithUncertaintyAOCMappings(aclsSelectionState, abOk, clsSADAConstants)
+                            If abOk = False Then Exit Sub
+                            ' Only check this if we have a contaminant surface or if this analysis is not a single blank contaminant
+                            If alChemicalID <= alNumberOfContaminants Then
+                                ' The checks match step 12 inside this block.
+                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, (aclsMediaData.MediaId = 8), aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                                If abOk = False Then Exit Sub
+                                aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
+                                If abOk = False Then Exit Sub
+                                aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                                If abOk = False Then Exit Sub
+                                DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                                lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                                CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                                If abOk = False Then Exit Sub
+                                CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                                If abOk = False Then Exit Sub
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                If abOk = False Then Exit Sub
+                            End If
+                            ' Unlike step 12, no cost check and no second ecological check follow;
+                            ' only the grid is checked.
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 24
+                            If alDataSubType = 2 Then
+                                CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                If abOk = False Then Exit Sub
+                            End If
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        ' Steps 30, 31 and 7 check only the grid.
+                        Case 30
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 31
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 7
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                        Case 33
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            If abOk = False Then Exit Sub
+                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                            If abOk = False Then Exit Sub
+                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                            If abOk = False Then Exit Sub
+                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                            If abOk = False Then Exit Sub
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            If abOk = False Then Exit Sub
+                        Case 39
+                            ' Step 39 checks only the decision criteria.
+                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                            If abOk = False Then Exit Sub
+                        Case 6
+                        Case 13
+                            'Chooses a sample design.  In order for this to work we need a set of WithSelectedSampleChoice
+                            'Enumerations that will allow this.
+                            With clsSADAConstants.SamplingDesigns
+                                ' This branches on the sample choice, not on alPictureContent.
+                                ' Choices 13, 29, 30, 11, 12, 18 and any unlisted value have no
+                                ' checks here, but they still reach the sample-design check below.
+                                Select Case lNewPictureContent
+                                    Case 13, 29, 30
+                                    Case 11, 12, 18
+                                    Case 14, 15
+                                        ' The checks match step 17, with the helper-data check
+                                        ' added in front.
+                                        If alDataSubType = 2 Then
+                                            CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                            If abOk = False Then Exit Sub
+                                        End If
+                                        If alChemicalID <= alNumberOfContaminants Then
+                                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                                            If abOk = False Then Exit Sub
+                                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                                            If abOk = False Then Exit Sub
+                                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                                            If abOk = False Then Exit Sub
+                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                            If abOk = False Then Exit Sub
+                                        End If
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        If abOk = False Then Exit Sub
+                                    Case 27, 28
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        If abOk = False Then Exit Sub
+                                    Case 21, 22, 23
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        If abOk = False Then Exit Sub
+                                        ' LISA parameters are checked after the grid here, which
+                                        ' is the reverse of step 37.
+                                        aclsStepForms.SetLISAParameters.CheckForm(abOk)
+                                        If abOk = False Then Exit Sub
+                                    ' The checks match step 10 without the decision-criteria
+                                    ' check.
+                                    Case 3
+                                        If alDataSubType = 2 Then
+                                            CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
+                                            If abOk = False Then Exit Sub
+                                        End If
+                                        ' First check for pctl mapping with uncertainty mappings error
+                                        CheckThatUserIsUsingPercentileMappingWithUncertaintyAOCMappings(aclsSelectionState, abOk, clsSADAConstants)
+                                        If abOk = False Then Exit Sub
+                                        If alChemicalID <= alNumberOfContaminants Then
+                                            aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
+                                            If abOk = False Then Exit Sub
+                                            aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
+                                            If abOk = False Then Exit Sub
+                                            DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
+                                            lIndex = aclsSelectionState.GUISelectedInterpolationChoice
+                                            CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
+                                            If abOk = False Then Exit Sub
+                                            CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
+                                            If abOk = False Then Exit Sub
+                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                            If abOk = False Then Exit Sub
+                                        End If
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        If abOk = False Then Exit Sub
+                                End Select
+                                ' Try to minimize the chance of gridding out of the study area for multiple information sets
+                                aclsStepForms.ChooseSampleDesign.CheckForm(lNewPictureContent, aclsSiteBoundaries, aclsStoredModelResults.UserDefinedModels(alChemicalID), abOk, bThisComponentIsKnownToHaveEmptyExtents, aclsSelectionState.WarnUserInThisFileAboutDenseGrids)
+                                If abOk = False Then Exit Sub
+                            End With
+                        Case 55
+                        Case 56
+                        Case 57
+                        Case 58
+                        Case 59
+                        Case 60
+                        Case 61
+                    End Select
+
+                    ' This is reached only when the step passed every check, because each failure
+                    ' leaves the sub early. The flag starts False and is handed only to
+                    ' SetGridSpecs and ChooseSampleDesign, so it stays False unless one of those
+                    ' calls set it. The site extents are filled in only in that case.
+                    If bThisComponentIsKnownToHaveEmptyExtents Then aclsStepForms.SetEmptyFileExtents.FillInUserDefinedExtents(aclsSiteBoundaries)
+                End With
+            End If
+        End If
+	End Sub
+End Class

@@ -1,0 +1,66 @@
+Partial Class frmStepThreeDOptions
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents _Label3_2 As System.Windows.Forms.Label
+    Public WithEvents _frameClipping_ForDimension_2 As System.Windows.Forms.Panel
+    Public WithEvents _chkClipping_1 As System.Windows.Forms.CheckBox
+    Public WithEvents _txtClipping_1 As System.Windows.Forms.TextBox
+    Public WithEvents _optClipping_UpperSideOfValue_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optClipping_LowerSideOfValue_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _frameClipping_WhichSideOfValue_1 As System.Windows.Forms.Panel
+    Public WithEvents _sliderClipping_1 As AxComctlLib.AxSlider
+    Public WithEvents _Label3_1 As System.Windows.Forms.Label
+    Public WithEvents _frameClipping_ForDimension_1 As System.Windows.Forms.Panel
+    Public WithEvents _optClipping_LowerSideOfValue_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _optClipping_UpperSideOfValue_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frameClipping_WhichSideOfValue_0 As System.Windows.Forms.Panel
+    Public WithEvents _txtClipping_0 As System.Windows.Forms.TextBox
+    Public WithEvents _chkClipping_0 As System.Windows.Forms.CheckBox
+    Public WithEvents _sliderClipping_0 As AxComctlLib.AxSlider
+    Public WithEvents _Label3_0 As System.Windows.Forms.Label
+    Public WithEvents _frameClipping_ForDimension_0 As System.Windows.Forms.Panel
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents FrameClipping As System.Windows.Forms.Panel
+    Public WithEvents cmd2DValueGridDelete As System.Windows.Forms.Button
+    Public WithEvents chk2DValueGrid_TransparencyBasedOnValue As System.Windows.Forms.CheckBox
+    Public WithEvents list2DValueGrids As System.Windows.Forms.ListBox
+    Public WithEvents chkDraw2dValueGrid As System.Windows.Forms.CheckBox
+    Public WithEvents frame2DValueGrid As System.Windows.Forms.Panel
+    Public WithEvents cmdElevationDeleteGrid As System.Windows.Forms.Button
+    Public WithEvents chkDrawElevationGrid As System.Windows.Forms.CheckBox
+    Public WithEvents txtElevationGridTransparency As System.Windows.Forms.TextBox
+    Public WithEvents cmdElevationGridColor As System.Windows.Forms.Button
+    Public WithEvents listElevationGrids As System.Windows.Forms.ListBox
+    Public WithEvents lblElevationGridTransparency As System.Windows.Forms.Label
+    Public WithEvents frameElevationGrid As System.Windows.Forms.Panel
+    Public WithEvents cmdUpdatePlot As System.Windows.Forms.Button
+    Public WithEvents _optPointRange_3 As System.Windows.Forms.RadioButton
+    Public WithEvents _txtPointRange_Between_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtPointRange_Between_0 As System.Windows.Forms.TextBox
+    Public WithEvents _optPointRange_2 As System.Windows.Forms.RadioButton
+    Public WithEvents txtPointRange_AtMost As System.Windows.Forms.TextBox
+    Public WithEvents _optPointRange_1 As System.Windows.Forms.RadioButton
+    Public WithEvents chkPointRange_SyncWithLevel As System.Windows.Forms.CheckBox
+    Public WithEvents txtPointRange_AtLeast As System.Windows.Forms.TextBox
+    Public WithEvents _optPointRange_0 As System.Windows.Forms.RadioButton
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents frmPointRanges As System.Windows.Forms.Panel
+    Public WithEvents _txt_Labels_0 As System.Windows.Forms.TextBox
+    Public WithEvents listPointGroups As System.Windows.Forms.ListBox
+    Public WithEvents cmdZoomIn As System.Windows.Forms.Button
+    Public WithEvents cmdZoomOut As System.Windows.Forms.Button
+    Public WithEvents cmdNumberDigits As System.Windows.Forms.Button
+    Public WithEvents cmdBackgroundColor As System.Windows.Forms.Button
+    Public WithEvents chkShowMirrors As System.Windows.Forms.CheckBox
+    Public WithEvents frameMirrors As System.Windows.Forms.GroupBox
+    Public WithEvents _optTexture_2 As System.Windows.Forms.RadioButton
+    Public WithEvents _optTexture_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optTexture_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frameControl_160 As System.Windows.Forms.Panel
+    Public WithEvents _frameControl_150 As System.Windows.Forms.Panel
+#End Region 
+End Class

@@ -1,0 +1,66 @@
+Partial Class frmStepThreeDOptions
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents cmdFontScale As System.Windows.Forms.Button
+    Public WithEvents cmdFontColor As System.Windows.Forms.Button
+    Public WithEvents cmdTitleFont As System.Windows.Forms.Button
+    Public WithEvents cmdDefaultView As System.Windows.Forms.Button
+    Public WithEvents cmdSavetoFile As System.Windows.Forms.Button
+    Public WithEvents cmdCopytoClipBoard As System.Windows.Forms.Button
+	Public WithEvents cmdPrint As System.Windows.Forms.Button
+    Public WithEvents cmdAdvanced As System.Windows.Forms.Button
+    Public WithEvents cmdImageMovementHelp As System.Windows.Forms.Button
+    Public WithEvents frameButtons As System.Windows.Forms.Panel
+    Public WithEvents _chkAxesInfo_0 As System.Windows.Forms.CheckBox
+    Public WithEvents _txtControlAxes_0 As System.Windows.Forms.TextBox
+    Public WithEvents CommonDialog1 As AxMSComDlg.AxCommonDialog
+    Public WithEvents cmdViewofView As System.Windows.Forms.Button
+    Public WithEvents _chkboxControl_0 As System.Windows.Forms.CheckBox
+    Public WithEvents _frameControl_0 As System.Windows.Forms.Panel
+    Public WithEvents _txtControl_0 As System.Windows.Forms.TextBox
+    Public WithEvents _UpDownControl_0 As AxComCtl2.AxUpDown
+	Public WithEvents _lbl_Labels_0 As System.Windows.Forms.Label
+	Public WithEvents lblPlaneReminder As System.Windows.Forms.Label
+	Public WithEvents _lblClippingPlanesName_0 As System.Windows.Forms.Label
+	Public WithEvents _lblClippingPlanes_0 As System.Windows.Forms.Label
+    Public WithEvents lblNumberOfMirrors As System.Windows.Forms.Label
+    Public WithEvents lblForSizing As System.Windows.Forms.Label
+    Public WithEvents _lblAxesRowNames_0 As System.Windows.Forms.Label
+    Public WithEvents _lblControl_0 As System.Windows.Forms.Label
+    Public WithEvents Label10 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents Label11 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents Label12 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents Label3 As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents UpDownControl As AxUpDownArray.AxUpDownArray
+    Public WithEvents chkAxesInfo As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+    Public WithEvents chkClipping As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+    Public WithEvents chkboxControl As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
+    Public WithEvents cmbNumberShells As Microsoft.VisualBasic.Compatibility.VB6.ComboBoxArray
+    Public WithEvents frameBoxChairWhich As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
+    Public WithEvents frameClipping_ForDimension As Microsoft.VisualBasic.Compatibility.VB6.PanelArray
+    Public WithEvents frameClipping_WhichSideOfValue As Microsoft.VisualBasic.Compatibility.VB6.PanelArray
+    Public WithEvents frameControl As Microsoft.VisualBasic.Compatibility.VB6.PanelArray
+    Public WithEvents frmIsoshells As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
+    Public WithEvents lblAxesRowNames As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblClippingPlanes As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblClippingPlanesName As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblControl As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblHinge_Test As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblNumberShells As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblShells_Max As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lblShells_Min As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents lbl_Labels As Microsoft.VisualBasic.Compatibility.VB6.LabelArray
+    Public WithEvents optBoxChairAtWhich As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents optClipping_LowerSideOfValue As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents optClipping_UpperSideOfValue As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents optPointRange As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents optTexture As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents sliderBoxChairCut_Length As AxSliderArray.AxSliderArray
+    Public WithEvents sliderBoxChairCut_start As AxSliderArray.AxSliderArray
+    Public WithEvents sliderClipping As AxSliderArray.AxSliderArray
+    Public WithEvents sliderHingeCut As AxSliderArray.AxSliderArray
+    Public WithEvents txtBoxChairCut_start As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtClipping As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+    Public WithEvents txtControl As Microsoft.VisualBasic.Compatibility.VB6.TextBoxArray
+#End Region
+End Class

@@ -1,0 +1,4 @@
+Partial Friend Class frmUtilityForm
+    Inherits System.Windows.Forms.Form
+
+End Class
