@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Builds every project of SADA5.sln, then runs every test project of the solution under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build SADA5.sln -nologo -v q
+xunit=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe 2>/dev/null || true)
+tests=()
+for p in $(dotnet sln SADA5.sln list | grep -iE 'Tests\.(cs|vb)proj$' | tr '\\' '/'); do
+  tests+=("$(dirname "$p")/bin/Debug/$(basename "${p%.*}").dll")
+done
+if [ ${#tests[@]} -eq 0 ]; then echo "no test project in the solution yet"; exit 0; fi
+export MONO_IOMAP=all
+monoopts=()
+[ -f stubs/mono.config ] && monoopts+=(--config "$PWD/stubs/mono.config")
+status=0
+xvfb-run -a mono "${monoopts[@]}" "$xunit" "${tests[@]}" -noappdomain -nocolor | tee /tmp/sada5-tests.log || status=$?
+awk -F'[:,] *' '/^ *Total:/ {t+=$3; e+=$5; f+=$7; s+=$9} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, f+e, s}' /tmp/sada5-tests.log
+exit $status
