@@ -42,6 +42,10 @@ namespace ActiveXStandIn
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public System.Windows.Forms.AxHost.State OcxState { get; set; }
 
+        /// <summary>The form that holds the control; the designer code sets it.</summary>
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public ContainerControl ContainingControl { get; set; }
+
         public object GetOcx()
         {
             return ocx;
