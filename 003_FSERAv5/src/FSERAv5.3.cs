@@ -112,7 +112,6 @@ namespace FSERAv5
     /// The delegate signature must match the sink method exactly, including ref int, or the event
     /// cannot be wired to __HumanHealthTable.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void __HumanHealthTable_SADAHTMLReportWasUpdatedEventHandler(ref int alReportId);
     
@@ -132,7 +131,6 @@ namespace FSERAv5
         void SADAHTMLReportWasUpdated(ref int alReportId);
     }
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void __MARSSIMScreen_SADAHTMLReportWasUpdatedEventHandler(ref int alReportId);
     
@@ -148,7 +146,6 @@ namespace FSERAv5
         void SADAHTMLReportWasUpdated(ref int alReportId);
     }
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void __MARSSIMViewValues_SADAHTMLReportWasUpdatedEventHandler(ref int alReportId);
 }

@@ -31,10 +31,8 @@ namespace FSERAv5
         /// <summary>
         /// Getter paired with the setter above under the same DispId.
         /// </summary>
-        [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispIdAttribute(1745027082)]
-        [System.Runtime.CompilerServices.SpecialNameAttribute()]
-        public virtual extern double get_HotSpotGridArea();
+        public virtual extern double HotSpotGridArea { [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
         
         /// <summary>
         /// Returns the survey values as a COM SAFEARRAY marshalled to System.Array; element type

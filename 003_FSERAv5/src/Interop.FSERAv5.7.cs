@@ -24,9 +24,7 @@ namespace FSERAv5
 /// the setter's.
 /// </summary>
 [System.Runtime.InteropServices.DispIdAttribute(1745027082)]
-[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-
-			double get_HotSpotGridArea();
+			double HotSpotGridArea { [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
 /// <summary>
 /// The getter returns the survey array as a System.Array, so element type and bounds are whatever
 /// the component chose. Callers should check the rank and lower bound rather than assume a

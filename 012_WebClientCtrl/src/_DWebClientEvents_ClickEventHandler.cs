@@ -2,6 +2,6 @@ namespace WebClientCtrl
 {
 using System.Runtime.InteropServices;
 
-[TypeLibType(TypeLibTypeFlags.FHidden), ComVisible(false)]
+[ComVisible(false)]
 public delegate void _DWebClientEvents_ClickEventHandler();
 }

@@ -1808,13 +1808,8 @@ namespace WebClientCtrl
 				}
         #region IDisposable Members
 
-        /// <summary>
-        /// Calls this class's Finalize directly.
-        /// </summary>
         public void Dispose()
         {
-            this.Finalize();
-            // Without this the garbage collector would call the finalizer again later.
             System.GC.SuppressFinalize(this);
         }
 

@@ -2,6 +2,6 @@ namespace WebClientCtrl
 {
 using System.Runtime.InteropServices;
 
-[ComVisible(false), TypeLibType(TypeLibTypeFlags.FHidden)]
+[ComVisible(false)]
 public delegate void _DWebClientEvents_FormChangeEventHandler([In, Out] ref short InputField);
 }

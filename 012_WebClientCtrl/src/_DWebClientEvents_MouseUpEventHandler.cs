@@ -2,6 +2,6 @@ namespace WebClientCtrl
 {
 using System.Runtime.InteropServices;
 
-[TypeLibType(TypeLibTypeFlags.FHidden), ComVisible(false)]
+[ComVisible(false)]
 public delegate void _DWebClientEvents_MouseUpEventHandler([In] short Button, [In] short Shift, [In, ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [In, ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 }
