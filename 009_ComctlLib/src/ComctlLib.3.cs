@@ -246,6 +246,9 @@ namespace ComctlLib
 	[ComImport]
 	public class PanelClass : IPanel, Panel
 	{
+		[DispId(11)]
+		public virtual extern string Text { [MethodImpl(MethodImplOptions.InternalCall), DispId(11)][return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(11)][param: MarshalAs(UnmanagedType.BStr)] set; }
+
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(9)]
 		public virtual extern void let_Picture([In][MarshalAs(UnmanagedType.Interface)][ComAliasName("stdole.IPictureDisp")] stdole.IPictureDisp ppPicture);
@@ -256,6 +259,10 @@ namespace ComctlLib
 	[ComImport]
 	public class PanelsClass : IPanels, Panels, IEnumerable
 	{
+		[IndexerName("ControlDefault")]
+		[DispId(0)]
+		public virtual extern Panel this[[MarshalAs(UnmanagedType.Struct)] object Index] { [MethodImpl(MethodImplOptions.InternalCall), DispId(0)][return: MarshalAs(UnmanagedType.Interface)] get; [MethodImpl(MethodImplOptions.InternalCall), DispId(0)][param: MarshalAs(UnmanagedType.Interface)] set; }
+
 		/// <summary>
 		/// Panel Add has its own DispId numbering, which differs from Tabs Add, so these ids must
 		/// not be copied between the collection classes.

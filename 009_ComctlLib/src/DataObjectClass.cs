@@ -1,4 +1,5 @@
 using ComctlLib;
+using ComCtl2;
 using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;

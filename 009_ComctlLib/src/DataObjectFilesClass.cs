@@ -1,4 +1,5 @@
 using ComctlLib;
+using ComCtl2;
 using System;
 using System.Collections;
 using System.Runtime.CompilerServices;

@@ -9,7 +9,6 @@ namespace ComctlLib
     /// <summary>
     ///    <para>Delegate for OLECompleteDrag event notification.</para>
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IStatusBarEvents_OLECompleteDragEventHandler([System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref int Effect) ;
 }

@@ -9,7 +9,6 @@ namespace ComctlLib
     /// <summary>
     ///    <para>Delegate for OLEDragOver event notification.</para>
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IStatusBarEvents_OLEDragOverEventHandler([System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)] ref DataObject Data, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref int Effect, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref short Button, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref short Shift, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref float x, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref float y, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref short State) ;
 }

@@ -9,7 +9,6 @@ namespace ComctlLib
     /// <summary>
     ///    <para>Delegate for OLEStartDrag event notification.</para>
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IStatusBarEvents_OLEStartDragEventHandler([System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)] ref DataObject Data, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out()] ref int AllowedEffects) ;
 }

@@ -9,7 +9,6 @@ namespace ComctlLib
     /// <summary>
     ///    <para>Delegate for PanelClick event notification.</para>
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IStatusBarEvents_PanelClickEventHandler([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)] Panel Panel) ;
 }

@@ -8,7 +8,6 @@ namespace ComctlLib
     /// <summary>
     ///    <para>Delegate for BeforeClick event notification.</para>
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void ITabStripEvents_BeforeClickEventHandler(ref short Cancel);
 }

@@ -89,7 +89,7 @@ namespace ComctlLib {
         /// </summary>
         [DispId(0)]
         [IndexerName("ControlDefault")]
-        object this[[MarshalAs(UnmanagedType.Struct)] ref object Index] {
+        object this[[MarshalAs(UnmanagedType.Struct)] object Index] {
             // PreserveSig keeps the raw return instead of turning a failing HRESULT into an
             // exception.
             [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]

@@ -175,6 +175,16 @@ public interface IPanel11
 [ComImport, Guid("2C787A50-E01C-11CF-8E74-00A0C90F26F8"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
 public interface IPanels : System.Collections.IEnumerable
 {
+    [IndexerName("ControlDefault")]
+    [DispId(0)]
+    Panel this[[MarshalAs(UnmanagedType.Struct)] object Index]
+    {
+        [DispId(0), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FHidden)][return: MarshalAs(UnmanagedType.Interface)]
+        get;
+        [DispId(0), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FHidden)][param: MarshalAs(UnmanagedType.Interface)]
+        set;
+    }
+
     /// <summary>
     /// Arguments are VARIANTs passed by reference so callers can leave any of them out; Index and
     /// Key may each be given as a number or a string.

@@ -55,42 +55,32 @@ namespace ComctlLib
     }
 
     /// <summary>
-    /// TypeLibType 16 marks the delegate hidden; these delegates shape the managed event signatures
-    /// of ListViewEvents_Event.
+    /// These delegates shape the managed event signatures of ListViewEvents_Event.
     /// </summary>
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_AfterLabelEditEventHandler(ref short Cancel, [MarshalAs(UnmanagedType.BStr)] ref string NewString);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_BeforeLabelEditEventHandler(ref short Cancel);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_ClickEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_ColumnClickEventHandler([MarshalAs(UnmanagedType.Interface)] ColumnHeader ColumnHeader);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_DblClickEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_ItemClickEventHandler([MarshalAs(UnmanagedType.Interface)] ListItem Item);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_KeyDownEventHandler(ref short KeyCode, short Shift);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_KeyPressEventHandler(ref short KeyAscii);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_KeyUpEventHandler(ref short KeyCode, short Shift);
 
@@ -98,40 +88,31 @@ namespace ComctlLib
     /// Only the mouse events pass pixel ints; the OLE drag events pass x and y as floats by
     /// reference.
     /// </summary>
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_MouseDownEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_MouseMoveEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_MouseUpEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_OLECompleteDragEventHandler([In, Out] ref int Effect);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_OLEDragDropEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref int Effect, [In, Out] ref short Button, [In, Out] ref short Shift, [In, Out] ref float x, [In, Out] ref float y);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_OLEDragOverEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref int Effect, [In, Out] ref short Button, [In, Out] ref short Shift, [In, Out] ref float x, [In, Out] ref float y, [In, Out] ref short State);
 
-    [TypeLibType((short)16)]
     [ComVisible(false)]
     public delegate void ListViewEvents_OLEGiveFeedbackEventHandler([In, Out] ref int Effect, [In, Out] ref bool DefaultCursors);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_OLESetDataEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref short DataFormat);
 
     [ComVisible(false)]
-    [TypeLibType((short)16)]
     public delegate void ListViewEvents_OLEStartDragEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref int AllowedEffects);
 
     /// <summary>

@@ -4,7 +4,6 @@ namespace ComctlLib {
     
     
     // Delegates for the ITabStrip events.
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_KeyDownEventHandler(ref short KeyCode, short Shift);
 }

@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// Handlers may change KeyAscii through the reference so the control sees the new key code.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_KeyPressEventHandler(ref short KeyAscii);
 }

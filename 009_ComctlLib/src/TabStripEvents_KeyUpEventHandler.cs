@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// KeyCode is passed by reference so a handler can alter the key; Shift is read-only.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_KeyUpEventHandler(ref short KeyCode, short Shift);
 }

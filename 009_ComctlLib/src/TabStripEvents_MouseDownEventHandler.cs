@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// x and y are client coordinates in pixels, per the stdole aliases.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_MouseDownEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 }

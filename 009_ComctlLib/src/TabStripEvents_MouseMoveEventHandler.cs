@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// Button and Shift are bit masks; x and y are pixel positions.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_MouseMoveEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
 }

@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// Setting DefaultCursors lets the handler keep or replace the drag cursors.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_OLEGiveFeedbackEventHandler([In, Out] ref int Effect, [In, Out] ref bool DefaultCursors);
 }

@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// DataFormat arrives by reference so the handler can supply data for that format.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_OLESetDataEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref short DataFormat);
 }

@@ -5,7 +5,6 @@ namespace ComctlLib {
     /// <summary>
     /// The handler narrows AllowedEffects by writing back through the reference.
     /// </summary>
-    [TypeLibType(((System.Int16)(16)))]
     [ComVisible(false)]
     public delegate void ITabStripEvents_OLEStartDragEventHandler([In, Out, MarshalAs(UnmanagedType.Interface)] ref DataObject Data, [In, Out] ref int AllowedEffects);
 }
