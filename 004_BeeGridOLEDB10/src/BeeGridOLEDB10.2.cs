@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     using System;
     using System.Collections;
@@ -85,7 +85,7 @@ namespace BeeGridOLEDB10
         /// written back with default arguments.
         /// </summary>
         [DispId(0x17), MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)]
-        string GetData([In] sgDataFormat Format, [In] sgExportFlag Flags = sgExportFlag.sgExportDefault, [In, MarshalAs(UnmanagedType.BStr), Optional, DefaultParameterValue(",")] string CellSeparator, [In, MarshalAs(UnmanagedType.BStr), Optional, DefaultParameterValue("")] string RowSeparator);
+        string GetData([In] sgDataFormat Format, [In] sgExportFlag Flags = sgExportFlag.sgExportDefault, [In, MarshalAs(UnmanagedType.BStr)] string CellSeparator = ",", [In, MarshalAs(UnmanagedType.BStr)] string RowSeparator = "");
     }
 
     [ComImport, TypeLibType((short) 0x10c0), Guid("ACAE77F1-E214-11D2-8F41-008048E27A77")]
@@ -130,7 +130,7 @@ namespace BeeGridOLEDB10
     }
 
     [ComImport, Guid("ACAE77F0-E214-11D2-8F41-008048E27A77"), TypeLibType((short) 0x10c0)]
-    public interface IsgRow
+    public partial interface IsgRow
     {
         [DispId(40), MethodImpl(MethodImplOptions.InternalCall)]
         void SetData([In] sgDataFormat Format, [In, MarshalAs(UnmanagedType.BStr)] string RowData, [In, Optional, DefaultParameterValue(","), MarshalAs(UnmanagedType.BStr)] string CellSeparator);
@@ -150,7 +150,7 @@ namespace BeeGridOLEDB10
     }
 
     [ComImport, Guid("EA2CE601-9388-11D2-8EC1-008048E27A77"), TypeLibType((short) 0x10c0)]
-    public interface IsgStyle
+    public partial interface IsgStyle
     {
         /// <summary>
         /// let_ is the COM by-value property setter for Font; the font must be passed as an stdole

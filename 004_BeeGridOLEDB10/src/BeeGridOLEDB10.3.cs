@@ -3,7 +3,7 @@ using System.Runtime.InteropServices;
 using System.Runtime.CompilerServices;
 using System.Collections;
 
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     #region Interop type definitions
 
@@ -95,7 +95,8 @@ namespace BeeGridOLEDB10
         sgCellBkgHorizontal,
         sgCellBkgVertical,
         sgCellBkgGradientVertical,
-        sgCellBkgGradientHorizontal
+        sgCellBkgGradientHorizontal,
+        ebkSolid = sgCellBkgSolid
     }
 
     /// <summary>
@@ -279,7 +280,8 @@ namespace BeeGridOLEDB10
     public enum sgExpand
     {
         sgExpandGroups = 1,
-        sgCollapseGroups
+        sgCollapseGroups,
+        sgExpandAll = sgExpandGroups
     }
 
     /// <summary>
@@ -338,7 +340,9 @@ namespace BeeGridOLEDB10
         sgHitPreviewPane,
         sgHitGridCorner,
         sgHitGroupByBox,
-        sgHitGroupByBoxCell
+        sgHitGroupByBoxCell,
+        sgHitTestCell = sgHitCell,
+        sgGridIntersection = sgHitCell
     }
 
     public enum sgGridLineStyle

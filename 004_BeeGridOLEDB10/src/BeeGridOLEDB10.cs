@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     using System.Runtime.InteropServices;
     using System;
@@ -12,7 +12,7 @@ namespace BeeGridOLEDB10
     [ComImport]
     [Guid("A7542960-A71E-11D2-8ED4-008048E27A77")]
     [TypeLibType(0x10C0)]
-    public interface IsgArray
+    public partial interface IsgArray
     {
         /// <summary>
         /// Val is passed by reference as a VARIANT, and the value comes back through it. Callers
@@ -66,7 +66,7 @@ namespace BeeGridOLEDB10
     [Guid("28D20E74-4F3A-11D3-B75C-008048E27A77")]
     [TypeLibType(0x10C0)]
     [System.Reflection.DefaultMemberAttribute("Value")]
-    public interface IsgCell
+    public partial interface IsgCell
     {
         [DispId(40)]
         void EnsureVisible();
@@ -95,7 +95,7 @@ namespace BeeGridOLEDB10
     [ComImport]
     [TypeLibType(0x10C0)]
     [Guid("F0A68CB0-9109-11D2-8EBB-008048E27A77")]
-    public interface IsgColumn
+    public partial interface IsgColumn
     {
         [DispId(50)]
         void Redraw();
@@ -111,7 +111,7 @@ namespace BeeGridOLEDB10
     [ComImport]
     [TypeLibType(0x10C0)]
     [Guid("F0A68CB1-9109-11D2-8EBB-008048E27A77")]
-    public interface IsgColumns : System.Collections.IEnumerable
+    public partial interface IsgColumns : System.Collections.IEnumerable
     {
         /// <summary>
         /// Same enumerator pattern as the other collections, with the attribute order differing
@@ -180,38 +180,29 @@ namespace BeeGridOLEDB10
     /// the grid's event signatures exactly, or sinking the event fails.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ClickEventHandler();
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ColHeadClickEventHandler(int ColIndex);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ColHideEventHandler(int ColIndex, ref bool CancelHide);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ColMoveEventHandler(int ColIndex, int NewPosition, ref bool CancelMove);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ColResizeEventHandler(int ColIndex, ref bool CancelResize);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_CompareCellsEventHandler(int RowKey1, int ColIndex1, int RowKey2, int ColIndex2, ref short Result);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_DataSourceChangedEventHandler();
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_DblClickEventHandler();
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_DropDownOpenEventHandler();
     
@@ -220,165 +211,125 @@ namespace BeeGridOLEDB10
     /// ErrorCode.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_ErrorEventHandler(int ErrorCode, ref bool ShowMessage);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FetchCellStyleEventHandler(int RowKey, int ColIndex, [MarshalAs(UnmanagedType.Struct)] object CellValue, [MarshalAs(UnmanagedType.Interface)] SGStyle CellStyle);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FetchCellTipEventHandler(int RowKey, int ColIndex, sgCellKind CellKind, [ComAliasName("stdole.OLE_XSIZE_CONTAINER")] ref float Width, [ComAliasName("stdole.OLE_YSIZE_CONTAINER")] ref float Height, [MarshalAs(UnmanagedType.BStr)] ref string CellTipText, [MarshalAs(UnmanagedType.Struct)] ref object Picture, [MarshalAs(UnmanagedType.Interface)] SGStyle TipStyle);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_FetchColumnDataEventHandler(int RowKey, int ColIndex, [MarshalAs(UnmanagedType.Struct)] object RowBookmark, [MarshalAs(UnmanagedType.Struct)] ref object Value);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FetchGroupFooterStyleEventHandler(short GroupIndex, int RowKey, [MarshalAs(UnmanagedType.Interface)] SGStyle FooterStyle);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_FetchGroupFooterTextEventHandler(short GroupIndex, int RowKey, [MarshalAs(UnmanagedType.BStr)] ref string Text);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_FetchGroupHeaderDataEventHandler(short GroupIndex, int RowKey, [MarshalAs(UnmanagedType.BStr)] ref string Text, [MarshalAs(UnmanagedType.Struct)] ref object PictureExpanded, [MarshalAs(UnmanagedType.Struct)] ref object PictureCollapsed);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FetchGroupHeaderStyleEventHandler(short GroupIndex, int RowKey, [MarshalAs(UnmanagedType.Interface)] SGStyle HeaderStyle);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FetchScrollTipEventHandler(sgScrollTip bar, [MarshalAs(UnmanagedType.Struct)] object Index, [ComAliasName("stdole.OLE_XSIZE_CONTAINER")] ref float Width, [ComAliasName("stdole.OLE_YSIZE_CONTAINER")] ref float Height, [MarshalAs(UnmanagedType.BStr)] ref string ScrollTipText, [MarshalAs(UnmanagedType.Struct)] ref object Picture, [MarshalAs(UnmanagedType.Interface)] SGStyle TipStyle);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_FormatTextEventHandler(int RowKey, int ColIndex, sgCellKind CellKind, [MarshalAs(UnmanagedType.Struct)] ref object Value);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_GroupByBoxHeaderClickEventHandler(int GroupIndex);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_KeyDownEditEventHandler(int RowKey, int ColIndex, ref short KeyCode, ref short Shift);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_KeyDownEventHandler(ref short KeyCode, ref short Shift);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_KeyPressEditEventHandler(int RowKey, int ColIndex, ref short KeyASCII);
     
     /// <summary>
     /// KeyASCII is a 16-bit by-reference value that a handler may overwrite.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_KeyPressEventHandler(ref short KeyASCII);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_KeyUpEditEventHandler(int RowKey, int ColIndex, ref short KeyCode, ref short Shift);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_KeyUpEventHandler(ref short KeyCode, ref short Shift);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_MouseDownEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int X, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int Y);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_MouseMoveEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int X, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int Y);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_MouseUpEventHandler(short Button, short Shift, [ComAliasName("stdole.OLE_XPOS_PIXELS")] int X, [ComAliasName("stdole.OLE_YPOS_PIXELS")] int Y);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_OLECompleteDragEventHandler(ref int Effect);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_OLEDragDropEventHandler([MarshalAs(UnmanagedType.Interface)] SGDataObject Data, ref int Effect, short Button, short Shift, float X, float Y);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_OLEDragOverEventHandler([MarshalAs(UnmanagedType.Interface)] SGDataObject Data, ref int Effect, short Button, short Shift, float X, float Y, ref short State);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_OLEGiveFeedbackEventHandler(ref int Effect, ref bool DefaultCursors);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_OLESetDataEventHandler([MarshalAs(UnmanagedType.Interface)] SGDataObject Data, ref short DataFormat);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_OLEStartDragEventHandler([MarshalAs(UnmanagedType.Interface)] SGDataObject Data, ref int AllowedEffects);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_OnInitEventHandler();
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_PostMessageEventEventHandler([In] int MessageID, [In] [MarshalAs(UnmanagedType.Struct)] object Data1, [In] [MarshalAs(UnmanagedType.Struct)] object Data2);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_RowColChangeEventHandler(int LastRowKey, int LastColIndex);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_RowHeadClickEventHandler(int RowKey);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_RowHideEventHandler(int RowKey, ref bool CancelHide);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_RowMoveEventHandler(int RowKey, int NewPosition, ref bool CancelMove);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_RowResizeEventHandler(int RowKey, ref bool CancelResize);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_SelChangeEventHandler(ref bool CancelSelect);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_ValidateEditEventHandler(int RowKey, int ColIndex, [MarshalAs(UnmanagedType.Struct)] object OldValue, ref bool Cancel);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_ValueItemErrorEventHandler(int ColIndex);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_VirtualAddRowEventHandler([MarshalAs(UnmanagedType.Interface)] SGRowBuffer RowBuffer, ref bool Cancel);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_VirtualDeleteRowEventHandler(int RowIndex, [MarshalAs(UnmanagedType.Struct)] object RowBookmark, ref bool Cancel);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIsgGridEvents_VirtualReadDataEventHandler([MarshalAs(UnmanagedType.Interface)] SGRowBuffer RowBuffer);
     
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIsgGridEvents_VirtualWriteDataEventHandler([MarshalAs(UnmanagedType.Interface)] SGRowBuffer RowBuffer, ref bool Cancel);
 }

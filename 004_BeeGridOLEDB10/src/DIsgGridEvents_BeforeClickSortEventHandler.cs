@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     using System.Runtime.InteropServices;
 

@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
 	internal sealed partial class DIsgGridEvents_EventProvider : DIsgGridEvents_Event, System.IDisposable
 	{
@@ -3352,13 +3352,10 @@ namespace BeeGridOLEDB10
 		}
 		
 		/// <summary>
-		/// Does the finalization work at once rather than waiting for the garbage collector.
+		/// The class has no finalizer of its own, so there is no finalization work to do here.
 		/// </summary>
 		public void Dispose() 
 		{
-			Finalize();
-			// Comes after the cleanup call so the runtime does not run the finalizer on this
-			// object a second time.
 			System.GC.SuppressFinalize(this);
 		}
 	}

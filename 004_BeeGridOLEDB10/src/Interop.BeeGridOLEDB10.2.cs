@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     using System;
     using System.Collections;
@@ -8,7 +8,7 @@ namespace BeeGridOLEDB10
     [Guid("A463BDC4-16EB-4CCA-8999-8900C45F57BA")]
     [TypeLibType((short) 0x10c0)]
     [ComImport]
-    public interface IsgGrid
+    public partial interface IsgGrid
     {
         /// <summary>
         /// The let_ prefix marks a by-value property put taking the font object, as opposed to a

@@ -1,6 +1,6 @@
 #pragma warning disable CS1591
 
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     
     

@@ -2,7 +2,7 @@ using System.Collections;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using stdole;
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
 
     /// <summary>
@@ -121,7 +121,7 @@ namespace BeeGridOLEDB10
     [ComImport]
     [Guid("ACAE77F2-E214-11D2-8F41-008048E27A77")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class SGRowClass : IsgRow, SGRow
+    public partial class SGRowClass : IsgRow, SGRow
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(40)]
@@ -252,7 +252,7 @@ namespace BeeGridOLEDB10
     [ComImport]
     [Guid("EA2CE603-9388-11D2-8EC1-008048E27A77")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class SGStyleClass : IsgStyle, SGStyle
+    public partial class SGStyleClass : IsgStyle, SGStyle
     {
         /// <summary>
         /// SpecialName marks this as a by-value property put for Font. The font crosses as a stdole

@@ -1,8 +1,8 @@
-namespace BeeGridOLEDB10 {
+namespace BeeGrid10 {
     using System;
     using System.Runtime.InteropServices;
     using System.Runtime.InteropServices.ComTypes;
-    using BeeGridOLEDB10;
+    using BeeGrid10;
     
     
     /// <summary>
@@ -13,7 +13,7 @@ namespace BeeGridOLEDB10 {
     /// carries on with its default behaviour.
     /// </summary>
     [ClassInterface(ClassInterfaceType.None)]
-    public sealed class DIsgGridEvents_SinkHelper : BeeGridOLEDB10.DIsgGridEvents {
+    public sealed class DIsgGridEvents_SinkHelper : BeeGrid10.DIsgGridEvents {
         
         /// <summary>
         /// The delegate fields are public and may be combined multicast delegates. When several
@@ -173,7 +173,7 @@ namespace BeeGridOLEDB10 {
             }
         }
         
-        public void AfterGroupChange(BeeGridOLEDB10.sgGroupOperation Operation, int RowOrCol) {
+        public void AfterGroupChange(BeeGrid10.sgGroupOperation Operation, int RowOrCol) {
             if ((this.m_AfterGroupChangeDelegate != null)) {
                 this.m_AfterGroupChangeDelegate(Operation, RowOrCol);
             }
@@ -184,7 +184,7 @@ namespace BeeGridOLEDB10 {
         /// use for the pending group operation. Setting Cancel stops that operation. If no handler
         /// is attached, all four ref values stay exactly as the grid supplied them.
         /// </summary>
-        public void BeforeGroupChange(BeeGridOLEDB10.sgGroupOperation Operation, int RowOrCol, int NewPos, ref BeeGridOLEDB10.sgSortOrder order, ref BeeGridOLEDB10.sgSortType sortType, ref bool ShowFooter, ref bool Cancel) {
+        public void BeforeGroupChange(BeeGrid10.sgGroupOperation Operation, int RowOrCol, int NewPos, ref BeeGrid10.sgSortOrder order, ref BeeGrid10.sgSortType sortType, ref bool ShowFooter, ref bool Cancel) {
             if ((this.m_BeforeGroupChangeDelegate != null)) {
                 this.m_BeforeGroupChangeDelegate(Operation, RowOrCol, NewPos, ref order, ref sortType, ref ShowFooter, ref Cancel);
             }
@@ -200,7 +200,7 @@ namespace BeeGridOLEDB10 {
         /// FormatString is passed by ref, so a handler can replace the format the grid applies to
         /// this cell. Leaving it untouched keeps the grid's own format.
         /// </summary>
-        public void FormatText(int Row, int Col, BeeGridOLEDB10.sgCellKind Kind, ref object FormatString) {
+        public void FormatText(int Row, int Col, BeeGrid10.sgCellKind Kind, ref object FormatString) {
             if ((this.m_FormatTextDelegate != null)) {
                 this.m_FormatTextDelegate(Row, Col, Kind, ref FormatString);
             }
@@ -210,7 +210,7 @@ namespace BeeGridOLEDB10 {
         /// The row buffer is passed through as the same reference, so a handler reads the row
         /// values from it. Setting Cancel tells the grid that the write was refused.
         /// </summary>
-        public void VirtualWriteData(BeeGridOLEDB10.SGRowBuffer Row, ref bool Cancel) {
+        public void VirtualWriteData(BeeGrid10.SGRowBuffer Row, ref bool Cancel) {
             if ((this.m_VirtualWriteDataDelegate != null)) {
                 this.m_VirtualWriteDataDelegate(Row, ref Cancel);
             }
@@ -220,7 +220,7 @@ namespace BeeGridOLEDB10 {
         /// There is no return value, so a handler must supply the data by filling the passed row
         /// buffer itself. If nothing is attached, the buffer comes back unfilled.
         /// </summary>
-        public void VirtualReadData(BeeGridOLEDB10.SGRowBuffer Row) {
+        public void VirtualReadData(BeeGrid10.SGRowBuffer Row) {
             if ((this.m_VirtualReadDataDelegate != null)) {
                 this.m_VirtualReadDataDelegate(Row);
             }
@@ -238,7 +238,7 @@ namespace BeeGridOLEDB10 {
         /// <summary>
         /// Same contract as VirtualWriteData, but for a newly added row.
         /// </summary>
-        public void VirtualAddRow(BeeGridOLEDB10.SGRowBuffer Row, ref bool Cancel) {
+        public void VirtualAddRow(BeeGrid10.SGRowBuffer Row, ref bool Cancel) {
             if ((this.m_VirtualAddRowDelegate != null)) {
                 this.m_VirtualAddRowDelegate(Row, ref Cancel);
             }
@@ -249,7 +249,7 @@ namespace BeeGridOLEDB10 {
         /// the cell's appearance by mutating that object, not by replacing it. The same applies to
         /// the other Fetch*Style events.
         /// </summary>
-        public void FetchCellStyle(int Row, int Col, object Bookmark, BeeGridOLEDB10.SGStyle Style) {
+        public void FetchCellStyle(int Row, int Col, object Bookmark, BeeGrid10.SGStyle Style) {
             if ((this.m_FetchCellStyleDelegate != null)) {
                 this.m_FetchCellStyleDelegate(Row, Col, Bookmark, Style);
             }
@@ -264,7 +264,7 @@ namespace BeeGridOLEDB10 {
         /// <summary>
         /// Effect is by ref, so a handler reports back which drop effect it actually performed.
         /// </summary>
-        public void OLEDragDrop(BeeGridOLEDB10.SGDataObject Data, ref int Effect, short Button, short Shift, float x, float y) {
+        public void OLEDragDrop(BeeGrid10.SGDataObject Data, ref int Effect, short Button, short Shift, float x, float y) {
             if ((this.m_OLEDragDropDelegate != null)) {
                 this.m_OLEDragDropDelegate(Data, ref Effect, Button, Shift, x, y);
             }
@@ -274,7 +274,7 @@ namespace BeeGridOLEDB10 {
         /// Both Effect and State are by ref. A handler can change the allowed effect on every move
         /// over the grid.
         /// </summary>
-        public void OLEDragOver(BeeGridOLEDB10.SGDataObject Data, ref int Effect, short Button, short Shift, float x, float y, ref short State) {
+        public void OLEDragOver(BeeGrid10.SGDataObject Data, ref int Effect, short Button, short Shift, float x, float y, ref short State) {
             if ((this.m_OLEDragOverDelegate != null)) {
                 this.m_OLEDragOverDelegate(Data, ref Effect, Button, Shift, x, y, ref State);
             }
@@ -292,7 +292,7 @@ namespace BeeGridOLEDB10 {
         /// <summary>
         /// DataFormat is by ref, so a handler can alter the format the data is supplied in.
         /// </summary>
-        public void OLESetData(BeeGridOLEDB10.SGDataObject Data, ref short DataFormat) {
+        public void OLESetData(BeeGrid10.SGDataObject Data, ref short DataFormat) {
             if ((this.m_OLESetDataDelegate != null)) {
                 this.m_OLESetDataDelegate(Data, ref DataFormat);
             }
@@ -311,7 +311,7 @@ namespace BeeGridOLEDB10 {
         /// <summary>
         /// AllowedEffects is by ref, so a handler can narrow which drop effects this drag permits.
         /// </summary>
-        public void OLEStartDrag(BeeGridOLEDB10.SGDataObject Data, ref int AllowedEffects) {
+        public void OLEStartDrag(BeeGrid10.SGDataObject Data, ref int AllowedEffects) {
             if ((this.m_OLEStartDragDelegate != null)) {
                 this.m_OLEStartDragDelegate(Data, ref AllowedEffects);
             }
@@ -392,7 +392,7 @@ namespace BeeGridOLEDB10 {
             }
         }
         
-        public void FetchGroupFooterStyle(short Level, int RowOrCol, BeeGridOLEDB10.SGStyle Style) {
+        public void FetchGroupFooterStyle(short Level, int RowOrCol, BeeGrid10.SGStyle Style) {
             if ((this.m_FetchGroupFooterStyleDelegate != null)) {
                 this.m_FetchGroupFooterStyleDelegate(Level, RowOrCol, Style);
             }
@@ -408,7 +408,7 @@ namespace BeeGridOLEDB10 {
             }
         }
         
-        public void FetchGroupHeaderStyle(short Level, int RowOrCol, BeeGridOLEDB10.SGStyle Style) {
+        public void FetchGroupHeaderStyle(short Level, int RowOrCol, BeeGrid10.SGStyle Style) {
             if ((this.m_FetchGroupHeaderStyleDelegate != null)) {
                 this.m_FetchGroupHeaderStyleDelegate(Level, RowOrCol, Style);
             }
@@ -418,7 +418,7 @@ namespace BeeGridOLEDB10 {
         /// The tip position x and y, and the tip Text and Value, are all by ref, so a handler can
         /// move the tip or change its content. Style is mutated in place.
         /// </summary>
-        public void FetchCellTip(int Row, int Col, BeeGridOLEDB10.sgCellKind Kind, ref float x, ref float y, ref string Text, ref object Value, BeeGridOLEDB10.SGStyle Style) {
+        public void FetchCellTip(int Row, int Col, BeeGrid10.sgCellKind Kind, ref float x, ref float y, ref string Text, ref object Value, BeeGrid10.SGStyle Style) {
             if ((this.m_FetchCellTipDelegate != null)) {
                 this.m_FetchCellTipDelegate(Row, Col, Kind, ref x, ref y, ref Text, ref Value, Style);
             }
@@ -428,7 +428,7 @@ namespace BeeGridOLEDB10 {
         /// Same pattern as FetchCellTip, but for the scroll tip. Here Value is read-only, and X, Y,
         /// Text and FormatString can be overwritten.
         /// </summary>
-        public void FetchScrollTip(BeeGridOLEDB10.sgScrollTip Type, object Value, ref float X, ref float Y, ref string Text, ref object FormatString, BeeGridOLEDB10.SGStyle Style) {
+        public void FetchScrollTip(BeeGrid10.sgScrollTip Type, object Value, ref float X, ref float Y, ref string Text, ref object FormatString, BeeGrid10.SGStyle Style) {
             if ((this.m_FetchScrollTipDelegate != null)) {
                 this.m_FetchScrollTipDelegate(Type, Value, ref X, ref Y, ref Text, ref FormatString, Style);
             }

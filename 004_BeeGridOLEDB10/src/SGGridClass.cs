@@ -1,4 +1,4 @@
-namespace BeeGridOLEDB10
+namespace BeeGrid10
 {
     
     /// <summary>
@@ -8,10 +8,10 @@ namespace BeeGridOLEDB10
     /// </summary>
     [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(38)))]
     [System.Runtime.InteropServices.GuidAttribute("97BD7A14-77E0-11D2-8EAE-008048E27A77")]
-    [System.Runtime.InteropServices.ComSourceInterfacesAttribute("BeeGridOLEDB10.DIsgGridEvents\0\0")]
+    [System.Runtime.InteropServices.ComSourceInterfacesAttribute("BeeGrid10.DIsgGridEvents\0\0")]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.ComImportAttribute()]
-    public class SGGridClass : IsgGrid, SGGrid, DIsgGridEvents_Event
+    public partial class SGGridClass : IsgGrid, SGGrid, DIsgGridEvents_Event
     {
         
         /// <summary>
