@@ -94,11 +94,15 @@ namespace ActiveXStandIn
             ocx = Factory.Create(clsid);
             AttachInterfaces();
             CreateSink();
-            Control view = (ocx as IStandIn)?.View;
+            Control view = ocx is IStandIn standIn ? standIn.View : ocx as Control;
             if (view != null)
             {
                 view.Dock = DockStyle.Fill;
                 Controls.Add(view);
+            }
+            else
+            {
+                Visible = false; // invisible at run time, like the common dialog
             }
             OnInPlaceActive();
         }
