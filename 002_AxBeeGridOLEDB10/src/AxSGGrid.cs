@@ -1,4 +1,4 @@
-namespace AxBeeGridOLEDB10 {
+namespace AxBeeGrid10 {
     using System;
     using System.ComponentModel;
     using System.Drawing;
@@ -17,7 +17,7 @@ namespace AxBeeGridOLEDB10 {
         /// The grid's dispatch interface. It stays null until AttachInterfaces succeeds, and every
         /// member except DataSource and Enabled refuses to run while it is null.
         /// </summary>
-        private BeeGridOLEDB10.IsgGrid ocx;
+        private BeeGrid10.IsgGrid ocx;
         
         /// <summary>
         /// The sink object registered with the grid's connection point in CreateSink.
@@ -180,7 +180,7 @@ namespace AxBeeGridOLEDB10 {
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(-545)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgTabKeyBehavior TabKeyBehavior {
+        public virtual BeeGrid10.sgTabKeyBehavior TabKeyBehavior {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("TabKeyBehavior", ActiveXInvokeKind.PropertyGet);
@@ -197,7 +197,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(-544)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgEnterKeyBehavior EnterKeyBehavior {
+        public virtual BeeGrid10.sgEnterKeyBehavior EnterKeyBehavior {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("EnterKeyBehavior", ActiveXInvokeKind.PropertyGet);
@@ -241,7 +241,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(2)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgGridBorderStyle GridBorderStyle {
+        public virtual BeeGrid10.sgGridBorderStyle GridBorderStyle {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("GridBorderStyle", ActiveXInvokeKind.PropertyGet);
@@ -258,7 +258,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(3)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgScrollBar ScrollBars {
+        public virtual BeeGrid10.sgScrollBar ScrollBars {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ScrollBars", ActiveXInvokeKind.PropertyGet);
@@ -309,7 +309,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(6)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgScrollBarMode FlatScrollBars {
+        public virtual BeeGrid10.sgScrollBarMode FlatScrollBars {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("FlatScrollBars", ActiveXInvokeKind.PropertyGet);
@@ -343,7 +343,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(8)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgScrollTip ScrollBarTips {
+        public virtual BeeGrid10.sgScrollTip ScrollBarTips {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ScrollBarTips", ActiveXInvokeKind.PropertyGet);
@@ -453,7 +453,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(15)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgAlignment TextAlignment {
+        public virtual BeeGrid10.sgAlignment TextAlignment {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("TextAlignment", ActiveXInvokeKind.PropertyGet);
@@ -487,7 +487,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(17)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgEllipsis Ellipsis {
+        public virtual BeeGrid10.sgEllipsis Ellipsis {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Ellipsis", ActiveXInvokeKind.PropertyGet);
@@ -562,7 +562,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(21)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgAlignment HeadingTextAlignment {
+        public virtual BeeGrid10.sgAlignment HeadingTextAlignment {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingTextAlignment", ActiveXInvokeKind.PropertyGet);
@@ -596,7 +596,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(23)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgEllipsis HeadingEllipsis {
+        public virtual BeeGrid10.sgEllipsis HeadingEllipsis {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingEllipsis", ActiveXInvokeKind.PropertyGet);
@@ -613,7 +613,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(24)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgGridLineStyle GridLines {
+        public virtual BeeGrid10.sgGridLineStyle GridLines {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("GridLines", ActiveXInvokeKind.PropertyGet);
@@ -630,7 +630,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(25)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgGridLineStyle HeadingGridLines {
+        public virtual BeeGrid10.sgGridLineStyle HeadingGridLines {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingGridLines", ActiveXInvokeKind.PropertyGet);
@@ -683,7 +683,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(28)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgEvenOddStyle EvenOddStyle {
+        public virtual BeeGrid10.sgEvenOddStyle EvenOddStyle {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("EvenOddStyle", ActiveXInvokeKind.PropertyGet);
@@ -736,7 +736,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(31)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgResizeAnimation UserResizeAnimate {
+        public virtual BeeGrid10.sgResizeAnimation UserResizeAnimate {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("UserResizeAnimate", ActiveXInvokeKind.PropertyGet);
@@ -764,7 +764,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(33)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgUserResizing UserResizing {
+        public virtual BeeGrid10.sgUserResizing UserResizing {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("UserResizing", ActiveXInvokeKind.PropertyGet);
@@ -849,7 +849,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(38)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgUserRowColDrag UserDragging {
+        public virtual BeeGrid10.sgUserRowColDrag UserDragging {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("UserDragging", ActiveXInvokeKind.PropertyGet);
@@ -866,7 +866,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(39)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgUserRowColHide UserHiding {
+        public virtual BeeGrid10.sgUserRowColHide UserHiding {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("UserHiding", ActiveXInvokeKind.PropertyGet);
@@ -917,7 +917,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(44)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgCellBkgStyle CellBkgStyle {
+        public virtual BeeGrid10.sgCellBkgStyle CellBkgStyle {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellBkgStyle", ActiveXInvokeKind.PropertyGet);
@@ -992,7 +992,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(49)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgFocusRect FocusRect {
+        public virtual BeeGrid10.sgFocusRect FocusRect {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("FocusRect", ActiveXInvokeKind.PropertyGet);
@@ -1066,7 +1066,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(54)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgNavigationWrapMode NavigationWrapMode {
+        public virtual BeeGrid10.sgNavigationWrapMode NavigationWrapMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("NavigationWrapMode", ActiveXInvokeKind.PropertyGet);
@@ -1247,7 +1247,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(69)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgDataMode DataMode {
+        public virtual BeeGrid10.sgDataMode DataMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("DataMode", ActiveXInvokeKind.PropertyGet);
@@ -1340,7 +1340,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(74)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGColumns Columns {
+        public virtual BeeGrid10.SGColumns Columns {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Columns", ActiveXInvokeKind.PropertyGet);
@@ -1352,7 +1352,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(75)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGStyles Styles {
+        public virtual BeeGrid10.SGStyles Styles {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Styles", ActiveXInvokeKind.PropertyGet);
@@ -1437,7 +1437,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(81)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGArray Array {
+        public virtual BeeGrid10.SGArray Array {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Array", ActiveXInvokeKind.PropertyGet);
@@ -1523,7 +1523,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(85)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgAppearance Appearance {
+        public virtual BeeGrid10.sgAppearance Appearance {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Appearance", ActiveXInvokeKind.PropertyGet);
@@ -1577,7 +1577,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(88)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgPicAlignment BkgPictureAlignment {
+        public virtual BeeGrid10.sgPicAlignment BkgPictureAlignment {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("BkgPictureAlignment", ActiveXInvokeKind.PropertyGet);
@@ -1628,7 +1628,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(91)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgSelectionMode SelectionMode {
+        public virtual BeeGrid10.sgSelectionMode SelectionMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("SelectionMode", ActiveXInvokeKind.PropertyGet);
@@ -1645,7 +1645,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(92)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgMultiSelect MultiSelect {
+        public virtual BeeGrid10.sgMultiSelect MultiSelect {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("MultiSelect", ActiveXInvokeKind.PropertyGet);
@@ -1663,7 +1663,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(94)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGSelection Selection {
+        public virtual BeeGrid10.SGSelection Selection {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Selection", ActiveXInvokeKind.PropertyGet);
@@ -1695,7 +1695,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(102)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGRows Rows {
+        public virtual BeeGrid10.SGRows Rows {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Rows", ActiveXInvokeKind.PropertyGet);
@@ -1757,7 +1757,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(99)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgCellTip CellTips {
+        public virtual BeeGrid10.sgCellTip CellTips {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellTips", ActiveXInvokeKind.PropertyGet);
@@ -1791,7 +1791,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(101)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgSpecialMode SpecialMode {
+        public virtual BeeGrid10.sgSpecialMode SpecialMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("SpecialMode", ActiveXInvokeKind.PropertyGet);
@@ -1820,7 +1820,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(104)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGGroups Groups {
+        public virtual BeeGrid10.SGGroups Groups {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("Groups", ActiveXInvokeKind.PropertyGet);
@@ -1832,7 +1832,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(107)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGGroupHeadings GroupHeadings {
+        public virtual BeeGrid10.SGGroupHeadings GroupHeadings {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("GroupHeadings", ActiveXInvokeKind.PropertyGet);
@@ -1843,7 +1843,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(105)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgOutlineLines OutlineLines {
+        public virtual BeeGrid10.sgOutlineLines OutlineLines {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("OutlineLines", ActiveXInvokeKind.PropertyGet);
@@ -1962,7 +1962,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(116)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgPreviewPaneType PreviewPaneType {
+        public virtual BeeGrid10.sgPreviewPaneType PreviewPaneType {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("PreviewPaneType", ActiveXInvokeKind.PropertyGet);
@@ -1979,7 +1979,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(117)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgPreviewPanePosition PreviewPanePosition {
+        public virtual BeeGrid10.sgPreviewPanePosition PreviewPanePosition {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("PreviewPanePosition", ActiveXInvokeKind.PropertyGet);
@@ -2030,7 +2030,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(112)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgInactiveSelection InactiveSelection {
+        public virtual BeeGrid10.sgInactiveSelection InactiveSelection {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("InactiveSelection", ActiveXInvokeKind.PropertyGet);
@@ -2064,7 +2064,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(114)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgAutoResize AutoResize {
+        public virtual BeeGrid10.sgAutoResize AutoResize {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("AutoResize", ActiveXInvokeKind.PropertyGet);
@@ -2081,7 +2081,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(122)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgOLEDragMode OLEDragMode {
+        public virtual BeeGrid10.sgOLEDragMode OLEDragMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("OLEDragMode", ActiveXInvokeKind.PropertyGet);
@@ -2098,7 +2098,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(123)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgOLEDropMode OLEDropMode {
+        public virtual BeeGrid10.sgOLEDropMode OLEDropMode {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("OLEDropMode", ActiveXInvokeKind.PropertyGet);
@@ -2131,7 +2131,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(83)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGStyleConditions CellStyleConditions {
+        public virtual BeeGrid10.SGStyleConditions CellStyleConditions {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellStyleConditions", ActiveXInvokeKind.PropertyGet);
@@ -2143,7 +2143,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(125)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGFilters RowFilters {
+        public virtual BeeGrid10.SGFilters RowFilters {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("RowFilters", ActiveXInvokeKind.PropertyGet);
@@ -2223,7 +2223,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(131)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGCell CurrentCell {
+        public virtual BeeGrid10.SGCell CurrentCell {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CurrentCell", ActiveXInvokeKind.PropertyGet);
@@ -2256,7 +2256,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(134)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgNewRowPos NewRowPos {
+        public virtual BeeGrid10.sgNewRowPos NewRowPos {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("NewRowPos", ActiveXInvokeKind.PropertyGet);
@@ -2300,7 +2300,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(139)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.IsgGridDataSource SimpleDataSource {
+        public virtual BeeGrid10.IsgGridDataSource SimpleDataSource {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("SimpleDataSource", ActiveXInvokeKind.PropertyGet);
@@ -2317,7 +2317,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(120)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgCustomDrawStage CustomBkgDraw {
+        public virtual BeeGrid10.sgCustomDrawStage CustomBkgDraw {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CustomBkgDraw", ActiveXInvokeKind.PropertyGet);
@@ -2338,7 +2338,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(109)]
         [BrowsableAttribute(false)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.IsgGridCustomDraw PaintObject {
+        public virtual BeeGrid10.IsgGridCustomDraw PaintObject {
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("PaintObject", ActiveXInvokeKind.PropertySet);
@@ -2452,7 +2452,7 @@ namespace AxBeeGridOLEDB10 {
         [System.Runtime.InteropServices.DispIdAttribute(160)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [BrowsableAttribute(false)]
-        public virtual BeeGridOLEDB10.SGStyleConditions RowStyleConditions {
+        public virtual BeeGrid10.SGStyleConditions RowStyleConditions {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("RowStyleConditions", ActiveXInvokeKind.PropertyGet);
@@ -2463,7 +2463,7 @@ namespace AxBeeGridOLEDB10 {
         
         [System.Runtime.InteropServices.DispIdAttribute(148)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public virtual BeeGridOLEDB10.sgAutoSearch AutoSearch {
+        public virtual BeeGrid10.sgAutoSearch AutoSearch {
             get {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("AutoSearch", ActiveXInvokeKind.PropertyGet);
@@ -3389,7 +3389,7 @@ namespace AxBeeGridOLEDB10 {
             this.ocx.RefetchRow(rowKey);
         }
         
-        public virtual BeeGridOLEDB10.SGRange CreateRange(BeeGridOLEDB10.sgRangeType type, int left, int top, int right, int bottom) {
+        public virtual BeeGrid10.SGRange CreateRange(BeeGrid10.sgRangeType type, int left, int top, int right, int bottom) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("CreateRange", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3456,7 +3456,7 @@ namespace AxBeeGridOLEDB10 {
         /// The grid writes the object found at the point into topMostObject. The returned enum
         /// gives the kind of hit.
         /// </summary>
-        public virtual BeeGridOLEDB10.sgGridHitTest HitTestObject(float x, float y, ref object topMostObject) {
+        public virtual BeeGrid10.sgGridHitTest HitTestObject(float x, float y, ref object topMostObject) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("HitTestObject", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3467,14 +3467,14 @@ namespace AxBeeGridOLEDB10 {
         /// rowKey, colKey and cellKind are outputs filled by the grid for the hit location,
         /// alongside the returned hit kind.
         /// </summary>
-        public virtual BeeGridOLEDB10.sgGridHitTest HitTestEx(float x, float y, ref int rowKey, ref string colKey, ref BeeGridOLEDB10.sgCellKind cellKind) {
+        public virtual BeeGrid10.sgGridHitTest HitTestEx(float x, float y, ref int rowKey, ref string colKey, ref BeeGrid10.sgCellKind cellKind) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("HitTestEx", ActiveXInvokeKind.MethodInvoke);
             }
             return this.ocx.HitTestEx(x, y, ref rowKey, ref colKey, ref cellKind);
         }
         
-        public virtual BeeGridOLEDB10.sgGridHitTest HitTest(float x, float y) {
+        public virtual BeeGrid10.sgGridHitTest HitTest(float x, float y) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("HitTest", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3492,9 +3492,9 @@ namespace AxBeeGridOLEDB10 {
             object[] paramsArray = new object[] {
                     -1,
                     -1,
-                    default(BeeGridOLEDB10.sgExportFlag),
+                    default(BeeGrid10.sgExportFlag),
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             // The method is looked up by name alone, so IsgGrid must keep exactly one method
             // called ExportHTMLString. A second one with the same name would make GetMethod throw
             // AmbiguousMatchException.
@@ -3506,7 +3506,7 @@ namespace AxBeeGridOLEDB10 {
             return returnItem;
         }
         
-        public virtual string ExportHTMLString(int firstRowPos, int rowCount, BeeGridOLEDB10.sgExportFlag flags, string hTMLTemplate) {
+        public virtual string ExportHTMLString(int firstRowPos, int rowCount, BeeGrid10.sgExportFlag flags, string hTMLTemplate) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportHTMLString", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3523,9 +3523,9 @@ namespace AxBeeGridOLEDB10 {
                     filePath,
                     -1,
                     -1,
-                    default(BeeGridOLEDB10.sgExportFlag),
+                    default(BeeGrid10.sgExportFlag),
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             // The name lookup needs ExportHTML to stay unique on IsgGrid, as for ExportHTMLString.
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ExportHTML");
             // Grid failures come back wrapped in TargetInvocationException here, not as the bare
@@ -3533,14 +3533,14 @@ namespace AxBeeGridOLEDB10 {
             methodInfo.Invoke(this.ocx, paramsArray);
         }
         
-        public virtual void ExportHTML(string filePath, int firstRowPos, int rowCount, BeeGridOLEDB10.sgExportFlag flags, string hTMLTemplate) {
+        public virtual void ExportHTML(string filePath, int firstRowPos, int rowCount, BeeGrid10.sgExportFlag flags, string hTMLTemplate) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportHTML", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.ExportHTML(filePath, firstRowPos, rowCount, flags, hTMLTemplate);
         }
         
-        public virtual void ImportDataString(string data, BeeGridOLEDB10.sgDataFormat dataFormat) {
+        public virtual void ImportDataString(string data, BeeGrid10.sgDataFormat dataFormat) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ImportDataString", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3552,21 +3552,21 @@ namespace AxBeeGridOLEDB10 {
                     dataFormat,
                     System.Reflection.Missing.Value,
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ImportDataString");
             // The grid's errors surface wrapped in TargetInvocationException because the call goes
             // through MethodInfo.Invoke.
             methodInfo.Invoke(this.ocx, paramsArray);
         }
         
-        public virtual void ImportDataString(string data, BeeGridOLEDB10.sgDataFormat dataFormat, string cellSeparator, string rowSeparator) {
+        public virtual void ImportDataString(string data, BeeGrid10.sgDataFormat dataFormat, string cellSeparator, string rowSeparator) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ImportDataString", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.ImportDataString(data, dataFormat, cellSeparator, rowSeparator);
         }
         
-        public virtual void ImportData(string filePath, BeeGridOLEDB10.sgDataFormat dataFormat) {
+        public virtual void ImportData(string filePath, BeeGrid10.sgDataFormat dataFormat) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ImportData", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3577,21 +3577,21 @@ namespace AxBeeGridOLEDB10 {
                     dataFormat,
                     System.Reflection.Missing.Value,
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ImportData");
             // As with the other reflection calls, failures arrive wrapped in
             // TargetInvocationException.
             methodInfo.Invoke(this.ocx, paramsArray);
         }
         
-        public virtual void ImportData(string filePath, BeeGridOLEDB10.sgDataFormat dataFormat, string cellSeparator, string rowSeparator) {
+        public virtual void ImportData(string filePath, BeeGrid10.sgDataFormat dataFormat, string cellSeparator, string rowSeparator) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ImportData", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.ImportData(filePath, dataFormat, cellSeparator, rowSeparator);
         }
         
-        public virtual string ExportDataString(BeeGridOLEDB10.sgDataFormat dataFormat) {
+        public virtual string ExportDataString(BeeGrid10.sgDataFormat dataFormat) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportDataString", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3599,10 +3599,10 @@ namespace AxBeeGridOLEDB10 {
             // to default. Order must match ExportDataString on IsgGrid.
             object[] paramsArray = new object[] {
                     dataFormat,
-                    default(BeeGridOLEDB10.sgExportFlag),
+                    default(BeeGrid10.sgExportFlag),
                     System.Reflection.Missing.Value,
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ExportDataString");
             // The cast to string assumes Invoke returns the grid's string result. A grid error
             // arrives as TargetInvocationException.
@@ -3610,14 +3610,14 @@ namespace AxBeeGridOLEDB10 {
             return returnItem;
         }
         
-        public virtual string ExportDataString(BeeGridOLEDB10.sgDataFormat dataFormat, BeeGridOLEDB10.sgExportFlag flags, string cellSeparator, string rowSeparator) {
+        public virtual string ExportDataString(BeeGrid10.sgDataFormat dataFormat, BeeGrid10.sgExportFlag flags, string cellSeparator, string rowSeparator) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportDataString", ActiveXInvokeKind.MethodInvoke);
             }
             return this.ocx.ExportDataString(dataFormat, flags, cellSeparator, rowSeparator);
         }
         
-        public virtual void ExportData(string filePath, BeeGridOLEDB10.sgDataFormat dataFormat) {
+        public virtual void ExportData(string filePath, BeeGrid10.sgDataFormat dataFormat) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportData", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3626,45 +3626,45 @@ namespace AxBeeGridOLEDB10 {
             object[] paramsArray = new object[] {
                     filePath,
                     dataFormat,
-                    default(BeeGridOLEDB10.sgExportFlag),
+                    default(BeeGrid10.sgExportFlag),
                     System.Reflection.Missing.Value,
                     System.Reflection.Missing.Value};
-            System.Type targetType = typeof(BeeGridOLEDB10.IsgGrid);
+            System.Type targetType = typeof(BeeGrid10.IsgGrid);
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ExportData");
             // Grid errors arrive wrapped in TargetInvocationException, unlike the five-argument
             // overload.
             methodInfo.Invoke(this.ocx, paramsArray);
         }
         
-        public virtual void ExportData(string filePath, BeeGridOLEDB10.sgDataFormat dataFormat, BeeGridOLEDB10.sgExportFlag flags, string cellSeparator, string rowSeparator) {
+        public virtual void ExportData(string filePath, BeeGrid10.sgDataFormat dataFormat, BeeGrid10.sgExportFlag flags, string cellSeparator, string rowSeparator) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("ExportData", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.ExportData(filePath, dataFormat, flags, cellSeparator, rowSeparator);
         }
         
-        public virtual void LoadLayoutString(string layoutString, BeeGridOLEDB10.sgLayoutFormat format) {
+        public virtual void LoadLayoutString(string layoutString, BeeGrid10.sgLayoutFormat format) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("LoadLayoutString", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.LoadLayoutString(layoutString, format);
         }
         
-        public virtual void LoadLayoutFromURL(string fileURL, BeeGridOLEDB10.sgLayoutFormat format) {
+        public virtual void LoadLayoutFromURL(string fileURL, BeeGrid10.sgLayoutFormat format) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("LoadLayoutFromURL", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.LoadLayoutFromURL(fileURL, format);
         }
         
-        public virtual void LoadLayoutFromFile(string filePath, BeeGridOLEDB10.sgLayoutFormat format) {
+        public virtual void LoadLayoutFromFile(string filePath, BeeGrid10.sgLayoutFormat format) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("LoadLayoutFromFile", ActiveXInvokeKind.MethodInvoke);
             }
             this.ocx.LoadLayoutFromFile(filePath, format);
         }
         
-        public virtual string GetLayoutString(BeeGridOLEDB10.sgLayoutFormat format) {
+        public virtual string GetLayoutString(BeeGrid10.sgLayoutFormat format) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("GetLayoutString", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3678,14 +3678,11 @@ namespace AxBeeGridOLEDB10 {
             this.ocx.EnsureCellVisible(rowKey, colKey);
         }
         
-        /// <summary>
-        /// The array is passed by reference, so the grid may replace the caller's array.
-        /// </summary>
         public virtual void Sort(int rowPosStart, int rowPosEnd, ref object[] parameters) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("Sort", ActiveXInvokeKind.MethodInvoke);
             }
-            this.ocx.Sort(rowPosStart, rowPosEnd, ref parameters);
+            this.ocx.Sort(rowPosStart, rowPosEnd, parameters);
         }
         
         public virtual void CollapseRow(int rowKey) {
@@ -3737,10 +3734,10 @@ namespace AxBeeGridOLEDB10 {
                 throw new InvalidActiveXStateException("RefreshGroups", ActiveXInvokeKind.MethodInvoke);
             }
             // The parameterless overload always uses sgExpandAll.
-            this.ocx.RefreshGroups(BeeGridOLEDB10.sgExpand.sgExpandAll);
+            this.ocx.RefreshGroups(BeeGrid10.sgExpand.sgExpandAll);
         }
         
-        public virtual void RefreshGroups(BeeGridOLEDB10.sgExpand expand) {
+        public virtual void RefreshGroups(BeeGrid10.sgExpand expand) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("RefreshGroups", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3784,10 +3781,10 @@ namespace AxBeeGridOLEDB10 {
                 throw new InvalidActiveXStateException("Redraw", ActiveXInvokeKind.MethodInvoke);
             }
             // The parameterless overload always redraws with sgRedrawAll.
-            this.ocx.Redraw(BeeGridOLEDB10.sgGridRedrawCode.sgRedrawAll);
+            this.ocx.Redraw(BeeGrid10.sgGridRedrawCode.sgRedrawAll);
         }
         
-        public virtual void Redraw(BeeGridOLEDB10.sgGridRedrawCode gridSection) {
+        public virtual void Redraw(BeeGrid10.sgGridRedrawCode gridSection) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("Redraw", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3843,22 +3840,50 @@ namespace AxBeeGridOLEDB10 {
         /// <summary>
         /// CellAt takes row and column positions, while get_Cell takes a row key and a column key.
         /// </summary>
-        public virtual BeeGridOLEDB10.SGCell get_CellAt(int rowPosition, int colPosition) {
+        public virtual BeeGrid10.SGCell get_CellAt(int rowPosition, int colPosition) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("get_CellAt", ActiveXInvokeKind.MethodInvoke);
             }
             return this.ocx.get_CellAt(rowPosition, colPosition);
         }
         
-        public virtual BeeGridOLEDB10.SGCell get_Cell(int rowKey, string colKey) {
+        /// <summary>
+        /// CellAt as the program calls it, CellAt(row, col).
+        /// </summary>
+        public virtual BeeGrid10.SGCell CellAt(int rowPosition, int colPosition) {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("CellAt", ActiveXInvokeKind.MethodInvoke);
+            }
+            return this.ocx.get_CellAt(rowPosition, colPosition);
+        }
+        
+        /// <summary>
+        /// Item(row, col) is the value at that data row and column, as Array.Value(row, col).
+        /// </summary>
+        public virtual object this[int row, int col] {
+            get {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("Item", ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.Array[row, col];
+            }
+            set {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("Item", ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.Array[row, col] = value;
+            }
+        }
+        
+        public virtual BeeGrid10.SGCell get_Cell(int rowKey, string colKey) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("get_Cell", ActiveXInvokeKind.MethodInvoke);
             }
             // The two-argument overload passes the zero value of sgCellKind.
-            return this.ocx.get_Cell(rowKey, colKey, default(BeeGridOLEDB10.sgCellKind));
+            return this.ocx.get_Cell(rowKey, colKey, default(BeeGrid10.sgCellKind));
         }
         
-        public virtual BeeGridOLEDB10.SGCell get_Cell(int rowKey, string colKey, BeeGridOLEDB10.sgCellKind cellKind) {
+        public virtual BeeGrid10.SGCell get_Cell(int rowKey, string colKey, BeeGrid10.sgCellKind cellKind) {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("get_Cell", ActiveXInvokeKind.MethodInvoke);
             }
@@ -3913,7 +3938,7 @@ namespace AxBeeGridOLEDB10 {
             try {
                 // The multicaster gets this wrapper so it can reach the internal RaiseOn methods.
                 this.eventMulticaster = new AxSGGridEventMulticaster(this);
-                this.cookie = new AxHost.ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(BeeGridOLEDB10.DIsgGridEvents));
+                this.cookie = new AxHost.ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(BeeGrid10.DIsgGridEvents));
             }
             catch (System.Exception ) {
             }
@@ -3936,7 +3961,7 @@ namespace AxBeeGridOLEDB10 {
         /// </summary>
         protected override void AttachInterfaces() {
             try {
-                this.ocx = ((BeeGridOLEDB10.IsgGrid)(this.GetOcx()));
+                this.ocx = ((BeeGrid10.IsgGrid)(this.GetOcx()));
             }
             catch (System.Exception ) {
             }

@@ -1,8 +1,8 @@
 using System;
 using AxHost = System.Windows.Forms.AxHost;
-using BeeGridOLEDB10;
+using BeeGrid10;
 
-namespace AxBeeGridOLEDB10
+namespace AxBeeGrid10
 {
     /// <summary>
     /// Event sink for the grid's DIsgGridEvents interface. Each method wraps its arguments in an

@@ -1,4 +1,4 @@
-namespace AxBeeGridOLEDB10
+namespace AxBeeGrid10
 {
     /// <summary>
     /// Typed handler signatures for the wrapper's grid events. The sender is always the wrapper

@@ -821,4 +821,105 @@ namespace AxBeeGrid10
             this.shift = shift;
         }
     }
+
+    /// <summary>
+    /// x and y are pixels within the grid; button and shift are the mouse-button and modifier-key
+    /// bit masks. The three mouse events carry the same fields.
+    /// </summary>
+    public class DIsgGridEvents_MouseUpEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public DIsgGridEvents_MouseUpEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    public class DIsgGridEvents_MouseMoveEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public DIsgGridEvents_MouseMoveEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    public class DIsgGridEvents_MouseDownEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public DIsgGridEvents_MouseDownEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
+    /// The handler may change effect, which goes back to the grid; x and y are floats, unlike the
+    /// pixel integers of the mouse events.
+    /// </summary>
+    public class DIsgGridEvents_OLEDragDropEvent
+    {
+        public BeeGrid10.SGDataObject data;
+        public int effect;
+        public short button;
+        public short shift;
+        public float x;
+        public float y;
+
+        public DIsgGridEvents_OLEDragDropEvent(BeeGrid10.SGDataObject data, int effect, short button, short shift, float x, float y)
+        {
+            this.data = data;
+            this.effect = effect;
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
+    /// As OLEDragDrop, plus state; effect and state go back to the grid.
+    /// </summary>
+    public class DIsgGridEvents_OLEDragOverEvent
+    {
+        public BeeGrid10.SGDataObject data;
+        public int effect;
+        public short button;
+        public short shift;
+        public float x;
+        public float y;
+        public short state;
+
+        public DIsgGridEvents_OLEDragOverEvent(BeeGrid10.SGDataObject data, int effect, short button, short shift, float x, float y, short state)
+        {
+            this.data = data;
+            this.effect = effect;
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+            this.state = state;
+        }
+    }
 }
