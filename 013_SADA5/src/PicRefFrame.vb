@@ -1,0 +1,8 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' A picture's map reference frame; only declared (modGraphicFunctionsLibrary.5), it holds nothing
+''' yet.
+''' </summary>
+Public Class PicRefFrame
+End Class

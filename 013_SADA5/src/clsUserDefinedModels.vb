@@ -1,0 +1,8 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' The user-defined models (colUserDefinedModels holds them); only declared
+''' (modDatabaseOperations.26), it holds nothing yet.
+''' </summary>
+Public Class clsUserDefinedModels
+End Class
