@@ -87,7 +87,7 @@ Public Class frmGISProperties
 
                 ' The upper-left corner is rotated about the pin-down location by minus Rotation;
                 ' x and y receive the rotated point.
-                Rotatepointsaboutacenterlocation_brad(.PinDownLocation.X _
+                RotatePointsAboutACenterLocation(.PinDownLocation.X _
                             , .PinDownLocation.Y _
                             , .CoordinateOfPictureUpperLeft.X _
                             , .CoordinateOfPictureUpperLeft.Y _

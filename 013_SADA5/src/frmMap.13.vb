@@ -9,7 +9,6 @@ Partial Friend Class frmMap
     Inherits System.Windows.Forms.Form
     Implements IHasDBForSavingViews
 
-    Public Property mDefaultLegendBitmap As System.Drawing.Bitmap
 
     Private Sub lblErrorScreenHyperlink_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         gfrmStepsWindow.ReturnToBasePicture()

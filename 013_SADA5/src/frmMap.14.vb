@@ -12,7 +12,6 @@ Partial Friend Class frmMap
   'declare a graphics object to draw rectangles/circles on the picture object
 
   'For the legend view variables
-  Public Property mDefaultLegendBitmap As Bitmap
 
 
 ''' <summary>

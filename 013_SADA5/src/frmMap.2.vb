@@ -522,8 +522,8 @@ Partial Friend Class frmMap
 
 	Public Sub ZoomMap(ByVal ClickPoint As Point, ByVal ZoomIn As Boolean)
 
-		' This overload zooms the panel on gfrmMap, not necessarily on this instance.
-		Call ZoomMap(ClickPoint, ZoomIn, gfrmMap.pbxTwoDViewer)
+		' This overload zooms the panel on gfrmGraphicsViewer, not necessarily on this instance.
+		Call ZoomMap(ClickPoint, ZoomIn, gfrmGraphicsViewer.pbxTwoDViewer)
 
 	End Sub
 

@@ -1,7 +1,6 @@
 Partial Class frmMap
     Inherits System.Windows.Forms.Form
 	Implements ThreeD.IHasDBForSavingViews
-    Public Property mDefaultLegendBitmap As System.Drawing.Bitmap
     ''' <summary>
     ''' For each cost line, the Y value at the clicked X is marked with an L-shaped guide line that
     ''' runs to both plot axes.

@@ -14,7 +14,6 @@ Partial Friend Class frmMap
 	'   points that allow a reversible line to be drawn
 	'   when the user is graphically digitizing a line feature
 
-    Public Property mDefaultLegendBitmap As System.Drawing.Bitmap
 
     ''' <summary>
     ''' Called once per map click while three-point geocoding is on. Two flags on the canvas events

@@ -88,7 +88,7 @@ Partial Friend Class frmMap
         VirtualNode.Y = Abs(SecondGeocodePoint.Y)
 
         'Rotate VirtualNode to rotatedFirstGeocodePoint
-        modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation_Brad(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, VirtualNode.X, VirtualNode.Y, aclsCurrentlySelectedGISLayer.OrthoQuadData.Rotation, rotatedFirstX, rotatedFirstY)
+        modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, VirtualNode.X, VirtualNode.Y, aclsCurrentlySelectedGISLayer.OrthoQuadData.Rotation, rotatedFirstX, rotatedFirstY)
         ' VirtualNode was rotated by the layer's Rotation as it stood before this sub changes it,
         ' so DoubleRotation is measured against the old orientation.
         rotatedFirstGeocodePoint.X = rotatedFirstX
@@ -99,7 +99,7 @@ Partial Friend Class frmMap
 
         'Precise Rotation Calculation so we can accurately measure rotation
         'Rotate FirstGeocodePoint to rotatedSecondGeocodePoint
-        modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation_Brad(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, FirstGeocodePoint.X, FirstGeocodePoint.Y, -TwoPointAngularDistanceFromOrigin, rotatedSecondX, rotatedSecondY)
+        modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, FirstGeocodePoint.X, FirstGeocodePoint.Y, -TwoPointAngularDistanceFromOrigin, rotatedSecondX, rotatedSecondY)
         mRotatedSecondGeocodePoint.X = rotatedSecondX
         mRotatedSecondGeocodePoint.Y = rotatedSecondY
 
@@ -113,7 +113,7 @@ Partial Friend Class frmMap
             aclsCurrentlySelectedGISLayer.OrthoQuadData.Rotation = aclsCurrentlySelectedGISLayer.OrthoQuadData.Rotation + TwoPointAngularDistanceFromOrigin
         Else
             'Test for angle = -DoubleRotation
-            modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation_Brad(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, FirstGeocodePoint.X, FirstGeocodePoint.Y, TwoPointAngularDistanceFromOrigin, rotatedSecondX, rotatedSecondY)
+            modGraphicFunctionsLibrary.RotatePointsAboutACenterLocation(aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.X, aclsCurrentlySelectedGISLayer.OrthoQuadData.PinDownLocation.Y, FirstGeocodePoint.X, FirstGeocodePoint.Y, TwoPointAngularDistanceFromOrigin, rotatedSecondX, rotatedSecondY)
             ' Second test rotates by +TwoPointAngularDistanceFromOrigin instead; a match here
             ' makes the layer rotation shrink by that angle.
             mRotatedSecondGeocodePoint.X = rotatedSecondX

@@ -105,7 +105,6 @@ Partial Public Class frmStepCorrelationModeling
     Private Const mclVariographyBand As Integer = 7
     Private Const mclVariographyDip As Integer = 8
     Private Const mclVariographyZTol As Integer = 9
-    Private Const mclVariographyZBand As Integer = 10
     Public mbThisFormIsPermittedToRespondToEvents As Boolean
 
     Public SuppressAllFormsResizeEvent As Boolean

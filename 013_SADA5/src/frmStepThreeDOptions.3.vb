@@ -25,7 +25,6 @@ Partial Public Class frmStepThreeDOptions
     Private WithEvents mvarCView3D As ThreeD.CView3D
     Private WithEvents mvarCView3DofView As ThreeD.CView3D
 
-    Private ReadOnly Property mvarCView3DCurrentlyViewing As ThreeD.CView3D
 
 
     Private WithEvents tabViews As System.Windows.Forms.TabPage

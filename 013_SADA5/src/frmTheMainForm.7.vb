@@ -93,11 +93,11 @@ Partial Friend Class frmTheMainForm
 
             ' Button 0 is left out of this loop and set on its own afterward, so it is the only
             ' button left enabled.
-            For ToolBarButtonCount = 1 To ToolBarTaltaren.Buttons.Count
-                ToolBarTaltaren.Buttons(ToolBarButtonCount).Enabled = False
+            For ToolBarButtonCount = 1 To ToolBarNate.Buttons.Count
+                ToolBarNate.Buttons(ToolBarButtonCount).Enabled = False
             Next ToolBarButtonCount
 
-            ToolBarTaltaren.Buttons(0).Enabled = True
+            ToolBarNate.Buttons(0).Enabled = True
 
             ' This returns before the step panel and simulation-control updates at the end of the
             ' method. Those controls keep their last state inside the disabled windows.
@@ -120,67 +120,67 @@ Partial Friend Class frmTheMainForm
         With Me
 
             .Enabled = True
-            gfrmTheMainForm.ToolBarTaltaren.Enabled = True
+            gfrmTheMainForm.ToolBarNate.Enabled = True
 
             ' Every button from 1 up is cleared first, so a button that is not reassigned below
             ' stays disabled. Buttons 6, 11 and 17 are never re-enabled here. Buttons 9 and 10
             ' stay off unless the analysis-type branches below turn them on.
-            For ToolBarButtonCount = 1 To ToolBarTaltaren.Buttons.Count
+            For ToolBarButtonCount = 1 To ToolBarNate.Buttons.Count
 
-                ToolBarTaltaren.Buttons.Item(ToolBarButtonCount).Enabled = False
+                ToolBarNate.Buttons.Item(ToolBarButtonCount).Enabled = False
 
             Next ToolBarButtonCount
 
             ' Buttons 21 and 22 depend only on polygon editing and not on CanvasEventNow, so they
             ' stay usable while a canvas event runs. Button 22 also needs a stored copy of the
             ' polygon.
-            .ToolBarTaltaren.Buttons(21).Enabled = gclsCanvasEvents.IAmEditingAPolygon
-            .ToolBarTaltaren.Buttons(22).Enabled = (gclsCanvasEvents.PolygonEditingIsOn = True And Not gclsCopyOfPolygonStructure Is Nothing)
+            .ToolBarNate.Buttons(21).Enabled = gclsCanvasEvents.IAmEditingAPolygon
+            .ToolBarNate.Buttons(22).Enabled = (gclsCanvasEvents.PolygonEditingIsOn = True And Not gclsCopyOfPolygonStructure Is Nothing)
 
-            .ToolBarTaltaren.Buttons(0).Enabled = CanvasEventNow
+            .ToolBarNate.Buttons(0).Enabled = CanvasEventNow
 
-            .ToolBarTaltaren.Buttons(8).Enabled = (ChemicalID > 0 And CanvasEventNow) And
+            .ToolBarNate.Buttons(8).Enabled = (ChemicalID > 0 And CanvasEventNow) And
                 Not gbANullPictureIsPresent And UserHasSelectedAMedia And
                 Not gclsDataQueryTools.MediaData.MediaId = 10
 
             ' Picture content 13 is allowed explicitly because it makes UserHasSelectedAMedia
             ' False.
-            .ToolBarTaltaren.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = 13) And Not gclsDataQueryTools.MediaData.MediaId = 10)
+            .ToolBarNate.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = 13) And Not gclsDataQueryTools.MediaData.MediaId = 10)
 
-            .ToolBarTaltaren.Buttons(5).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
+            .ToolBarNate.Buttons(5).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
-            .ToolBarTaltaren.Buttons(3).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
+            .ToolBarNate.Buttons(3).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
-            .ToolBarTaltaren.Buttons(4).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
+            .ToolBarNate.Buttons(4).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
-            .ToolBarTaltaren.Buttons(1).Enabled = CanvasEventNow
-            .ToolBarTaltaren.Buttons(2).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
+            .ToolBarNate.Buttons(1).Enabled = CanvasEventNow
+            .ToolBarNate.Buttons(2).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
             ' Buttons 12 to 16 share these exclusions: a null picture, a line graph, the 3D view
             ' and picture content 34. Each button is blocked only by its own kind of canvas event.
             ' Button 16 is blocked by shifting, zoom-in or zoom-out events.
-            .ToolBarTaltaren.Buttons(12).Enabled = Not gclsCanvasEvents.InEditUserModelMode _
+            .ToolBarNate.Buttons(12).Enabled = Not gclsCanvasEvents.InEditUserModelMode _
                                                And Not gclsCanvasEvents.NonMeasuringEventInProgress _
                                                And Not gbANullPictureIsPresent _
                                                And Not IsALineGraph(glPictureContent) _
                                                And Not gbViewThreeDimensional _
                                                And Not glPictureContent = 34 'toolbar disable
-            .ToolBarTaltaren.Buttons(13).Enabled = Not gclsCanvasEvents.NonZoomInEventInProgress And
+            .ToolBarNate.Buttons(13).Enabled = Not gclsCanvasEvents.NonZoomInEventInProgress And
                 Not gbANullPictureIsPresent And
                 Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
                                                Not glPictureContent = 34 'toolbar disable
-            .ToolBarTaltaren.Buttons(14).Enabled = Not gclsCanvasEvents.NonZoomOutEventInProgress And
+            .ToolBarNate.Buttons(14).Enabled = Not gclsCanvasEvents.NonZoomOutEventInProgress And
                 Not gbANullPictureIsPresent And
                  Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
                                                Not glPictureContent = 34 'toolbar disable
-            .ToolBarTaltaren.Buttons(15).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
+            .ToolBarNate.Buttons(15).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
                 Not gbANullPictureIsPresent And
                  Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
                                                Not glPictureContent = 34 'toolbar disable
-            .ToolBarTaltaren.Buttons(16).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
+            .ToolBarNate.Buttons(16).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
                                                 Not gclsCanvasEvents.NonZoomInEventInProgress And
                                                 Not gclsCanvasEvents.NonZoomOutEventInProgress And
                                                 Not gbANullPictureIsPresent And
@@ -190,11 +190,11 @@ Partial Friend Class frmTheMainForm
 
             ' Button 18 stays usable during a canvas event only when that event is drawing cost
             ' reader lines.
-            .ToolBarTaltaren.Buttons(18).Enabled = Not (gclsCanvasEvents.CanvasEventInProgress And Not gclsCanvasEvents.DrawingCostReaderLines) _
+            .ToolBarNate.Buttons(18).Enabled = Not (gclsCanvasEvents.CanvasEventInProgress And Not gclsCanvasEvents.DrawingCostReaderLines) _
                                                And (glPictureContent = 12 Or glPictureContent = 40) _
                                                And Not gbANullPictureIsPresent 'toolbar vertical profiles
 
-            .ToolBarTaltaren.Buttons(19).Enabled = Not gclsCanvasEvents.CanvasEventInProgress _
+            .ToolBarNate.Buttons(19).Enabled = Not gclsCanvasEvents.CanvasEventInProgress _
                                                And (glPictureContent = 12 Or glPictureContent = 40 _
                                                Or glPictureContent = 43 _
                                                Or glPictureContent = 44) _
@@ -203,7 +203,7 @@ Partial Friend Class frmTheMainForm
             ' During a canvas event, button 20 is allowed only while a vertical profile selection
             ' is ongoing. It also needs either data values or estimated values for the current
             ' picture.
-            .ToolBarTaltaren.Buttons(20).Enabled = Not gbViewThreeDimensional _
+            .ToolBarNate.Buttons(20).Enabled = Not gbViewThreeDimensional _
                 And ChemicalID > 0 _
                 And (Not gclsCanvasEvents.CanvasEventInProgress _
                 Or (gclsCanvasEvents.CanvasEventInProgress _
@@ -215,7 +215,7 @@ Partial Friend Class frmTheMainForm
             ' Analyses 1 and 4 leave button 9 disabled, as the loop above already left it.
             If gclsAnalysisTypes.SelectedAnalysis = 1 Or gclsAnalysisTypes.SelectedAnalysis = 4 Then
 
-                ToolBarTaltaren.Buttons(9).Enabled = False
+                ToolBarNate.Buttons(9).Enabled = False
             End If
 
             ' Custom analyses share the button 9 rules of analyses 2 and 3.
@@ -225,7 +225,7 @@ Partial Friend Class frmTheMainForm
 
                     If ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
-                        ToolBarTaltaren.Buttons(9).Enabled = CanvasEventNow And Not gbANullPictureIsPresent And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And (glPictureContent = 1 Or glPictureContent = 19)
+                        ToolBarNate.Buttons(9).Enabled = CanvasEventNow And Not gbANullPictureIsPresent And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And (glPictureContent = 1 Or glPictureContent = 19)
 
                     End If
 
@@ -233,7 +233,7 @@ Partial Friend Class frmTheMainForm
                     ' and picture content and depends only on CanvasEventNow.
                     If ChemicalID > gclsDataQueryTools.NumberOfContaminants Then
 
-                        ToolBarTaltaren.Buttons(9).Enabled = CanvasEventNow
+                        ToolBarNate.Buttons(9).Enabled = CanvasEventNow
 
                     End If
 
@@ -259,7 +259,7 @@ Partial Friend Class frmTheMainForm
 
                 ToxicologicalLinkMenu.Enabled = False
 
-                ToolBarTaltaren.Buttons(10).Enabled = CanvasEventNow And MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And Not gbANullPictureIsPresent And Not glPictureContent = 17 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 13 'toolbar ratio
+                ToolBarNate.Buttons(10).Enabled = CanvasEventNow And MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And Not gbANullPictureIsPresent And Not glPictureContent = 17 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 13 'toolbar ratio
             End If
 
             ' Same precedence as the block above: MediaId 3 is excluded only for analysis 3. This
@@ -268,7 +268,7 @@ Partial Friend Class frmTheMainForm
             If (gclsAnalysisTypes.SelectedAnalysis = 2 Or gclsAnalysisTypes.SelectedAnalysis = 3 And Not gclsDataQueryTools.MediaData.MediaId = 3) And
                 ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
-                ToolBarTaltaren.Buttons(10).Enabled = CanvasEventNow And
+                ToolBarNate.Buttons(10).Enabled = CanvasEventNow And
                     MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
                     Not gbANullPictureIsPresent And
                     Not gclsDataQueryTools.MediaData.MediaId = 8 And
@@ -386,8 +386,8 @@ Partial Friend Class frmTheMainForm
             ' This reads button 9 and the next line reads button 10. Both buttons must already
             ' have their final state for this refresh, so these lines have to stay after the
             ' analysis-type blocks.
-            .mnuBenchmarkScreen.Enabled = Not gbANullPictureIsPresent And ToolBarTaltaren.Buttons(9).Enabled
-            .mnuCalculateRatios.Enabled = Not gbANullPictureIsPresent And ToolBarTaltaren.Buttons(10).Enabled
+            .mnuBenchmarkScreen.Enabled = Not gbANullPictureIsPresent And ToolBarNate.Buttons(9).Enabled
+            .mnuCalculateRatios.Enabled = Not gbANullPictureIsPresent And ToolBarNate.Buttons(10).Enabled
 
             .mnuShowBenchmarkHistogram.Enabled =
                 MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
@@ -435,7 +435,7 @@ Partial Friend Class frmTheMainForm
 
             ' This mirrors button 9, so it also depends on that button being set earlier in the
             ' method.
-            .mnuScreenAgainstCustomValues.Enabled = ToolBarTaltaren.Buttons(9).Enabled
+            .mnuScreenAgainstCustomValues.Enabled = ToolBarNate.Buttons(9).Enabled
 
             .mnureports.Enabled = CanvasEventNow
 
@@ -515,7 +515,7 @@ Partial Friend Class frmTheMainForm
             .mnuLegendManager.Visible = True
             .ToolsMenu.Enabled = CanvasEventNow And Not gbANullPictureIsPresent
             ' The Information menu follows button 7, which is set near the top of the With block.
-            .InformationMenu.Enabled = ToolBarTaltaren.Buttons(7).Enabled
+            .InformationMenu.Enabled = ToolBarNate.Buttons(7).Enabled
             .ContaminantMangerMenu.Enabled = CanvasEventNow
             .mnuShowOnlyIncludedContaminants.Enabled = CanvasEventNow
             .mnuLegendManager.Enabled = CanvasEventNow And Not gbANullPictureIsPresent
@@ -551,7 +551,7 @@ Partial Friend Class frmTheMainForm
             .mnuShowSingleProfileTool.Visible = True
 
             ' This mirrors button 20, so it must stay after that button's assignment.
-            .mnuShowSingleProfileTool.Enabled = .ToolBarTaltaren.Buttons(20).Enabled
+            .mnuShowSingleProfileTool.Enabled = .ToolBarNate.Buttons(20).Enabled
             .mnuWarningOptions.Enabled = CanvasEventNow
 
             .cmbMedia.Visible = True

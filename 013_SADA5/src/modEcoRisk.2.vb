@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Module modEcoRisk
+Partial Module modEcoRisk
 
     ''' <summary>
     ''' Pairs are read from index 1 to the upper bound of the primary array; index 0 is never read.

@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports System.Runtime.InteropServices
 Imports System.Reflection
 
-Module modEcoRisk
+Partial Module modEcoRisk
 
     ''' <summary>
     ''' The table name is the species name in upper case with "_SDL" appended, so "Birds" becomes

@@ -13,7 +13,6 @@ Partial Module modGeneralModeling
     Private Declare Sub DoIK Lib "GIS.dll" ()
     Private Declare Sub DoKrig Lib "GIS.dll" ()
     Private Declare Sub DoPostIK Lib "GIS.dll" ()
-    Private Declare Sub sisimmmodified Lib "SISIMMmodified.dll" ()
     ''' <summary>
     ''' Copies this superblock's include flags and estimates out of the full-grid arrays into local
     ''' 1-based arrays, computes the LISA product, and writes it back to the same full-grid

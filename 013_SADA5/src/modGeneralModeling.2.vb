@@ -96,7 +96,7 @@ Partial Module modGeneralModeling
         ' points.
         dInterpolationDepth = pclsThisLayer.VerticalInterpolationPoint
 
-        Call ConvertNordaRaPointClassToArrays(aTempClassPtr, _
+        Call ConvertJJsPointClassToArrays(aTempClassPtr, _
           dInterpolationDepth, _
           adTempX, _
           adTempY, _
@@ -248,7 +248,7 @@ Partial Module modGeneralModeling
 
         dInterpolationDepth = pclsThisLayer.VerticalInterpolationPoint
 
-        Call ConvertNordaRaPointClassToArrays(aTempClassPtr, _
+        Call ConvertJJsPointClassToArrays(aTempClassPtr, _
           dInterpolationDepth, _
           adTempX, _
           adTempY, _
@@ -399,7 +399,7 @@ Partial Module modGeneralModeling
 
       dInterpolationDepth = pclsThisLayer.VerticalInterpolationPoint
 
-      Call ConvertNordaRaPointClassToArrays(aTempClassPtr, _
+      Call ConvertJJsPointClassToArrays(aTempClassPtr, _
         dInterpolationDepth, _
         adTempX, _
         adTempY, _

@@ -74,7 +74,7 @@ Partial Module modGeneralModeling
     ''' Builds the cleanup map for one chemical. With band type 2 it runs the design three times, on
     ''' the estimates and on the lower and upper percentiles, and merges the results.
     ''' </summary>
-    Public Sub DetermineSiteScaleCleanupZones(ByRef acolLayers As clsLayer.colLayer, ByRef alNumberOfGridPoints As Integer, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adLowerPercentileResults() As Double, ByRef adUpperPercentileResults() As Double, ByRef adTheEstimatedValues() As Double, ByRef aclsRemedialDesign As clsRemedialDesign, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef abReportLayerMixing As Boolean, ByRef abLayerMixingWasReported As Boolean, ByRef abOk As Boolean, ByRef alChemicalID As Integer, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
+    Public Sub DetermineSiteScaleCleanupZones(ByRef acolLayers As colLayer, ByRef alNumberOfGridPoints As Integer, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adLowerPercentileResults() As Double, ByRef adUpperPercentileResults() As Double, ByRef adTheEstimatedValues() As Double, ByRef aclsRemedialDesign As clsRemedialDesign, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef abReportLayerMixing As Boolean, ByRef abLayerMixingWasReported As Boolean, ByRef abOk As Boolean, ByRef alChemicalID As Integer, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
 
         Dim liBlockLoop As Integer
         Dim liSingleArrayBlockLocationID As Integer
@@ -174,7 +174,7 @@ Partial Module modGeneralModeling
     ''' Runs the site-scale design either layer by layer with depth-dependent goals, or once over
     ''' all layers with a single goal. Band type 1 turns on the value intervals.
     ''' </summary>
-    Public Sub LoopOverSiteScaleCleanupLayers(ByRef aclsRemedialDesign As clsRemedialDesign, ByRef acolLayers As clsLayer.colLayer, ByRef abIncludeBlock() As Boolean, ByRef adInterpolatedValues() As Double, ByRef adTheRemedialMap() As Double, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef aclsSADAConstatns As clsSADAConstants, ByRef abOk As Boolean, ByRef alChemicalID As Integer, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
+    Public Sub LoopOverSiteScaleCleanupLayers(ByRef aclsRemedialDesign As clsRemedialDesign, ByRef acolLayers As colLayer, ByRef abIncludeBlock() As Boolean, ByRef adInterpolatedValues() As Double, ByRef adTheRemedialMap() As Double, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef aclsSADAConstatns As clsSADAConstants, ByRef abOk As Boolean, ByRef alChemicalID As Integer, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
         Dim liVolumeCount As Integer
         Dim liLayerCount As Integer
         Dim llRowCount As Integer
@@ -218,7 +218,7 @@ Partial Module modGeneralModeling
     ''' Ranks the qualifying blocks of the listed layers and marks blocks for cleanup until the
     ''' thickness-weighted site average reaches the decision goal.
     ''' </summary>
-    Public Sub DetermineSiteScaleCleanupZonesForSubsetOfLayers(ByRef acolLayers As clsLayer.colLayer, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adTheEstimatedValues() As Double, ByRef adTheDecisionGoalForTheseLayers As Double, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef abOk As Boolean, ByRef alLayersToIncludeInDesign() As Integer, ByRef abConsiderValueIntervals As Boolean, ByRef adLowerValueParameter As Double, ByRef adUpperValueParameter As Double, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
+    Public Sub DetermineSiteScaleCleanupZonesForSubsetOfLayers(ByRef acolLayers As colLayer, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adTheEstimatedValues() As Double, ByRef adTheDecisionGoalForTheseLayers As Double, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPostRemediationBlockValues() As Double, ByRef abOk As Boolean, ByRef alLayersToIncludeInDesign() As Integer, ByRef abConsiderValueIntervals As Boolean, ByRef adLowerValueParameter As Double, ByRef adUpperValueParameter As Double, ByRef abReportFailureToMeetCriteria As Boolean, ByRef abShowSortingProgressForm As Boolean)
         'This subroutine determines the locations of the three cleanup zones using the decision goal
         ' value that is calculated.  This is done for the site scale cleanup zones to account for the
         ' decrease in area/volume of contaminatino with successive layers.  Site scale cleanup zones are
@@ -429,7 +429,7 @@ Partial Module modGeneralModeling
     ''' Builds the site average after each step of the ranked cleanup, together with a cumulative
     ''' volume, for every qualifying block in all layers.
     ''' </summary>
-    Public Sub DetermineSiteScaleArrayAverages(ByRef acolLayers As clsLayer.colLayer, ByRef aclsGridDefinition As clsGridDefinition, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adSiteScaleAverages() As Double, ByRef adSiteScaleVolumes() As Double, ByRef adPostRemediationBlockValues() As Double, ByRef abOk As Boolean)
+    Public Sub DetermineSiteScaleArrayAverages(ByRef acolLayers As colLayer, ByRef aclsGridDefinition As clsGridDefinition, ByRef abIncludeKrig() As Boolean, ByRef adKrigEstimate() As Double, ByRef adSiteScaleAverages() As Double, ByRef adSiteScaleVolumes() As Double, ByRef adPostRemediationBlockValues() As Double, ByRef abOk As Boolean)
         'This subroutine determines the locations of the three cleanup zones using the decision goal
         ' value that is calculated.  This is done for the site scale cleanup zones to account for the
         ' decrease in area/volume of contaminatino with successive layers.  Site scale cleanup zones are

@@ -71,7 +71,7 @@ Partial Module modGeneralModeling
             End If
 
             'Calculate the mean of the data
-            ldMeanData = Mean(adConditioningDataValues)
+            ldMeanData = modStatisticalFunctions.Mean(adConditioningDataValues)
 
             ' Arrays are sized to the node count as upper bound and used from index 1. For
             ' example, 120 x 80 x 3 layers gives 28800 nodes, indices 0 to 28800. ReDim discards

@@ -10,7 +10,6 @@ Partial Module modGeneralModeling
     'norminv.dll: Computes the inverse of the normal cumulative distribution for quantiles.
     Private Declare Sub normalinv Lib "norminv.dll" Alias "normalinv" (ByRef DllAlpha As Double, ByRef Standardz As Double)
     'normdll.dll: Computes quantiles of the normal cumulative distribution
-    Private Declare Sub normal Lib "normdll.dll" Alias "normal" (ByRef Standard As Double, ByRef Result As Double)
     'tdist.dll: Returns the t-distribution table value with given degrees of freedom and alpha-level.
     Private Declare Function tvalue Lib "tdist.dll" Alias "tvalue" (ByRef TDistAlpha As Double, ByRef DegreesOfFreedom As Integer) As Double
     'Conf95DLL.dll: Returns one sided t-distribution confidence level.
@@ -22,14 +21,9 @@ Partial Module modGeneralModeling
     ByRef returnTheH As Double, ByRef returnConfLimit As Double, ByRef returnTheTime As Double, _
     ByRef returnItNum As Double)
     'DLL procedures in the 'GIS.DLL'
-    Private Declare Sub DoKrig Lib "GIS.dll" ()
     Private Declare Sub DoNearNeighbor Lib "GIS.dll" ()
-    Private Declare Sub DoPostIK Lib "GIS.dll" ()
-    Private Declare Sub DoIK Lib "GIS.dll" ()
     Private Declare Sub DoInvDist Lib "GIS.dll" ()
     'sadann2d.dll
-    Private Declare Function nngridSADA_WithBoundary Lib "sadann2d.dll" Alias "nngridSADAGridWithBoundary" (ByRef dataFile As String, ByRef gridFile As String, ByVal boundaryXMin As Double, ByVal boundaryXMax As Double, ByVal boundaryXepsilon As Double, ByVal boundaryYMin As Double, ByVal boundaryYMax As Double, ByVal boundaryYepsilon As Double, ByVal gridXstart As Double, ByVal gridXcellsize As Double, ByVal gridXNumberCells As Integer, ByVal gridYstart As Double, ByVal gridYcellsize As Double, ByVal gridYNumberCells As Integer, ByVal writeOutOnlyZToOutputFile As Integer) As Integer
-    Private Declare Function calcNNAtPoint Lib "sadann2d.dll" Alias "calcNNAtPoint" (ByRef dataFile As String, ByRef gridFile As String, ByVal boundaryXMin As Double, ByVal boundaryXMax As Double, ByVal boundaryXepsilon As Double, ByVal boundaryYMin As Double, ByVal boundaryYMax As Double, ByVal boundaryYepsilon As Double, ByVal xToObtainValueAt As Double, ByVal yToObtainValueAt As Double) As Integer
     Private Declare Sub variofitnew Lib "variofitnew.dll" ()
     Private Declare Function dElipGridVB Lib "ESLib.dll" (ByRef dSemiMajor As Double, ByRef dShape As Double, ByRef dAngle As Double, ByRef dGridSize As Double, ByRef dGridType As Double, ByRef dRecRatio As Double) As Double
     Private Declare Function dGetSmallestAreaVB Lib "ESLib.dll" (ByRef dGridSize As Double, ByRef dShape As Double, ByRef dAngle As Double, ByRef dGridType As Double, ByRef dRecRatio As Double, ByRef dDesiredProb As Double, ByRef dSemiMajorFnd As Double, ByRef dPrbHtFnd As Double) As Double

@@ -2,11 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Module modGraphicFunctionsLibrary
-    Private Declare Function GetDC Lib "user32.dll" (ByVal hwnd As IntPtr) As IntPtr
-    Private Declare Function ReleaseDC Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As IntPtr
-    Public Declare Auto Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, _
-        ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, _
-        ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
 
     Public Sub DetermineWhatViewerBoxesShouldBeVisible(ByRef alDataSubType As Integer, ByRef aclsEngineeringAnnotations As clsEngineeringAnnotations, ByRef alPictureContent As Integer, ByRef abShowThreeDimensional As Boolean, ByRef aclsPictureTypes As clsPictureTypes, ByRef apbxDefaultTwoDViewer As System.Windows.Forms.PictureBox, ByRef aTwoDViewer As System.Windows.Forms.Panel, ByRef aThreeDViewer As AxThreeD.AxSee3D, ByRef apbxAnnotationRightUpper As System.Windows.Forms.PictureBox, ByRef apbxAnnotationRightLower As System.Windows.Forms.PictureBox, ByRef apbxAnnotationBottom As System.Windows.Forms.PictureBox, ByRef aclsPictureProperties As clsPictureProperties, ByRef apbxAnnotationLowerRightCorner As System.Windows.Forms.PictureBox, ByRef aMemoLabel As System.Windows.Forms.PictureBox, ByRef aclsSADAConstants As clsSADAConstants)
