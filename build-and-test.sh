@@ -13,6 +13,7 @@ export MONO_IOMAP=all
 monoopts=()
 [ -f stubs/mono.config ] && monoopts+=(--config "$PWD/stubs/mono.config")
 status=0
-xvfb-run -a mono "${monoopts[@]}" "$xunit" "${tests[@]}" -noappdomain -nocolor | tee /tmp/sada5-tests.log || status=$?
-awk -F'[:,] *' '/^ *Total:/ {t+=$3; e+=$5; f+=$7; s+=$9} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, f+e, s}' /tmp/sada5-tests.log
+xvfb-run -a mono "${monoopts[@]}" "$xunit" "${tests[@]}" -nocolor | tee /tmp/sada5-tests.log || status=$?
+sed -nE 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/p' /tmp/sada5-tests.log |
+  awk '{t+=$1; e+=$2; f+=$3; s+=$4} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, f+e, s}'
 exit $status
