@@ -28,10 +28,10 @@ namespace DAO
         string index;
         List<Field> indexCols;
         long seen;
-        bool posKnown = true;
+        bool posKnown = true, stepping;
         long curKey;
-        object[] curVals;
-        long curValsStamp;
+        readonly Dictionary<long, object[]> vals = new Dictionary<long, object[]>();   // rows read, by key
+        long valsStamp;
 
         int edit;                       // 0 none, 1 Edit, 2 AddNew
         object[] buf;
@@ -171,6 +171,7 @@ namespace DAO
             state = State.Row;
             curKey = rows[i].Key;
             posKnown = true;
+            stepping = true;
             visited = Math.Max(visited, i + 1);
         }
 
@@ -181,16 +182,31 @@ namespace DAO
             if (!HasCurrent) throw Jet.Error(3021, "No current record.");
             if (!isTable) return rows[pos].Values;
             long stamp = db.Stamp(table);
-            if (curVals == null || curValsStamp != stamp || (long)curVals[cols.Count] != curKey)
+            if (valsStamp != stamp) { vals.Clear(); valsStamp = stamp; }
+            object[] v;
+            if (vals.TryGetValue(curKey, out v)) return v;
+            // read the current record and the next ones in one go
+            var keys = new List<long> { curKey };
+            if (posKnown && stepping)
+                for (int i = pos + 1; i < rows.Count && keys.Count < 200; i++)
+                    if (!vals.ContainsKey(rows[i].Key)) keys.Add(rows[i].Key);
+            var data = db.Query("SELECT _ROWID_, * FROM " + Jet.Q(table) + " WHERE _ROWID_ IN (SELECT value FROM json_each(@p0))",
+                                "[" + string.Join(",", keys) + "]");
+            foreach (var r in data)
             {
-                var r = db.Query("SELECT * FROM " + Jet.Q(table) + " WHERE _ROWID_ = @p0", curKey);
-                if (r.Count == 0) throw Jet.Error(3167, "Record is deleted.");
-                curVals = new object[cols.Count + 1];
-                for (int i = 0; i < cols.Count; i++) curVals[i] = Jet.FromDb(r[0][i], cols[i].type);
-                curVals[cols.Count] = curKey;
-                curValsStamp = stamp;
+                var x = new object[cols.Count];
+                for (int i = 0; i < cols.Count; i++) x[i] = Jet.FromDb(r[i + 1], cols[i].type);
+                vals[Convert.ToInt64(r[0])] = x;
             }
-            return curVals;
+            if (!vals.TryGetValue(curKey, out v)) throw Jet.Error(3167, "Record is deleted.");
+            return v;
+        }
+
+        // After this recordset's own change, the rows it has read stay good except the one changed.
+        void OwnChange(long key, bool wasFresh)
+        {
+            vals.Remove(key);
+            if (wasFresh) valsStamp = db.Stamp(table);
         }
 
         internal object GetValue(int i)
@@ -287,6 +303,7 @@ namespace DAO
             curKey = Convert.ToInt64(key);
             state = State.Row;
             posKnown = false;
+            stepping = false;
         }
 
         public void FindFirst(string Criteria) { Find(Criteria, true); }
@@ -379,7 +396,6 @@ namespace DAO
         public void Edit()
         {
             Updatable();
-            if (isTable) Sync();
             var cur = Current();
             buf = new object[cols.Count];
             Array.Copy(cur, buf, cols.Count);
@@ -417,7 +433,9 @@ namespace DAO
                 else db.Exec("INSERT INTO " + Jet.Q(table) + " (" + string.Join(", ", names) + ") VALUES (" +
                              string.Join(", ", names.Select((n, i) => "@p" + i)) + ")", args.ToArray());
                 long key = Convert.ToInt64(db.Scalar("SELECT last_insert_rowid()"));
+                bool valsFresh = valsStamp == db.Stamp(table);
                 db.Changed(table);
+                if (isTable) OwnChange(key, valsFresh);
                 if (isTable)
                 {
                     if (fresh && indexCols == null) { rows.Add(new Row { Key = key }); seen = db.Stamp(table); }
@@ -442,7 +460,9 @@ namespace DAO
                     args.Add(key);
                     db.Exec("UPDATE " + Jet.Q(table) + " SET " + string.Join(", ", names.Select((n, i) => n + " = @p" + i)) +
                             " WHERE _ROWID_ = @p" + names.Count, args.ToArray());
+                    bool valsFresh = valsStamp == db.Stamp(table);
                     db.Changed(table);
+                    if (isTable) OwnChange(key, valsFresh);
                     if (fresh && !keyChanged) seen = db.Stamp(table);
                 }
                 if (!isTable) for (int i = 0; i < cols.Count; i++) if (touched[i]) rows[pos].Values[i] = buf[i];
@@ -457,8 +477,11 @@ namespace DAO
             if (!HasCurrent) throw Jet.Error(3021, "No current record.");
             edit = 0;
             bool fresh = isTable && seen == db.Stamp(table);
-            db.Exec("DELETE FROM " + Jet.Q(table) + " WHERE _ROWID_ = @p0", rows[pos].Key);
+            long gone = rows[pos].Key;
+            db.Exec("DELETE FROM " + Jet.Q(table) + " WHERE _ROWID_ = @p0", gone);
+            bool valsFresh = valsStamp == db.Stamp(table);
             db.Changed(table);
+            if (isTable) OwnChange(gone, valsFresh);
             rows.RemoveAt(pos);
             if (fresh) seen = db.Stamp(table);
             if (!isTable) visited = Math.Max(0, visited - 1);
