@@ -353,7 +353,8 @@ namespace DAO
         {
             Sync();
             edit = 0;
-            if (rows.Count == 0 || state == State.Eof || state != State.Row && pos >= rows.Count) throw Jet.Error(3021, "No current record.");
+            if (state == State.Eof || state != State.Deleted && (rows.Count == 0 || state == State.Lost && pos >= rows.Count))
+                throw Jet.Error(3021, "No current record.");
             int next = state == State.Bof ? 0 : state == State.Deleted ? pos : pos + 1;
             if (next >= rows.Count) { pos = rows.Count; state = State.Eof; }
             else GoTo(next);
