@@ -1,7 +1,6 @@
 // Stands in for DAO's DBEngine, Workspace and Database: a database is an SQLite file opened
 // through Mono.Data.Sqlite.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.IO;
 using Mono.Data.Sqlite;
@@ -25,7 +24,7 @@ namespace DAO
         }
     }
 
-    public class Workspaces : IEnumerable
+    public class Workspaces
     {
         readonly Workspace main = new Workspace();
 
@@ -39,8 +38,6 @@ namespace DAO
         }
 
         public short Count { get { return 1; } }
-
-        public IEnumerator GetEnumerator() { return new[] { main }.GetEnumerator(); }
     }
 
     public class Workspace

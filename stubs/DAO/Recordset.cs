@@ -266,8 +266,6 @@ namespace DAO
             }
         }
 
-        public bool BOF { get { Sync(); return rows.Count == 0 || state == State.Bof; } }
-
         public int RecordCount
         {
             get

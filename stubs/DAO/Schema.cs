@@ -565,7 +565,7 @@ namespace DAO
     public class Index
     {
         internal string name = "";
-        internal bool primary, unique, ignoreNulls, required, bound;
+        internal bool primary, unique, ignoreNulls, bound;
         internal string sqliteName;
         internal TableDef owner;
         internal Fields fields = new Fields(null, null);
@@ -577,7 +577,6 @@ namespace DAO
         public bool Primary { get { return primary; } set { Definition(); primary = value; } }
         public bool Unique { get { return unique || primary; } set { Definition(); unique = value; } }
         public bool IgnoreNulls { get { return ignoreNulls; } set { Definition(); ignoreNulls = value; } }
-        public bool Required { get { return required || primary; } set { Definition(); required = value; } }
         public bool Foreign { get { return false; } }
 
         // Settable as in DAO, from another index's Fields.
@@ -602,7 +601,6 @@ namespace DAO
                 p.Add("Primary", 1, () => Primary, v => Primary = Convert.ToBoolean(v));
                 p.Add("Unique", 1, () => Unique, v => Unique = Convert.ToBoolean(v));
                 p.Add("IgnoreNulls", 1, () => IgnoreNulls, v => IgnoreNulls = Convert.ToBoolean(v));
-                p.Add("Required", 1, () => Required, v => Required = Convert.ToBoolean(v));
                 p.Add("Foreign", 1, () => Foreign, null);
                 return p;
             }
