@@ -26,6 +26,13 @@ namespace ActiveXStandIn
         private bool initializing;
         private AboutBoxDelegate aboutBoxDelegate;
 
+        // The program's first form holds an ActiveX control, so its [ComImport] classes are routed to
+        // their stand-ins before the program creates any of them.
+        static AxHost()
+        {
+            ComRemoting.Register();
+        }
+
         public AxHost(string clsid)
         {
             this.clsid = clsid;

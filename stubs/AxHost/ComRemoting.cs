@@ -1,8 +1,8 @@
 // Part of the stand-in for COM activation: `new X` of a [ComImport] class without Mono's COM
 // interop. Mono's COM marshalling drops the input of [In, Out] ref string parameters and aborts
 // the process on ref Array (SAFEARRAY) parameters; through remoting the calls reach the stand-in
-// as plain managed calls. Register() must run before the first method that uses such a class is
-// compiled (first thing in Main): each [ComImport] class is then activated through this channel,
+// as plain managed calls. Register() must run before the first `new` of such a class (AxHost's
+// static constructor calls it): each [ComImport] class is then activated through this channel,
 // which creates the stand-in whose [Guid] is the class's CLSID (see Factory) and hands every call
 // to it by name and parameter types.
 using System;
