@@ -125,6 +125,99 @@ Public Class clsGeospatialConstants
   Public Const SnapToCurrentDataOnly As Integer = 0
   Public Const SnapToAllData As Integer = 1
   ''' <summary>
+  ''' Transforms and simulations of the correlation-modeling cutoff list. The transforms are the
+  ''' offsets where their variograms are stored (NormalScoreTransformDataPosition,
+  ''' MeanZeroUnitVarianceTransformPosition); the two simulation choices are the Gaussian and
+  ''' indicator simulation scheme codes.
+  ''' </summary>
+  Public Enum SimulationParameters
+    TRANSFORM_AND_SIMULATE_NS = GaussianSimulation
+    TRANSFORM_AND_SIMULATE_IND_KRIG = IndicatorSimulation
+    NORMAL_SCORE_TRANSFORM = NormalScoreTransformDataPosition
+    UNIT_TRANSFORM = MeanZeroUnitVarianceTransformPosition
+  End Enum
+  ''' <summary>
+  ''' Estimation choices compared with the selected interpolation scheme: the scheme codes of
+  ''' ordinary kriging, indicator kriging, cokriging, indicator cokriging and Markov-Bayes (the
+  ''' indicator cokriging with soft data). The code fixes no values.
+  ''' </summary>
+  Public Enum EstimationParameters
+    ESTIMATE_UK = Ordinarykriging
+    ESTIMATE_IC_KRIGING = IndicatorKriging
+    ESTIMATE_COKRIG = Cokriging
+    ESTIMATE_IC_COK = IndicatorCokriging
+    ESTIMATE_INDICATOR_COK = MarkovBayes
+  End Enum
+  ''' <summary>
+  ''' Schemes for the temp.dat layout in modContouring: the scheme codes of the same methods.
+  ''' Lognormal kriging is no scheme of this program and takes a code no scheme has.
+  ''' </summary>
+  Public Enum GeospatialTypeDefinitions
+    SADAIDWMI_DEFAULT = InverseDistance
+    OrdinaryKriging = clsGeospatialConstants.Ordinarykriging
+    SgsimmGaussianSimulation = GaussianSimulation
+    CokrigingGeostatistics = Cokriging
+    LognormalKriging = 101
+  End Enum
+  ''' <summary>
+  ''' Tail options written to sgsim.par: the program's option codes (UseLinearInterpolation 0,
+  ''' UsePowerModel 1, UseHyperbolicModel 3) plus one, the numbering of the simulation program's
+  ''' tail options (1 linear, 2 power, 4 hyperbolic).
+  ''' </summary>
+  Public Enum SimulationLowerTailDefinitions
+    ZEqZmin = UseLinearInterpolationForSimulation + 1
+    ZEqZminExpZee = UsePowerModelForSimulation + 1
+  End Enum
+  Public Enum SimulationUpperTailDefinitions
+    ZEqZmax = UseLinearInterpolationForSimulation + 1
+    ZEqZmaxExpZee = UsePowerModelForSimulation + 1
+    ZEqZmaxZLEEqZ1WithProbUser = UseHyperbolicModelForSimulation + 1
+  End Enum
+  ''' <summary>
+  ''' Spatial models the simulation checks compare with the chosen model. No code ties them to the
+  ''' scheme codes above, so they take codes no scheme has (101 to 108) and match none.
+  ''' </summary>
+  Public Const SimpleRandomFieldSimulation As Integer = 101
+  Public Const IndependentRandomField As Integer = 102
+  Public Const LocalMeanRandomnFieldSimulation As Integer = 103
+  Public Const IndicatorRandomFieldSimulation As Integer = 104
+  Public Const ProbabilityFieldSimulation As Integer = 105
+  Public Const DirectCokriging As Integer = 106
+  Public Const ElipticalTurningBands2003 As Integer = 107
+  Public Const ElipticalPlusSePTurningBands2003 As Integer = 108
+  ''' <summary>
+  ''' Interpolation choices that enable the helper-data search entries. No scheme of this program
+  ''' is either, so they take codes no scheme has.
+  ''' </summary>
+  Public Const ClosestPoint As Integer = 109
+  Public Const RegresssionKrige As Integer = 110
+  ''' <summary>
+  ''' Cokriging model options compared with the selected option. The code fixes no values: the
+  ''' linear and the two Markov models take the Cokriging_* codes, the other two codes no option
+  ''' has.
+  ''' </summary>
+  Public Const LinearModelOfCoRegionalization As Integer = Cokriging_LinearModel
+  Public Const SimpleFullMarkovModel As Integer = Cokriging_MarkovModel1
+  Public Const SimpleFullMarkovModelUsingClassicalCrossVariogram As Integer = Cokriging_MarkovModel2
+  Public Const FullCoRegionalization As Integer = 101
+  Public Const NormalScoreCoKriging As Integer = 102
+  ''' <summary>
+  ''' Structure offsets in a variography set: rg5 is the ordinary variogram, XMark18 the unit
+  ''' mean/variance transform (the transform option it is chosen for).
+  ''' </summary>
+  Public Const rg5 As Integer = OrdinaryCorrelationDataPosition
+  Public Const XMark18 As Integer = MeanZeroUnitVarianceTransformPosition
+  ''' <summary>
+  ''' The cokriging data transform that leaves the data as they are.
+  ''' </summary>
+  Public Const ESTIMATE_COK_NODATA_TRANSFORM As Integer = Cokriging_NoDataTransform
+  ''' <summary>
+  ''' Cutoff values frmIndicatorCutoffEditor refuses, as its messages name them: -1e+20 (also the
+  ''' value a new cutoff starts at) and -999.
+  ''' </summary>
+  Public Const NWS_UNDEF_REAL8 As Double = -1.0E+20
+  Public Const NWS_DEF_INT As Double = -999
+  ''' <summary>
   ''' An instance field, not a constant like the rest. Each instance carries its own copy, and it
   ''' can be reassigned.
   ''' </summary>

@@ -47,6 +47,33 @@ Public Class clsInterviewTypes
     ''' </summary>
     Public Const NumberOfInterviews As Integer = 35
 
+    ''' <summary>
+    ''' Interviews the code compares with but this program does not have. The code fixes no
+    ''' values; they run from 36 upward, above NumberOfInterviews, so none equals an interview or
+    ''' another of these.
+    ''' </summary>
+    Public Const InterviewIndicatorAndNormalScoreSemivariograms As Integer = 36
+    Public Const CrossValidateNormalScoreKDE As Integer = 37
+    Public Const HighAndLow As Integer = 38
+    Public Const Data_95_UCL As Integer = 39
+    Public Const Full_Data_Review As Integer = 40
+    Public Const Power_Curve As Integer = 41
+    Public Const Estimate_Local As Integer = 42
+    Public Const LocalMean_with_UCLStdDev As Integer = 43
+    Public Const Estimation_Spatial_Distribution As Integer = 44
+    Public Const Estimation_Confidence_Interval As Integer = 45
+    Public Const Estimate_Local_Probabilistic As Integer = 46
+    Public Const Estimation_Spatial_Uncertainty As Integer = 47
+    Public Const Spatial_Average_w_Uncertainty As Integer = 48
+    Public Const Multi_Layer_Sample_Design As Integer = 49
+    ''' <summary>
+    ''' Sample designs read through this class inside a With block of InterviewRequiresAnInterpolation
+    ''' and compared with a sample design ID, so they carry the clsSampleDesigns values.
+    ''' </summary>
+    Public Const FinalIncrementalSamplingDesign As Integer = clsSampleDesigns.FinalIncrementalSamplingDesign
+    Public Const FinalMediaSamplingDesign As Integer = clsSampleDesigns.FinalMediaSamplingDesign
+    Public Const FinalMixOfVariographyAndAspatialDesign As Integer = clsSampleDesigns.FinalMixOfVariographyAndAspatialDesign
+
 End Class
 
 ''' <summary>

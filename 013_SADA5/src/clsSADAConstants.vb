@@ -7,32 +7,34 @@ Option Explicit On
 ''' </summary>
 Public Class clsSADAConstants
 
-    ' The constant classes.
-    Public InterviewSteps As New clsInterviewSteps
-    Public DataManagementConstants As New clsDataManagmentConstants
-    Public GeospatialConstants As New clsGeospatialConstants
-    Public SamplingDesigns As New clsSampleDesigns
-    Public LayerConstants As New clsLayerConstants
-    Public PictureTypes As New clsPictureTypes
-    Public DataSubTypes As New clsDataSubTypes
-    Public DataTypes As New clsDataTypes
-    Public GraphicalConstants As New clsGraphicalConstants
-    Public InterviewTypes As New clsInterviewTypes
-    Public StatisticalConstants As New clsStatisticalConstants
-    Public MediaTypes As New clsMediaTypes
-    Public SummaryTypeConstants As New clsSummaryTypeConstants
-    Public AnalysisTypeConstants As New clsAnalysisTypeConstants
-    Public MainToolBarConstants As New clsMainToolBarConstants
-    Public MapAlgebraConstants As New clsMapAlgebraConstants
-    Public SimulationMethods As New clsSimulationMethods
-    Public LegendParameterConstants As New clsLegendParameterConstants
-    Public IntegerConstants As New clsIntegerConstants
+    ' The constant classes. They are properties, since callers also write them with empty
+    ' parentheses (clsConstants.InterviewTypes()).
+    Public ReadOnly Property InterviewSteps As New clsInterviewSteps
+    Public ReadOnly Property DataManagementConstants As New clsDataManagmentConstants
+    Public ReadOnly Property GeospatialConstants As New clsGeospatialConstants
+    Public ReadOnly Property SamplingDesigns As New clsSampleDesigns
+    Public ReadOnly Property LayerConstants As New clsLayerConstants
+    Public ReadOnly Property PictureTypes As New clsPictureTypes
+    Public ReadOnly Property DataSubTypes As New clsDataSubTypes
+    Public ReadOnly Property DataTypes As New clsDataTypes
+    Public ReadOnly Property GraphicalConstants As New clsGraphicalConstants
+    Public ReadOnly Property InterviewTypes As New clsInterviewTypes
+    Public ReadOnly Property StatisticalConstants As New clsStatisticalConstants
+    Public ReadOnly Property MediaTypes As New clsMediaTypes
+    Public ReadOnly Property SummaryTypeConstants As New clsSummaryTypeConstants
+    Public ReadOnly Property AnalysisTypeConstants As New clsAnalysisTypeConstants
+    Public ReadOnly Property MainToolBarConstants As New clsMainToolBarConstants
+    Public ReadOnly Property MapAlgebraConstants As New clsMapAlgebraConstants
+    Public ReadOnly Property SimulationMethods As New clsSimulationMethods
+    Public ReadOnly Property LegendParameterConstants As New clsLegendParameterConstants
+    Public ReadOnly Property IntegerConstants As New clsIntegerConstants
 
     ''' <summary>
     ''' Marks a parameter that has not been set. clsGridDefinition initialises its fields to -999
-    ''' and tests them against this value.
+    ''' and tests them against this value. It is an Integer because it is also stored in Integer
+    ''' counts (clsBivariateAssessment, under Option Strict On); it widens to Double elsewhere.
     ''' </summary>
-    Public Const MissingParameterValue As Double = -999
+    Public Const MissingParameterValue As Integer = -999
     ''' <summary>
     ''' Marks a value that could not be calculated. It is the -1.0E+20 marker the drawing and grid
     ''' code tests for ("Not Estimated" in frmInfoGrid, the crossed marker in clsSpatialMapper).
@@ -242,3 +244,26 @@ Public Class clsIntegerConstants
     ''' </summary>
     Public Const lInterview_SAMPLE_CALCULATIONS As Integer = clsInterviewTypes.MARSSIMAnalysisInterview
 End Class
+
+''' <summary>
+''' Sample design kinds, the same values as the clsSADAConstants isdt* constants.
+''' </summary>
+Public Enum enumSampleDesignType
+    isdtNone = clsSADAConstants.isdtNone
+    isdtloadFromFile = clsSADAConstants.isdtloadFromFile
+    isdtStrictlyJudgmental = clsSADAConstants.isdtStrictlyJudgmental
+    isdtSimple = clsSADAConstants.isdtSimple
+    isdt3DElipGrid = clsSADAConstants.isdt3DElipGrid
+    isdt2DElipGrid = clsSADAConstants.isdt2DElipGrid
+    isdtElipseHotSpotSearch = clsSADAConstants.isdtElipseHotSpotSearch
+    isdtDoNotSample = clsSADAConstants.isdtDoNotSample
+    isdtRadialTransectSampling = clsSADAConstants.isdtRadialTransectSampling
+    isdtSystematic = clsSADAConstants.isdtSystematic
+    isdtSystematicRandom = clsSADAConstants.isdtSystematicRandom
+    isdtTransectRandom = clsSADAConstants.isdtTransectRandom
+    isdtTransectRandomBoth = clsSADAConstants.isdtTransectRandomBoth
+    isdtTransectSamplingAEC = clsSADAConstants.isdtTransectSamplingAEC
+    isdtEnvStratifiedSampling = clsSADAConstants.isdtEnvStratifiedSampling
+    isdtCGDPS = clsSADAConstants.isdtCGDPS
+    isdtUserPicksSamples = clsSADAConstants.isdtUserPicksSamples
+End Enum

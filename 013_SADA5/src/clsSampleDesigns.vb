@@ -69,6 +69,42 @@ Public Class clsSampleDesigns
     Public Const MARSSIMClassI As Integer = 0
     Public Const MARSSIMClassII As Integer = 1
     Public Const MARSSIMClassIII As Integer = 2
+
+    ' Radial types compared with clsRadialSampleDesign's radial type, the UseRadialType* codes: the
+    ' grid radial (90 degree steps offset by 45) is the corners, the radial the neighbors, the rose
+    ' (45 degree steps) corners and neighbors, and the user radial the user-defined type.
+    Public Const Grid As Integer = UseRadialTypeCorners
+    Public Const Radial As Integer = UseRadialTypeNeighbors
+    Public Const UserDefinedRose As Integer = UseRadialTypeCornersAndNeighbors
+    Public Const UserDefinedRadial As Integer = UseRadialTypeUserDefined
+
+    ''' <summary>
+    ''' Design kinds the code compares with a sample design ID but no design of this program is.
+    ''' The code fixes no values; they run from 31 upward, above NumberOfSampleDesigns, so none
+    ''' equals a design ID or another of these.
+    ''' </summary>
+    Public Const Variography As Integer = 31
+    Public Const Sampling As Integer = 32
+    Public Const SimpleDesign As Integer = 33
+    Public Const DraftAspatialDesign As Integer = 34
+    Public Const FinalAspatialDesign As Integer = 35
+    Public Const DraftICMIST As Integer = 36
+    Public Const FinalICMIST As Integer = 37
+    Public Const DraftMixOfVariographyAndAspatialDesign As Integer = 38
+    Public Const FinalMixOfVariographyAndAspatialDesign As Integer = 39
+    Public Const DraftVariographyDesign As Integer = 40
+    Public Const FinalVariographyDesign As Integer = 41
+    Public Const DraftSamplingDesign As Integer = 42
+    Public Const FinalSamplingDesign As Integer = 43
+    Public Const DraftIncrementalSamplingDesign As Integer = 44
+    Public Const FinalIncrementalSamplingDesign As Integer = 45
+    Public Const DraftMediaSamplingDesign As Integer = 46
+    Public Const FinalMediaSamplingDesign As Integer = 47
+    Public Const DraftBinnedVariographyDesign As Integer = 48
+    Public Const FinalBinnedVariographyDesign As Integer = 49
+    Public Const DraftResidualVariographic As Integer = 50
+    Public Const FinalResidualVariographic As Integer = 51
+    Public Const ExpertSamplingResolution As Integer = 52
 	
 	''' <summary>
 	''' Declared without a return type, so it returns an Object holding the name. Any other value

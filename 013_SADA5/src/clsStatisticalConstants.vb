@@ -34,6 +34,14 @@ Public Class clsStatisticalConstants
   Public Const DataMedian As Short = 23
   Public Const DataMode As Short = 24
 
+  ' Statistics offered as the screening basis (frmScreeningCalculationOptions), the indices of
+  ' the same statistics above, as RepresentativeConcentration reads them.
+  Public Const smiMean As Short = DataMean
+  Public Const smiUCL95 As Short = DataConf
+  Public Const smiMaximumValue As Short = DataMax
+  Public Const smiMaxDetect As Short = MaximumDetectedValue
+  Public Const smiMinOfMaxDetectAndUCL95 As Short = MinOfMaxDetectAndUCL
+
   Public Sub New()
   End Sub
 End Class

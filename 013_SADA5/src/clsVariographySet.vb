@@ -238,6 +238,18 @@ Public Class clsVariographySet
 		End Set
 	End Property
 
+    ''' <summary>
+    ''' The cutoff at alIndex under the name the callers use; the same as Cutoff.
+    ''' </summary>
+    Public Property Item(ByVal alIndex As Integer) As clsVariographyCutoff
+        Get
+            Item = Cutoff(alIndex)
+        End Get
+        Set(ByVal Value As clsVariographyCutoff)
+            Cutoff(alIndex) = Value
+        End Set
+    End Property
+
     Public Function TotalNumberOfTransforms() As Integer
         Dim lTotalNumberOfTransforms As Integer
         ' The three non-indicator analyses are always counted. For example, 4 defined indicator

@@ -172,7 +172,7 @@ Partial Public Class frmStepCorrelationModeling
         ' append at the top only while the two lengths agree, and it runs only when every check
         ' passed.
         aclsErrorReport.ErrorLocation = _
-            Left(aclsErrorReport.ErrorLocation, Len(aclsErrorReport.ErrorLocation) - Len(g_csEOLError))
+            Microsoft.VisualBasic.Left(aclsErrorReport.ErrorLocation, Len(aclsErrorReport.ErrorLocation) - Len(g_csEOLError))
 
     End Sub
 

@@ -232,14 +232,13 @@ Partial Module modGeneralModeling
                 Next cnt
             Else
                 'Set the correlation values to a modest number.
-                aclsGeospatialParameters.BivariateAssessment.NumberOfRealDataPairsForCoAnalyteUnderAssessment = CType(clsSADAConstants.MissingCalculatedValue, Integer)
+                aclsGeospatialParameters.BivariateAssessment.NumberOfRealDataPairsForCoAnalyteUnderAssessment = clsSADAConstants.MissingParameterValue
                 aclsGeospatialParameters.BivariateAssessment.SpearmanCoefficientForCoAnalyteUnderAssessment = clsSADAConstants.MissingCalculatedValue
                 aclsGeospatialParameters.BivariateAssessment.PearsonR = clsSADAConstants.MissingCalculatedValue
                 aclsGeospatialParameters.BivariateAssessment.KendallTau = clsSADAConstants.MissingCalculatedValue
                 afrmAdvancedProgressForm.SetFourthBarInformation(True, "Finished.", 0, 2, 2, False, False, False, False)
-                ' Declining the subsample leaves the results at MissingCalculatedValue. The error
-                ' handler uses MissingParameterValue instead, so a skipped calculation can be told
-                ' apart from a failed one.
+                ' Declining the subsample leaves the statistics at MissingCalculatedValue; the
+                ' pair count, an Integer, cannot hold that value and gets MissingParameterValue.
                 Exit Sub
             End If
         Else : adAnalyteAndCoAnalyteDatatoBeAnalyzed = adAnalyteAndCoAnalyteData
