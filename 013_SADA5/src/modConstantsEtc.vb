@@ -208,13 +208,6 @@ Module modConstantsEtc
     End Enum
 
     ''' <summary>
-    ''' The band around the threshold: the concentration bands. The code fixes no value.
-    ''' </summary>
-    Public Enum eUncertaintyBandType
-        UsesNearThresholdRange = clsGeospatialConstants.Remedial_ConcentrationBands
-    End Enum
-
-    ''' <summary>
     ''' Layer interpolation point for imported models: the middle of the layer, the default of new
     ''' layers. The code fixes no value.
     ''' </summary>
