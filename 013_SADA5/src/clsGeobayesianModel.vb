@@ -183,6 +183,41 @@ ErrorHandler:
 
    End Function
 
+   ''' <summary>
+   ''' The probability legend: one exact-value category per alpha, beta pair, its mean probability
+   ''' in its colour, keyed MyProbabilityLegendName.
+   ''' </summary>
+   Public Function GenerateProbabilityLegendBasedOnAttributeValues() As clsLegend
+      Dim lclsLegend As clsLegend
+      Dim llIndex As Integer
+
+      lclsLegend = GeneratePartialLegendBasedOnAttributeValues()
+      lclsLegend.Key = MyProbabilityLegendName
+      For llIndex = 1 To mclsAlphaBetaData.NumberOfValues
+         lclsLegend.CategoryThreshold(llIndex) = mclsAlphaBetaData.Probability(llIndex)
+         lclsLegend.CategoryRGBNumber(llIndex) = mclsAlphaBetaData.color(llIndex)
+      Next llIndex
+
+      Return lclsLegend
+   End Function
+
+   ''' <summary>
+   ''' The variance legend: as the probability legend, with each pair's variance.
+   ''' </summary>
+   Public Function GenerateVarianceLegendBasedOnAttributeValues() As clsLegend
+      Dim lclsLegend As clsLegend
+      Dim llIndex As Integer
+
+      lclsLegend = GeneratePartialLegendBasedOnAttributeValues()
+      lclsLegend.Key = MyVarianceLegendName
+      For llIndex = 1 To mclsAlphaBetaData.NumberOfValues
+         lclsLegend.CategoryThreshold(llIndex) = mclsAlphaBetaData.Variance(llIndex)
+         lclsLegend.CategoryRGBNumber(llIndex) = mclsAlphaBetaData.color(llIndex)
+      Next llIndex
+
+      Return lclsLegend
+   End Function
+
    Public Property SupportingChemicalID() As Integer
       Get
          SupportingChemicalID = mlSupportingChemicalID

@@ -269,6 +269,14 @@ Public Class clsLegend
             Call ChangeCategoryRGBNumber(Value, alIndex)
         End Set
     End Property
+    ''' <summary>
+    ''' Category alIndex's RGB number, as the default property CategoryRGBNumber.
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal alIndex As Integer) As Integer
+        Get
+            Item = mlCategoryRGBNumber(alIndex)
+        End Get
+    End Property
     Public Property CategoryARGBNumber(ByVal alIndex As Integer) As Integer
         Get
             CategoryARGBNumber = mlCategoryARGBNumber(alIndex)
@@ -1968,6 +1976,114 @@ Public Class clsLegend
         TransparencyIsEditable = False
         NumberOfLocks = 0
         BuildTheColorPalette()
+    End Function
+    ''' <summary>
+    ''' Style 2 over the risk decades: values from 0 up to 1E-6 in green, then yellow, orange and
+    ''' red up to 1E-5, 1E-4 and 1E-3, and purple up to 1.
+    ''' </summary>
+    Public Function BuildADefaultRiskScale() As clsLegend
+        Style = 2
+        FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
+        FontSize = 8
+        NumberFormat = "Scientific"
+        Key = "Default Risk"
+        NumberOfCategories = 6
+        CategoryThreshold(1) = 0
+        CategoryThreshold(2) = 0.000001
+        CategoryThreshold(3) = 0.00001
+        CategoryThreshold(4) = 0.0001
+        CategoryThreshold(5) = 0.001
+        CategoryThreshold(6) = 1
+        ChangeCategoryRGBNumber(RGB(0, 255, 0), 1)
+        ChangeCategoryRGBNumber(RGB(255, 255, 0), 2)
+        ChangeCategoryRGBNumber(RGB(255, 153, 0), 3)
+        ChangeCategoryRGBNumber(RGB(255, 0, 0), 4)
+        ChangeCategoryRGBNumber(RGB(128, 0, 128), 5)
+        ChangeCategoryRGBNumber(RGB(128, 0, 128), 6)
+        TransparencyIsEditable = False
+        NumberOfLocks = 0
+        Editable = False
+    End Function
+    ''' <summary>
+    ''' Style 2 over probabilities in quarters: 0 to 0.25 black, then blue, green and olive up to 1.
+    ''' </summary>
+    Public Function BuildADefaultGeobayesianScale() As clsLegend
+        Style = 2
+        FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
+        FontSize = 8
+        NumberFormat = "Fixed"
+        Key = "Default Geobayesian"
+        NumberOfCategories = 5
+        CategoryThreshold(1) = 0
+        CategoryThreshold(2) = 0.25
+        CategoryThreshold(3) = 0.5
+        CategoryThreshold(4) = 0.75
+        CategoryThreshold(5) = 1
+        ChangeCategoryRGBNumber(RGB(0, 0, 0), 1)
+        ChangeCategoryRGBNumber(RGB(0, 0, 255), 2)
+        ChangeCategoryRGBNumber(RGB(0, 255, 0), 3)
+        ChangeCategoryRGBNumber(RGB(150, 150, 0), 4)
+        ChangeCategoryRGBNumber(RGB(255, 0, 0), 5)
+        TransparencyIsEditable = False
+        NumberOfLocks = 0
+        Editable = False
+    End Function
+    ''' <summary>
+    ''' The default grayscale, white at the lowest elevation to black at the highest.
+    ''' </summary>
+    Public Function BuildADefaultElevationScale() As clsLegend
+        MakeADefaultGrayscale()
+        Key = "Default Elevation"
+    End Function
+    ''' <summary>
+    ''' A copy with its own category arrays and position data. The drawing targets (picture box,
+    ''' bitmap, canvas, matrix and font) are shared.
+    ''' </summary>
+    Public Function Clone() As clsLegend
+        Dim lclsLegend As New clsLegend
+        With lclsLegend
+            .msResolvedLegendNumberFormat = msResolvedLegendNumberFormat
+            .mbTransparencyIsEditable = mbTransparencyIsEditable
+            .mLegendFont = mLegendFont
+            .mlNumberOfLocks = mlNumberOfLocks
+            .mdDataPlotMaximum = mdDataPlotMaximum
+            .mdDataPlotMinimum = mdDataPlotMinimum
+            .mMatrixUsedToFlipAndScaleLegendGraphicsCanvas = mMatrixUsedToFlipAndScaleLegendGraphicsCanvas
+            .mlTransparency = mlTransparency
+            .mlStyle = mlStyle
+            .mlNumberofCategories = mlNumberofCategories
+            .mdCategoryThreshold = mdCategoryThreshold.Clone
+            .mlCategoryRGBNumber = mlCategoryRGBNumber.Clone
+            .mlCategoryARGBNumber = mlCategoryARGBNumber.Clone
+            .mCategoryColor = mCategoryColor.Clone
+            .mlNumberNotFoundARGBNumber = mlNumberNotFoundARGBNumber
+            .mlNumberNotFoundRGBNumber = mlNumberNotFoundRGBNumber
+            .mlNumberNotFoundColor = mlNumberNotFoundColor
+            .mbNumberNotFoundEditable = mbNumberNotFoundEditable
+            .mlNumbersTooHighARGBNumber = mlNumbersTooHighARGBNumber
+            .mlNumbersTooLowARGBNumber = mlNumbersTooLowARGBNumber
+            .mlNumbersTooHighRGBNumber = mlNumbersTooHighRGBNumber
+            .mlNumbersTooLowRGBNumber = mlNumbersTooLowRGBNumber
+            .mNumbersTooHighColor = mNumbersTooHighColor
+            .mNumbersTooLowColor = mNumbersTooLowColor
+            .mbEvenSpacing = mbEvenSpacing
+            .msFontName = msFontName
+            .mlFontSize = mlFontSize
+            .msNumberFormat = msNumberFormat
+            .mvarKey = mvarKey
+            .mdVirtualCategoryTop = mdVirtualCategoryTop
+            .mdVirtualCategoryBottom = mdVirtualCategoryBottom
+            .mbFixedContinuousLegend = mbFixedContinuousLegend
+            .mdFixedContinuousLegendMaximum = mdFixedContinuousLegendMaximum
+            .mdFixedContinuousLegendMinimum = mdFixedContinuousLegendMinimum
+            .mpbxLegendPictureBox = mpbxLegendPictureBox
+            .mbEditable = mbEditable
+            .mLegendCanvas = mLegendCanvas
+            .mLegendBitmap = mLegendBitmap
+            .mbDrawLegendTickMarks = mbDrawLegendTickMarks
+            mclsLegendPositionData.Clone(.mclsLegendPositionData)
+        End With
+        Clone = lclsLegend
     End Function
     ''' <summary>
     ''' Only styles 1 and 3 have generated palettes. Styles 2 and 4 keep the colors set per

@@ -34,6 +34,8 @@ Public Class clsMediaData
     Dim msMediaString() As String
     Dim mlMediaId As Integer
     Dim mlPreviouslySelectedMediaId As Integer
+    Dim mlCurrentChemicalIndex As Integer
+    Dim msCurrentContaminantName As String
     Public MediaTypeConstants As New clsMediaTypes
     Private mclsSADAConstants As New clsSADAConstants
     ''' <summary>
@@ -90,6 +92,29 @@ Public Class clsMediaData
             msFullMediaName(alIndex) = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Item, MediaName, Name and MediumName: the full name of media alIndex, as FullMediaName.
+    ''' </summary>
+    ReadOnly Property Item(ByVal alIndex As Integer) As String
+        Get
+            Item = msFullMediaName(alIndex)
+        End Get
+    End Property
+    ReadOnly Property MediaName(ByVal alIndex As Integer) As String
+        Get
+            MediaName = msFullMediaName(alIndex)
+        End Get
+    End Property
+    ReadOnly Property Name(ByVal alIndex As Integer) As String
+        Get
+            Name = msFullMediaName(alIndex)
+        End Get
+    End Property
+    ReadOnly Property MediumName(ByVal alIndex As Integer) As String
+        Get
+            MediumName = msFullMediaName(alIndex)
+        End Get
+    End Property
     Property MediaIsAvailable(ByVal alIndex As Integer) As Boolean
         Get
             MediaIsAvailable = mbMediaIsAvailable(alIndex)
@@ -115,6 +140,45 @@ Public Class clsMediaData
             mlMediaId = Value
         End Set
     End Property
+    ''' <summary>
+    ''' The media of the current selection, MediaId.
+    ''' </summary>
+    ReadOnly Property CurrentMediaIndex() As Integer
+        Get
+            CurrentMediaIndex = mlMediaId
+        End Get
+    End Property
+    Property CurrentChemicalIndex() As Integer
+        Get
+            CurrentChemicalIndex = mlCurrentChemicalIndex
+        End Get
+        Set(ByVal Value As Integer)
+            mlCurrentChemicalIndex = Value
+        End Set
+    End Property
+    Property CurrentContaminantName() As String
+        Get
+            CurrentContaminantName = msCurrentContaminantName
+        End Get
+        Set(ByVal Value As String)
+            msCurrentContaminantName = Value
+        End Set
+    End Property
+    Public Function Clone() As clsMediaData
+        Dim lcl As New clsMediaData
+        With lcl
+            .mbMediaAreAvailableForEcological = mbMediaAreAvailableForEcological
+            .mbMediaAreAvailableForHumanHealth = mbMediaAreAvailableForHumanHealth
+            .msFullMediaName = msFullMediaName.Clone
+            .mbMediaIsAvailable = mbMediaIsAvailable.Clone
+            .msMediaString = msMediaString.Clone
+            .mlMediaId = mlMediaId
+            .mlPreviouslySelectedMediaId = mlPreviouslySelectedMediaId
+            .mlCurrentChemicalIndex = mlCurrentChemicalIndex
+            .msCurrentContaminantName = msCurrentContaminantName
+        End With
+        Clone = lcl
+    End Function
     Private Sub SetInitialValues()
         With MediaTypeConstants
             ' ReDim (13) gives elements 0 to 13, so every code, Deleted included, is a valid

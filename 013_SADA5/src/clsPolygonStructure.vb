@@ -22,6 +22,12 @@ Public Class clsPolygonStructure
     Private mbShowAlways As Boolean
     Private mdVertexRelativeSize As Double
     Public GraphicalConstants As clsGraphicalConstants
+    ' Shape kinds compared with Style: a solid shape is the line-drawn polygon
+    ' (clsGraphicalConstants.Polygon). No Style the program sets is a hole or a point, so the code
+    ' fixes no value for them: 4 and 5 keep the three distinct from each other and from 2 and 3.
+    Public Const SOLIDSHAPE As Integer = clsGraphicalConstants.Polygon
+    Public Const HOLE As Integer = 4
+    Public Const POINT As Integer = 5
 
     ''' <summary>
     ''' Styles 1 and 2 are estimated by sampling a grid over the extents. Any other style returns 0,
@@ -550,6 +556,19 @@ End Function
                 msMetaData(alIndex) = Value
             End If
         End Set
+    End Property
+    ''' <summary>
+    ''' Comments and Item read the MetaData texts.
+    ''' </summary>
+    Public ReadOnly Property Comments(ByVal alIndex As Integer) As String
+        Get
+            Comments = msMetaData(alIndex)
+        End Get
+    End Property
+    Public ReadOnly Property Item(ByVal alIndex As Integer) As String
+        Get
+            Item = msMetaData(alIndex)
+        End Get
     End Property
     Public Property ShowAlways() As Boolean
         Get

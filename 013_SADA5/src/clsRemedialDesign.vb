@@ -52,6 +52,43 @@ Public Class clsRemedialDesign
 	Public NumberOfPOintsExceedingScreen As Integer
 	Private mclsSADAConstants As New clsSADAConstants
 	
+	''' <summary>
+	''' The uncertainty band types (UncertaintyBandType) by the way each splits the blocks: value
+	''' intervals around the decision goal, percentile (probability) intervals, or no band, where a
+	''' block is either contaminated or background.
+	''' </summary>
+	Public Enum g_When_Using
+		Contaminated_Background = clsSADAConstants.NoBandType
+		Criteria_Confidence_DecisionGoal = clsSADAConstants.IntervalBandType
+		Criteria_Probability = clsSADAConstants.PercentileBandType
+	End Enum
+	
+	''' <summary>
+	''' The decision framework scales (DecisionFrameworkScale), the clsGeospatialConstants codes.
+	''' </summary>
+	Public Enum g_When_DecisionFrameworkScale_Options
+		Block = clsGeospatialConstants.BlockScale
+		Site = clsGeospatialConstants.SiteScale
+	End Enum
+	
+	''' <summary>
+	''' A copy with its own arrays and costing information.
+	''' </summary>
+	Public Function Clone() As clsRemedialDesign
+		Dim lclsRemedialDesign As clsRemedialDesign
+		lclsRemedialDesign = CType(MemberwiseClone(), clsRemedialDesign)
+		With lclsRemedialDesign
+			If Not LowerRemedialValue Is Nothing Then .LowerRemedialValue = LowerRemedialValue.Clone
+			If Not UpperRemedialValue Is Nothing Then .UpperRemedialValue = UpperRemedialValue.Clone
+			If Not mlSelectedCustomCriteria Is Nothing Then .mlSelectedCustomCriteria = mlSelectedCustomCriteria.Clone
+			If Not mdConcentrationBasedGoal Is Nothing Then .mdConcentrationBasedGoal = mdConcentrationBasedGoal.Clone
+			If Not mdPostRemediationConcentration Is Nothing Then .mdPostRemediationConcentration = mdPostRemediationConcentration.Clone
+			If Not DepthVariableThresholds Is Nothing Then .DepthVariableThresholds = DepthVariableThresholds.Clone
+			If Not CostingInformation Is Nothing Then .CostingInformation = CostingInformation.Clone
+		End With
+		Clone = lclsRemedialDesign
+	End Function
+	
 	
 	''' <summary>
 	''' Blocks to remove are Fails + MightBeLessThan + Overburden. MightBeMoreThan and Passes are
@@ -153,6 +190,18 @@ Public Class clsRemedialDesign
 			End If
 			mdConcentrationBasedGoal(alChemicalID) = Value
 			
+		End Set
+	End Property
+	
+	''' <summary>
+	''' The cutoff of chemical alChemicalID, its ConcentrationBasedGoal.
+	''' </summary>
+	Public Property Cutoff(ByVal alChemicalID As Integer) As Double
+		Get
+			Cutoff = ConcentrationBasedGoal(alChemicalID)
+		End Get
+		Set(ByVal Value As Double)
+			ConcentrationBasedGoal(alChemicalID) = Value
 		End Set
 	End Property
 	

@@ -36,6 +36,28 @@ Public Class clsUserDefinedMap
         End Get
     End Property
 
+    ''' <summary>
+    ''' One exact-value category per attribute, its first value in its colour, keyed MyLegendName.
+    ''' </summary>
+    Public Function GenerateLegendBasedOnAttributeValues() As clsLegend
+        Dim lclsLegend As New clsLegend
+        Dim llAttributeIndex As Integer
+
+        lclsLegend.MakeADefaultPurelyCategorical()
+        lclsLegend.NumberOfLocks = 1
+        lclsLegend.Editable = False
+        lclsLegend.TransparencyIsEditable = True
+        lclsLegend.NumberNotFoundEditable = True
+        lclsLegend.EvenSpacing = True
+        lclsLegend.Key = MyLegendName
+        lclsLegend.NumberOfCategories = mclsStandardAttributeValues.NumberOfAttributes
+        For llAttributeIndex = 1 To mclsStandardAttributeValues.NumberOfAttributes
+            lclsLegend.CategoryThreshold(llAttributeIndex) = mclsStandardAttributeValues.FirstAttribute(llAttributeIndex)
+            lclsLegend.CategoryRGBNumber(llAttributeIndex) = mclsStandardAttributeValues.Color(llAttributeIndex)
+        Next llAttributeIndex
+        GenerateLegendBasedOnAttributeValues = lclsLegend
+    End Function
+
     Public Function Clone() As clsUserDefinedMap
         Dim lclsNewUserDefinedMap As New clsUserDefinedMap
         ' Each array is sized to the source's upper bound and copied in full, slot 0 included, so

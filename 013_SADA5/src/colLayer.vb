@@ -199,6 +199,13 @@ Public Class colLayer
 		End Get
 	End Property
 	
+	Public ReadOnly Property Layer(ByVal alPosition As Integer) As clsLayer
+		Get 
+			' The layer at position alPosition (1 to Count), in the order the layers were added.
+			Layer = mCol.Item(alPosition)
+		End Get
+	End Property
+	
 	Public ReadOnly Property Count() As Integer
 		Get 
 			Count = mCol.Count
