@@ -100,8 +100,8 @@ Partial Friend Class frmControlPanel
     ''' <summary>
     ''' The counterpart of the step forms' UpdateFormWith* fills: reads what the step forms hold
     ''' back into the parameter objects of the current contaminant. HalfwayLoad reads the forms it
-    ''' covers; the forms with a full load of their own (site setup, grid, helper data, map
-    ''' arithmetic, user model) follow. abOk comes back True.
+    ''' covers; the forms with a full load of their own (site setup, grid, map arithmetic, user
+    ''' model) follow. abOk comes back True.
     ''' </summary>
     Public Sub LoadTheForm(ByRef aclsDataQueryTools As clsDataQueryTools, ByRef aclsCrossValidation As clsCrossValidationInformation, _
                            ByRef acolCurrentLayers As colLayer, ByRef aclsSelectionState As clsSelectionState, _
@@ -135,13 +135,25 @@ Partial Friend Class frmControlPanel
                          alComboIndexToStoredResultChemicalID, aclsPictureProperties)
 
         aclsStepForms.SetEmptyFileExtents.LoadForm(acolLayerDesigns, abShowOnlyIncludedPolygons, abUseOnlySelectedDataForInterpolation, aclsSiteBoundaries, abOk)
-        aclsStepForms.SetGridSpecs.LoadTheform(aclsEditableGridDefinition, aclsSiteBoundaries)
         aclsStepForms.EditUserModel.LoadTheform()
 
-        If alChemicalId > 0 Then
-            aclsStepForms.ChooseHelperAnalytes.LoadForm(acolGeospatialParameters(CStr(alChemicalId)))
-            ' The map arithmetic form names a stored model only in the map arithmetic interview.
-            If aclsSelectionState.interview = 31 And aclsStepForms.StepMapAlgebra.cmbThisMapFunctions.SelectedIndex >= 0 Then
+        ' The grid step computes the grid from its boxes, so they must hold a usable size or
+        ' count; a grid not set up yet keeps what HalfwayLoad gave it.
+        With aclsStepForms.SetGridSpecs
+            If .optSpecifyGridBySize.Checked Then
+                If IsNumeric(.txtSizeEasting.Text) And IsNumeric(.txtSizeNorthing.Text) Then
+                    If CDbl(.txtSizeEasting.Text) > 0 And CDbl(.txtSizeNorthing.Text) > 0 Then .LoadTheform(aclsEditableGridDefinition, aclsSiteBoundaries)
+                End If
+            Else
+                If IsNumeric(.txtNumberEasting.Text) And IsNumeric(.txtNumberNorthing.Text) Then
+                    If CDbl(.txtNumberEasting.Text) >= 1 And CDbl(.txtNumberNorthing.Text) >= 1 Then .LoadTheform(aclsEditableGridDefinition, aclsSiteBoundaries)
+                End If
+            End If
+        End With
+
+        ' The map arithmetic form names a stored model only in the map arithmetic interview.
+        If alChemicalId > 0 And aclsSelectionState.interview = 31 Then
+            If aclsStepForms.StepMapAlgebra.cmbThisMapFunctions.SelectedIndex >= 0 Then
                 aclsStepForms.StepMapAlgebra.LoadTheform(acolGeospatialParameters(CStr(alChemicalId)), alChemicalId, aclsStoredModelResults.SimpleSpatialModelResults)
             End If
         End If
