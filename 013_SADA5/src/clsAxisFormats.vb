@@ -188,6 +188,56 @@ Public Class clsAxisFormats
         ResolveLegendNumberFormat = sLegendNumberFormat
     End Function
     ''' <summary>
+    ''' Stores a new legend number format in the slot ResolveLegendNumberFormat reads for the
+    ''' picture type, the selected analysis type and the ecological decision basis. Picture types
+    ''' whose format does not depend on the analysis keep it in the concentration-based slot.
+    ''' </summary>
+    Public Sub UpdateLegendNumberFormat(ByVal asNewLegendNumberFormat As String, ByVal alPictureContent As Integer, ByVal aclsAnalysisTypes As clsAnalysisTypes, _
+     ByVal alEcologicalDecisionBasis As Integer)
+        Dim lAnalysisType As Integer
+        Dim aclsConstants As New clsSADAConstants()
+        lAnalysisType = aclsAnalysisTypes.SelectedAnalysis
+
+        With aclsConstants.PictureTypes
+            Select Case alPictureContent
+                Case .DTree, .Histogram, .FrequencyPoints, .BasicVariograms, .SubjectiveDecision, _
+                        .AggregatedVariograms, .DeterministicOptimizationPlot, .DeterministicOptimizationTable, _
+                        .TicsFromAListFormat, .UncertaintyBandAboutSpatialModel, .PostingPlotForResolvingContours
+                    If aclsAnalysisTypes.ThisAnalysisIsCustom(lAnalysisType) Then
+                        LegendNumberFormat(CStr(lAnalysisType - 5)) = asNewLegendNumberFormat
+                    ElseIf lAnalysisType = 2 Then
+                        LegendNumberFormat.HumanHealthBased = asNewLegendNumberFormat
+                    ElseIf lAnalysisType = 3 Then
+                        If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then
+                            LegendNumberFormat.EcologyBased(alEcologicalDecisionBasis) = asNewLegendNumberFormat
+                        End If
+                    Else
+                        LegendNumberFormat.ConcentrationBased = asNewLegendNumberFormat
+                    End If
+                Case Else
+                    LegendNumberFormat.ConcentrationBased = asNewLegendNumberFormat
+            End Select
+        End With
+        aclsConstants = Nothing
+    End Sub
+    ''' <summary>
+    ''' A copy with its own legend formats and positions. The fonts are shared.
+    ''' </summary>
+    Public Function Clone() As clsAxisFormats
+        Dim lclsAxisFormats As clsAxisFormats
+        lclsAxisFormats = CType(MemberwiseClone(), clsAxisFormats)
+        With lclsAxisFormats
+            .mclsLegendNumberFormat = mclsLegendNumberFormat.Clone
+            .mclsXAxisXPosition = mclsXAxisXPosition.Clone
+            .mclsXAxisYPosition = mclsXAxisYPosition.Clone
+            .mclsYAxisXPosition = mclsYAxisXPosition.Clone
+            .mclsYAxisYPosition = mclsYAxisYPosition.Clone
+            .mclsZAxisXPosition = mclsZAxisXPosition.Clone
+            .mclsZAxisYPosition = mclsZAxisYPosition.Clone
+        End With
+        Clone = lclsAxisFormats
+    End Function
+    ''' <summary>
     ''' alFontStyle is cast to the FontStyle flags, so values combine: 3 is Bold plus Italic. The
     ''' size is in points. A size of zero or less makes the Font constructor throw
     ''' ArgumentException. Each call replaces the stored X axis font.

@@ -50,6 +50,14 @@ Public Class clsEcologicalRiskParameters
             msCommonSpeciesName = Value
         End Set
     End Property
+    ''' <summary>
+    ''' The species the assessment is for, its CommonSpeciesName.
+    ''' </summary>
+    Public ReadOnly Property SelectedSpeciesName() As String
+        Get
+            SelectedSpeciesName = msCommonSpeciesName
+        End Get
+    End Property
     Public Property DecisionBasis() As Integer
         Get
             DecisionBasis = mlDecisionBasis

@@ -262,6 +262,15 @@ Public Class clsGeospatialParameters
   ''' Same rules as CoAnalyteNames, except that a missing or out-of-range entry reads as 0 instead
   ''' of an empty string.
   ''' </summary>
+  ''' <summary>
+  ''' The name of co-analyte alIndex, as CoAnalyteNames.
+  ''' </summary>
+  Public ReadOnly Property CoAnalyte(ByVal alIndex As Integer) As String
+    Get
+      CoAnalyte = CoAnalyteNames(alIndex)
+    End Get
+  End Property
+
   Public Property CoAnalyteList(ByVal alIndex As Integer) As Integer
     Get
       Dim lCurrentLength As Integer

@@ -12,6 +12,10 @@ Public Class clsGraphicalViews
     Private mdXYView As Double
     Private mdGeneralGraph As Double
 
+    Public Function Clone() As clsGraphicalViews
+        Clone = CType(MemberwiseClone(), clsGraphicalViews)
+    End Function
+
     Public Property YZView() As Double
         Get
             YZView = mdYZView

@@ -129,6 +129,14 @@ Public Class clsInterview
       StepID = mlSteps(alIndex)
     End Get
   End Property
+  ''' <summary>
+  ''' The step ID at position alIndex, as StepID.
+  ''' </summary>
+  Public ReadOnly Property [Step](ByVal alIndex As Integer) As Integer
+    Get
+      [Step] = mlSteps(alIndex)
+    End Get
+  End Property
   Public ReadOnly Property InterviewType() As Integer
     Get
       Return mlInterviewType

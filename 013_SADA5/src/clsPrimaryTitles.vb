@@ -22,6 +22,23 @@ Public Class clsPrimaryTitles
             Exit Function
         End If
     End Function
+    ''' <summary>
+    ''' A copy with its own titles. The custom titles are copied under the keys "1" to their count,
+    ''' the keys the title tables are written and read with.
+    ''' </summary>
+    Public Function Clone() As clsPrimaryTitles
+        Dim lclsNew As New clsPrimaryTitles
+        Dim llIndex As Integer
+        lclsNew.mbAnalysisDependent = mbAnalysisDependent
+        lclsNew.msEcologyBased = CType(msEcologyBased.Clone, String())
+        lclsNew.msHumanHealthBased = msHumanHealthBased
+        lclsNew.msMARSSIMBased = msMARSSIMBased
+        lclsNew.msConcentrationBased = msConcentrationBased
+        For llIndex = 1 To mcolCustomBased.Count
+            lclsNew.mcolCustomBased.Add(mcolCustomBased(llIndex).Maintitle, CStr(llIndex))
+        Next llIndex
+        Clone = lclsNew
+    End Function
     Public Property AnalysisDependent() As Boolean
         Get
             'used in modTitle, MAIN VIEW AND GENERAL MENU ONLY

@@ -473,6 +473,86 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 	End Function
 	
 	''' <summary>
+	''' Stores a new main title in the slot ResolveMainTitle reads for the picture type, the
+	''' selected analysis and the ecological decision basis.
+	''' </summary>
+	Public Sub UpdateMainTitle(ByVal asNewMainTitle As String, ByVal alPictureContent As Integer, ByVal aclsAnalysisTypes As clsAnalysisTypes, ByVal alEcologicalDecisionBasis As Integer)
+		
+		Dim liSelectedAnalysis As Integer
+		liSelectedAnalysis = aclsAnalysisTypes.SelectedAnalysis
+		
+		Select Case alPictureContent
+			
+			Case 17, 18
+				If liSelectedAnalysis = 2 Then Maintitle.HumanHealthBased = asNewMainTitle
+				If liSelectedAnalysis = 3 Then Maintitle.EcologyBased(1) = asNewMainTitle
+			Case 32, 33
+				Maintitle.EcologyBased(2) = asNewMainTitle
+			Case 9, 10, 12, 19, 40, 54
+				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
+					Maintitle(CStr(liSelectedAnalysis - 5)) = asNewMainTitle
+				ElseIf liSelectedAnalysis = 1 Then
+					Maintitle.ConcentrationBased = asNewMainTitle
+				ElseIf liSelectedAnalysis = 2 Then
+					Maintitle.HumanHealthBased = asNewMainTitle
+				ElseIf liSelectedAnalysis = 3 Then
+					If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then Maintitle.EcologyBased(alEcologicalDecisionBasis) = asNewMainTitle
+				End If
+			Case 55 To 61
+				' These types have no main title.
+			Case Else
+				Maintitle.ConcentrationBased = asNewMainTitle
+		End Select
+		
+	End Sub
+	
+	''' <summary>
+	''' Stores a new X axis title in the slot ResolveXAxisTitle reads.
+	''' </summary>
+	Public Sub UpdateXAxisTitle(ByVal asNewXAxisTitle As String, ByVal alPictureContent As Integer, ByVal aclsAnalysisTypes As clsAnalysisTypes, ByVal alEcologicalDecisionBasis As Integer)
+		
+		Dim liSelectedAnalysis As Integer
+		liSelectedAnalysis = aclsAnalysisTypes.SelectedAnalysis
+		
+		Select Case alPictureContent
+			
+			Case 12, 40
+				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
+					XTitle(CStr(liSelectedAnalysis - 5)) = asNewXAxisTitle
+				ElseIf liSelectedAnalysis = 1 Then
+					XTitle.ConcentrationBased = asNewXAxisTitle
+				ElseIf liSelectedAnalysis = 2 Then
+					XTitle.HumanHealthBased = asNewXAxisTitle
+				ElseIf liSelectedAnalysis = 3 Then
+					If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then XTitle.EcologyBased(alEcologicalDecisionBasis) = asNewXAxisTitle
+				End If
+			Case Else
+				XTitle.ConcentrationBased = asNewXAxisTitle
+		End Select
+		
+	End Sub
+	
+	''' <summary>
+	''' A copy with its own titles and positions. The fonts are shared.
+	''' </summary>
+	Public Function Clone() As clsTitles
+		Dim lclsTitles As clsTitles
+		lclsTitles = CType(MemberwiseClone(), clsTitles)
+		With lclsTitles
+			.mclsXTitle = mclsXTitle.Clone
+			.mclsYTitle = mclsYTitle.Clone
+			.mclsZTitle = mclsZTitle.Clone
+			.mclsMainTitle = mclsMainTitle.Clone
+			.mclsMetaData = mclsMetaData.Clone
+			.mclsXTitleXPosition = mclsXTitleXPosition.Clone
+			.mclsXTitleYPosition = mclsXTitleYPosition.Clone
+			.mclsYTitleXPosition = mclsYTitleXPosition.Clone
+			.mclsYTitleYPosition = mclsYTitleYPosition.Clone
+		End With
+		Clone = lclsTitles
+	End Function
+	
+	''' <summary>
 	''' The Y and Z titles are always held in the concentration based slot, whatever the analysis.
 	''' </summary>
 	Public Sub UpdateYAxisTitle(ByVal asNewYAxisTitle As String)

@@ -329,6 +329,22 @@ Public Class clsVariographyDirection
         End Set
     End Property
     ''' <summary>
+    ''' A copy with its own arrays: every setting, the missing value and all lag bins.
+    ''' </summary>
+    Public Function Clone() As clsVariographyDirection
+        Dim lclsNew As clsVariographyDirection
+        lclsNew = CType(MemberwiseClone(), clsVariographyDirection)
+        With lclsNew
+            If Not mdLag Is Nothing Then .mdLag = mdLag.Clone
+            If Not mdLagValue Is Nothing Then .mdLagValue = mdLagValue.Clone
+            If Not mlNumberOfPairs Is Nothing Then .mlNumberOfPairs = mlNumberOfPairs.Clone
+            If Not mdRawSumOfActualLagDistances Is Nothing Then .mdRawSumOfActualLagDistances = mdRawSumOfActualLagDistances.Clone
+            If Not mdRawSemiVariogramValues Is Nothing Then .mdRawSemiVariogramValues = mdRawSemiVariogramValues.Clone
+            If Not mlRawNumberOfPairs Is Nothing Then .mlRawNumberOfPairs = mlRawNumberOfPairs.Clone
+        End With
+        Clone = lclsNew
+    End Function
+    ''' <summary>
     ''' Shrinks every array to one element and sets all numeric settings to the missing value, which
     ''' IsParameterized later compares against. ThreeDimensional is left unchanged.
     ''' </summary>

@@ -250,6 +250,33 @@ Public Class clsVariographySet
         End Set
     End Property
 
+    ''' <summary>
+    ''' The indicator cutoff in slot alIndex, 1 to 10.
+    ''' </summary>
+    Public ReadOnly Property IndicatorTransform(ByVal alIndex As Integer) As clsVariographyCutoff
+        Get
+            IndicatorTransform = Cutoff(alIndex)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Copies the cutoff's values into the next free indicator slot as transform type 2 and
+    ''' re-sorts the used slots by Cutoff. Returns False and changes nothing when all ten indicator
+    ''' slots are used.
+    ''' </summary>
+    Public Function AddIndicatorCutoff(ByRef aclsVariographyCutoff As clsVariographyCutoff) As Boolean
+        If mlNumberOfUsedIndicatorTransforms >= 10 Then
+            AddIndicatorCutoff = False
+            Exit Function
+        End If
+        mlNumberOfUsedIndicatorTransforms = mlNumberOfUsedIndicatorTransforms + 1
+        mclsCutoffs(mlNumberOfUsedIndicatorTransforms).SetClass(aclsVariographyCutoff, 2)
+        ' SetClass copied the given cutoff's variable IDs and tolerance; the set-level ones apply.
+        Call UpdateCrossVariographyCutoffParameters()
+        Me.SortCutoffs()
+        AddIndicatorCutoff = True
+    End Function
+
     Public Function TotalNumberOfTransforms() As Integer
         Dim lTotalNumberOfTransforms As Integer
         ' The three non-indicator analyses are always counted. For example, 4 defined indicator

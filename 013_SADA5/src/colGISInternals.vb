@@ -54,6 +54,13 @@ Partial Public Class colGISInternals
 	End Function
 	
 	''' <summary>
+	''' The layer whose Index is the ID given as text, or Nothing.
+	''' </summary>
+	Public Function ReturnItemGivenID(ByVal asID As String) As SADA5.clsGISInternal
+		ReturnItemGivenID = DetermineWhichLayerIsAssociatedWithAnIndex(CInt(asID))
+	End Function
+	
+	''' <summary>
 	''' DXF and shape layers are re-read from their temporary files. Ortho quads and result layers
 	''' need no translation and always count as translated.
 	''' </summary>

@@ -293,6 +293,38 @@ Module modGlobalVariables
     Public rotmat(4, 4, 4) As Double
 
     ''' <summary>
+    ''' The 2D viewer state (clsPictureProperties.TwoDimensionalViewerState) that shows the map
+    ''' and its legend only, without annotations: 1, as clsEngineeringAnnotations draws none for it.
+    ''' </summary>
+    Public Enum TwoDimensionalViewerStates
+        frm2dOnly = 1
+    End Enum
+
+    ''' <summary>
+    ''' Picture contents named apart from clsPictureTypes. No picture type of the program is a
+    ''' particle picture or a general model concept, so the code fixes no value: -1 and -2 keep
+    ''' them distinct from every picture content.
+    ''' </summary>
+    Public Enum Entities
+        gsParticles = -1
+        gsGeneralModelConcept = -2
+    End Enum
+
+    ''' <summary>
+    ''' Media IDs, the clsMediaTypes codes.
+    ''' </summary>
+    Public Enum MediumID
+        Air = clsMediaTypes.Air
+    End Enum
+
+    ''' <summary>
+    ''' Polygon styles, the clsGraphicalConstants codes: a circle is the ellipse.
+    ''' </summary>
+    Public Enum Style
+        Circular = clsGraphicalConstants.Ellipse
+    End Enum
+
+    ''' <summary>
     ''' Returns the shared project state to empty when a project closes. Most objects end up as
     ''' Nothing, so SetInitialParameters must run again before they are used. A few display settings
     ''' are put back to fixed values instead of being cleared.
