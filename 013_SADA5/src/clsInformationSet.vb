@@ -30,6 +30,17 @@ Public Class clsInformationSet
     Public PooledCollectionofInformationSets As colInformationSets
 
     ''' <summary>
+    ''' Layered data kinds, compared with DataSubtype. No data subtype of the program is one of
+    ''' them, so the code fixes no value: 101 to 104 keep them apart from every subtype.
+    ''' </summary>
+    Public Enum eLayerDataType
+        SingleLayer = 101
+        REG_MULTI = 102
+        Inc_SINGLE = 103
+        MCS_MULTI = 104
+    End Enum
+
+    ''' <summary>
     ''' Copies the scalar fields and calls Clone on each model member that is set.
     ''' </summary>
     Public Function Clone() As clsInformationSet
@@ -73,6 +84,7 @@ Public Class clsInformationSet
     ''' </summary>
     Public Sub PartialLoadOfTheInformationSet(ByRef aclsDataQueryTools As clsDataQueryTools, _
         ByRef aclsStoredModelResults As clsStoredModelResults)
+        Dim llAutoNumberDataIndex() As Integer, llNumberOfNondetects As Integer
         If DataType = 1 Then
             Select Case DataSubtype
                 Case 10
@@ -93,7 +105,7 @@ Public Class clsInformationSet
         ' ChemicalID.
         If DataType = 0 Then
             With StandardSampledData
-                LoadJustTheData(aclsDataQueryTools, ChemicalID, , .Easting, .Northing, .Depth, .SampledValue, .Detected, .Label)
+                LoadJustTheData(aclsDataQueryTools, ChemicalID, llAutoNumberDataIndex, .Easting, .Northing, .Depth, .SampledValue, .Detected, .Label, .NumberOfData, .ThreeDimensional, llNumberOfNondetects)
             End With
         End If
     End Sub
@@ -130,7 +142,7 @@ Public Class clsInformationSet
                 ' from a grid definition.
                 Case 4, 6
                     ReturnCoordinatesAsArrays(dEastings, dNorthings, dDepths)
-                    DetermineDimensionAndExtent(dEastings, dNorthings, dDepths, , , newExtent)
+                    DetermineDimensionAndExtent(dEastings, dNorthings, dDepths, True, True, newExtent)
             End Select
         End With
         Return newExtent

@@ -670,6 +670,19 @@ ErrorHandler:
 ErrorHandler:
         CorrelationModel = ""
     End Sub
+
+    ''' <summary>
+    ''' The variography of every indicator cutoff of the set, one table each, in place of any
+    ''' earlier content.
+    ''' </summary>
+    Public Sub AddFullIndicatorTransformVariographyParameters(ByRef aclsVariographySet As clsVariographySet)
+        Dim llCutoff As Integer
+
+        Variography = ""
+        For llCutoff = 1 To aclsVariographySet.IndicatorTransformCount
+            AddVariographyParameters(aclsVariographySet.IndicatorTransform(llCutoff), False)
+        Next llCutoff
+    End Sub
 #End Region
 
 
@@ -760,6 +773,19 @@ ErrorHandler:
 ErrorHandler:
         ' Clears the whole accumulated CorrelationModel, not only the section for this cutoff.
         CorrelationModel = ""
+    End Sub
+
+    ''' <summary>
+    ''' The correlation model of every indicator cutoff of the set, one table each, in place of any
+    ''' earlier content.
+    ''' </summary>
+    Public Sub AddFullIndicatorTransformCorrelationModelingParameters(ByRef aclsVariographySet As clsVariographySet)
+        Dim llCutoff As Integer
+
+        CorrelationModel = ""
+        For llCutoff = 1 To aclsVariographySet.IndicatorTransformCount
+            AddCorrelationModelingParameters(aclsVariographySet.IndicatorTransform(llCutoff), False)
+        Next llCutoff
     End Sub
 #End Region
 #Region "SearchNeighborHoodInformation"

@@ -361,7 +361,7 @@ Partial Public Class frmStepEmptyFileExtents
 
 		' This records the combo text after it may have been set above.
 		msLastLayerDesignChosen = cmbLayerDesigns.Text
-      modGeneralModeling.CheckLayerExtentsVsDataExtents(aclsDataExtent, aclsCurrentLayerDesign, gclsDataQueryTools.WarnUserAboutDepths.Item(ChemicalID), AreDataLayersConsistentWithSiteBoundaries, gcolLayerDesigns.CurrentLayerDesign.Editable)
+      modGeneralModeling.CheckLayerExtentsVsDataExtents(aclsDataExtent, aclsCurrentLayerDesign, gclsDataQueryTools.WarnUserAboutDepths(ChemicalID), AreDataLayersConsistentWithSiteBoundaries, gcolLayerDesigns.CurrentLayerDesign.Editable)
 
 		If AreDataLayersConsistentWithSiteBoundaries Then
 
