@@ -989,7 +989,7 @@ Public Class clsLegend
         lbLegendPen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
         lColorPaletteBrush = New System.Drawing.SolidBrush(System.Drawing.Color.White)
-        lCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendPictureLeft, mclsLegendPositionData.LegendPictureBottom, mclsLegendPositionData.LegendPictureWidth, mclsLegendPositionData.LegendPictureHeight)
+        lCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendPictureLeft), CSng(mclsLegendPositionData.LegendPictureBottom), CSng(mclsLegendPositionData.LegendPictureWidth), CSng(mclsLegendPositionData.LegendPictureHeight))
 
         ldLegendStep = Math.Abs(mclsLegendPositionData.LegendFixedUpperLimitBottom) / (lnCategoryCountPlusOne - 1)
 
@@ -1009,7 +1009,7 @@ Public Class clsLegend
             lColorPaletteBrush.Color = llFontColor
 
             'draw the legend by drawing one box of the gradient for each category
-            lCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendGradientBottom + (lnCategoryCountPlusOne - lnCategoryIndex) * mclsLegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne), mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne))
+            lCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendGradientBottom + (lnCategoryCountPlusOne - lnCategoryIndex) * mclsLegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne)), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne)))
 
             'mbDrawLegendTickMarks lets us know if we need to print tick marks
             If mbDrawLegendTickMarks Then
@@ -1066,7 +1066,7 @@ Public Class clsLegend
                     lsDisplayString = Format(ldCategoryValue, msResolvedLegendNumberFormat)
 
                     'draw the little tick marker
-                    lCanvas.DrawLine(lbLegendPen, mclsLegendPositionData.LegendBorderRight, lfNewBottom, lfNewLeft, lfNewBottom)
+                    lCanvas.DrawLine(lbLegendPen, CSng(mclsLegendPositionData.LegendBorderRight), lfNewBottom, lfNewLeft, lfNewBottom)
 
                     laStringSizeF = lCanvas.MeasureString(lsDisplayString, laLegendTickLabelFont)
 
@@ -1091,7 +1091,7 @@ Public Class clsLegend
         Next
 
         'BLACK BOX AROUND LEGENDS
-        lCanvas.DrawRectangle(lbLegendPen, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendGradientBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendGradientHeight)
+        lCanvas.DrawRectangle(lbLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendGradientBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendGradientHeight))
 
         'In Fixed Continuous Legends Kick in if you need them and draw NumbersTooHigh and NumbersTooLow areas
         If mbFixedContinuousLegend = True Then
@@ -1101,8 +1101,8 @@ Public Class clsLegend
                 lColorPaletteBrush.Color = mNumbersTooHighColor
                 ' The too-high box is drawn only when the fixed maximum is below the data maximum.
                 ' Its place comes from LegendPositionData, not from the gradient.
-                lCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedUpperLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedUpperLimitHeight)
-                lCanvas.DrawRectangle(lbLegendPen, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedUpperLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedUpperLimitHeight)
+                lCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedUpperLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedUpperLimitHeight))
+                lCanvas.DrawRectangle(lbLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedUpperLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedUpperLimitHeight))
 
                 If mbDrawLegendTickMarks Then
                     lsDisplayString = Format(mdDataPlotMaximum, msResolvedLegendNumberFormat)
@@ -1123,8 +1123,8 @@ Public Class clsLegend
             ' minimum.
             If mdFixedContinuousLegendMinimum > mdDataPlotMinimum Then
                 lColorPaletteBrush.Color = mNumbersTooLowColor
-                lCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedLowerLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedLowerLimitHeight)
-                lCanvas.DrawRectangle(lbLegendPen, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedLowerLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedLowerLimitHeight)
+                lCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedLowerLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedLowerLimitHeight))
+                lCanvas.DrawRectangle(lbLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedLowerLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedLowerLimitHeight))
 
                 If mbDrawLegendTickMarks = True Then
                     lsDisplayString = Format(mdDataPlotMinimum, msResolvedLegendNumberFormat)
@@ -1174,7 +1174,7 @@ Public Class clsLegend
         lCanvas = mLegendCanvas
         lTheBrushManagerForTheCanvas = New System.Drawing.SolidBrush(System.Drawing.Color.White)
 
-        lCanvas.FillRectangle(lTheBrushManagerForTheCanvas, mclsLegendPositionData.LegendPictureLeft, mclsLegendPositionData.LegendPictureBottom, mclsLegendPositionData.LegendPictureWidth, mclsLegendPositionData.LegendPictureHeight)
+        lCanvas.FillRectangle(lTheBrushManagerForTheCanvas, CSng(mclsLegendPositionData.LegendPictureLeft), CSng(mclsLegendPositionData.LegendPictureBottom), CSng(mclsLegendPositionData.LegendPictureWidth), CSng(mclsLegendPositionData.LegendPictureHeight))
 
         lTheBrushManagerForTheCanvas.Dispose()
 
@@ -1255,7 +1255,7 @@ Public Class clsLegend
         lbLegendPen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
         lColorPaletteBrush = New System.Drawing.SolidBrush(System.Drawing.Color.White)
-        lCanvas.FillRectangle(lColorPaletteBrush, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendPictureBottom, ThePicture.Legend.LegendPositionData.LegendPictureWidth, ThePicture.Legend.LegendPositionData.LegendPictureHeight)
+        lCanvas.FillRectangle(lColorPaletteBrush, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendPictureBottom), CSng(ThePicture.Legend.LegendPositionData.LegendPictureWidth), CSng(ThePicture.Legend.LegendPositionData.LegendPictureHeight))
 
         ldLegendStep = Math.Abs(ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitBottom) / (lnCategoryCountPlusOne - 1)
 
@@ -1273,7 +1273,7 @@ Public Class clsLegend
             lColorPaletteBrush.Color = llFontColor
 
             'draw the legend by drawing one box of the gradient for each category
-            lCanvas.FillRectangle(lColorPaletteBrush, ThePicture.Legend.LegendPositionData.LegendBorderLeft, ThePicture.Legend.LegendPositionData.LegendGradientBottom + (lnCategoryCountPlusOne - lnCategoryIndex) * ThePicture.Legend.LegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne), ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne))
+            lCanvas.FillRectangle(lColorPaletteBrush, CSng(ThePicture.Legend.LegendPositionData.LegendBorderLeft), CSng(ThePicture.Legend.LegendPositionData.LegendGradientBottom + (lnCategoryCountPlusOne - lnCategoryIndex) * ThePicture.Legend.LegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne)), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendGradientHeight / (lnCategoryCountPlusOne)))
 
 
             'DrawLegendTickMarks lets us know if we need to print tick marks
@@ -1321,7 +1321,7 @@ Public Class clsLegend
                     lsDisplayString = Format(ldCategoryValue, ThePicture.ResolvedLegendNumberFormat)
 
                     'draw the little tick marker
-                    lCanvas.DrawLine(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendBorderRight, lfNewBottom, lfNewLeft, lfNewBottom)
+                    lCanvas.DrawLine(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendBorderRight), lfNewBottom, lfNewLeft, lfNewBottom)
 
                     laStringSizeF = lCanvas.MeasureString(lsDisplayString, laLegendTickLabelFont)
 
@@ -1339,7 +1339,7 @@ Public Class clsLegend
         Next
 
         'BLACK BOX AROUND LEGENDS
-        lCanvas.DrawRectangle(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendBorderLeft, ThePicture.Legend.LegendPositionData.LegendGradientBottom, ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendGradientHeight)
+        lCanvas.DrawRectangle(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendBorderLeft), CSng(ThePicture.Legend.LegendPositionData.LegendGradientBottom), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendGradientHeight))
 
         'In Fixed Continuous Legends Kick in if you need them and draw NumbersTooHigh and NumbersTooLow areas
         If ThePicture.Legend.FixedContinuousLegend = True Then
@@ -1347,9 +1347,9 @@ Public Class clsLegend
             If ThePicture.Legend.FixedContinuousLegendMaximum < ThePicture.VerticalPlotMaximum Then
                 'put the box on the screen
                 lColorPaletteBrush.Color = ThePicture.Legend.NumbersTooHighColor
-                lCanvas.FillRectangle(lColorPaletteBrush, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop, ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight)
-                lCanvas.DrawRectangle(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendBorderLeft, ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitTop, ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitHeight)
-                lCanvas.DrawLine(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitBottom, ThePicture.Legend.LegendPositionData.LegendBorderRight, ThePicture.Legend.LegendPositionData.LegendGradientTop)
+                lCanvas.FillRectangle(lColorPaletteBrush, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight))
+                lCanvas.DrawRectangle(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendBorderLeft), CSng(ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitTop), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitHeight))
+                lCanvas.DrawLine(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitBottom), CSng(ThePicture.Legend.LegendPositionData.LegendBorderRight), CSng(ThePicture.Legend.LegendPositionData.LegendGradientTop))
 
                 lsDisplayString = Format(ThePicture.VerticalPlotMaximum, ThePicture.ResolvedLegendNumberFormat)
                 lfNewLeft = ThePicture.Legend.LegendPositionData.LegendTickLabelLeft
@@ -1368,10 +1368,10 @@ Public Class clsLegend
 
             If ThePicture.Legend.FixedContinuousLegendMinimum > ThePicture.VerticalPlotMinimum Then
                 lColorPaletteBrush.Color = ThePicture.Legend.NumbersTooLowColor
-                lCanvas.FillRectangle(lColorPaletteBrush, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop, ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight)
-                lCanvas.DrawRectangle(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop, ThePicture.Legend.LegendPositionData.LegendBorderWidth, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight)
+                lCanvas.FillRectangle(lColorPaletteBrush, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight))
+                lCanvas.DrawRectangle(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop), CSng(ThePicture.Legend.LegendPositionData.LegendBorderWidth), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitHeight))
 
-                lCanvas.DrawLine(lbLegendPen, ThePicture.Legend.LegendPositionData.LegendPictureLeft, ThePicture.Legend.LegendPositionData.LegendGradientBottom, ThePicture.Legend.LegendPositionData.LegendBorderRight, ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop)
+                lCanvas.DrawLine(lbLegendPen, CSng(ThePicture.Legend.LegendPositionData.LegendPictureLeft), CSng(ThePicture.Legend.LegendPositionData.LegendGradientBottom), CSng(ThePicture.Legend.LegendPositionData.LegendBorderRight), CSng(ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitTop))
                 lsDisplayString = Format(ThePicture.VerticalPlotMinimum, ThePicture.ResolvedLegendNumberFormat)
                 lfNewLeft = ThePicture.Legend.LegendPositionData.LegendTickLabelLeft
                 lfNewBottom = ThePicture.Legend.LegendPositionData.LegendFixedLowerLimitBottom
@@ -1538,7 +1538,7 @@ Public Class clsLegend
         lbNewLegendPen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
         lColorPaletteBrush = New System.Drawing.SolidBrush(System.Drawing.Color.White)
-        mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendPictureLeft, mclsLegendPositionData.LegendPictureBottom, mclsLegendPositionData.LegendPictureWidth, mclsLegendPositionData.LegendPictureHeight)
+        mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendPictureLeft), CSng(mclsLegendPositionData.LegendPictureBottom), CSng(mclsLegendPositionData.LegendPictureWidth), CSng(mclsLegendPositionData.LegendPictureHeight))
 
         'loop to draw it
 
@@ -1555,8 +1555,8 @@ Public Class clsLegend
             Call DetermineBottomAndTopOfCategoricalBlock(lfNewTop, ldHeightOfBlock, lnCounter)
 
             'put the box on the screen
-            mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
-            mLegendCanvas.DrawRectangle(lbNewLegendPen, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
+            mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
+            mLegendCanvas.DrawRectangle(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
 
             'mbDrawLegendTickMarks lets us know if we need to print tick marks
             If mbDrawLegendTickMarks Then
@@ -1567,7 +1567,7 @@ Public Class clsLegend
                 lsDisplayString = Format(ldVariableMinimum, msResolvedLegendNumberFormat)
 
                 'draw the little tick marker
-                mLegendCanvas.DrawLine(lbNewLegendPen, Me.mclsLegendPositionData.LegendBorderRight, lfNewTop + ldHeightOfBlock, ldNewLeft, lfNewTop + ldHeightOfBlock)
+                mLegendCanvas.DrawLine(lbNewLegendPen, CSng(Me.mclsLegendPositionData.LegendBorderRight), CSng(lfNewTop + ldHeightOfBlock), CSng(ldNewLeft), CSng(lfNewTop + ldHeightOfBlock))
 
                 laStringSizeF = mLegendCanvas.MeasureString(lsDisplayString, laLegendTickLabelFont)
 
@@ -1594,7 +1594,7 @@ Public Class clsLegend
             lsDisplayString = Format(ldVariableMinimum, msResolvedLegendNumberFormat)
 
             'draw the category minimum value underneath the bottom tick marker
-            mLegendCanvas.DrawLine(lbNewLegendPen, mclsLegendPositionData.LegendBorderRight, mclsLegendPositionData.LegendGradientBottom, ldNewLeft, mclsLegendPositionData.LegendGradientBottom)
+            mLegendCanvas.DrawLine(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderRight), CSng(mclsLegendPositionData.LegendGradientBottom), CSng(ldNewLeft), CSng(mclsLegendPositionData.LegendGradientBottom))
 
             laStringSizeF = mLegendCanvas.MeasureString(lsDisplayString, laLegendTickLabelFont)
 
@@ -1612,8 +1612,8 @@ Public Class clsLegend
         If mdCategoryThreshold(mlNumberofCategories) < mdDataPlotMaximum Then
             'THIS IS TOP STUFF
             lColorPaletteBrush.Color = mNumbersTooHighColor
-            mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedUpperLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedUpperLimitHeight)
-            mLegendCanvas.DrawRectangle(lbNewLegendPen, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedUpperLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedUpperLimitHeight)
+            mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedUpperLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedUpperLimitHeight))
+            mLegendCanvas.DrawRectangle(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedUpperLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedUpperLimitHeight))
 
             'And print the number here.
             If mbDrawLegendTickMarks Then
@@ -1635,8 +1635,8 @@ Public Class clsLegend
 
         If mdCategoryThreshold(1) > mdDataPlotMinimum Then
             lColorPaletteBrush.Color = mNumbersTooLowColor
-            mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedLowerLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedLowerLimitHeight)
-            mLegendCanvas.DrawRectangle(lbNewLegendPen, mclsLegendPositionData.LegendBorderLeft, mclsLegendPositionData.LegendFixedLowerLimitBottom, mclsLegendPositionData.LegendBorderWidth, mclsLegendPositionData.LegendFixedLowerLimitHeight)
+            mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedLowerLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedLowerLimitHeight))
+            mLegendCanvas.DrawRectangle(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), CSng(mclsLegendPositionData.LegendFixedLowerLimitBottom), CSng(mclsLegendPositionData.LegendBorderWidth), CSng(mclsLegendPositionData.LegendFixedLowerLimitHeight))
 
             If mbDrawLegendTickMarks Then
                 lsDisplayString = Format(mdDataPlotMinimum, msResolvedLegendNumberFormat)
@@ -1713,7 +1713,7 @@ Public Class clsLegend
         lbNewLegendPen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
         lColorPaletteBrush = New System.Drawing.SolidBrush(System.Drawing.Color.White)
-        mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendPictureLeft, mclsLegendPositionData.LegendPictureBottom, mclsLegendPositionData.LegendPictureWidth, mclsLegendPositionData.LegendPictureHeight)
+        mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendPictureLeft), CSng(mclsLegendPositionData.LegendPictureBottom), CSng(mclsLegendPositionData.LegendPictureWidth), CSng(mclsLegendPositionData.LegendPictureHeight))
 
         'loop to draw it
         'THIS IS PURELY CATEGORICAL LEGENDS
@@ -1731,8 +1731,8 @@ Public Class clsLegend
             Call DetermineBottomAndTopOfPurelyCategoricalBlock(lfNewTop, ldHeightOfBlock, lnCounter)
 
             'put the box on the screen
-            mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
-            mLegendCanvas.DrawRectangle(lbNewLegendPen, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
+            mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
+            mLegendCanvas.DrawRectangle(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
 
             'mbDrawLegendTickMarks lets us know if we need to print the labels
             If mbDrawLegendTickMarks Then
@@ -1761,8 +1761,8 @@ Public Class clsLegend
         ' this matches. With zero categories the loop never runs and the block has zero height.
         lfNewTop = Me.mclsLegendPositionData.LegendGradientBottom
 
-        mLegendCanvas.FillRectangle(lColorPaletteBrush, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
-        mLegendCanvas.DrawRectangle(lbNewLegendPen, mclsLegendPositionData.LegendBorderLeft, lfNewTop, mclsLegendPositionData.LegendBorderWidth, ldHeightOfBlock)
+        mLegendCanvas.FillRectangle(lColorPaletteBrush, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
+        mLegendCanvas.DrawRectangle(lbNewLegendPen, CSng(mclsLegendPositionData.LegendBorderLeft), lfNewTop, CSng(mclsLegendPositionData.LegendBorderWidth), CSng(ldHeightOfBlock))
 
         If mbDrawLegendTickMarks Then
 

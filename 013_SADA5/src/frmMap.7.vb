@@ -346,7 +346,7 @@ Partial Friend Class frmMap
             ' Offset in picture box pixels from the drag start to the cursor.
             MyVector.X = (gclsCanvasEvents.SecondPointInPictureboxCoordinates.X - gclsCanvasEvents.FirstPointInPictureboxCoordinates.X)
             MyVector.Y = (gclsCanvasEvents.SecondPointInPictureboxCoordinates.Y - gclsCanvasEvents.FirstPointInPictureboxCoordinates.Y)
-            PictureboxGraphicObject.DrawImage(mSimpleTwoDViewerBitmapForShifting, MyVector.X, MyVector.Y, TheMap.PictureBox.Width, TheMap.PictureBox.Height)
+            PictureboxGraphicObject.DrawImage(mSimpleTwoDViewerBitmapForShifting, CSng(MyVector.X), CSng(MyVector.Y), TheMap.PictureBox.Width, TheMap.PictureBox.Height)
             lSolidWhiteBrush = New System.Drawing.SolidBrush(System.Drawing.Color.White)
 
             ' The strips uncovered by the shifted image are filled with white. A positive offset

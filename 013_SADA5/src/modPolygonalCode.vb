@@ -179,11 +179,11 @@ Module modPolygonalCode
 
         For Each allLines In acolLineCollection
             For Each aclsLine In allLines
-                aGraphicsToolToDrawOnBitmapWith.DrawLine(aPen, aclsLine.StartingPoint.X, aclsLine.StartingPoint.Y, aclsLine.EndingPoint.X, aclsLine.EndingPoint.Y)
+                aGraphicsToolToDrawOnBitmapWith.DrawLine(aPen, CSng(aclsLine.StartingPoint.X), CSng(aclsLine.StartingPoint.Y), CSng(aclsLine.EndingPoint.X), CSng(aclsLine.EndingPoint.Y))
                 ' Draws a circle two thirds of a cell across, centred on each segment's starting
                 ' point, to show its direction. With XSize 9 the box starts at X - 3 and is 6
                 ' wide.
-                aGraphicsToolToDrawOnBitmapWith.DrawEllipse(aPen, aclsLine.StartingPoint.X - aclsGridDefinition.XSize / 3, aclsLine.StartingPoint.Y - aclsGridDefinition.YSize / 3, (2 / 3) * aclsGridDefinition.XSize, (2 / 3) * aclsGridDefinition.YSize)
+                aGraphicsToolToDrawOnBitmapWith.DrawEllipse(aPen, CSng(aclsLine.StartingPoint.X - aclsGridDefinition.XSize / 3), CSng(aclsLine.StartingPoint.Y - aclsGridDefinition.YSize / 3), CSng((2 / 3) * aclsGridDefinition.XSize), CSng((2 / 3) * aclsGridDefinition.YSize))
             Next aclsLine
         Next allLines
 
