@@ -26,7 +26,6 @@ namespace ThreeD {
     /// code subscribes with it.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __CClippingPlaneInfo_ValuesChangedEventHandler();
     
     [ComImport]
@@ -148,10 +147,8 @@ namespace ThreeD {
     /// Dropping ref would break the signature match.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __CView3D_NewMaximumViewValueEventHandler([In, Out] ref double dNewMaximumViewValue);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void __CView3D_NewMinimumViewValueEventHandler([In, Out] ref double dNewMinimumViewValue);
     
@@ -216,14 +213,11 @@ namespace ThreeD {
     /// the event each one is attached to distinguishes them.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __See3D_NeedArraysEventHandler();
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void __See3D_NeedValueAndIncludeArraysEventHandler();
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void __See3D_NeedValueArrayEventHandler();
     

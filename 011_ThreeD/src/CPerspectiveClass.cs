@@ -12,6 +12,8 @@ namespace ThreeD
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     public class CPerspectiveClass : _CPerspective, CPerspective, __CPerspective_Event, _ISerializable
     {
+        public virtual extern event __CPerspective_ValuesChangedEventHandler ValuesChanged;
+
         // Methods
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void saveProperties([MarshalAs(UnmanagedType.Interface), In, Out] ref CViewSaver CViewSaver);

@@ -10,6 +10,8 @@ namespace ThreeD
     [ComImport, ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("ThreeD.__CPointRange\0\0"), Guid("0FF538AD-4921-4EC9-ADFD-1373B645BA46")]
     public class CPointRangeClass : _CPointRange, CPointRange, __CPointRange_Event, _ISerializable
     {
+        public virtual extern event __CPointRange_valueChangedEventHandler valueChanged;
+
         // Methods
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1610809352)]
         [return: MarshalAs(UnmanagedType.BStr)]

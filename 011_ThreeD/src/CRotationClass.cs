@@ -10,6 +10,8 @@ namespace ThreeD
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     public class CRotationClass : _CRotation, CRotation, __CRotation_Event, _ISerializable
     {
+        public virtual extern event __CRotation_ValuesChangedEventHandler ValuesChanged;
+
         // Methods
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1610809353)]
         public virtual extern double getXAngle_Degrees();

@@ -12,6 +12,8 @@ namespace ThreeD
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     public class CScalingClass : _CScaling, CScaling, __CScaling_Event, _ISerializable
     {
+        public virtual extern event __CScaling_ValuesChangedEventHandler ValuesChanged;
+
         // Methods
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1610809350)]
         public virtual extern double CurrentMaximumScaleDimension();

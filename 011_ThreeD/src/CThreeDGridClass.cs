@@ -12,6 +12,13 @@ namespace ThreeD
     [ComImport, Guid("34B82012-5C59-459F-8894-EE26FAFD2A7A"), ClassInterface((short) 0), ComSourceInterfaces("ThreeD.__CThreeDGrid\0\0")]
     public class CThreeDGridClass : _CThreeDGrid, CThreeDGrid, __CThreeDGrid_Event, _ISerializable
     {
+        public virtual extern event __CThreeDGrid_DoneRenderingEventHandler DoneRendering;
+        public virtual extern event __CThreeDGrid_AnnounceRenderingMessageEventHandler AnnounceRenderingMessage;
+        public virtual extern event __CThreeDGrid_AnnounceMessageEventHandler AnnounceMessage;
+        public virtual extern event __CThreeDGrid_SomethingModifiedEventHandler SomethingModified;
+        public virtual extern event __CThreeDGrid_AllNumberValuesSetToAtLeastTwoEventHandler AllNumberValuesSetToAtLeastTwo;
+        public virtual extern event __CThreeDGrid_NumberValuesSetToLessThanTwoEventHandler NumberValuesSetToLessThanTwo;
+
         /// <summary>
         /// The message is passed by reference as a BSTR, so the component may rewrite it and the
         /// caller sees the changed text after the call.

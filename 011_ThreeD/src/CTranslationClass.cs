@@ -10,6 +10,8 @@ namespace ThreeD
     [ComImport, TypeLibType(2), ClassInterface((short) 0), ComSourceInterfaces("ThreeD.__CTranslation\0\0"), Guid("AA036948-4FAB-4309-A2EB-EE4B6CBF140A")]
     public class CTranslationClass : _CTranslation, CTranslation, __CTranslation_Event, _ISerializable
     {
+        public virtual extern event __CTranslation_ValuesChangedEventHandler ValuesChanged;
+
         /// <summary>
         /// Optional prefix used by the next save or load; set it before that call for it to take
         /// effect.

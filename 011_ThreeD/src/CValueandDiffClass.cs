@@ -11,6 +11,8 @@ namespace ThreeD
     [ComImport, DefaultMember("Value"), ClassInterface((short) 0), ComSourceInterfaces("ThreeD.__CValueandDiff\0\0"), Guid("4364B382-AD7E-4D33-B943-6A5934E2FA43")]
     public class CValueandDiffClass : _CValueandDiff, CValueandDiff, __CValueandDiff_Event
     {
+        public virtual extern event __CValueandDiff_ValuesModifiedEventHandler ValuesModified;
+
         /// <summary>
         /// Returns a separate object of the same type, so the copy can be stepped without moving
         /// the original.

@@ -14,6 +14,8 @@ namespace ThreeD
     [ComImport, ClassInterface((short) 0), ComSourceInterfaces("ThreeD.__CLighting\0\0"), TypeLibType((short) 2), Guid("81221D31-ECF0-4ACC-AFAB-2FFB8D447A09")]
     public class CLightingClass : _CLighting, CLighting, __CLighting_Event, _ISerializable
     {
+        public virtual extern event __CLighting_LightingPropertiesChangedEventHandler LightingPropertiesChanged;
+
         [DispId(0x6003001c), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern double getMaximumMaterialShininess();
         [DispId(0x6003001e), MethodImpl(MethodImplOptions.InternalCall)]

@@ -17,19 +17,6 @@ namespace ThreeD
     {
         
         /// <summary>
-        /// Placeholder vtable entries keep every later member at its native slot; removing or
-        /// reordering these shifts all calls onto the wrong methods without any compile error.
-        /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        void ReservedSlot1();
-        
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        void ReservedSlot2();
-        
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        void ReservedSlot3();
-        
-        /// <summary>
         /// The DispId must stay identical on the property and both accessors, because late-bound
         /// callers resolve by DispId while early-bound callers go by vtable order.
         /// </summary>

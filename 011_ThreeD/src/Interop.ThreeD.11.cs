@@ -37,23 +37,6 @@ namespace ThreeD
     public interface _PointGroup
     {
 
-        /// <summary>
-        /// Members of a ComImport interface are bound to vtable slots by declaration order, so
-        /// these placeholders hold the slots ahead of the real members. Removing, reordering or
-        /// inserting members here shifts every later call to a different native method.
-        /// </summary>
-        void ReservedSlot7();
-
-        void ReservedSlot8();
-
-        void ReservedSlot9();
-
-        void ReservedSlot10();
-
-        void ReservedSlot11();
-
-        void ReservedSlot12();
-
 [DispId(1610809363)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         void forceUpdateOfDisplayListNextPaint();
@@ -182,16 +165,6 @@ namespace ThreeD
     [ComImport()]
     public interface _PointGroups
     {
-        /// <summary>
-        /// These placeholders keep later members on the right vtable slots. Member order in this
-        /// interface must match the native layout exactly.
-        /// </summary>
-        void ReservedSlot7();
-
-        void ReservedSlot8();
-
-        void ReservedSlot9();
-
 [DispId(1610809348)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         void forceUpdateOfDisplayListNextPaint();

@@ -2,6 +2,13 @@ namespace ThreeD {
     internal sealed partial class __See3D_EventProvider :
         ThreeD.__See3D_Event,
         System.IDisposable {
+        event __See3D_NeedArraysEventHandler __See3D_Event.NeedArrays { add { add_NeedArrays(value); } remove { remove_NeedArrays(value); } }
+        event __See3D_NeedValueAndIncludeArraysEventHandler __See3D_Event.NeedValueAndIncludeArrays { add { add_NeedValueAndIncludeArrays(value); } remove { remove_NeedValueAndIncludeArrays(value); } }
+        event __See3D_NeedValueArrayEventHandler __See3D_Event.NeedValueArray { add { add_NeedValueArray(value); } remove { remove_NeedValueArray(value); } }
+        event __See3D_AnnounceMessageEventHandler __See3D_Event.AnnounceMessage { add { add_AnnounceMessage(value); } remove { remove_AnnounceMessage(value); } }
+        event __See3D_CView3DChangedEventHandler __See3D_Event.CView3DChanged { add { add_CView3DChanged(value); } remove { remove_CView3DChanged(value); } }
+        event __See3D_dataPointPickedEventHandler __See3D_Event.dataPointPicked { add { add_dataPointPicked(value); } remove { remove_dataPointPicked(value); } }
+
 
         /// <summary>
         /// Comes from the object passed to the constructor. Init uses it to find the event
@@ -367,9 +374,6 @@ namespace ThreeD {
                 ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(obj));
         }
         public void Dispose() {
-            // Runs the finalizer's cleanup now, then suppresses finalization so the garbage
-            // collector does not run it a second time.
-            this.Finalize();
             System.GC.SuppressFinalize(this);
         }
     }

@@ -59,6 +59,8 @@ namespace ThreeD
     [ComImport, Guid("8AF18DBD-5AB7-487C-A7A8-BEB3D77D1AE1"), ComSourceInterfaces("ThreeD.__CClippingPlaneInfo\0\0"), ClassInterface(ClassInterfaceType.None)]
     public class CClippingPlaneInfoClass : _CClippingPlaneInfo, CClippingPlaneInfo, __CClippingPlaneInfo_Event, _ISerializable
     {
+        public virtual extern event __CClippingPlaneInfo_ValuesChangedEventHandler ValuesChanged;
+
         /// <summary>
         /// whichSideToClip is an indexed property: the plane argument selects which clip plane is
         /// read or written.

@@ -12,19 +12,29 @@ namespace ThreeD
         /// <summary>
         /// The sign picks the kept side of a clip plane, so the values must stay -1 and 1.
         /// </summary>
-        CLIP_BELOW = -1,
-        CLIP_ABOVE = 1,
+        LowerSide = -1,
+        UpperSide = 1,
     }
 
     [Guid("516CDB37-1B14-4483-8506-0DDDD10753E1")]
     public enum CLIP_PLANES
     {
-        CLIP_PLANE0 = 0,
-        CLIP_PLANE1 = 1,
-        CLIP_PLANE2 = 2,
+        CLIP_PLANE_X = 0,
+        CLIP_PLANE_Y = 1,
+        CLIP_PLANE_Z = 2,
         CLIP_PLANE3 = 3,
         CLIP_PLANE4 = 4,
         CLIP_PLANE5 = 5,
+        // The program's other names for the x, y and z planes.
+        X_AXISMIN = CLIP_PLANE_X,
+        Y_AXISMIN = CLIP_PLANE_Y,
+        Z_AXISMIN = CLIP_PLANE_Z,
+        T3D_xMin = CLIP_PLANE_X,
+        T3D_yMin = CLIP_PLANE_Y,
+        T3D_zMin = CLIP_PLANE_Z,
+        CLIPPLANE_XY = CLIP_PLANE_X,
+        CLIPPLANE_XZ = CLIP_PLANE_Y,
+        CLIPPLANE_YZ = CLIP_PLANE_Z,
     }
     #endregion ENUM
 

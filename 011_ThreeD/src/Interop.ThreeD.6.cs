@@ -17,6 +17,11 @@ namespace ThreeD
     [ComSourceInterfacesAttribute("ThreeD.__CView3D\0\0")]
     public class CView3DClass : _CView3D, CView3D, __CView3D_Event, _ISerializable
     {
+        public virtual extern event __CView3D_SetViewtoDefaultEventHandler SetViewtoDefault;
+        public virtual extern event __CView3D_CView3DChangedEventHandler CView3DChanged;
+        public virtual extern event __CView3D_NewMinimumViewValueEventHandler NewMinimumViewValue;
+        public virtual extern event __CView3D_NewMaximumViewValueEventHandler NewMaximumViewValue;
+
         
         /// <summary>
         /// Getter and setter of one property share a DispId; the pair is what late-bound callers
@@ -24,17 +29,13 @@ namespace ThreeD
         /// members.
         /// </summary>
         [DispIdAttribute(1745027122)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern SaveViewMode get_currentSaveViewMode();
-        
-        /// <summary>
-        /// Setters take their value by ref because the interface passes every argument in/out;
-        /// callers need a variable, not a literal, and the component may write back into it.
-        /// </summary>
-        [DispIdAttribute(1745027122)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_currentSaveViewMode(
-                [In(), Out()] ref SaveViewMode value);
+        public virtual extern SaveViewMode currentSaveViewMode
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Has to be called before any of the view-database members below, since they work against
@@ -95,111 +96,116 @@ namespace ThreeD
         /// dLevelToHitIfDrawingIsoSurface.
         /// </summary>
         [DispIdAttribute(1745027120)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern bool get_bSyncPointRangeWithIsosurfaceLevel();
-        
-        [DispIdAttribute(1745027120)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_bSyncPointRangeWithIsosurfaceLevel(
-                [In(), Out()] ref bool value);
-        
-        [DispIdAttribute(1745027118)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_XAxisMinimum(
-                [In(), Out()] ref double value);
+        public virtual extern bool bSyncPointRangeWithIsosurfaceLevel
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027118)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_XAxisMinimum();
+        public virtual extern double XAxisMinimum
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027117)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_YAxisMinimum(
-                [In(), Out()] ref double value);
-        
-        [DispIdAttribute(1745027117)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_YAxisMinimum();
-        
-        [DispIdAttribute(1745027116)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_ZAxisMinimum(
-                [In(), Out()] ref double value);
+        public virtual extern double YAxisMinimum
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027116)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_ZAxisMinimum();
+        public virtual extern double ZAxisMinimum
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027115)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_XAxisNumberTicks();
+        public virtual extern int XAxisNumberTicks
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027114)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_YAxisNumberTicks();
+        public virtual extern int YAxisNumberTicks
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027113)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_ZAxisNumberTicks();
-        
-        [DispIdAttribute(1745027115)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_XAxisNumberTicks(
-                [In(), Out()] ref int value);
-        
-        [DispIdAttribute(1745027114)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_YAxisNumberTicks(
-                [In(), Out()] ref int value);
-        
-        [DispIdAttribute(1745027113)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_ZAxisNumberTicks(
-                [In(), Out()] ref int value);
+        public virtual extern int ZAxisNumberTicks
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027112)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_NumberDigitsforLabels();
-        
-        [DispIdAttribute(1745027112)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_NumberDigitsforLabels(
-                [In(), Out()] ref int value);
-        
-        [DispIdAttribute(1745027111)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern bool get_bShowMirrors();
+        public virtual extern int NumberDigitsforLabels
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027111)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_bShowMirrors(
-                [In(), Out()] ref bool value);
+        public virtual extern bool bShowMirrors
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Colour is an int as COM passes it; the packing of the channels is set by the component,
         /// not here.
         /// </summary>
         [DispIdAttribute(1745027110)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_BackgroundColor();
-        
-        [DispIdAttribute(1745027110)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_BackgroundColor(
-                [In(), Out()] ref int value);
-        
-        [DispIdAttribute(1745027109)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_NumberTimesMirrorsReflect();
+        public virtual extern int BackgroundColor
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027109)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_NumberTimesMirrorsReflect(
-                [In(), Out()] ref int value);
+        public virtual extern int NumberTimesMirrorsReflect
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027108)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern bool get_bDrawIsoSurface();
+        public virtual extern bool bDrawIsoSurface
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Same switch as set_bDrawIsoSurface but without raising the component's events, so it can
@@ -210,19 +216,14 @@ namespace ThreeD
         public virtual extern void setModeDrawIsosurface_DoNotRaiseEvents(
                 [In(), Out()] ref bool inData);
         
-        [DispIdAttribute(1745027108)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_bDrawIsoSurface(
-                [In(), Out()] ref bool value);
-        
         [DispIdAttribute(1745027107)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_badPointCutoffIfDrawingIsoSurface();
-        
-        [DispIdAttribute(1745027107)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_badPointCutoffIfDrawingIsoSurface(
-                [In(), Out()] ref double value);
+        public virtual extern double badPointCutoffIfDrawingIsoSurface
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// The three shell option sets are independent COM objects; a getter hands back an
@@ -230,64 +231,61 @@ namespace ThreeD
         /// on a copy.
         /// </summary>
         [DispIdAttribute(1745027106)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern CShellOptions get_cShellOptions_ForSingleIsoSurfaceIntersectionWithBoundary();
-        
-        [DispIdAttribute(1745027106)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_cShellOptions_ForSingleIsoSurfaceIntersectionWithBoundary(
-                [MarshalAs(UnmanagedType.Interface)] [In(), Out()] ref CShellOptions value);
-        
-        [DispIdAttribute(1745027105)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern CShellOptions get_cShellOptions_MultipleShells();
+        public virtual extern CShellOptions cShellOptions_ForSingleIsoSurfaceIntersectionWithBoundary
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027105)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_cShellOptions_MultipleShells(
-                [MarshalAs(UnmanagedType.Interface)] [In(), Out()] ref CShellOptions value);
+        public virtual extern CShellOptions cShellOptions_MultipleShells
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027104)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern CShellOptions get_cShellOptions_BorderShellLevels();
-        
-        [DispIdAttribute(1745027104)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_cShellOptions_BorderShellLevels(
-                [MarshalAs(UnmanagedType.Interface)] [In(), Out()] ref CShellOptions value);
-        
-        [DispIdAttribute(1745027103)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_dLevelToHitIfDrawingIsoSurface();
+        public virtual extern CShellOptions cShellOptions_BorderShellLevels
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027103)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_dLevelToHitIfDrawingIsoSurface(
-                [In(), Out()] ref double value);
+        public virtual extern double dLevelToHitIfDrawingIsoSurface
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Selects which of the shell option sets below is used for drawing.
         /// </summary>
         [DispIdAttribute(1745027095)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern enmShellMode get_currentShellMode();
-        
-        [DispIdAttribute(1745027095)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_currentShellMode(
-                [In(), Out()] ref enmShellMode value);
-        
-        [DispIdAttribute(1745027094)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern int get_maximumNumberOfShells();
+        public virtual extern enmShellMode currentShellMode
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027094)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_maximumNumberOfShells(
-                [In(), Out()] ref int value);
+        public virtual extern int maximumNumberOfShells
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// These getters give the helper objects for camera, lighting, scaling, rotation,
@@ -330,35 +328,31 @@ namespace ThreeD
         public virtual extern clsText3DOpenGL getClsText3DOpenGL();
         
         [DispIdAttribute(1745027084)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_enmWhichPlaneToPasteTextureOn(
-                [In(), Out()] ref enmPlane value);
-        
-        [DispIdAttribute(1745027084)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern enmPlane get_enmWhichPlaneToPasteTextureOn();
-        
-        /// <summary>
-        /// Sets how many times the texture's height is repeated across the bounding cube, so values
-        /// above 1 tile the texture and values below 1 stretch it.
-        /// </summary>
-        [DispIdAttribute(1745027083)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_NumberTimesTextureHeightFitsinBoundingCube(
-                [In(), Out()] ref double value);
+        public virtual extern enmPlane enmWhichPlaneToPasteTextureOn
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027083)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_NumberTimesTextureHeightFitsinBoundingCube();
+        public virtual extern double NumberTimesTextureHeightFitsinBoundingCube
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         [DispIdAttribute(1745027082)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_NumberTimesTextureWidthFitsinBoundingCube(
-                [In(), Out()] ref double value);
-        
-        [DispIdAttribute(1745027082)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern double get_NumberTimesTextureWidthFitsinBoundingCube();
+        public virtual extern double NumberTimesTextureWidthFitsinBoundingCube
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Works from the background colour held at call time, so call it after set_BackgroundColor
@@ -369,13 +363,13 @@ namespace ThreeD
         public virtual extern void SetAxesColorsBasedOnCurrentValueOfBackground();
         
         [DispIdAttribute(1745027081)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern bool get_bCullFace();
-        
-        [DispIdAttribute(1745027081)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void set_bCullFace(
-                [In(), Out()] ref bool value);
+        public virtual extern bool bCullFace
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            set;
+        }
         
         /// <summary>
         /// Returns the format string for axis labels; it is expected to follow
@@ -399,7 +393,7 @@ namespace ThreeD
         
         [DispId(1610809417)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void SetViewtoDefault();
+        extern void _CView3D.SetViewtoDefault();
         
         [DispId(1610809418)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]

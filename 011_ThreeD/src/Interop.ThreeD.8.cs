@@ -106,13 +106,6 @@ namespace ThreeD
     public interface _CClippingPlaneInfo
     {
         /// <summary>
-        /// This reserves three vtable slots ahead of the members below so that they keep their true
-        /// offsets. Removing it would make every later call hit the wrong slot.
-        /// </summary>
-        [SpecialName]
-        void _VtblGap7_3();  // 3 vtable/dispatch entries
-
-        /// <summary>
         /// This is an indexed property keyed by plane: both accessors share the DispId and take
         /// whichPlane first.
         /// </summary>

@@ -7,6 +7,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __CPointRange_EventProvider : __CPointRange_Event, IDisposable
 	{
+		event __CPointRange_valueChangedEventHandler __CPointRange_Event.valueChanged { add { add_valueChanged(value); } remove { remove_valueChanged(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		/// <summary>
@@ -88,7 +90,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -96,6 +97,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __CLighting_EventProvider : __CLighting_Event, IDisposable
 	{
+		event __CLighting_LightingPropertiesChangedEventHandler __CLighting_Event.LightingPropertiesChanged { add { add_LightingPropertiesChanged(value); } remove { remove_LightingPropertiesChanged(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -149,7 +152,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -157,6 +159,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __clsNorthArrow_EventProvider : __clsNorthArrow_Event, IDisposable
 	{
+		event __clsNorthArrow_propertyValueChangedEventHandler __clsNorthArrow_Event.propertyValueChanged { add { add_propertyValueChanged(value); } remove { remove_propertyValueChanged(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -210,7 +214,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -218,6 +221,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __CPerspective_EventProvider : __CPerspective_Event, IDisposable
 	{
+		event __CPerspective_ValuesChangedEventHandler __CPerspective_Event.ValuesChanged { add { add_ValuesChanged(value); } remove { remove_ValuesChanged(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -271,7 +276,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -279,6 +283,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __PointGroup_EventProvider : __PointGroup_Event, IDisposable
 	{
+		event __PointGroup_pointRenderingEventHandler __PointGroup_Event.pointRendering { add { add_pointRendering(value); } remove { remove_pointRendering(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -332,7 +338,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -340,6 +345,9 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __clsGISStructurePrints_EventProvider : __clsGISStructurePrints_Event, IDisposable
 	{
+		event __clsGISStructurePrints_NewDXFFileEventHandler __clsGISStructurePrints_Event.NewDXFFile { add { add_NewDXFFile(value); } remove { remove_NewDXFFile(value); } }
+		event __clsGISStructurePrints_AboutToRemoveClsGISEventHandler __clsGISStructurePrints_Event.AboutToRemoveClsGIS { add { add_AboutToRemoveClsGIS(value); } remove { remove_AboutToRemoveClsGIS(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -435,7 +443,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}
@@ -443,6 +450,8 @@ namespace ThreeD
 	[ClassInterface(ClassInterfaceType.None)]
 	internal sealed class __clsImageTextureSee3D_EventProvider : __clsImageTextureSee3D_Event, IDisposable
 	{
+		event __clsImageTextureSee3D_ImageTextureChangedEventHandler __clsImageTextureSee3D_Event.ImageTextureChanged { add { add_ImageTextureChanged(value); } remove { remove_ImageTextureChanged(value); } }
+
 		// parent object contains function to obtain connection point container
 		private UCOMIConnectionPointContainer m_ConnectionPointContainer;
 		private ArrayList m_aEventSinkHelpers;
@@ -496,7 +505,6 @@ namespace ThreeD
 			}
 		}
 		public void Dispose() {
-			this.Finalize() ;
 			System.GC.SuppressFinalize(this) ;
 		}
 	}

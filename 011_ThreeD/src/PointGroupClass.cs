@@ -13,6 +13,8 @@ namespace ThreeD
     [ComSourceInterfaces("ThreeD.__PointGroup\0\0")]
     public class PointGroupClass : PointGroup, _PointGroup, __PointGroup_Event, _IPointGroup, _ISerializable
     {
+        public virtual extern event __PointGroup_pointRenderingEventHandler pointRendering;
+
         // Methods
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(0x60030013)]
         public virtual extern void forceUpdateOfDisplayListNextPaint();

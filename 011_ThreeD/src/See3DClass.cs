@@ -16,6 +16,13 @@ namespace ThreeD
     [ComImport]
     public class See3DClass : _See3D, See3D, __See3D_Event, _IStatusLogger, _ISerializable
     {
+        public virtual extern event __See3D_NeedArraysEventHandler NeedArrays;
+        public virtual extern event __See3D_NeedValueAndIncludeArraysEventHandler NeedValueAndIncludeArrays;
+        public virtual extern event __See3D_NeedValueArrayEventHandler NeedValueArray;
+        public virtual extern event __See3D_AnnounceMessageEventHandler AnnounceMessage;
+        public virtual extern event __See3D_CView3DChangedEventHandler CView3DChanged;
+        public virtual extern event __See3D_dataPointPickedEventHandler dataPointPicked;
+
         /// <summary>
         /// InternalCall with extern means the runtime routes the call to the COM object; adding a
         /// body here is not possible. Bool parameters marked In and Out are passed by reference, so
@@ -692,5 +699,184 @@ namespace ThreeD
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void set_extraPrefixForNextSaveLoad([In][Out][MarshalAs(UnmanagedType.BStr)] ref string p0);
+
+        [DispId(1745027124)]
+        public virtual extern int currentHelpContextID
+        {
+            [DispId(1745027124)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(1745027123)]
+        public virtual extern SaveViewMode currentSaveViewMode
+        {
+            [DispId(1745027123)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(1745027116)]
+        public virtual extern bool bDrawIsosurfaceBoundary
+        {
+            [DispId(1745027116)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(1745027116)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In()]
+            set;
+        }
+
+        [DispId(1745027112)]
+        public virtual extern object pbxToDrawOn
+        {
+            [DispId(1745027112)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.IDispatch)]
+            get;
+        }
+
+        [DispId(1745027111)]
+        public virtual extern clsGISStructurePrints getClsGISLayers
+        {
+            [DispId(1745027111)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.Interface)]
+            get;
+        }
+
+        [DispId(1745027100)]
+        public virtual extern bool bUseLighting
+        {
+            [DispId(1745027100)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(1745027100)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In()]
+            set;
+        }
+
+        [DispId(1745027099)]
+        public virtual extern bool bDrawRemediationBlocks
+        {
+            [DispId(1745027099)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(1745027099)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In()]
+            set;
+        }
+
+        [DispId(1745027098)]
+        public virtual extern int RemediationColor
+        {
+            [DispId(1745027098)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(1745027098)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In()]
+            set;
+        }
+
+        [DispId(1745027097)]
+        public virtual extern bool bDrawKrigBlocks
+        {
+            [DispId(1745027097)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(1745027097)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In()]
+            set;
+        }
+
+        [DispId(1745027096)]
+        public virtual extern string XAxisTitle
+        {
+            [DispId(1745027096)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [DispId(1745027096)]
+            [param: MarshalAs(UnmanagedType.BStr)]
+            [param: In()]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
+
+        [DispId(1745027094)]
+        public virtual extern string YAxisTitle
+        {
+            [DispId(1745027094)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [DispId(1745027094)]
+            [param: MarshalAs(UnmanagedType.BStr)]
+            [param: In()]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
+
+        [DispId(1745027093)]
+        public virtual extern string ZAxisTitle
+        {
+            [DispId(1745027093)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [DispId(1745027093)]
+            [param: MarshalAs(UnmanagedType.BStr)]
+            [param: In()]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
+
+        [DispId(1745027092)]
+        public virtual extern bool blocksAndIsosurfaceEnabled
+        {
+            [DispId(1745027092)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(1745027091)]
+        public virtual extern CThreeDGrid CThreeDGrid
+        {
+            [DispId(1745027091)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.Interface)]
+            get;
+        }
+
+        [DispId(1745027089)]
+        public virtual extern bool bBoundingRectangleforGISHasBeenDefined
+        {
+            [DispId(1745027089)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+        }
+
+        [DispId(1745027085)]
+        public virtual extern object pbxLegend
+        {
+            [DispId(1745027085)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.IDispatch)]
+            get;
+        }
+
+        [DispId(1745027125)]
+        public virtual extern string currentHelpFileName
+        {
+            [DispId(1745027125)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+        }
     }
 }

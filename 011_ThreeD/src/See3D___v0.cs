@@ -14,16 +14,8 @@ namespace ThreeD
     [ComImport()]
     [Guid("55F5C0E2-C9A3-411B-A985-0A8658A408CA")]
     [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public interface See3D___v0
+    public interface _See3D
     {
-        
-        /// <summary>
-        /// Placeholder that reserves vtable slots in this ComImport interface so the members
-        /// declared after it land at the offsets the COM object expects. Its name encodes the first
-        /// slot index and the slot count. Do not call it, rename it, move it or delete it, or every
-        /// later call dispatches to the wrong slot.
-        /// </summary>
-        void _VtblGap7_488();
         
         /// <summary>
         /// inData is passed by reference, so the caller must supply a variable rather than a
@@ -848,13 +840,6 @@ namespace ThreeD
         [DispId(1610809649)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         void redrawAll_IgnoreIfSceneIsMovingOrNot();
-        
-        /// <summary>
-        /// Second vtable placeholder, reserving the slots between the previous member and
-        /// setNorthAngleDegrees. Members of a ComImport interface bind by declaration order, not by
-        /// DispId, so the placeholder's position and slot count must stay exactly as they are.
-        /// </summary>
-        void _VtblGap639_6();
         
         /// <summary>
         /// The angle is in degrees, as the name states, and is passed by reference.

@@ -5,6 +5,11 @@ namespace ThreeD {
     
     
     internal sealed partial class __CView3D_EventProvider : __CView3D_Event, IDisposable {
+        event __CView3D_SetViewtoDefaultEventHandler __CView3D_Event.SetViewtoDefault { add { add_SetViewtoDefault(value); } remove { remove_SetViewtoDefault(value); } }
+        event __CView3D_CView3DChangedEventHandler __CView3D_Event.CView3DChanged { add { add_CView3DChanged(value); } remove { remove_CView3DChanged(value); } }
+        event __CView3D_NewMinimumViewValueEventHandler __CView3D_Event.NewMinimumViewValue { add { add_NewMinimumViewValue(value); } remove { remove_NewMinimumViewValue(value); } }
+        event __CView3D_NewMaximumViewValueEventHandler __CView3D_Event.NewMaximumViewValue { add { add_NewMaximumViewValue(value); } remove { remove_NewMaximumViewValue(value); } }
+
         
         /// <summary>
         /// The component itself, cast from the runtime callable wrapper. It is kept for the
@@ -254,14 +259,13 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            // Runs the finalization cleanup now. SuppressFinalize then keeps the garbage collector
-            // from running it a second time.
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }
     
     internal sealed partial class __CRotation_EventProvider : __CRotation_Event, IDisposable {
+        event __CRotation_ValuesChangedEventHandler __CRotation_Event.ValuesChanged { add { add_ValuesChanged(value); } remove { remove_ValuesChanged(value); } }
+
         
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         
@@ -338,12 +342,13 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }
     
     internal sealed partial class __CValueandDiff_EventProvider : __CValueandDiff_Event, IDisposable {
+        event __CValueandDiff_ValuesModifiedEventHandler __CValueandDiff_Event.ValuesModified { add { add_ValuesModified(value); } remove { remove_ValuesModified(value); } }
+
         
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         
@@ -416,12 +421,13 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }
     
     internal sealed partial class __CScaling_EventProvider : __CScaling_Event, IDisposable {
+        event __CScaling_ValuesChangedEventHandler __CScaling_Event.ValuesChanged { add { add_ValuesChanged(value); } remove { remove_ValuesChanged(value); } }
+
         
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         
@@ -493,12 +499,13 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }
     
     internal sealed partial class __clsGISStructurePrint_EventProvider : __clsGISStructurePrint_Event, IDisposable {
+        event __clsGISStructurePrint_NewDXFFileEventHandler __clsGISStructurePrint_Event.NewDXFFile { add { add_NewDXFFile(value); } remove { remove_NewDXFFile(value); } }
+
         
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         
@@ -572,12 +579,13 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }
     
     internal sealed partial class __CClippingPlaneInfo_EventProvider : __CClippingPlaneInfo_Event, IDisposable {
+        event __CClippingPlaneInfo_ValuesChangedEventHandler __CClippingPlaneInfo_Event.ValuesChanged { add { add_ValuesChanged(value); } remove { remove_ValuesChanged(value); } }
+
         
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         
@@ -649,7 +657,6 @@ namespace ThreeD {
         }
         
         public void Dispose() {
-            Finalize();
             System.GC.SuppressFinalize(this);
         }
     }

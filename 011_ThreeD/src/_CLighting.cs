@@ -14,15 +14,6 @@ namespace ThreeD
     [ComImport, Guid("385AA058-C293-4E40-94DC-FE302496347C"), TypeLibType((short) 0x10d0)]
     public interface _CLighting
     {
-        // Reserves vtable slots 7 to 9.
-        void VtblGap1();
-        /// <summary>
-        /// The three gap methods stand in for slots that precede the first real member, and they
-        /// are never called. Dropping one shifts every later member down a slot.
-        /// </summary>
-        void VtblGap2();
-        void VtblGap3();
-
         /// <summary>
         /// Read this maximum before setting shininess, and use the spotlight maxima below before
         /// setting width or exponent, so that values stay within the component's range.

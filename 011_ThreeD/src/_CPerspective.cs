@@ -7,18 +7,11 @@ namespace ThreeD
     using VBOpenGL;
 
     /// <summary>
-    /// Only the three gap slots are declared here, so no perspective members can be called through
-    /// this interface.
+    /// No members are declared here, so no perspective members can be called through this
+    /// interface.
     /// </summary>
     [ComImport, Guid("17355A83-A5C8-4B2D-A391-A06708F8BD2A"), TypeLibType((short) 0x10d0)]
     public interface _CPerspective
     {
-        // Reserves vtable slots 7 to 9.
-        void VtblGap1();
-        /// <summary>
-        /// These slots exist only to keep the vtable aligned and must never be called.
-        /// </summary>
-        void VtblGap2();
-        void VtblGap3();
     }
 }

@@ -12,6 +12,13 @@ namespace ThreeD{
     internal sealed class __CThreeDGrid_EventProvider 
         : __CThreeDGrid_Event, IDisposable
     {
+        event __CThreeDGrid_DoneRenderingEventHandler __CThreeDGrid_Event.DoneRendering { add { add_DoneRendering(value); } remove { remove_DoneRendering(value); } }
+        event __CThreeDGrid_AnnounceRenderingMessageEventHandler __CThreeDGrid_Event.AnnounceRenderingMessage { add { add_AnnounceRenderingMessage(value); } remove { remove_AnnounceRenderingMessage(value); } }
+        event __CThreeDGrid_AnnounceMessageEventHandler __CThreeDGrid_Event.AnnounceMessage { add { add_AnnounceMessage(value); } remove { remove_AnnounceMessage(value); } }
+        event __CThreeDGrid_SomethingModifiedEventHandler __CThreeDGrid_Event.SomethingModified { add { add_SomethingModified(value); } remove { remove_SomethingModified(value); } }
+        event __CThreeDGrid_AllNumberValuesSetToAtLeastTwoEventHandler __CThreeDGrid_Event.AllNumberValuesSetToAtLeastTwo { add { add_AllNumberValuesSetToAtLeastTwo(value); } remove { remove_AllNumberValuesSetToAtLeastTwo(value); } }
+        event __CThreeDGrid_NumberValuesSetToLessThanTwoEventHandler __CThreeDGrid_Event.NumberValuesSetToLessThanTwo { add { add_NumberValuesSetToLessThanTwo(value); } remove { remove_NumberValuesSetToLessThanTwo(value); } }
+
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         private ArrayList m_aEventSinkHelpers;
         private UCOMIConnectionPoint m_ConnectionPoint;

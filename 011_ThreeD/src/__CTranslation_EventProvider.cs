@@ -12,6 +12,8 @@ namespace ThreeD{
     internal sealed class __CTranslation_EventProvider 
         : __CTranslation_Event, IDisposable
     {
+        event __CTranslation_ValuesChangedEventHandler __CTranslation_Event.ValuesChanged { add { add_ValuesChanged(value); } remove { remove_ValuesChanged(value); } }
+
         private UCOMIConnectionPointContainer m_ConnectionPointContainer;
         private ArrayList m_aEventSinkHelpers;
         private UCOMIConnectionPoint m_ConnectionPoint;

@@ -12,6 +12,10 @@ namespace ThreeD{
     internal sealed class __clsAxesForCube_EventProvider 
         : __clsAxesForCube_Event, IDisposable
     {
+        event __clsAxesForCube_DrawingNumbersOptionsChangedEventHandler __clsAxesForCube_Event.DrawingNumbersOptionsChanged { add { add_DrawingNumbersOptionsChanged(value); } remove { remove_DrawingNumbersOptionsChanged(value); } }
+        event __clsAxesForCube_NorthArrowOptionsChangedEventHandler __clsAxesForCube_Event.NorthArrowOptionsChanged { add { add_NorthArrowOptionsChanged(value); } remove { remove_NorthArrowOptionsChanged(value); } }
+        event __clsAxesForCube_NewCubeSetEventHandler __clsAxesForCube_Event.NewCubeSet { add { add_NewCubeSet(value); } remove { remove_NewCubeSet(value); } }
+
         /// <summary>
         /// Source for the connection point, which is looked up only when the first handler is
         /// added.

@@ -20,16 +20,6 @@ namespace ThreeD
     {
         
         /// <summary>
-        /// The three ReservedSlot methods only hold vtable positions so that later members line up
-        /// with the COM layout. Removing or reordering them shifts every call to the wrong method.
-        /// </summary>
-        void ReservedSlot1() ;
-        
-        void ReservedSlot2() ;
-        
-        void ReservedSlot3() ;
-        
-        /// <summary>
         /// PREFIX is passed by reference as a BSTR, so the component can change the caller's
         /// string. Pass a variable, not a literal.
         /// </summary>

@@ -18,16 +18,6 @@ namespace ThreeD
     public interface _clsAxis
     {
         
-        /// <summary>
-        /// These placeholders keep the later members at their COM vtable offsets. Do not remove
-        /// them.
-        /// </summary>
-        void ReservedSlot1() ;
-        
-        void ReservedSlot2() ;
-        
-        void ReservedSlot3() ;
-        
         [System.Runtime.InteropServices.DispIdAttribute(1610809376)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
         ThreeD.cls3DPoint endPoint() ;

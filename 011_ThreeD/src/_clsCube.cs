@@ -20,15 +20,6 @@ namespace ThreeD
     {
         
         /// <summary>
-        /// These slots only pad the vtable so that the real members keep their COM offsets.
-        /// </summary>
-        void ReservedSlot1() ;
-        
-        void ReservedSlot2() ;
-        
-        void ReservedSlot3() ;
-        
-        /// <summary>
         /// By its name, the caller must already have begun a GL quad primitive. The two view values
         /// are optional VARIANTs, relevant only when bTransparencyBasedOnValue is true.
         /// </summary>

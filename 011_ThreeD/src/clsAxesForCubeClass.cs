@@ -15,6 +15,10 @@ namespace ThreeD
     [Guid("44E55A85-660C-49B2-8AB0-B42A70819485")]
     public class clsAxesForCubeClass : _clsAxesForCube, clsAxesForCube, __clsAxesForCube_Event, _ISerializable
     {
+        public virtual extern event __clsAxesForCube_DrawingNumbersOptionsChangedEventHandler DrawingNumbersOptionsChanged;
+        public virtual extern event __clsAxesForCube_NorthArrowOptionsChangedEventHandler NorthArrowOptionsChanged;
+        public virtual extern event __clsAxesForCube_NewCubeSetEventHandler NewCubeSet;
+
         /// <summary>
         /// Takes the prefix by ref as a BSTR; the COM side may overwrite the caller's string.
         /// </summary>
@@ -27,15 +31,13 @@ namespace ThreeD
         /// share one ID, so both accessors need the same attribute set.
         /// </summary>
         [DispId(1745027088)]
-        public virtual extern clsNorthArrow NorthArrow
-        {
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            [return: MarshalAs(UnmanagedType.Interface)]
-            get;
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            [param: MarshalAs(UnmanagedType.Interface)]
-            set;
-        }
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [return: MarshalAs(UnmanagedType.Interface)]
+        public virtual extern clsNorthArrow get_NorthArrow();
+
+        [DispId(1745027088)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern void set_NorthArrow([In, Out, MarshalAs(UnmanagedType.Interface)] ref clsNorthArrow p0);
 
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         [DispId(1610809365)]
@@ -207,22 +209,20 @@ namespace ThreeD
         /// The name says this dimension is used only when the longest-axis option below is off.
         /// </summary>
         [DispId(1745027073)]
-        public virtual extern enmDimension enmWhichAxisToUseInDeterminingLetterHeightandWidthIfNotUseLongestOptionSet
-        {
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            get;
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            set;
-        }
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern enmDimension get_enmWhichAxisToUseInDeterminingLetterHeightandWidthIfNotUseLongestOptionSet();
+
+        [DispId(1745027073)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern void set_enmWhichAxisToUseInDeterminingLetterHeightandWidthIfNotUseLongestOptionSet([In, Out] ref enmDimension p0);
 
         [DispId(1745027072)]
-        public virtual extern bool bUseLongestAxis_AfterScaling_ForLetterHeightandWidthCalculation
-        {
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            get;
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            set;
-        }
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern bool get_bUseLongestAxis_AfterScaling_ForLetterHeightandWidthCalculation();
+
+        [DispId(1745027072)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern void set_bUseLongestAxis_AfterScaling_ForLetterHeightandWidthCalculation([In, Out] ref bool p0);
 
         /// <summary>
         /// These members have no DispId, so late-bound callers get no fixed dispatch ID for them;
@@ -237,14 +237,11 @@ namespace ThreeD
         /// <summary>
         /// Extra prefix for the next save or load.
         /// </summary>
-        public virtual extern string extraPrefixForNextSaveLoad
-        {
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            [return: MarshalAs(UnmanagedType.BStr)]
-            get;
-            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-            [param: MarshalAs(UnmanagedType.BStr)]
-            set;
-        }
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string get_extraPrefixForNextSaveLoad();
+
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        public virtual extern void set_extraPrefixForNextSaveLoad([In, Out, MarshalAs(UnmanagedType.BStr)] ref string p0);
     }
 }

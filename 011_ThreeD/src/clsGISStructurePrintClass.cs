@@ -16,6 +16,8 @@ namespace ThreeD
     [Guid("68BBB11C-2ADC-429F-9800-3EB48CB76806")]
     public class clsGISStructurePrintClass : _clsGISStructurePrint, clsGISStructurePrint, __clsGISStructurePrint_Event, _IMapLayer
     {
+        public virtual extern event __clsGISStructurePrint_NewDXFFileEventHandler NewDXFFile;
+
         [DispId(1610809369)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void setbApplyElevationMap([In] [Out] ref bool inData);

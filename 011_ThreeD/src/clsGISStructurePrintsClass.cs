@@ -17,6 +17,9 @@ namespace ThreeD
     [ClassInterface(ClassInterfaceType.None)]
     public class clsGISStructurePrintsClass : _clsGISStructurePrints, clsGISStructurePrints, __clsGISStructurePrints_Event, IEnumerable
     {
+        public virtual extern event __clsGISStructurePrints_NewDXFFileEventHandler NewDXFFile;
+        public virtual extern event __clsGISStructurePrints_AboutToRemoveClsGISEventHandler AboutToRemoveClsGIS;
+
         /// <summary>
         /// The setter and the getter share DispId 1745027100 because they are the put and get
         /// halves of a single property.
@@ -43,7 +46,7 @@ namespace ThreeD
         
         [DispId(1610809379)]
         [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern void NewDXFFile([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref clsGISStructurePrint clsInstanceRaisingEvent);
+        extern void _clsGISStructurePrints.NewDXFFile([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref clsGISStructurePrint clsInstanceRaisingEvent);
         
         [DispId(1610809380)]
         [MethodImpl(MethodImplOptions.InternalCall)]

@@ -14,6 +14,8 @@ namespace ThreeD
 	[ComImport()]
 	public class clsImageTextureSee3DClass : _clsImageTextureSee3D, clsImageTextureSee3D, __clsImageTextureSee3D_Event
 	{
+		public virtual extern event __clsImageTextureSee3D_ImageTextureChangedEventHandler ImageTextureChanged;
+
 		/// <summary>
 		/// This call takes no arguments, so it reads from whatever objContainer currently holds.
 		/// Set objContainer before calling it.

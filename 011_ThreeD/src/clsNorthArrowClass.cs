@@ -14,6 +14,8 @@ namespace ThreeD
 	[ComImport()]
 	public class clsNorthArrowClass : _clsNorthArrow, clsNorthArrow, __clsNorthArrow_Event, _ISerializable
 	{
+		public virtual extern event __clsNorthArrow_propertyValueChangedEventHandler propertyValueChanged;
+
 		/// <summary>
 		/// The four arguments are passed by reference. Their order must stay X location, Y start, Z
 		/// location, length.

@@ -8,10 +8,10 @@ namespace ThreeD
 	[Guid("6577A0BD-69F1-4184-AA4A-3C16A1AB7EE6")]
 	public enum enmPlane
 	{
-		enmPlane_xy,
+		enmPasteTexture_ZPlane,
 
-		enmPlane_xz,
+		enmPasteTexture_YPlane,
 
-		enmPlane_yz
+		enmPasteTexture_XPlane
 	}
 }
