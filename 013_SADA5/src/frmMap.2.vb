@@ -527,6 +527,33 @@ Partial Friend Class frmMap
 
 	End Sub
 
+	''' <summary>
+	''' Zooms the map in (a view half as wide and high) or out (twice) about the clicked screen
+	''' point, and redraws the viewer that holds the panel.
+	''' </summary>
+	Private Sub ZoomMap(ByVal ClickPoint As Point, ByVal ZoomIn As Boolean, ByVal aPanel As System.Windows.Forms.Panel)
+		Dim lfrmViewer As frmMap = CType(aPanel.FindForm, frmMap)
+		Dim lMapPoint As PointF
+		Dim ldHalfShare As Double
+		Dim lXMin, lXMax, lYMin, lYMax As Double
+		Dim lTop, lHeight, lWidth, lLeft As Double
+
+		TheMap.ConvertScreenXYCoordinatesToMapCoordinates(ClickPoint, lMapPoint)
+		If ZoomIn Then ldHalfShare = 0.25 Else ldHalfShare = 1
+		lXMin = lMapPoint.X - ldHalfShare * TheMap.Width
+		lXMax = lMapPoint.X + ldHalfShare * TheMap.Width
+		lYMin = lMapPoint.Y - ldHalfShare * TheMap.Height
+		lYMax = lMapPoint.Y + ldHalfShare * TheMap.Height
+		DetermineGISPictureScaling(lfrmViewer.GraphicsPicturebox, lXMin, lXMax, lYMin, lYMax, lTop, lHeight, lWidth, lLeft)
+		gclsPictureProperties.ZoomScaleTop = lTop
+		gclsPictureProperties.ZoomScaleHeight = lHeight
+		gclsPictureProperties.ZoomScaleWidth = lWidth
+		gclsPictureProperties.ZoomScaleLeft = lLeft
+		gclsPictureProperties.ThePictureIsZoomed = True
+		MasterGraphControl(TheMap, TheGraph, lfrmViewer, lfrmViewer.GraphicsPicturebox, lfrmViewer.mTwoDViewerBitmap, lfrmViewer.mTwoDViewerGraphics, lfrmViewer.pbxDefaultViewLegendBox, lfrmViewer.mDefaultLegendGraphics, lfrmViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
+
+	End Sub
+
 	Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
 		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMap))

@@ -48,6 +48,7 @@ Partial Class frmStepThreeDOptions
 	'Form overrides dispose to clean up the component list.
 	Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
 		If Disposing Then
+			Static o As Boolean
 			If Not o Then
 				Form_Terminate_Renamed()
 				o = True

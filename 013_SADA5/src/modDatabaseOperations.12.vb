@@ -445,7 +445,7 @@ L0:
         'Maximum Z Angle
         lrecNamedRecordset.Seek("=", 7)
         lrecNamedRecordset.Edit()
-        lrecNamedRecordset.Fields("Value").Value = aclsThreeDimensionalEllipgrid.UpperLimitOnZRotationInAngle()
+        lrecNamedRecordset.Fields("Value").Value = aclsThreeDimensionalEllipgrid.UpperLimitOnZRotationInAngle
         lrecNamedRecordset.Update()
 
         lrecNamedRecordset.Close()

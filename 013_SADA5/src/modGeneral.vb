@@ -38,7 +38,7 @@ Module modGeneral
         Dim adCoreHoleXOut() As Double
         Dim adCoreHoleYOut() As Double
         Dim abOmitOut() As Boolean
-        Dim abNotOmitOut() As Boolean
+        Dim abNotOmitOut As Boolean
         Dim abOmitDataID() As Boolean
         Dim sCoreHoleNames() As String
         Dim asOriginalNames() As String
@@ -163,7 +163,7 @@ PROC_ERR:
         Dim adCoreHoleYOut() As Double
         Dim lOmitID() As Integer
         Dim abOmitOut() As Boolean
-        Dim abNotOmitOut() As Boolean
+        Dim abNotOmitOut As Boolean
         Dim sOldNamesField As String
         ' This instance is used only for its missing-value sentinel.
         Dim lclsSADAConstants As New clsSADAConstants
@@ -278,7 +278,7 @@ PROC_EXIT:
         Dim adCoreHoleYOut() As Double
         Dim lOmitID() As Integer
         Dim abOmitOut() As Boolean
-        Dim abNotOmitOut() As Boolean
+        Dim abNotOmitOut As Boolean
         Dim lclsSADAConstants As New clsSADAConstants
 
         abFoundAProfile = False
@@ -403,7 +403,7 @@ PROC_EXIT:
         Dim adCoreHoleYOut() As Double
         Dim lOmitID() As Integer
         Dim abOmitOut() As Boolean
-        Dim abNotOmitOut() As Boolean
+        Dim abNotOmitOut As Boolean
         Dim lBlockID As Integer
         Dim lFirstRowOfBlocks As Integer
         Dim lFirstColumnOfBlocks As Integer

@@ -83,7 +83,7 @@ Partial Module modGeneralModeling
         End If
         ' NormalResult receives the estimate for each cell and ValueHolder its variance. Its
         ' square root is used as the standard deviation below.
-        Call ProduceRawContourMap(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, aclsGeospatialParameters, alX, alY, alZ, adValues, acolVariographySets, abLogTransformed, abThreeDimensional, 2, aclsRemedialDesign.TheSingleDecisionGoal(), True, NormalResult, ValueHolder, False, 0, 0, MyMean1, MyVariance1, aclsResultDocumentation.MapResult.IncludeBlock, True, aclsErrorReport, alChemicalID, afrmProgress, aclsRemedialDesign.UseDepthVariableThresholds, aclsRemedialDesign.DepthVariableThresholds, 0)
+        Call ProduceRawContourMap(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, aclsGeospatialParameters, alX, alY, alZ, adValues, acolVariographySets, abLogTransformed, abThreeDimensional, 2, aclsRemedialDesign.TheSingleDecisionGoal, True, NormalResult, ValueHolder, False, 0, 0, MyMean1, MyVariance1, aclsResultDocumentation.MapResult.IncludeBlock, True, aclsErrorReport, alChemicalID, afrmProgress, aclsRemedialDesign.UseDepthVariableThresholds, aclsRemedialDesign.DepthVariableThresholds, 0)
 
         If aclsErrorReport.ErrorID <> 0 Then Exit Sub
 

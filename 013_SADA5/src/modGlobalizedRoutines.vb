@@ -353,7 +353,7 @@ OpenError:
         Dim llTempIndex1 As Integer
         Dim llTempIndex2 As Integer
         Dim lsFileAndPath As String
-        Dim lasNonIncludedContaminants() As String
+        Dim lasNonIncludedContaminants As Integer
 
         abOk = False
         lclsSADAConstants = New clsSADAConstants

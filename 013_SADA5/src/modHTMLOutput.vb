@@ -23,7 +23,7 @@ Module modHTMLOutput
 		
 		Dim lSuccess As Boolean
 		
-		If aclsErrorReport.ErrorID = clsErrorReport.ErrorConstants.NoErrors Then
+		If aclsErrorReport.ErrorID = aclsErrorReport.ErrorConstants.NoErrors Then
 			On Error Resume Next
 			
 			Kill(asTempFileToUse)
