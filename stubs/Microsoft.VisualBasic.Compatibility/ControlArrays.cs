@@ -101,6 +101,7 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         public event EventHandler Enter;
         public event EventHandler Leave;
         public event KeyEventHandler KeyDown;
+        public event KeyEventHandler KeyUp;
 
         public TextBoxArray()
         {
@@ -136,6 +137,7 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
             c.Enter += OnEnter;
             c.Leave += OnLeave;
             c.KeyDown += OnKeyDown;
+            c.KeyUp += OnKeyUp;
         }
 
         private void OnEnter(object sender, EventArgs e)
@@ -151,6 +153,11 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         private void OnKeyDown(object sender, KeyEventArgs e)
         {
             KeyDown?.Invoke(sender, e);
+        }
+
+        private void OnKeyUp(object sender, KeyEventArgs e)
+        {
+            KeyUp?.Invoke(sender, e);
         }
     }
 
