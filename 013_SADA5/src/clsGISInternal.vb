@@ -26,7 +26,7 @@ Public Class clsGISInternal
     Public MyIndexInSADAFileTable As Integer
     Private msMyTemporaryFileName As String
 
-    Public Event ThreeDImplementation_NewDXFFile() Implements ThreeD.clsGISStructurePrint.NewDXFFile
+    Public Event ThreeDImplementation_NewDXFFile As ThreeD.__clsGISStructurePrint_NewDXFFileEventHandler Implements ThreeD.clsGISStructurePrint.NewDXFFile
 ''' <summary>
 ''' The caller must position the recordset on the layer's record, whose TheFile field holds the
 ''' data. Errors are skipped, so abOk is assigned only if extractResultToFile returns; callers

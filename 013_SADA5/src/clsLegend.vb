@@ -4,7 +4,6 @@
 ''' from index 1.
 ''' </summary>
 Public Class clsLegend
-    Inherits ThreeD.ColorLegend
 
     ''' <summary>
     ''' Format string used for every tick label. NumberFormat is stored separately and is not used

@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports ThreeD.See3D
-Imports ThreeD.CView3D
 Imports ThreeD.Axis3d
 Imports ThreeD.Grid
 Imports ThreeD.Shape3D
