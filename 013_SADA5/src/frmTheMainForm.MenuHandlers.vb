@@ -10,7 +10,7 @@ Partial Friend Class frmTheMainForm
     ''' workspace is open.
     ''' </summary>
     Private Function TheOpenWorkspaceWasPutAway() As Boolean
-        If Not gclsDataQueryTools.SADAFile Is Nothing Then
+        If Not gclsDataQueryTools Is Nothing AndAlso Not gclsDataQueryTools.SADAFile Is Nothing Then
             Select Case MsgBox("Would you like to save the changes you made to " & TheSADAFileName & "?", MsgBoxStyle.YesNoCancel)
                 Case MsgBoxResult.Yes
                     SaveTheWorkspace()
