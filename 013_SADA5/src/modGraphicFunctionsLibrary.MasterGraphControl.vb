@@ -155,7 +155,7 @@ Partial Module modGraphicFunctionsLibrary
         If lclsResultDocumentation Is Nothing Then lclsResultDocumentation = gcolResultDocuments.Item(CStr(llPictureContent))
 
         lclsInformationSet = gcolInformationSets.PrimaryInformationSet
-        lclsGeospatialParameters = gcolGeospatialParameters.Item(CStr(ChemicalID))
+        lclsGeospatialParameters = GeospatialParametersOfAChemical(ChemicalID)
         lcolLayers = gcolLayerDesigns.CurrentLayerDesign.Layers
         lsLayerDesignCaption = gcolLayerDesigns.CurrentLayerDesign.Caption
         lsLegendKey = LegendKeyOfAPicture(llPictureContent, ChemicalID)
@@ -287,6 +287,17 @@ MasterGraphControl_Error:
         Else
             BitmapDoesNotFitItsBox = (aBitmap.Width <> apbxPictureBox.Width) Or (aBitmap.Height <> apbxPictureBox.Height)
         End If
+    End Function
+
+    ''' <summary>
+    ''' The geospatial parameters of a chemical, or Nothing when none are kept for it (no chemical
+    ''' is chosen).
+    ''' </summary>
+    Private Function GeospatialParametersOfAChemical(ByVal alChemicalID As Integer) As clsGeospatialParameters
+        GeospatialParametersOfAChemical = Nothing
+        If gcolGeospatialParameters Is Nothing Then Exit Function
+        On Error Resume Next
+        GeospatialParametersOfAChemical = gcolGeospatialParameters.Item(CStr(alChemicalID))
     End Function
 
     ''' <summary>
