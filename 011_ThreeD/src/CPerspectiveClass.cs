@@ -34,5 +34,17 @@ namespace ThreeD
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void set_extraPrefixForNextSaveLoad([MarshalAs(UnmanagedType.BStr), In, Out] ref string p0);
+
+        [DispId(0x68030100)]
+        public virtual extern double FieldofView { get; set; }
+
+        [DispId(0x68030101)]
+        public virtual extern double Aspect { get; set; }
+
+        [DispId(0x68030102)]
+        public virtual extern double ZNear { get; set; }
+
+        [DispId(0x68030103)]
+        public virtual extern double ZFar { get; set; }
     }
 }

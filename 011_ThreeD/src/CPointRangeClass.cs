@@ -61,31 +61,50 @@ namespace ThreeD
         /// Each getter and setter pair shares one DispId, as COM property get and put do, so
         /// late-bound callers see a single property.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027076)]
-        public virtual extern double get_currentPointRangeBetween_Lower();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027076)]
-        public virtual extern void set_currentPointRangeBetween_Lower([MarshalAs(UnmanagedType.R8), In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027075)]
-        public virtual extern double get_currentPointRangeBetween_Upper();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027075)]
-        public virtual extern void set_currentPointRangeBetween_Upper([MarshalAs(UnmanagedType.R8), In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027074)]
-        public virtual extern double get_currentPointRangeAtLeast();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027074)]
-        public virtual extern void set_currentPointRangeAtLeast([MarshalAs(UnmanagedType.R8), In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027073)]
-        public virtual extern double get_currentPointRangeAtMost();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027073)]
-        public virtual extern void set_currentPointRangeAtMost([MarshalAs(UnmanagedType.R8), In, Out] ref double p0);
+        [DispId(1745027076)]
+        public virtual extern double currentPointRangeBetween_Lower
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027076)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027076)]
+            set;
+        }
+        [DispId(1745027075)]
+        public virtual extern double currentPointRangeBetween_Upper
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027075)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027075)]
+            set;
+        }
+        [DispId(1745027074)]
+        public virtual extern double currentPointRangeAtLeast
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027074)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027074)]
+            set;
+        }
+        [DispId(1745027073)]
+        public virtual extern double currentPointRangeAtMost
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027073)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027073)]
+            set;
+        }
         /// <summary>
         /// The option selects which of the stored bounds apply; the bound values themselves are
         /// kept separately.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027072)]
-        public virtual extern POINT_RANGE get_currentPointRangeOption();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027072)]
-        public virtual extern void set_currentPointRangeOption([In, Out] ref POINT_RANGE p0);
-
+        [DispId(1745027072)]
+        public virtual extern POINT_RANGE currentPointRangeOption
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027072)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1745027072)]
+            set;
+        }
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string  get_extraPrefixForNextSaveLoad();

@@ -40,5 +40,14 @@ namespace ThreeD
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void set_extraPrefixForNextSaveLoad([MarshalAs(UnmanagedType.BStr), In, Out] ref string p0);
+
+        [DispId(0x68030100)]
+        public virtual extern double minValue { get; set; }
+
+        [DispId(0x68030101)]
+        public virtual extern double maxValue { get; set; }
+
+        [DispId(0x68030102)]
+        public virtual extern int numberShells { get; set; }
     }
 }

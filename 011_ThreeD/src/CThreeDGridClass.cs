@@ -100,14 +100,22 @@ namespace ThreeD
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x600300FE)]
         public virtual extern double getMaximumBoxCutLength([In, Out] ref enmDimension whichDim);
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300CF)]
-        public virtual extern bool get_useBoxChairCut();
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300CF)]
-        public virtual extern void set_useBoxChairCut([In, Out] ref bool p0);
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300D0)]
-        public virtual extern bool get_useBoxCutWithIsosurfaceShells();
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300D0)]
-        public virtual extern void set_useBoxCutWithIsosurfaceShells([In, Out] ref bool p0);
+        [SpecialName, DispId(0x680300CF)]
+        public virtual extern bool useBoxChairCut
+        {
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300CF)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300CF)]
+            set;
+        }
+        [SpecialName, DispId(0x680300D0)]
+        public virtual extern bool useBoxCutWithIsosurfaceShells
+        {
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300D0)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x680300D0)]
+            set;
+        }
         /// <summary>
         /// Box and chair cut settings travel as one boxCutProps object; read them with getBoxProps
         /// and write them back whole.
@@ -132,5 +140,41 @@ namespace ThreeD
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x600300D9)]
         public virtual extern void getZValues([In, Out] ref Array inArrayForZValues);
+
+        [DispId(0x68030100)]
+        public virtual extern double xMin { get; }
+
+        [DispId(0x68030101)]
+        public virtual extern double yMin { get; }
+
+        [DispId(0x68030102)]
+        public virtual extern double zMin { get; }
+
+        [DispId(0x68030103)]
+        public virtual extern double xWidth { get; }
+
+        [DispId(0x68030104)]
+        public virtual extern double yWidth { get; }
+
+        [DispId(0x68030105)]
+        public virtual extern double zWidth { get; }
+
+        [DispId(0x68030106)]
+        public virtual extern double minimumXHingeValue { get; }
+
+        [DispId(0x68030107)]
+        public virtual extern double maximumXHingeValue { get; }
+
+        [DispId(0x68030108)]
+        public virtual extern double minimumYHingeValue { get; }
+
+        [DispId(0x68030109)]
+        public virtual extern double maximumYHingeValue { get; }
+
+        [DispId(0x6803010a)]
+        public virtual extern double minimumZHingeValue { get; }
+
+        [DispId(0x6803010b)]
+        public virtual extern double maximumZHingeValue { get; }
     }
 }

@@ -25,5 +25,14 @@ namespace ThreeD
         public virtual extern void saveProperties([In, Out, MarshalAs(UnmanagedType.Interface)] ref CViewSaver CViewSaver);
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName]
         public virtual extern void set_extraPrefixForNextSaveLoad([In, Out, MarshalAs(UnmanagedType.BStr)] ref string p0);
+
+        [DispId(0x68030100)]
+        public virtual extern CValueandDiff X { get; }
+
+        [DispId(0x68030101)]
+        public virtual extern CValueandDiff Y { get; }
+
+        [DispId(0x68030102)]
+        public virtual extern CValueandDiff Z { get; }
     }
 }

@@ -32,10 +32,14 @@ namespace ThreeD
         public virtual extern string get_gridName();
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x6803000C)]
         public virtual extern void set_gridName([In, Out, MarshalAs(UnmanagedType.BStr)] ref string p0);
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030001)]
-        public virtual extern bool get_bTransparencyBasedOnValue();
-        [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030001)]
-        public virtual extern void set_bTransparencyBasedOnValue([In, Out] ref bool p0);
+        [SpecialName, DispId(0x68030001)]
+        public virtual extern bool bTransparencyBasedOnValue
+        {
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030001)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030001)]
+            set;
+        }
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030000)]
         public virtual extern double get_Z();
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(0x68030000)]

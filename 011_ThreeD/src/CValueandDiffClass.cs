@@ -27,5 +27,11 @@ namespace ThreeD
         public virtual extern void DecrementByDelta();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x60030005)]
         public virtual extern void IncrementByDelta();
+
+        [DispId(0x68030100)]
+        public virtual extern double Value { get; set; }
+
+        [DispId(0x68030101)]
+        public virtual extern double delta { get; set; }
     }
 }

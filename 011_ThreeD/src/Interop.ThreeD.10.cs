@@ -464,5 +464,31 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Interface)]
         CPointRange getCPointRangeOptions();
+        [DispId(0x68030100)]
+        CClippingPlaneInfo clipPlaneInfo { get; }
+        [DispId(0x68030101)]
+        IHasDBForSavingViews whohasDBForSavingViews { get; }
+        [DispId(0x68030102)]
+        double MinimumValuetoView { get; set; }
+        [DispId(0x68030103)]
+        double MaximumValuetoView { get; set; }
+        [DispId(0x68030104)]
+        double Alpha_for_Transparency { get; set; }
+        [DispId(0x68030105)]
+        double XAxisMaximum { get; set; }
+        [DispId(0x68030106)]
+        double YAxisMaximum { get; set; }
+        [DispId(0x68030107)]
+        double ZAxisMaximum { get; set; }
+        [DispId(0x68030108)]
+        CView3D CView3DforViewofView { get; }
+        [DispId(0x68030109)]
+        bool bAutoUpdateZFar { get; set; }
+        [DispId(0x6803010a)]
+        bool bDrawCubesWhenMoving { get; set; }
+        [DispId(0x6803010b)]
+        bool bDrawGISMapWhenMoving { get; set; }
+        [DispId(0x6803010c)]
+        bool bTransparencyDependsonValue { get; set; }
     }
 }

@@ -70,14 +70,16 @@ namespace ThreeD
         void set_borelineZTop([In()] [Out()] ref double value);
 
         [DispId(1745027081)]
-        [SpecialName()]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        int get_PointSize_Pixels();
+        int PointSize_Pixels
+        {
+            [SpecialName()]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [SpecialName()]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
 
-        [DispId(1745027081)]
-        [SpecialName()]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        void set_PointSize_Pixels([In()] [Out()] ref int value);
 
         [DispId(1610809364)]
         [MethodImpl(MethodImplOptions.InternalCall)]

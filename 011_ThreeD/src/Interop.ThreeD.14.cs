@@ -103,6 +103,32 @@ namespace ThreeD
         void Translate();
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030020)]
         void WriteOpenGL([In, Out, MarshalAs(UnmanagedType.VariantBool)] ref bool overrideColor, [In, Out, Optional, DefaultParameterValue(0), MarshalAs(UnmanagedType.I4)] ref int lngColorIfOverride);
+        [DispId(0x68030000)]
+        double AlphaforTransparency { [return: MarshalAs(UnmanagedType.R8)] get; [param: MarshalAs(UnmanagedType.R8)] set; }
+        [DispId(0x68030001)]
+        int LayerColor { [return: MarshalAs(UnmanagedType.I4)] get; [param: MarshalAs(UnmanagedType.I4)] set; }
+        [DispId(0x68030002)]
+        bool LayerOn { [return: MarshalAs(UnmanagedType.VariantBool)] get; [param: MarshalAs(UnmanagedType.VariantBool)] set; }
+        [DispId(0x68030003)]
+        bool bOpenGLDisplayListSetUp { [return: MarshalAs(UnmanagedType.VariantBool)] get; [param: MarshalAs(UnmanagedType.VariantBool)] set; }
+        [DispId(0x68030004)]
+        string DXFFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        [DispId(0x68030005)]
+        string KeyforClsGISStructurePrintsIAmIn { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        [DispId(0x68030006)]
+        double MaxX { [return: MarshalAs(UnmanagedType.R8)] get; }
+        [DispId(0x68030007)]
+        double MaxY { [return: MarshalAs(UnmanagedType.R8)] get; }
+        [DispId(0x68030008)]
+        double MinX { [return: MarshalAs(UnmanagedType.R8)] get; }
+        [DispId(0x68030009)]
+        double MinY { [return: MarshalAs(UnmanagedType.R8)] get; }
+        [DispId(0x6803000a)]
+        object PictureBox { [return: MarshalAs(UnmanagedType.IDispatch)] get; [param: MarshalAs(UnmanagedType.IDispatch)] set; }
+        [DispId(0x6803000b)]
+        bool Translated { [return: MarshalAs(UnmanagedType.VariantBool)] get; }
+        [DispId(0x6803000c)]
+        double Z { [return: MarshalAs(UnmanagedType.R8)] get; [param: MarshalAs(UnmanagedType.R8)] set; }
     }
 
     [ComImport, Guid("2ACD46F8-F3E7-48A9-A604-1BBFB2129368"), TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FHidden)]
@@ -114,10 +140,15 @@ namespace ThreeD
         /// These two accessors share DispId 0x68030005 and together form the dFontScaleFactor
         /// property.
         /// </summary>
-        [DispId(0x68030005), SpecialName, MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        double get_dFontScaleFactor();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), SpecialName, DispId(0x68030005)]
-        void set_dFontScaleFactor([In, Out, MarshalAs(UnmanagedType.R8)] ref double p0);
+        [DispId(0x68030005), SpecialName]
+        double dFontScaleFactor
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), SpecialName]
+            [param: MarshalAs(UnmanagedType.R8)]
+            set;
+        }
         [DispId(0x6003000a), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         double HeightofSmallestBoxContainingCharacter([In, Out, MarshalAs(UnmanagedType.BStr)] ref string strchar);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x6003000b)]
@@ -189,6 +220,10 @@ namespace ThreeD
         object get_objContainer();
         [DispId(0x68030000), SpecialName, MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void set_objContainer([In, Out, MarshalAs(UnmanagedType.IDispatch)] ref object p0);
+        [DispId(0x68030100)]
+        string sFilename { get; set; }
+        [DispId(0x68030101)]
+        string sPath { get; set; }
     }
 
     [ComImport, Guid("39C5034B-9515-4ADA-8DFD-B25C47E6E958"), TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FHidden)]

@@ -67,14 +67,16 @@ namespace ThreeD
         /// </summary>
         [SpecialName, DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void set_whichSideToClip([In, Out] ref CLIP_PLANES whichPlane, [In, Out] ref CLIP_WHICH_SIDE p1);
-        [DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall), SpecialName]
-        public virtual extern CLIP_WHICH_SIDE get_whichSideToClip([In, Out] ref CLIP_PLANES whichPlane);
+        [DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern CLIP_WHICH_SIDE whichSideToClip([In, Out] ref CLIP_PLANES whichPlane);
         /// <summary>
         /// Returns a VARIANT, marshalled as object; the caller has to inspect its runtime type.
         /// </summary>
         [DispId(0x60030005), MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.Struct)]
         public virtual extern object setClipPlaneEnabled([In, Out] ref CLIP_PLANES whichPlane, [In, Out] ref bool @bool);
+        [DispId(0x60030004), MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern bool clipPlaneEnabled([In, Out] ref CLIP_PLANES whichPlane);
         /// <summary>
         /// Sets all four plane coefficients at once; the per-coefficient setters below change one
         /// of a, b, c, d for the chosen plane.
@@ -134,19 +136,30 @@ namespace ThreeD
         public virtual extern bool getIsVisible();
         [DispId(0x6003000d), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void setIsVisible([In, Out] ref bool @bool);
-        [MethodImpl(MethodImplOptions.InternalCall), DispId(0x6803000b), SpecialName]
-        [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string get_gridName();
-        [SpecialName, MethodImpl(MethodImplOptions.InternalCall), DispId(0x6803000b)]
-        public virtual extern void set_gridName([In, Out, MarshalAs(UnmanagedType.BStr)] ref string p0);
-        [MethodImpl(MethodImplOptions.InternalCall), DispId(0x68030002), SpecialName]
-        public virtual extern int get_theColor();
-        [SpecialName, MethodImpl(MethodImplOptions.InternalCall), DispId(0x68030002)]
-        public virtual extern void set_theColor([In, Out] ref int p0);
-        [DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall), SpecialName]
-        public virtual extern double get_transparency();
-        [DispId(0x68030001), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern void set_transparency([In, Out] ref double p0);
+        [DispId(0x6803000b), SpecialName]
+        public virtual extern string gridName
+        {
+            [MethodImpl(MethodImplOptions.InternalCall), DispId(0x6803000b), SpecialName]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall), DispId(0x6803000b), SpecialName]
+            set;
+        }
+        [DispId(0x68030002), SpecialName]
+        public virtual extern int theColor
+        {
+            [MethodImpl(MethodImplOptions.InternalCall), DispId(0x68030002), SpecialName]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall), DispId(0x68030002), SpecialName]
+            set;
+        }
+        [DispId(0x68030001), SpecialName]
+        public virtual extern double transparency
+        {
+            [DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall), SpecialName]
+            get;
+            [DispId(0x68030001), MethodImpl(MethodImplOptions.InternalCall), SpecialName]
+            set;
+        }
         /// <summary>
         /// elevationData_2D is passed as a SAFEARRAY; it is expected to hold numberXValues by
         /// numberYValues heights, starting at xBegin and yBegin and spaced x_Delta and y_Delta

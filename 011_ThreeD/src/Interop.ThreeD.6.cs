@@ -425,5 +425,44 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void set_extraPrefixForNextSaveLoad(
                 [MarshalAs(UnmanagedType.BStr)] [In(), Out()] ref string value);
+
+        [DispId(0x68030100)]
+        public virtual extern CClippingPlaneInfo clipPlaneInfo { get; }
+
+        [DispId(0x68030101)]
+        public virtual extern IHasDBForSavingViews whohasDBForSavingViews { get; }
+
+        [DispId(0x68030102)]
+        public virtual extern double MinimumValuetoView { get; set; }
+
+        [DispId(0x68030103)]
+        public virtual extern double MaximumValuetoView { get; set; }
+
+        [DispId(0x68030104)]
+        public virtual extern double Alpha_for_Transparency { get; set; }
+
+        [DispId(0x68030105)]
+        public virtual extern double XAxisMaximum { get; set; }
+
+        [DispId(0x68030106)]
+        public virtual extern double YAxisMaximum { get; set; }
+
+        [DispId(0x68030107)]
+        public virtual extern double ZAxisMaximum { get; set; }
+
+        [DispId(0x68030108)]
+        public virtual extern CView3D CView3DforViewofView { get; }
+
+        [DispId(0x68030109)]
+        public virtual extern bool bAutoUpdateZFar { get; set; }
+
+        [DispId(0x6803010a)]
+        public virtual extern bool bDrawCubesWhenMoving { get; set; }
+
+        [DispId(0x6803010b)]
+        public virtual extern bool bDrawGISMapWhenMoving { get; set; }
+
+        [DispId(0x6803010c)]
+        public virtual extern bool bTransparencyDependsonValue { get; set; }
     }
 }

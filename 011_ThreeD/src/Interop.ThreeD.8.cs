@@ -48,18 +48,25 @@ namespace ThreeD
         [DispId(1610809357)]
         void setIsVisible([In, Out] ref bool @bool);
         [DispId(1745027083)]
-        [return: MarshalAs(UnmanagedType.BStr)]
-        string get_gridName();
-        [DispId(1745027083)]
-        void set_gridName([MarshalAs(UnmanagedType.BStr), In, Out] ref string value);
+        string gridName
+        {
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [param: MarshalAs(UnmanagedType.BStr)]
+            set;
+        }
         [DispId(1745027074)]
-        int get_theColor();
-        [DispId(1745027074)]
-        void set_theColor([In, Out] ref int value);
+        int theColor
+        {
+            get;
+            set;
+        }
         [DispId(1745027073)]
-        double get_transparency();
-        [DispId(1745027073)]
-        void set_transparency([In, Out] ref double value);
+        double transparency
+        {
+            get;
+            set;
+        }
         /// <summary>
         /// The grid data travels as a SAFEARRAY wrapped in Array. Every argument is by reference,
         /// so the callee may change the caller's variables.
@@ -112,11 +119,13 @@ namespace ThreeD
         [DispId(1745027073)]
         void set_whichSideToClip([In, Out] ref CLIP_PLANES whichPlane, [In, Out] ref CLIP_WHICH_SIDE side);
         [DispId(1745027073)]
-        CLIP_WHICH_SIDE get_whichSideToClip([In, Out] ref CLIP_PLANES whichPlane);
+        CLIP_WHICH_SIDE whichSideToClip([In, Out] ref CLIP_PLANES whichPlane);
 
         [DispId(1610809349)]
         [return: MarshalAs(UnmanagedType.Struct)]
         object setClipPlaneEnabled(ref CLIP_PLANES whichPlane, ref bool @bool);
+        [DispId(1610809348)]
+        bool clipPlaneEnabled([In, Out] ref CLIP_PLANES whichPlane);
         /// <summary>
         /// This sets all four coefficients of one plane in one call. The per-coefficient accessors
         /// below change or read them one at a time.

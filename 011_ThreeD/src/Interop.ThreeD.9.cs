@@ -27,12 +27,14 @@ namespace ThreeD
         /// A getter and setter sharing one DispId form the two halves of a single COM property.
         /// Both must keep the same id and stay next to each other.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x68030004)]
-        double get_currentPointRangeBetween_Lower();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x68030004)]
-        void set_currentPointRangeBetween_Lower([In, Out] ref double p0);
+        double currentPointRangeBetween_Lower
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         /// <summary>
         /// These "Quietly" setters have their own DispIds, separate from the property setters, so
         /// they are distinct calls and not aliases of set_currentPointRangeBetween_Lower and the
@@ -50,30 +52,38 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x6003000d)]
         void setCurrentPointRangeAtMost_Quietly([In, Out] ref double inData);
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x68030003)]
-        double get_currentPointRangeBetween_Upper();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x68030003)]
-        void set_currentPointRangeBetween_Upper([In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        double currentPointRangeBetween_Upper
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         [DispId(0x68030002)]
-        double get_currentPointRangeAtLeast();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x68030002)]
-        void set_currentPointRangeAtLeast([In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        double currentPointRangeAtLeast
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         [DispId(0x68030001)]
-        double get_currentPointRangeAtMost();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x68030001)]
-        void set_currentPointRangeAtMost([In, Out] ref double p0);
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        double currentPointRangeAtMost
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         [DispId(0x68030000)]
-        POINT_RANGE get_currentPointRangeOption();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x68030000)]
-        void set_currentPointRangeOption([In, Out] ref POINT_RANGE p0);
+        POINT_RANGE currentPointRangeOption
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         /// <summary>
         /// The other range is passed by reference as an interface pointer, so the component may
         /// swap the caller's reference for a different object.
@@ -201,6 +211,12 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030006)]
         double CurrentMaximumScaleDimension();
+        [DispId(0x68030100)]
+        CValueandDiff X { get; }
+        [DispId(0x68030101)]
+        CValueandDiff Y { get; }
+        [DispId(0x68030102)]
+        CValueandDiff Z { get; }
     }
 
     /// <summary>
@@ -223,6 +239,12 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030006)]
         bool equals([In, Out, MarshalAs(UnmanagedType.Interface)] ref CShellOptions otherShellOptions);
+        [DispId(0x68030100)]
+        double minValue { get; set; }
+        [DispId(0x68030101)]
+        double maxValue { get; set; }
+        [DispId(0x68030102)]
+        int numberShells { get; set; }
     }
 
     /// <summary>
@@ -244,18 +266,22 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x680300d2)]
         void set_currentShellMode([In, Out] ref ThreeD.enmShellMode p0);
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x680300d0)]
-        bool get_useBoxCutWithIsosurfaceShells();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x680300d0)]
-        void set_useBoxCutWithIsosurfaceShells([In, Out] ref bool p0);
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        bool useBoxCutWithIsosurfaceShells
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         [DispId(0x680300cf)]
-        bool get_useBoxChairCut();
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x680300cf)]
-        void set_useBoxChairCut([In, Out] ref bool p0);
+        bool useBoxChairCut
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            set;
+        }
         /// <summary>
         /// The caller supplies the array by reference, and the component may replace it with a new
         /// one. Read the returned reference, not the original.
@@ -364,6 +390,30 @@ namespace ThreeD
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030106)]
         ThreeD.boxCutProps getBoxProps();
+        [DispId(0x68030100)]
+        double xMin { get; }
+        [DispId(0x68030101)]
+        double yMin { get; }
+        [DispId(0x68030102)]
+        double zMin { get; }
+        [DispId(0x68030103)]
+        double xWidth { get; }
+        [DispId(0x68030104)]
+        double yWidth { get; }
+        [DispId(0x68030105)]
+        double zWidth { get; }
+        [DispId(0x68030106)]
+        double minimumXHingeValue { get; }
+        [DispId(0x68030107)]
+        double maximumXHingeValue { get; }
+        [DispId(0x68030108)]
+        double minimumYHingeValue { get; }
+        [DispId(0x68030109)]
+        double maximumYHingeValue { get; }
+        [DispId(0x6803010a)]
+        double minimumZHingeValue { get; }
+        [DispId(0x6803010b)]
+        double maximumZHingeValue { get; }
     }
 
     /// <summary>
@@ -372,5 +422,11 @@ namespace ThreeD
     [ComImport, Guid("1825BD66-F8EC-4909-A1D4-E95220EEB183"), TypeLibType((short) 0x10d0)]
     public interface _CTranslation
     {
+        [DispId(0x68030100)]
+        CValueandDiff X { get; }
+        [DispId(0x68030101)]
+        CValueandDiff Y { get; }
+        [DispId(0x68030102)]
+        CValueandDiff Z { get; }
     }
 }

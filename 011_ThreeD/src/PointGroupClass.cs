@@ -35,10 +35,14 @@ namespace ThreeD
         /// <summary>
         /// Getter and setter share DispId 0x68030009 as one COM property.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(0x68030009)]
-        public virtual extern int get_PointSize_Pixels();
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(0x68030009)]
-        public virtual extern void set_PointSize_Pixels([In, Out] ref int p0);
+        [DispId(0x68030009)]
+        public virtual extern int PointSize_Pixels
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(0x68030009)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(0x68030009)]
+            set;
+        }
         [DispId(0x60030014), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern bool getDrawBoreline();
         /// <summary>

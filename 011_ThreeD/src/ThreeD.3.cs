@@ -25,6 +25,10 @@ namespace ThreeD
         void IncrementByDelta();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1610809350)]
         void DecrementByDelta();
+        [DispId(0x68030100)]
+        double Value { get; set; }
+        [DispId(0x68030101)]
+        double delta { get; set; }
     }
 
     /// <summary>
@@ -105,13 +109,16 @@ namespace ThreeD
         [SpecialName]
         void set_gridName(
             [MarshalAs(UnmanagedType.BStr), In, Out] ref string p0);
-        [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027073)]
-        [SpecialName]
-        bool get_bTransparencyBasedOnValue();
-        [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027073)]
-        [SpecialName]
-        void set_bTransparencyBasedOnValue(
-            [In, Out] ref bool p0);
+        [DispId(1745027073)]
+        bool bTransparencyBasedOnValue
+        {
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [SpecialName]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [SpecialName]
+            set;
+        }
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1745027072)]
         [SpecialName]
         double get_Z();

@@ -64,5 +64,44 @@ namespace ThreeD
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void set_Z([In] [Out] ref double value);
+        
+        [DispId(1745027072)]
+        public virtual extern double AlphaforTransparency { [return: MarshalAs(UnmanagedType.R8)] get; [param: MarshalAs(UnmanagedType.R8)] set; }
+        
+        [DispId(1745027073)]
+        public virtual extern int LayerColor { [return: MarshalAs(UnmanagedType.I4)] get; [param: MarshalAs(UnmanagedType.I4)] set; }
+        
+        [DispId(1745027074)]
+        public virtual extern bool LayerOn { [return: MarshalAs(UnmanagedType.VariantBool)] get; [param: MarshalAs(UnmanagedType.VariantBool)] set; }
+        
+        [DispId(1745027075)]
+        public virtual extern bool bOpenGLDisplayListSetUp { [return: MarshalAs(UnmanagedType.VariantBool)] get; [param: MarshalAs(UnmanagedType.VariantBool)] set; }
+        
+        [DispId(1745027076)]
+        public virtual extern string DXFFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(1745027077)]
+        public virtual extern string KeyforClsGISStructurePrintsIAmIn { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(1745027078)]
+        public virtual extern double MaxX { [return: MarshalAs(UnmanagedType.R8)] get; }
+        
+        [DispId(1745027079)]
+        public virtual extern double MaxY { [return: MarshalAs(UnmanagedType.R8)] get; }
+        
+        [DispId(1745027080)]
+        public virtual extern double MinX { [return: MarshalAs(UnmanagedType.R8)] get; }
+        
+        [DispId(1745027081)]
+        public virtual extern double MinY { [return: MarshalAs(UnmanagedType.R8)] get; }
+        
+        [DispId(1745027082)]
+        public virtual extern object PictureBox { [return: MarshalAs(UnmanagedType.IDispatch)] get; [param: MarshalAs(UnmanagedType.IDispatch)] set; }
+        
+        [DispId(1745027083)]
+        public virtual extern bool Translated { [return: MarshalAs(UnmanagedType.VariantBool)] get; }
+        
+        [DispId(1745027084)]
+        public virtual extern double Z { [return: MarshalAs(UnmanagedType.R8)] get; [param: MarshalAs(UnmanagedType.R8)] set; }
     }
 }

@@ -100,5 +100,11 @@ namespace ThreeD
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[SpecialName]
 		public virtual extern void set_objContainer([In, Out, MarshalAs(UnmanagedType.IDispatch)] ref object p0);
+
+		[DispId(0x68030100)]
+		public virtual extern string sFilename { get; set; }
+
+		[DispId(0x68030101)]
+		public virtual extern string sPath { get; set; }
 	}
 }

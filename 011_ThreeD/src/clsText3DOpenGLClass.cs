@@ -23,13 +23,13 @@ namespace ThreeD
 		/// The getter and setter share DispId 1745027077, as the two halves of one COM property.
 		/// </summary>
 		[DispId(1745027077)]
-		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-		[SpecialName]
-		public virtual extern double get_dFontScaleFactor();
-		[DispId(1745027077)]
-		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-		[SpecialName]
-		public virtual extern void set_dFontScaleFactor([In, Out] ref double p0);
+		public virtual extern double dFontScaleFactor
+		{
+		    [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+		    get;
+		    [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+		    set;
+		}
 		/// <summary>
 		/// The measurement results depend on dFontScaleFactor, so set the scale before measuring.
 		/// </summary>
