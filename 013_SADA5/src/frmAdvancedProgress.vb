@@ -642,7 +642,7 @@ Public Class frmAdvancedProgress
         Me.mTheGraph.LegendBitmap = Me.mProgressViewerLegendBitmap
         Me.mTheGraph.LegendCanvas = Me.mProgressViewerLegendGraphics
 
-        Call DrawARoseDiagram(Me.mTheGraph, gcolTitleFormats, gcolAxisFormats, adRoseValues, asReferenceName, "", mclsMediaData_dummy, mcolCurrentLayers_dummy, clsErrorHandler, mclsPictureProperties_dummy, gcolLegends, gsLegendKey(clsLegends.eWindroseTimepathLegendFirstPosition, alChemicalID), mclsAnalysisTypes_dummy, adZAngleIndex, bValueFound, aclsRoseParameters)
+        Call DrawARoseDiagram(Me.mTheGraph, gcolTitleFormats, gcolAxisFormats, adRoseValues, asReferenceName, "", mclsMediaData_dummy, mcolCurrentLayers_dummy, clsErrorHandler, mclsPictureProperties_dummy, gcolLegends, gsLegendKey(clsPictureTypes.RoseVariographyDiagram, alChemicalID), mclsAnalysisTypes_dummy, adZAngleIndex, bValueFound, aclsRoseParameters)
 
         Me.Refresh()
     End Sub

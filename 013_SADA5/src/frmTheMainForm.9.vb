@@ -558,7 +558,7 @@ Partial Friend Class frmTheMainForm
                                              gclsNewSampleDesignParameters.NumberOfSuccessfulNewSamples, gclsNewSampleDesignParameters.NewSampleEasting, gclsNewSampleDesignParameters.NewSampleNorthing, gclsNewSampleDesignParameters.NewSampleDepth, _
                                              gclsNewSampleDesignParameters.CoreID, gclsAnalysisTypes, gclsEcologicalRiskParameters, _
                                              gfrmTheMainForm.StatusBar1, gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, aclsErrorReport, gcolhtmlreports.CurrentHtmlReport(), _
-                                             noticeBegin, mclsSADAConstants, gclsDataQueryTools.DataSubTypes(ChemicalID) = clsDataRecord.eDataSubTypeCode.MASSRandom, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)), gclsColorPreferencesForVariousItems)
+                                             noticeBegin, mclsSADAConstants, gclsDataQueryTools.DataSubTypes(ChemicalID) = clsDataSubTypes.StoredModel, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)), gclsColorPreferencesForVariousItems)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
                     glPictureContent = 13
