@@ -13,7 +13,8 @@ Partial Module modGeneralModeling
     ''' chemical's ordinary correlation model), indicator kriging (4, with its indicator cutoffs;
     ''' alKrigingOption/adKrigingParameter are the E-type, exceedance probability or percentile
     ''' choice) and natural neighbour (5) run their methods; a stored result (6) is read from the
-    ''' workspace. Failures and a cancel come back in aclsErrorReport.
+    ''' workspace. Any other scheme (the cokriging schemes have no method in the program) is
+    ''' reported as not available. Failures and a cancel come back in aclsErrorReport.
     ''' </summary>
     Public Sub ProduceRawContourMap(ByRef aclsResultDocumentation As clsResultDocumentation, ByRef aclsStoredModelResults As clsStoredModelResults, ByRef aclsDataQueryTools As clsDataQueryTools, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adDataValues() As Double, ByRef adDataEastings() As Double, ByRef adDataNorthings() As Double, ByRef adDataDepths() As Double, ByRef acolVariographySets As colVariographySets, ByRef abLogTransformed As Boolean, ByRef abThreeDimensional As Boolean, ByRef alKrigingOption As Integer, ByRef adKrigingParameter As Double, ByRef abSetupDataFile As Boolean, ByRef adRawEstimate() As Double, ByRef adRawVariance() As Double, ByRef abConsiderUncertaintyEstimates As Boolean, ByRef adLowerPercentileParameter As Double, ByRef adUpperPercentileParameter As Double, ByRef adUpperPercentileValues() As Double, ByRef adLowerPercentileValues() As Double, ByRef abIncludeBlock() As Boolean, ByRef abReportUnestimatedValues As Boolean, ByRef aclsErrorReport As clsErrorReport, ByRef alChemicalID As Integer, ByRef afrmProgress As frmAdvancedProgress, ByRef abUseLayerBasedIKParameters As Boolean, ByRef adLayerBasedIKParameters() As Double, ByRef alNumberOfUnestimatedValues As Integer)
 
@@ -32,8 +33,6 @@ Partial Module modGeneralModeling
         lsErrorLocation = aclsErrorReport.ErrorLocation
         aclsErrorReport.ErrorLocation = lsErrorLocation & "\ProduceRawContourMap"
 
-        lclsVariographySet = acolVariographySets.Item(alChemicalID, alChemicalID, "")
-
         Select Case aclsGeospatialParameters.ChosenInterpolationScheme
             Case clsGeospatialConstants.NearestNeighbor
                 Call NearestNeighborMethod(aclsResultDocumentation, adDataValues, adDataEastings, adDataNorthings, adDataDepths, abSetupDataFile, abThreeDimensional, aclsGeospatialParameters, abIncludeBlock, adRawEstimate, abReportUnestimatedValues, lbOk, aclsErrorReport, afrmProgress, lclsSADAConstants, alNumberOfUnestimatedValues)
@@ -42,9 +41,11 @@ Partial Module modGeneralModeling
                 Call InverseDistanceMethod(aclsResultDocumentation, adDataValues, adDataEastings, adDataNorthings, adDataDepths, abSetupDataFile, abThreeDimensional, aclsGeospatialParameters, abIncludeBlock, adRawEstimate, abReportUnestimatedValues, lbOk, aclsErrorReport, afrmProgress, alNumberOfUnestimatedValues)
 
             Case clsGeospatialConstants.Ordinarykriging
+                lclsVariographySet = acolVariographySets.Item(alChemicalID, alChemicalID, "")
                 Call OrdinaryKrigingMethod(aclsResultDocumentation, adDataValues, adDataEastings, adDataNorthings, adDataDepths, abSetupDataFile, aclsGeospatialParameters, abIncludeBlock, lclsVariographySet.Item(clsGeospatialConstants.OrdinaryCorrelationDataPosition), abThreeDimensional, abLogTransformed, adRawEstimate, adRawVariance, adUpperPercentileValues, adLowerPercentileValues, abReportUnestimatedValues, alKrigingOption, adKrigingParameter, lbOk, aclsErrorReport, abConsiderUncertaintyEstimates, adLowerPercentileParameter, adUpperPercentileParameter, afrmProgress, alNumberOfUnestimatedValues)
 
             Case clsGeospatialConstants.IndicatorKriging
+                lclsVariographySet = acolVariographySets.Item(alChemicalID, alChemicalID, "")
                 Call IndicatorKrigingMethod(aclsResultDocumentation, adDataValues, adDataEastings, adDataNorthings, adDataDepths, abSetupDataFile, aclsGeospatialParameters, abIncludeBlock, lclsVariographySet, abThreeDimensional, alKrigingOption, adKrigingParameter, abUseLayerBasedIKParameters, llBlocksPerSuperBlock, llNumXPartialBlocks, llNumYPartialBlocks, llNumXSuperBlocks, llNumYSuperBlocks, adRawEstimate, abReportUnestimatedValues, aclsErrorReport, afrmProgress, abConsiderUncertaintyEstimates, adLowerPercentileParameter, adUpperPercentileParameter, adLowerPercentileValues, adUpperPercentileValues, alNumberOfUnestimatedValues, adLayerBasedIKParameters)
 
             Case clsGeospatialConstants.NaturalNeighbor
