@@ -76,7 +76,7 @@ ErrorHandler:
 
         If Not PrepareTheHumanHealthTable(ahHumanHealthTable, aclsDataQueryTools.SADAFile, alChemicalID, aclsDataQueryTools.NumberOfContaminants, aclsDataQueryTools.MediaData.MediaId, alNumberOfMediaContaminants(aclsDataQueryTools.MediaData.MediaId), alMediaTypeContaminantArray, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, abContaminantIsIncluded, alToxicologicalIndexes) Then Exit Sub
 
-        If Not DetermineHumanHealthRepresentativeConcentrations(aclsDataQueryTools, abContainsEstimatedValues, alChemicalID, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, abLogTransformed, abDetected, alNumberOfData, abIncludeID, adX, adY, adZ, adValues, abThreeDimensional, alScreeningStatistic, adFinalMapValues, abIncludeBlock, asContaminantNames, adRepresentativeConcentrations) Then Exit Sub
+        If Not DetermineRepresentativeConcentrationsOfTheSelection(aclsDataQueryTools, abContainsEstimatedValues, alChemicalID, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, abLogTransformed, abDetected, alNumberOfData, abIncludeID, adX, adY, adZ, adValues, abThreeDimensional, alScreeningStatistic, adFinalMapValues, abIncludeBlock, asContaminantNames, adRepresentativeConcentrations) Then Exit Sub
 
         For lIndex = 1 To UBound(alToxicologicalIndexes)
             ahHumanHealthTable.set_RepresentativeConcentrations(lIndex, adRepresentativeConcentrations(lIndex))
@@ -118,7 +118,7 @@ ErrorHandler:
         End With
 
         With aclsInformationSet.StandardSampledData
-            If Not DetermineHumanHealthRepresentativeConcentrations(aclsDataQueryTools, abContainsEstimatedValues, alChemicalID, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, aclsDataQueryTools.LogTransformed, .Detected, .NumberOfData, .Include, .Easting, .Northing, .Depth, .SampledValue, abThreeDimensional, alExposureStatistic, adFinalMapValues, abIncludeBlock, aclsDataQueryTools.ContaminantNames, adRepresentativeConcentrations) Then Exit Sub
+            If Not DetermineRepresentativeConcentrationsOfTheSelection(aclsDataQueryTools, abContainsEstimatedValues, alChemicalID, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, aclsDataQueryTools.LogTransformed, .Detected, .NumberOfData, .Include, .Easting, .Northing, .Depth, .SampledValue, abThreeDimensional, alExposureStatistic, adFinalMapValues, abIncludeBlock, aclsDataQueryTools.ContaminantNames, adRepresentativeConcentrations) Then Exit Sub
         End With
 
         For lIndex = 1 To UBound(alToxicologicalIndexes)
@@ -175,7 +175,7 @@ ErrorHandler:
     ''' contaminant's samples at the pooled locations. alStatistic picks the statistic (see
     ''' RepresentativeConcentration).
     ''' </summary>
-    Private Function DetermineHumanHealthRepresentativeConcentrations(ByRef aclsDataQueryTools As clsDataQueryTools, _
+    Public Function DetermineRepresentativeConcentrationsOfTheSelection(ByRef aclsDataQueryTools As clsDataQueryTools, _
                                                                       ByVal abContainsEstimatedValues As Boolean, _
                                                                       ByRef alChemicalID As Integer, _
                                                                       ByRef alAnalysisIndexes() As Integer, _
@@ -208,7 +208,7 @@ ErrorHandler:
         Dim lNumberOfNondetects As Integer
         Dim lbOk As Boolean
 
-        DetermineHumanHealthRepresentativeConcentrations = False
+        DetermineRepresentativeConcentrationsOfTheSelection = False
 
         If alChemicalID <= aclsDataQueryTools.NumberOfContaminants Then
             ReDim adRepresentativeConcentrations(1)
@@ -236,7 +236,7 @@ ErrorHandler:
             If Not lbOk Then Exit Function
         End If
 
-        DetermineHumanHealthRepresentativeConcentrations = True
+        DetermineRepresentativeConcentrationsOfTheSelection = True
     End Function
 
     ''' <summary>
