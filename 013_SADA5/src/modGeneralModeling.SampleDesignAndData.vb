@@ -382,4 +382,104 @@ ErrorHandler:
         If Not aclsGeospatialParameters Is Nothing Then aclsGeospatialParameters.Layers = lcolSavedLayers
     End Sub
 
+    ''' <summary>
+    ''' The pooled counterpart of BuildDataArrayForOneContaminantForTomsDll: for each contaminant of
+    ''' alChemicalIds (1-based) that is included, its samples at the included pooled locations are
+    ''' appended to adDataValues, alDetected (-1 detect, 0 non-detect) and the coordinate arrays, with
+    ''' its name in asContaminantNamesToUse and the 1-based position of its first value in
+    ''' alContaminantStartLocations. abOk is False when no value was found.
+    ''' </summary>
+    Public Sub BuildDataArraysForMultipleContaminantsForTomsDlls(ByRef aclsDataQueryTools As clsDataQueryTools, ByRef alNumberOfPooledData As Integer, ByRef abPooledInclude() As Boolean, ByRef asContaminantNames() As String, ByRef adPooledX() As Double, ByRef adPooledY() As Double, ByRef adPooledZ() As Double, ByRef adPooledValues() As Double, ByRef alChemicalIds() As Integer, ByRef abContaminantIsIncluded() As Boolean, ByRef asContaminantNamesToUse() As String, ByRef alContaminantStartLocations() As Integer, ByRef adDataValues() As Double, ByRef alDetected() As Integer, ByRef adCompleteXSet() As Double, ByRef adCompleteYSet() As Double, ByRef adCompleteZSet() As Double, ByRef abOk As Boolean)
+        Dim adIncludedX() As Double
+        Dim adIncludedY() As Double
+        Dim adIncludedZ() As Double
+        Dim lNumberOfIncluded As Integer
+        Dim lIndex As Integer
+        Dim lContaminant As Integer
+        Dim lNumberOfContaminants As Integer
+        Dim lNumberOfNames As Integer
+        Dim lNumberOfValues As Integer
+        Dim lChemicalID As Integer
+        Dim lNumberOfPointers As Integer
+        Dim alAutoNumberDataIndex() As Integer
+        Dim adX() As Double
+        Dim adY() As Double
+        Dim adZ() As Double
+        Dim adV() As Double
+        Dim abDetected() As Boolean
+        Dim abIncludeID() As Boolean
+        Dim lNumberOfNondetects As Integer
+        Dim adStatisticalResults(24) As Double
+        Dim adLocalX() As Double
+        Dim adLocalY() As Double
+        Dim adLocalZ() As Double
+        Dim adLocalData() As Double
+        Dim abLocalDetected() As Boolean
+        Dim lNumberOfLocalData As Integer
+
+        abOk = False
+        If alChemicalIds Is Nothing Then Exit Sub
+        lNumberOfContaminants = UBound(alChemicalIds)
+
+        ' The included pooled locations pick each contaminant's samples below.
+        ReDim adIncludedX(alNumberOfPooledData)
+        ReDim adIncludedY(alNumberOfPooledData)
+        ReDim adIncludedZ(alNumberOfPooledData)
+        For lIndex = 1 To alNumberOfPooledData
+            If abPooledInclude(lIndex) Then
+                lNumberOfIncluded = lNumberOfIncluded + 1
+                adIncludedX(lNumberOfIncluded) = adPooledX(lIndex)
+                adIncludedY(lNumberOfIncluded) = adPooledY(lIndex)
+                adIncludedZ(lNumberOfIncluded) = adPooledZ(lIndex)
+            End If
+        Next lIndex
+        ReDim Preserve adIncludedX(lNumberOfIncluded)
+        ReDim Preserve adIncludedY(lNumberOfIncluded)
+        ReDim Preserve adIncludedZ(lNumberOfIncluded)
+
+        asContaminantNamesToUse = Nothing
+        alContaminantStartLocations = Nothing
+        ReDim adDataValues(0)
+        ReDim alDetected(0)
+        ReDim adCompleteXSet(0)
+        ReDim adCompleteYSet(0)
+        ReDim adCompleteZSet(0)
+
+        For lContaminant = 1 To lNumberOfContaminants
+            lChemicalID = alChemicalIds(lContaminant)
+            If abContaminantIsIncluded(lChemicalID) Then
+                Call ProcessTheNextData(aclsDataQueryTools, lChemicalID, lNumberOfPointers, alAutoNumberDataIndex, adX, adY, adZ, adV, abDetected, abIncludeID, gbThreeDimensional, lNumberOfNondetects, adStatisticalResults, adIncludedX, adIncludedY, adIncludedZ)
+                Call LoadLocalDataArray(lNumberOfPointers, adX, adY, adZ, adV, abDetected, abIncludeID, adLocalX, adLocalY, adLocalZ, adLocalData, lNumberOfLocalData, abLocalDetected, lNumberOfNondetects)
+                If lNumberOfLocalData > 0 Then
+                    lNumberOfNames = lNumberOfNames + 1
+                    ReDim Preserve asContaminantNamesToUse(lNumberOfNames)
+                    ReDim Preserve alContaminantStartLocations(lNumberOfNames)
+                    asContaminantNamesToUse(lNumberOfNames) = asContaminantNames(lChemicalID)
+                    alContaminantStartLocations(lNumberOfNames) = lNumberOfValues + 1
+
+                    ReDim Preserve adDataValues(lNumberOfValues + lNumberOfLocalData)
+                    ReDim Preserve alDetected(lNumberOfValues + lNumberOfLocalData)
+                    ReDim Preserve adCompleteXSet(lNumberOfValues + lNumberOfLocalData)
+                    ReDim Preserve adCompleteYSet(lNumberOfValues + lNumberOfLocalData)
+                    ReDim Preserve adCompleteZSet(lNumberOfValues + lNumberOfLocalData)
+                    For lIndex = 1 To lNumberOfLocalData
+                        adDataValues(lNumberOfValues + lIndex) = adLocalData(lIndex)
+                        ' CInt of True is -1, as the single-contaminant builder stores detects.
+                        alDetected(lNumberOfValues + lIndex) = CInt(abLocalDetected(lIndex))
+                        adCompleteXSet(lNumberOfValues + lIndex) = adLocalX(lIndex)
+                        adCompleteYSet(lNumberOfValues + lIndex) = adLocalY(lIndex)
+                        adCompleteZSet(lNumberOfValues + lIndex) = adLocalZ(lIndex)
+                    Next lIndex
+                    lNumberOfValues = lNumberOfValues + lNumberOfLocalData
+                End If
+            End If
+        Next lContaminant
+
+        If lNumberOfValues = 0 Then
+            MsgBox("No data are currently selected.")
+        Else
+            abOk = True
+        End If
+    End Sub
+
 End Module
