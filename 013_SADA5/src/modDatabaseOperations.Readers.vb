@@ -90,55 +90,54 @@ ErrorHandler:
             If UBound(.CostingInformation.CostPerOverBurdenUnit) < alChemicalID Then ReDim Preserve .CostingInformation.CostPerOverBurdenUnit(alChemicalID)
         End With
 
-        ' From here a column that an older file lacks is skipped.
+        ' A column that an older file lacks is skipped, and so is a value its property refuses.
         On Error Resume Next
         With rstGeospatialParameterTable
-            lValue = .Fields("InterpolationMethod").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.ChosenInterpolationScheme = lValue
-            lValue = .Fields("Radius").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.SearchRadiusAlongMajorAxis = lValue
-            lValue = .Fields("MinimumConditioningDataToUseInInterpolation").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MinimumData = lValue
-            lValue = .Fields("MaximumConditioningDataToUseInInterpolation").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MaximumData = lValue
-            lValue = .Fields("Octant").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.Octant = lValue
-            lValue = .Fields("HorizontalNeighborhoodSearchAngle").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MajorAxisHorizontalSearchAngle = lValue
-            lValue = .Fields("VerticalNeighborhoodSearchAngle").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MajorAxisVerticalSearchAngle = lValue
-            lValue = .Fields("NeighborhoodSearchRotationAngle").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.RotationAngleAboutMajorAxis = lValue
-            lValue = .Fields("NorthSouthSearchRadius").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.SearchRadiusAlongMinorAxis = lValue
-            lValue = .Fields("VerticalSearchRadius").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.VerticalSearchRadius = lValue
-            lValue = .Fields("InverseDistancePower").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.InverseDistancePower = lValue
-            lValue = .Fields("Cutoff").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.Cutoff(alChemicalID) = lValue
-            lValue = .Fields("CostPerBlock").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.CostingInformation.CostPerContaminatedUnit(alChemicalID) = lValue
-            lValue = .Fields("OverBurdenCostPerBlock").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.CostingInformation.CostPerOverBurdenUnit(alChemicalID) = lValue
-            lValue = .Fields("PostRemediationConcentrations").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.PostRemediationConcentration(alChemicalID) = lValue
-            lValue = .Fields("EcologicalDoseCriteria").Value : If ValueWasRead(lValue) Then adEcologicalDoseCriteria = lValue
-            lValue = .Fields("LISASearchRadius").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.LISASearchRadius = lValue
-            lValue = .Fields("LISAModelChoice").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.LISAModelChoice = lValue
-            lValue = .Fields("Density").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.Density = lValue
-            lValue = .Fields("Estimation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.EstimationOption = lValue
-            lValue = .Fields("Estimation Percentile").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.EstimationPercentile = lValue
-            lValue = .Fields("Number Of Simulations").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NumberOfRequestedGeostatisticalSimulations = lValue
-            lValue = .Fields("UncertaintyBandType").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.UncertaintyBandType = lValue
-            lValue = .Fields("LowerPercentile").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.LowerPercentileValue = lValue
-            lValue = .Fields("UpperPercentile").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.UpperPercentileValue = lValue
-            lValue = .Fields("LowerRemedialCutoffValue").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.LowerRemedialValue(alChemicalID) = lValue
-            lValue = .Fields("UpperRemedialCutoffValue").Value : If ValueWasRead(lValue) Then aclsRemedialDesign.UpperRemedialValue(alChemicalID) = lValue
-            lValue = .Fields("Lower Tail Simulation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.LowerTailSimulationOption = lValue
-            lValue = .Fields("Lower Tail Simulation Parameter").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.LowerTailSimulationParameter = lValue
-            lValue = .Fields("Middle Simulation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MiddleSimulationOption = lValue
-            lValue = .Fields("Middle Simulation Parameter").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MiddleSimulationParameter = lValue
-            lValue = .Fields("Upper Tail Simulation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.UpperTailSimulationOption = lValue
-            lValue = .Fields("Upper Tail Simulation Parameter").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.UpperTailSimulationParameter = lValue
-            lValue = .Fields("Minimum Data Value Simulation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MinimumDataSimulationOption = lValue
-            lValue = .Fields("Minimum Data Value Simulation Value").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MinimumDataSimulationValue = lValue
-            lValue = .Fields("Maximum Data Value Simulation Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MaximumDataSimulationOption = lValue
-            lValue = .Fields("Maximum Data Value Simulation Value").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MaximumDataSimulationValue = lValue
-            lValue = .Fields("Number Of Simulated Nodes To Use").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NumberOfSimulatedNodesToUse = lValue
-            lValue = .Fields("Stored Simple Model ChemicalID").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.StoredSimpleModelChemicalID = lValue
-            lValue = .Fields("Stored Simple Model Name").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.StoredSimpleModelName = lValue
-            lValue = .Fields("Stored Simulation Result").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.StoredSimulationResultName = lValue
-            lValue = .Fields("Number Of CoAnalytes").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NumberOfCoAnalytes = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "InterpolationMethod", lValue) Then aclsGeospatialParameters.ChosenInterpolationScheme = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Radius", lValue) Then aclsGeospatialParameters.SearchRadiusAlongMajorAxis = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "MinimumConditioningDataToUseInInterpolation", lValue) Then aclsGeospatialParameters.MinimumData = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "MaximumConditioningDataToUseInInterpolation", lValue) Then aclsGeospatialParameters.MaximumData = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Octant", lValue) Then aclsGeospatialParameters.Octant = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "HorizontalNeighborhoodSearchAngle", lValue) Then aclsGeospatialParameters.MajorAxisHorizontalSearchAngle = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "VerticalNeighborhoodSearchAngle", lValue) Then aclsGeospatialParameters.MajorAxisVerticalSearchAngle = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "NeighborhoodSearchRotationAngle", lValue) Then aclsGeospatialParameters.RotationAngleAboutMajorAxis = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "NorthSouthSearchRadius", lValue) Then aclsGeospatialParameters.SearchRadiusAlongMinorAxis = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "VerticalSearchRadius", lValue) Then aclsGeospatialParameters.VerticalSearchRadius = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "InverseDistancePower", lValue) Then aclsGeospatialParameters.InverseDistancePower = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Cutoff", lValue) Then aclsRemedialDesign.Cutoff(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "CostPerBlock", lValue) Then aclsRemedialDesign.CostingInformation.CostPerContaminatedUnit(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "OverBurdenCostPerBlock", lValue) Then aclsRemedialDesign.CostingInformation.CostPerOverBurdenUnit(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "PostRemediationConcentrations", lValue) Then aclsRemedialDesign.PostRemediationConcentration(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "EcologicalDoseCriteria", lValue) Then adEcologicalDoseCriteria = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "LISASearchRadius", lValue) Then aclsGeospatialParameters.LISASearchRadius = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "LISAModelChoice", lValue) Then aclsGeospatialParameters.LISAModelChoice = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Density", lValue) Then aclsRemedialDesign.Density = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Estimation Option", lValue) Then aclsGeospatialParameters.EstimationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Estimation Percentile", lValue) Then aclsGeospatialParameters.EstimationPercentile = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Number Of Simulations", lValue) Then aclsGeospatialParameters.NumberOfRequestedGeostatisticalSimulations = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "UncertaintyBandType", lValue) Then aclsRemedialDesign.UncertaintyBandType = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "LowerPercentile", lValue) Then aclsRemedialDesign.LowerPercentileValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "UpperPercentile", lValue) Then aclsRemedialDesign.UpperPercentileValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "LowerRemedialCutoffValue", lValue) Then aclsRemedialDesign.LowerRemedialValue(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "UpperRemedialCutoffValue", lValue) Then aclsRemedialDesign.UpperRemedialValue(alChemicalID) = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Lower Tail Simulation Option", lValue) Then aclsGeospatialParameters.LowerTailSimulationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Lower Tail Simulation Parameter", lValue) Then aclsGeospatialParameters.LowerTailSimulationParameter = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Middle Simulation Option", lValue) Then aclsGeospatialParameters.MiddleSimulationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Middle Simulation Parameter", lValue) Then aclsGeospatialParameters.MiddleSimulationParameter = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Upper Tail Simulation Option", lValue) Then aclsGeospatialParameters.UpperTailSimulationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Upper Tail Simulation Parameter", lValue) Then aclsGeospatialParameters.UpperTailSimulationParameter = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Minimum Data Value Simulation Option", lValue) Then aclsGeospatialParameters.MinimumDataSimulationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Minimum Data Value Simulation Value", lValue) Then aclsGeospatialParameters.MinimumDataSimulationValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Maximum Data Value Simulation Option", lValue) Then aclsGeospatialParameters.MaximumDataSimulationOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Maximum Data Value Simulation Value", lValue) Then aclsGeospatialParameters.MaximumDataSimulationValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Number Of Simulated Nodes To Use", lValue) Then aclsGeospatialParameters.NumberOfSimulatedNodesToUse = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Stored Simple Model ChemicalID", lValue) Then aclsGeospatialParameters.StoredSimpleModelChemicalID = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Stored Simple Model Name", lValue) Then aclsGeospatialParameters.StoredSimpleModelName = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Stored Simulation Result", lValue) Then aclsGeospatialParameters.StoredSimulationResultName = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Number Of CoAnalytes", lValue) Then aclsGeospatialParameters.NumberOfCoAnalytes = lValue
             ' The list is written as IDs joined by "/", so "3/7/12" gives co-analytes 3, 7 and 12
             ' in slots 1 to 3.
-            lValue = .Fields("CoAnalyte ID List").Value
-            If ValueWasRead(lValue) Then
+            If FieldWasRead(rstGeospatialParameterTable, "CoAnalyte ID List", lValue) Then
                 If CStr(lValue) <> "" Then
                     lsCoAnalyteIDs = Split(CStr(lValue), "/")
                     For lCtr = 0 To UBound(lsCoAnalyteIDs)
@@ -146,19 +145,19 @@ ErrorHandler:
                     Next lCtr
                 End If
             End If
-            lValue = .Fields("Spatial Tolerance For Covariates").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.SpatialToleranceForCovariates = lValue
-            lValue = .Fields("Maximum Contiguous Region").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MaximumContiguousVolume = lValue
-            lValue = .Fields("Highest Permitted Simulation Value").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.HighestPermittedSimulatedValue = lValue
-            lValue = .Fields("Lowest Permitted Simulation Value").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.LowestPermittedSimulatedValue = lValue
-            lValue = .Fields("Minimum Number Of Helper Data").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MinimumNumberOfHelperData = lValue
-            lValue = .Fields("Maximum Number Of Helper Data").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MaximumNumberOfHelperData = lValue
-            lValue = .Fields("Markov-Bayes Cutoff Value").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.MarkovBayesCutoffValue = lValue
-            lValue = .Fields("Nearest Neighbor X Exaggeration").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.X = lValue
-            lValue = .Fields("Nearest Neighbor Y Exaggeration").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.Y = lValue
-            lValue = .Fields("Nearest Neighbor Z Exaggeration").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.Z = lValue
-            lValue = .Fields("Cokriging Model Option").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.CokrigingModelOption = lValue
-            lValue = .Fields("Cokriging Data Transform").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.CokrigingDataTransformOption = lValue
-            lValue = .Fields("Intrinsic Variable").Value : If ValueWasRead(lValue) Then aclsGeospatialParameters.IntrinsicModelVariable = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Spatial Tolerance For Covariates", lValue) Then aclsGeospatialParameters.SpatialToleranceForCovariates = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Maximum Contiguous Region", lValue) Then aclsGeospatialParameters.MaximumContiguousVolume = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Highest Permitted Simulation Value", lValue) Then aclsGeospatialParameters.HighestPermittedSimulatedValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Lowest Permitted Simulation Value", lValue) Then aclsGeospatialParameters.LowestPermittedSimulatedValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Minimum Number Of Helper Data", lValue) Then aclsGeospatialParameters.MinimumNumberOfHelperData = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Maximum Number Of Helper Data", lValue) Then aclsGeospatialParameters.MaximumNumberOfHelperData = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Markov-Bayes Cutoff Value", lValue) Then aclsGeospatialParameters.MarkovBayesCutoffValue = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Nearest Neighbor X Exaggeration", lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.X = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Nearest Neighbor Y Exaggeration", lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.Y = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Nearest Neighbor Z Exaggeration", lValue) Then aclsGeospatialParameters.NearestNeighborExaggerations.Z = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Cokriging Model Option", lValue) Then aclsGeospatialParameters.CokrigingModelOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Cokriging Data Transform", lValue) Then aclsGeospatialParameters.CokrigingDataTransformOption = lValue
+            If FieldWasRead(rstGeospatialParameterTable, "Intrinsic Variable", lValue) Then aclsGeospatialParameters.IntrinsicModelVariable = lValue
         End With
         Err.Clear()
 
@@ -171,11 +170,17 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' True when a field read under On Error Resume Next gave a value: no error and not Null.
+    ''' True, with the value in aValue, when the field asFieldName of the current row can be read
+    ''' and is not Null; False for a column an older file lacks.
     ''' </summary>
-    Private Function ValueWasRead(ByRef aValue As Object) As Boolean
-        ValueWasRead = (Err.Number = 0) And Not IsDBNull(aValue)
-        Err.Clear()
+    Private Function FieldWasRead(ByRef arsTable As DAO.Recordset, ByVal asFieldName As String, ByRef aValue As Object) As Boolean
+        FieldWasRead = False
+        On Error GoTo NotRead
+        aValue = arsTable.Fields(asFieldName).Value
+        FieldWasRead = Not IsDBNull(aValue)
+        Exit Function
+NotRead:
+        FieldWasRead = False
     End Function
 
     ''' <summary>
