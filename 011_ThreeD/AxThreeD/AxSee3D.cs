@@ -54,6 +54,60 @@ namespace AxThreeD {
             }
         }
         
+        [System.Runtime.InteropServices.DispIdAttribute(1745027096)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [BrowsableAttribute(false)]
+        public virtual string XAxisTitle {
+            get {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("XAxisTitle", ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.XAxisTitle;
+            }
+            set {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("XAxisTitle", ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.XAxisTitle = value;
+            }
+        }
+
+        [System.Runtime.InteropServices.DispIdAttribute(1745027096)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [BrowsableAttribute(false)]
+        public virtual string YAxisTitle {
+            get {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("YAxisTitle", ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.YAxisTitle;
+            }
+            set {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("YAxisTitle", ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.YAxisTitle = value;
+            }
+        }
+
+        [System.Runtime.InteropServices.DispIdAttribute(1745027096)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [BrowsableAttribute(false)]
+        public virtual string ZAxisTitle {
+            get {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("ZAxisTitle", ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ZAxisTitle;
+            }
+            set {
+                if ((this.ocx == null)) {
+                    throw new InvalidActiveXStateException("ZAxisTitle", ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.ZAxisTitle = value;
+            }
+        }
+        
         public event EventHandler NeedArrays {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             add {
@@ -120,6 +174,41 @@ namespace AxThreeD {
                 throw new InvalidActiveXStateException("AddGISLayer", ActiveXInvokeKind.MethodInvoke);
             }
             return this.ocx.AddGISLayer(ref clsGIS, ref key, ref bReDrawImmediatelY);
+        }
+        
+        public virtual void setToViewDBMode(ref ThreeD.IHasDBForSavingViews whohasDBForSavingViews, ref bool ensureTableAndColumnsExist) {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("setToViewDBMode", ActiveXInvokeKind.MethodInvoke);
+            }
+            this.ocx.setToViewDBMode(ref whohasDBForSavingViews, ref ensureTableAndColumnsExist);
+        }
+        
+        public virtual void set_Maintitle(ref string p0) {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("set_Maintitle", ActiveXInvokeKind.MethodInvoke);
+            }
+            this.ocx.set_Maintitle(ref p0);
+        }
+        
+        public virtual void deletePointGroups() {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("deletePointGroups", ActiveXInvokeKind.MethodInvoke);
+            }
+            this.ocx.deletePointGroups();
+        }
+        
+        public virtual void addPointsSpecifyInclude(ref System.Array x, ref System.Array y, ref System.Array z, ref System.Array value, ref bool bTreatZAsDepth, ref System.Array bIncludePoint, ref string groupName) {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("addPointsSpecifyInclude", ActiveXInvokeKind.MethodInvoke);
+            }
+            this.ocx.addPointsSpecifyInclude(ref x, ref y, ref z, ref value, ref bTreatZAsDepth, ref bIncludePoint, ref groupName);
+        }
+        
+        public virtual void setupGrid(ref int numberXValues, ref int numberYValues, ref double xBegin, ref double yBegin, ref double xDelta, ref double yDelta, ref System.Array zvalues, ref double dMintoView, ref double dMaxtoView, ref bool bInterpretPositiveZasNegativeZ, ref bool bRetainCurrentView, ref bool bUpdateViewToDefault, ref double xTwiddle, ref double yTwiddle, ref double zTwiddle) {
+            if ((this.ocx == null)) {
+                throw new InvalidActiveXStateException("setupGrid", ActiveXInvokeKind.MethodInvoke);
+            }
+            this.ocx.setupGrid(ref numberXValues, ref numberYValues, ref xBegin, ref yBegin, ref xDelta, ref yDelta, ref zvalues, ref dMintoView, ref dMaxtoView, ref bInterpretPositiveZasNegativeZ, ref bRetainCurrentView, ref bUpdateViewToDefault, ref xTwiddle, ref yTwiddle, ref zTwiddle);
         }
         
         protected override void CreateSink() {

@@ -1,0 +1,108 @@
+// Part of the stand-in for the 3D viewer: hands a plain object out as any of the viewer's
+// interfaces and forwards each call to it by member name, so the object holds only the members
+// that are called (the viewer's interfaces have some hundreds).
+using System;
+using System.Reflection;
+using System.Runtime.CompilerServices;
+using System.Runtime.Remoting;
+using System.Runtime.Remoting.Activation;
+using System.Runtime.Remoting.Messaging;
+using System.Runtime.Remoting.Proxies;
+using System.Runtime.Remoting.Services;
+
+namespace ThreeDControls
+{
+    public class ByName : RealProxy, IRemotingTypeInfo
+    {
+        private static readonly ConditionalWeakTable<object, object> handedOut = new ConditionalWeakTable<object, object>();
+        private readonly object target;
+
+        private ByName(Type type, object target) : base(type)
+        {
+            this.target = target;
+        }
+
+        /// <summary>Hands <paramref name="target"/> out (always the same proxy for one target).</summary>
+        public static T Wrap<T>(object target) where T : class
+        {
+            if (target == null) return null;
+            return (T)handedOut.GetValue(target, t => new ByName(typeof(T), t).GetTransparentProxy());
+        }
+
+        /// <summary>A new proxy handing <paramref name="target"/> out as a <paramref name="type"/>.</summary>
+        public static object For(Type type, object target)
+        {
+            return new ByName(type, target).GetTransparentProxy();
+        }
+
+        public string TypeName
+        {
+            get { return target.GetType().FullName; }
+            set { }
+        }
+
+        /// <summary>Castable to what the target is, and to every interface of the viewer's library.</summary>
+        public bool CanCastTo(Type type, object o)
+        {
+            return type.IsInstanceOfType(target) || (type.IsInterface && type.Assembly == typeof(ThreeD._See3D).Assembly);
+        }
+
+        public override IMessage Invoke(IMessage msg)
+        {
+            var construction = msg as IConstructionCallMessage;
+            if (construction != null)
+                return EnterpriseServicesHelper.CreateConstructionReturnMessage(construction, (MarshalByRefObject)GetTransparentProxy());
+            var call = (IMethodCallMessage)msg;
+            object[] args = call.Args;
+            MethodInfo method = Find(call.MethodName, args);
+            if (method == null)
+                return new ReturnMessage(new NotSupportedException(target.GetType().Name + " has no " + call.MethodName), call);
+            try
+            {
+                object result = method.Invoke(target, args);
+                return new ReturnMessage(result, args, args.Length, call.LogicalCallContext, call);
+            }
+            catch (TargetInvocationException e)
+            {
+                return new ReturnMessage(e.InnerException, call);
+            }
+        }
+
+        private MethodInfo Find(string name, object[] args)
+        {
+            foreach (MethodInfo method in target.GetType().GetMethods(BindingFlags.Public | BindingFlags.Instance))
+            {
+                if (method.Name != name) continue;
+                ParameterInfo[] parameters = method.GetParameters();
+                if (parameters.Length != args.Length) continue;
+                bool fits = true;
+                for (int i = 0; i < args.Length && fits; i++)
+                {
+                    Type type = parameters[i].ParameterType;
+                    if (type.IsByRef) type = type.GetElementType();
+                    fits = args[i] == null ? !type.IsValueType : type.IsInstanceOfType(args[i]);
+                }
+                if (fits) return method;
+            }
+            return null;
+        }
+    }
+
+    /// <summary>On a ContextBoundObject class: creating the class gives a ByName proxy to a new
+    /// <see cref="Target"/> instead.</summary>
+    [AttributeUsage(AttributeTargets.Class)]
+    public class ByNameProxyAttribute : ProxyAttribute
+    {
+        public ByNameProxyAttribute(Type target)
+        {
+            Target = target;
+        }
+
+        public Type Target { get; }
+
+        public override MarshalByRefObject CreateInstance(Type serverType)
+        {
+            return (MarshalByRefObject)ByName.For(serverType, Activator.CreateInstance(Target));
+        }
+    }
+}
