@@ -46,7 +46,7 @@ Friend Class frmOpeningWizard
     End Sub
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 
-		If lstFileListBox.SelectedIndex <> -1 Then
+		If optNew.Checked Or lstFileListBox.SelectedIndex <> -1 Then
 			mbCanceled = False
             Me.Hide()
         Else
