@@ -12,6 +12,8 @@ namespace FSERAv5
     {
         [DispId(0x60030000)]
         void SelfDocument([In, Out] ref bool abDocumentFlag1, [In, Out] ref bool abDocumentFlag2, [In, Out] ref bool abDocumentFlag3, [In, Out] ref bool abDocumentFlag4, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asDocumentationDirectory, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asDocumentationFileName, [In, Out] ref int alMediaId, [In, Out] ref int alScenarioId, [In, Out] ref int alRadId, [In, Out] ref int alCarcId, [In, Out] ref int alPathwayId, [In, Out] ref Array alComponentPathways, [In, Out] ref Array alToxicologicalIndexes, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asSourceDirectory);
+        [DispId(0x60030001)]
+        void CalculatePRGs([In, Out] ref int alMediaId, [In, Out] ref int alScenarioId, [In, Out] ref int alRadId, [In, Out] ref int alCarcId, [In, Out] ref int alPathwayId, [In, Out] ref Array alComponentPathways, [In, Out] ref Array alToxicologicalIndexes, [In, Out] ref double adTargetRisk, [In, Out] ref double adTargetIndex, [In, Out] ref Array adPRGs);
     }
 
     [ComImport, CoClass(typeof(HumanHealthModelClass)), Guid("06F78F9B-F5EF-42B1-9DC9-0111308D92C7"), TypeLibType(4160)]
@@ -25,6 +27,8 @@ namespace FSERAv5
     {
         [DispId(0x60030000), MethodImpl(MethodImplOptions.InternalCall)]
         public extern virtual void SelfDocument([In, Out] ref bool abDocumentFlag1, [In, Out] ref bool abDocumentFlag2, [In, Out] ref bool abDocumentFlag3, [In, Out] ref bool abDocumentFlag4, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asDocumentationDirectory, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asDocumentationFileName, [In, Out] ref int alMediaId, [In, Out] ref int alScenarioId, [In, Out] ref int alRadId, [In, Out] ref int alCarcId, [In, Out] ref int alPathwayId, [In, Out] ref Array alComponentPathways, [In, Out] ref Array alToxicologicalIndexes, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string asSourceDirectory);
+        [DispId(0x60030001), MethodImpl(MethodImplOptions.InternalCall)]
+        public extern virtual void CalculatePRGs([In, Out] ref int alMediaId, [In, Out] ref int alScenarioId, [In, Out] ref int alRadId, [In, Out] ref int alCarcId, [In, Out] ref int alPathwayId, [In, Out] ref Array alComponentPathways, [In, Out] ref Array alToxicologicalIndexes, [In, Out] ref double adTargetRisk, [In, Out] ref double adTargetIndex, [In, Out] ref Array adPRGs);
     }
 
     [ComImport, Guid("9063AEC7-018B-4A04-BDF6-691EFFD69C0C"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]

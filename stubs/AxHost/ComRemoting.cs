@@ -4,10 +4,15 @@
 // as plain managed calls. Register() must run before the first `new` of such a class (AxHost's
 // static constructor calls it): each [ComImport] class is then activated through this channel,
 // which creates the stand-in whose [Guid] is the class's CLSID (see Factory) and hands every call
-// to it by name and parameter types.
+// to it by name and parameter types. A late-bound operation that asks the object for its
+// IDynamicMetaObjectProvider meta object (Visual Basic's late-bound property set) is bound against
+// the stand-in's own members; Mono's Visual Basic runtime hands late-bound calls and gets on an
+// object of a COM class to Type.InvokeMember (IDispatch), which Mono lacks, so those stay early-bound.
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Dynamic;
+using System.Linq.Expressions;
 using System.Reflection;
 using System.Runtime.InteropServices;
 using System.Runtime.Remoting;
@@ -54,6 +59,17 @@ namespace ActiveXStandIn
             }
         }
 
+        /// <summary>The stand-in behind a [ComImport] object (null for any other object); late-bound
+        /// calls on the object are bound against it.</summary>
+        public static object StandInOf(object o)
+        {
+            if (o == null || !RemotingServices.IsTransparentProxy(o)) return null;
+            string uri = RemotingServices.GetObjectUri((MarshalByRefObject)o);
+            object standIn = null;
+            if (uri != null) lock (Sink.Instance.objects) Sink.Instance.objects.TryGetValue(uri, out standIn);
+            return standIn;
+        }
+
         private class Channel : IChannelSender
         {
             public string ChannelName => "standin";
@@ -77,7 +93,7 @@ namespace ActiveXStandIn
         private class Sink : IMessageSink
         {
             internal static readonly Sink Instance = new Sink();
-            private readonly Dictionary<string, object> objects = new Dictionary<string, object>();
+            internal readonly Dictionary<string, object> objects = new Dictionary<string, object>();
             private int count;
 
             public IMessageSink NextSink => null;
@@ -99,6 +115,8 @@ namespace ActiveXStandIn
                     }
                     object target;
                     lock (objects) target = objects[call.Uri];
+                    if (call.MethodBase.DeclaringType == typeof(IDynamicMetaObjectProvider) && !(target is IDynamicMetaObjectProvider))
+                        return new ReturnMessage(new LateBound((Expression)call.GetArg(0), target), null, 0, call.LogicalCallContext, call);
                     MethodInfo method = Map((MethodInfo)call.MethodBase, target.GetType());
                     object[] args = call.Args;
                     object result = method.Invoke(target, args);
@@ -122,6 +140,27 @@ namespace ActiveXStandIn
                 return standIn.GetMethod(method.Name, BindingFlags.Public | BindingFlags.Instance, null, types, null)
                     ?? throw new NotSupportedException(standIn.FullName + " has no " + method.Name);
             }
+        }
+
+        /// <summary>The meta object of a [ComImport] object: every operation is bound by the caller's
+        /// binder against the stand-in (found again from the object each time the rule runs).</summary>
+        private class LateBound : DynamicMetaObject
+        {
+            private readonly DynamicMetaObject standIn;
+
+            public LateBound(Expression expression, object target) : base(expression, BindingRestrictions.Empty, target)
+            {
+                Expression found = Expression.Call(typeof(ComRemoting).GetMethod(nameof(StandInOf)), Expression.Convert(expression, typeof(object)));
+                standIn = new DynamicMetaObject(found, BindingRestrictions.GetExpressionRestriction(Expression.TypeEqual(found, target.GetType())), target);
+            }
+
+            public override DynamicMetaObject BindGetMember(GetMemberBinder binder) => binder.FallbackGetMember(standIn);
+            public override DynamicMetaObject BindSetMember(SetMemberBinder binder, DynamicMetaObject value) => binder.FallbackSetMember(standIn, value);
+            public override DynamicMetaObject BindInvokeMember(InvokeMemberBinder binder, DynamicMetaObject[] args) => binder.FallbackInvokeMember(standIn, args);
+            public override DynamicMetaObject BindInvoke(InvokeBinder binder, DynamicMetaObject[] args) => binder.FallbackInvoke(standIn, args);
+            public override DynamicMetaObject BindGetIndex(GetIndexBinder binder, DynamicMetaObject[] indexes) => binder.FallbackGetIndex(standIn, indexes);
+            public override DynamicMetaObject BindSetIndex(SetIndexBinder binder, DynamicMetaObject[] indexes, DynamicMetaObject value) => binder.FallbackSetIndex(standIn, indexes, value);
+            public override DynamicMetaObject BindConvert(ConvertBinder binder) => binder.FallbackConvert(standIn);
         }
 
         private class ChannelInfo : IChannelInfo

@@ -1,8 +1,11 @@
 // Stands in for the risk library's COM servers other than Statistics and MARSSIM: one class per
 // CLSID the program creates. The library's dialogs, editors and reference tables are not rebuilt;
-// their members return without changing anything; computations are done here.
+// their members return without changing anything (a dialog whose choice the caller needs back is a
+// small dialog over the choices the caller's data offers, see Choices.cs); computations are done here.
 using System;
+using System.Collections.Generic;
 using System.Runtime.InteropServices;
+using System.Windows.Forms;
 
 namespace FSERAv5Servers
 {
@@ -10,6 +13,87 @@ namespace FSERAv5Servers
     [Guid("72EF3554-54B1-4604-AAAE-E4765AE512CE"), ComVisible(true), ClassInterface(ClassInterfaceType.None)]
     public class HumanHealthTable : FSERAv5._HumanHealthTable
     {
+        private readonly SortedDictionary<int, int> toxicologicalIndexes = new SortedDictionary<int, int>();
+        private readonly Dictionary<int, double> concentrations = new Dictionary<int, double>();
+        private DAO.Recordset profiles;
+
+        /// <summary>The toxicological profiles (rows of the workspace's profile table) of the
+        /// contaminants; the program sets it late-bound, first for each selection, so a new table
+        /// starts a new selection.</summary>
+        public DAO.Recordset TableOfToxicologicalProfiles
+        {
+            get { return profiles; }
+            set
+            {
+                profiles = value;
+                toxicologicalIndexes.Clear();
+                concentrations.Clear();
+            }
+        }
+
+        /// <summary>The profile (TableIndexer) of contaminant alContaminantIndex (from 1).</summary>
+        public void set_ToxicologicalIndex(ref int alContaminantIndex, ref int p1)
+        {
+            toxicologicalIndexes[alContaminantIndex] = p1;
+        }
+
+        /// <summary>The workspace holding the scenario parameters, which only the PRG equations
+        /// read (see Show): nothing is kept.</summary>
+        public void set_ScenarioDatabase(ref DAO.Database p0)
+        {
+        }
+
+        public void set_RepresentativeConcentrations(ref int alIndex, ref double p1)
+        {
+            concentrations[alIndex] = p1;
+        }
+
+        public void ShowTabularPRGs(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName)
+        {
+            Show(asHTMLReportName, "Human Health PRGs", false, "PRG");
+        }
+
+        public void ShowTabularScreen(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName)
+        {
+            Show(asHTMLReportName, "Human Health PRG Screen", true, "Exceeds the PRG");
+        }
+
+        public void ShowTabularRisk(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName)
+        {
+            Show(asHTMLReportName, "Human Health Risk", true, "Risk");
+        }
+
+        /// <summary>The table of the contaminants handed in (profile, its TYPE and ANATYPE, and the
+        /// representative concentration), into the report. The PRGs (and the screen and risk, which
+        /// rest on them) are not computed: their equations need each contaminant's toxicity values
+        /// and the scenario's exposure parameters, the library's own reference tables, which the
+        /// program's profile rows do not name.</summary>
+        private void Show(string reportName, string title, bool withConcentrations, string result)
+        {
+            var headings = new List<string> { "Profile", "Type", "Analyte Type" };
+            if (withConcentrations) headings.Add("Representative Concentration");
+            headings.Add(result);
+            var rows = new List<string[]>();
+            foreach (KeyValuePair<int, int> contaminant in toxicologicalIndexes)
+            {
+                var row = new List<string> { contaminant.Value.ToString(), Profile(contaminant.Value, "TYPE"), Profile(contaminant.Value, "ANATYPE") };
+                if (withConcentrations) row.Add(concentrations.TryGetValue(contaminant.Key, out double c) ? Support.Num(c) : "");
+                row.Add("not available");
+                rows.Add(row.ToArray());
+            }
+            Support.Report(reportName, title + ": not computed (the toxicity values and exposure parameters are the library's reference data, which this build does not hold)", headings.ToArray(), rows.ToArray());
+        }
+
+        private string Profile(int tableIndexer, string field)
+        {
+            if (profiles == null) return "";
+            for (profiles.MoveFirst(); !profiles.EOF; profiles.MoveNext())
+            {
+                if (Convert.ToInt32(profiles.Fields["TableIndexer"].Value) == tableIndexer) return Convert.ToString(profiles.Fields[field].Value);
+            }
+            return "";
+        }
+
         // Not called by the program.
         public int get_NumberOfModifiedReports() { throw new NotSupportedException(); }
         public void set_NumberOfModifiedReports(ref int p0) { throw new NotSupportedException(); }
@@ -28,34 +112,46 @@ namespace FSERAv5Servers
         public void set_AutoDocumentationReportNames(ref int alIndex, ref string p1) { throw new NotSupportedException(); }
         public void set_FullReportPath(ref int alIndex, ref string p1) { throw new NotSupportedException(); }
         public DAO.Database get_ScenarioDatabase() { throw new NotSupportedException(); }
-        public void set_ScenarioDatabase(ref DAO.Database p0) { throw new NotSupportedException(); }
-        public void set_RepresentativeConcentrations(ref int alIndex, ref double p1) { throw new NotSupportedException(); }
-        public void ShowTabularPRGs(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName) { throw new NotSupportedException(); }
-        public void ShowTabularRisk(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName) { throw new NotSupportedException(); }
-        public void ShowTabularScreen(ref string asHTMLSourceEquationDirectory, ref string asHTMLReportDirectory, ref string asHTMLReportName) { throw new NotSupportedException(); }
-        public void set_ToxicologicalIndex(ref int alContaminantIndex, ref int p1) { throw new NotSupportedException(); }
     }
 
     // The human health scenario choices.
     [Guid("BE33FBAE-3160-453C-9248-5AFC8CEF5A52"), ComVisible(true), ClassInterface(ClassInterfaceType.None)]
     public class HumanHealthScenarioChoices : FSERAv5._HumanHealthScenarioChoices
     {
+        // The codes, from 1 (0 = none): see Choices.Scenarios, Pathways, Carcinogenic, Radionuclide, Ages.
+        private int scenario, pathway, carcinogenic, anatype, age;
+        private readonly bool[] componentPathways = new bool[9];
+
+        /// <summary>The scenario dialog, opening on the choices set; Cancel leaves no scenario and no
+        /// pathway chosen.</summary>
+        public void ShowScenarioChoices()
+        {
+            if (!Choices.ChooseScenario(ref scenario, ref pathway, ref carcinogenic, ref anatype, ref age, componentPathways))
+            {
+                scenario = 0;
+                pathway = 0;
+            }
+        }
+
+        /// <summary>1 when component pathway alIndex (1 to 8) is part of All Pathways, else 0.</summary>
+        public int get_ComponentPathways(ref int alIndex) { return alIndex >= 1 && alIndex <= 8 && componentPathways[alIndex] ? 1 : 0; }
+        public int get_PathwayChoice() { return pathway; }
+        public void set_PathwayChoice(ref int p0) { pathway = p0; }
+        public int get_ScenarioChoice() { return scenario; }
+        public void set_ScenarioChoice(ref int p0) { scenario = p0; }
+        public int get_CarcinogenicChoice() { return carcinogenic; }
+        public void set_CarcinogenicChoice(ref int p0) { carcinogenic = p0; }
+        public void set_AgeChoice(ref int p0) { age = p0; }
+        public int get_AgeChoice() { return age; }
+        public void set_AnatypeChoice(ref int p0) { anatype = p0; }
+        public int get_AnatypeChoice() { return anatype; }
+
+        /// <summary>The dialog offers the same choices for every medium: nothing is kept.</summary>
+        public void set_MediaChoice(ref int p0) { }
+
         // Not called by the program.
-        public int get_ComponentPathways(ref int alIndex) { throw new NotSupportedException(); }
         public void set_ComponentPathways(ref int alIndex, ref int p1) { throw new NotSupportedException(); }
-        public void ShowScenarioChoices() { throw new NotSupportedException(); }
-        public int get_PathwayChoice() { throw new NotSupportedException(); }
-        public void set_PathwayChoice(ref int p0) { throw new NotSupportedException(); }
-        public int get_ScenarioChoice() { throw new NotSupportedException(); }
-        public void set_ScenarioChoice(ref int p0) { throw new NotSupportedException(); }
-        public int get_CarcinogenicChoice() { throw new NotSupportedException(); }
-        public void set_CarcinogenicChoice(ref int p0) { throw new NotSupportedException(); }
-        public void set_MediaChoice(ref int p0) { throw new NotSupportedException(); }
         public int get_MediaChoice() { throw new NotSupportedException(); }
-        public void set_AgeChoice(ref int p0) { throw new NotSupportedException(); }
-        public int get_AgeChoice() { throw new NotSupportedException(); }
-        public void set_AnatypeChoice(ref int p0) { throw new NotSupportedException(); }
-        public int get_AnatypeChoice() { throw new NotSupportedException(); }
     }
 
     // The scenario parameter editor.
@@ -150,6 +246,20 @@ namespace FSERAv5Servers
     [Guid("E8DE285C-7E49-4441-B771-290BF2D3D609"), ComVisible(true), ClassInterface(ClassInterfaceType.None)]
     public class HumanHealthModel : FSERAv5._HumanHealthModel
     {
+        /// <summary>The toxicological profiles (rows of the workspace's profile table) the PRGs are
+        /// for; the program sets it late-bound.</summary>
+        public DAO.Recordset TableOfToxicologicalProfiles { get; set; }
+
+        /// <summary>One PRG per toxicological index, into adPRGs from index 1 (called late-bound). The
+        /// PRG equations need each contaminant's toxicity values and the scenario's exposure
+        /// parameters, which are the library's own reference tables: the program hands over neither
+        /// (its profile rows name only ANATYPE, TYPE and VOL_ORG), so no PRG can be had and each
+        /// stays 0, which the callers take as a PRG that could not be had.</summary>
+        public void CalculatePRGs(ref int alMediaId, ref int alScenarioId, ref int alRadId, ref int alCarcId, ref int alPathwayId, ref Array alComponentPathways, ref Array alToxicologicalIndexes, ref double adTargetRisk, ref double adTargetIndex, ref Array adPRGs)
+        {
+            for (int i = 1; i <= Support.Last(adPRGs); i++) adPRGs.SetValue(0.0, i);
+        }
+
         /// <summary>The library's documentation of its risk equations is not rebuilt: nothing is written.</summary>
         public void SelfDocument(ref bool abDocumentFlag1, ref bool abDocumentFlag2, ref bool abDocumentFlag3, ref bool abDocumentFlag4, ref string asDocumentationDirectory, ref string asDocumentationFileName, ref int alMediaId, ref int alScenarioId, ref int alRadId, ref int alCarcId, ref int alPathwayId, ref Array alComponentPathways, ref Array alToxicologicalIndexes, ref string asSourceDirectory)
         {
@@ -251,6 +361,28 @@ namespace FSERAv5Servers
         {
         }
 
+        /// <summary>The benchmark of an analyte comes from the library's benchmark tables, not
+        /// rebuilt: none exists (the user is told when abShowMessages).</summary>
+        public void SADARetrieveBenchmarkValue(ref DAO.Database adbDataBase, ref int alMediaType, ref string asAnalyteName, ref string asBenchmarkType, ref double adBenchmarkValue, ref bool abRetrieveCanceled, ref bool abBenchmarkExists, ref bool abQueryForBenchmarkType, ref bool abShowMessages)
+        {
+            abRetrieveCanceled = false;
+            abBenchmarkExists = false;
+            if (abShowMessages) MessageBox.Show("No benchmark value for " + asAnalyteName + " can be retrieved: the library's benchmark tables are not part of this build.", "Benchmark Value");
+        }
+
+        /// <summary>The table of the analytes asSelectedAnalytes(1..n) with their representative
+        /// concentrations adConcentrations(1..n), into the report; the ratios need the library's
+        /// benchmark values (not rebuilt), so none is computed.</summary>
+        public void ShowBenchmarkRatios(ref int alMediaType, ref Array asSelectedAnalytes, ref Array adConcentrations, ref Array alContaminantRecordFirstPositions, ref Array asContaminants, ref Array adDataValues, ref Array alDetectFlags, ref DAO.Database adbDataBase, ref string asHTMLReportDirectory, ref string asHTMLReportName)
+        {
+            string[] analytes = Support.Strings(asSelectedAnalytes);
+            double[] concentrations = Support.Doubles(adConcentrations);
+            var rows = new List<string[]>();
+            for (int i = 1; i < analytes.Length; i++)
+                rows.Add(new[] { analytes[i], i < concentrations.Length ? Support.Num(concentrations[i]) : "", "not available", "not available" });
+            Support.Report(asHTMLReportName, "Benchmark Ratios: not computed (the benchmark values are the library's reference data, which this build does not hold)", new[] { "Analyte", "Representative Concentration", "Benchmark", "Ratio" }, rows.ToArray());
+        }
+
         // Not called by the program.
         public void set_Detects(ref Array p0) { throw new NotSupportedException(); }
         public Array get_Detects() { throw new NotSupportedException(); }
@@ -286,8 +418,6 @@ namespace FSERAv5Servers
         public void RetrieveBenchmarkScreens(ref double adBenchmarkValue, ref Array adConcentrations, ref Array abBenchmarkScreens) { throw new NotSupportedException(); }
         public void RetrieveBenchmarkType(ref DAO.Database adbDataBase, ref int alMediaType, ref Array asBenchmarkType, ref bool abRetrieveCanceled) { throw new NotSupportedException(); }
         public void RetrieveBenchmarkValue(ref DAO.Database adbDataBase, ref int alMediaType, ref string asAnalyteName, ref string asBenchmarkType, ref double adBenchmarkValue, ref bool abBenchmarkExists, ref bool abBenchmarkChanged, ref bool abRetrieveCanceled) { throw new NotSupportedException(); }
-        public void SADARetrieveBenchmarkValue(ref DAO.Database adbDataBase, ref int alMediaType, ref string asAnalyteName, ref string asBenchmarkType, ref double adBenchmarkValue, ref bool abRetrieveCanceled, ref bool abBenchmarkExists, ref bool abQueryForBenchmarkType, ref bool abShowMessages) { throw new NotSupportedException(); }
         public void SADARetrieveBenchmarkScreens(ref DAO.Database adbDataBase, ref int alMediaType, ref string asAnalyteName, ref string asBenchmarkType, ref double adBenchmarkValue, ref bool abRetrieveCanceled, ref bool abBenchmarkExists, ref Array adConcentrations, ref Array abBenchmarkScreens, ref bool abQueryForBenchmarkType) { throw new NotSupportedException(); }
-        public void ShowBenchmarkRatios(ref int alMediaType, ref Array asSelectedAnalytes, ref Array adConcentrations, ref Array alContaminantRecordFirstPositions, ref Array asContaminants, ref Array adDataValues, ref Array alDetectFlags, ref DAO.Database adbDataBase, ref string asHTMLReportDirectory, ref string asHTMLReportName) { throw new NotSupportedException(); }
     }
 }
