@@ -1,0 +1,57 @@
+Option Strict Off
+Option Explicit On
+Imports System.Diagnostics
+''' <summary>
+''' Workspace files through the program's own code: a blank workspace made from the command line
+''' (" efc") or with New (SetUpNewBlankFile), then opened again.
+''' </summary>
+Public Class WorkspaceTests
+    Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5tests-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(msFolder)
+    End Sub
+
+    Private Shared Function TableNames(ByVal adb As DAO.Database) As List(Of String)
+        Dim lNames As New List(Of String)
+        For Each lTable As DAO.TableDef In adb.TableDefs
+            lNames.Add(lTable.Name)
+        Next
+        Return lNames
+    End Function
+
+    Private Shared Function FileVersion(ByVal adb As DAO.Database) As String
+        Dim lrs As DAO.Recordset = adb.OpenRecordset("Select * from [Version] order by [TableIndexer]")
+        lrs.MoveLast()
+        FileVersion = lrs.Fields(0).Value
+        lrs.Close()
+    End Function
+
+    <Fact>
+    Public Sub CommandLineEfcCreatesABlankWorkspaceAndEnds()
+        Dim lsFile As String = Path.Combine(msFolder, "site.sda")
+        Dim lsProgram As String = GetType(SADA5.frmTheMainForm).Assembly.Location
+        Dim lStart As New ProcessStartInfo("mono", """" & lsProgram & """ """ & lsFile & " efc""")
+        lStart.UseShellExecute = False
+        Using lProcess As Process = Process.Start(lStart)
+            Assert.True(lProcess.WaitForExit(240000), "the program did not end after efc")
+        End Using
+        Dim ldb As DAO.Database = New DAO.DBEngine().Workspaces(0).OpenDatabase(lsFile)
+        Assert.Equal("Version 5.0.6000", FileVersion(ldb))
+        Assert.Contains("Rose Parameters", TableNames(ldb))
+        ldb.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewBlankWorkspaceOpensAgain()
+        Dim lsFile As String = Path.Combine(msFolder, "new.sda")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
+        Assert.True(File.Exists(lsFile))
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Dim ldb As DAO.Database = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile
+        Assert.Equal(SADA5.modGlobalVariables.gsApplicationVersion, FileVersion(ldb))
+        Assert.Contains("Rose Parameters", TableNames(ldb))
+        Assert.Equal(lsFile, SADA5.modGlobalVariables.TheSADAFileName)
+    End Sub
+End Class
