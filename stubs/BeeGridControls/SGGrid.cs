@@ -198,7 +198,17 @@ namespace BeeGridControls
 
         public void set_Value(int row, int col, object value)
         {
+            Fit(view, row, col);
             view[col, row].Value = value;
+        }
+
+        /// <summary>Adds rows and columns up to data row <paramref name="row"/> and column
+        /// <paramref name="col"/>: the grid's design-time row and column counts (its OcxState)
+        /// are not at hand here, so a cell the program writes or sets up is made.</summary>
+        internal static void Fit(DataGridView view, int row, int col)
+        {
+            if (col >= view.ColumnCount) view.ColumnCount = col + 1;
+            if (row >= view.RowCount) view.RowCount = row + 1;
         }
     }
 
@@ -217,7 +227,11 @@ namespace BeeGridControls
 
         private DataGridViewCell Target
         {
-            get { return rowPosition == 0 ? view.Columns[colPosition].HeaderCell : view[colPosition, rowPosition - 1]; }
+            get
+            {
+                CellArray.Fit(view, rowPosition - 1, colPosition);
+                return rowPosition == 0 ? view.Columns[colPosition].HeaderCell : view[colPosition, rowPosition - 1];
+            }
         }
 
         /// <summary>Heading cells are always read-only.</summary>
