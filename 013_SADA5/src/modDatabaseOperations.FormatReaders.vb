@@ -8,8 +8,9 @@ Partial Module modDatabaseOperations
     ''' <summary>
     ''' Reads the "Title Formats" table that UpdateCollectionOfTitlesVersion5 writes: one column per
     ''' title key, one row per attribute named in its Description. The collection is first built
-    ''' with a default title for every picture type and result; a stored column fills the title of
-    ''' its key. A workspace without the table keeps the defaults.
+    ''' with a default title for every picture type and result (main title Arial 14 bold, metadata
+    ''' Arial 8); a stored column fills the title of its key. A workspace without the table (a
+    ''' blank one) keeps the defaults.
     ''' </summary>
     Public Sub ReadCollectionOfTitlesVersion5(ByRef adbSADAFile As DAO.Database, ByRef acolTitles As colTitles, ByRef acolResults As colResults, ByRef alNumberOfCustomAnalyses As Integer, ByRef abImportedDataExists As Boolean)
 
@@ -31,6 +32,10 @@ Partial Module modDatabaseOperations
         Dim lvValue As Object
 
         Call ConstructCollectionOfTitles(acolTitles, acolResults)
+        For Each lclsTitles In acolTitles
+            lclsTitles.CreateMainTitleFontByPropertyValues("Arial", 14, System.Drawing.FontStyle.Bold)
+            lclsTitles.CreateMetaDataFontByPropertyValues("Arial", 8, System.Drawing.FontStyle.Regular)
+        Next lclsTitles
 
         On Error Resume Next
         lrsTitles = adbSADAFile.OpenRecordset("Title Formats")
@@ -137,8 +142,9 @@ ErrorHandler:
     ''' <summary>
     ''' Reads the "Axis Formats" table that UpdateCollectionOfAxisFormatsVersion5 writes: one column
     ''' per picture key, one row per attribute named in its Description. The collection is first
-    ''' built with default formats for every picture type and result; a stored column fills the
-    ''' format of its key. A workspace without the table keeps the defaults.
+    ''' built with default formats for every picture type and result (axes Arial 10, legend Arial
+    ''' 8); a stored column fills the format of its key. A workspace without the table (a blank
+    ''' one) keeps the defaults.
     ''' </summary>
     Public Sub ReadCollectionOfAxisFormatsVersion5(ByRef adbSADAFile As DAO.Database, ByRef acolAxisFormats As colAxisFormats, ByRef alNumberOfCustomAnalyses As Integer, ByRef acolResults As colResults)
 
@@ -158,6 +164,11 @@ ErrorHandler:
         Dim lvValue As Object
 
         Call ConstructCollectionOfAxisFormats(acolAxisFormats, alNumberOfCustomAnalyses, acolResults)
+        For Each lclsAxisFormats In acolAxisFormats
+            lclsAxisFormats.CreateXAxisFontByPropertyValues("Arial", 10, System.Drawing.FontStyle.Regular)
+            lclsAxisFormats.CreateYAxisFontByPropertyValues("Arial", 10, System.Drawing.FontStyle.Regular)
+            lclsAxisFormats.CreateLegendAxisFontByPropertyValues("Arial", 8, System.Drawing.FontStyle.Regular)
+        Next lclsAxisFormats
 
         On Error Resume Next
         lrsFormats = adbSADAFile.OpenRecordset("Axis Formats")
