@@ -8,16 +8,28 @@ Partial Friend Class frmControlPanel
     ''' A step of the current interview was chosen, by its label, Next, Back or code. alStepIndex is
     ''' the step's position in the interview (1 to NumberOfSteps), not its step ID. The position
     ''' becomes glCurrentStep, its step ID becomes the selection state's CurrentStep, the label is
-    ''' highlighted and the step's form is shown. Step 35 has no form of its own: it asks for the
-    ''' background data set instead.
+    ''' highlighted and the step's form is shown. The first step stands for the interview's base
+    ''' picture (for point data the data plot, for a blank workspace the site), which is drawn
+    ''' again. Step 35 has no form of its own: it asks for the background data set instead.
     ''' </summary>
     Public Sub AStepHasBeenClicked(ByVal alStepIndex As Integer)
         Dim lStepID As Integer
         Dim liLabel As Integer
         Dim lbOk As Boolean
+        Dim lPictureContent As Integer
+        Dim lclsErrorReport As clsErrorReport = Nothing
 
         If gclsInterview Is Nothing Then Exit Sub
         If alStepIndex < 1 Or alStepIndex > gclsInterview.NumberOfSteps Then Exit Sub
+
+        If alStepIndex = 1 Then
+            lPictureContent = gclsInterview.DeterminePictureTypeBasedOnFirstStepValue(WhatIsTheFirstStep(), gclsSelectionState.interview, _
+                                                                                    gclsAnalysisTypes, gclsDataQueryTools.DataSubTypes(ChemicalID))
+            If lPictureContent > 0 Then
+                Call gfrmTheMainForm.InitiateMajorMappingFunctions(lPictureContent, lclsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+                SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
+            End If
+        End If
 
         lStepID = gclsInterview.StepID(alStepIndex)
         glCurrentStep = alStepIndex
@@ -73,26 +85,14 @@ Partial Friend Class frmControlPanel
     End Sub
 
     ''' <summary>
-    ''' Draws the picture that the interview's first step stands for (for point data the data plot)
-    ''' and goes back to the first step. Nothing happens while a contaminant switch suppresses it
-    ''' or during the initial setup.
+    ''' Goes back to the first step, which draws the picture the interview's first step stands for
+    ''' (for point data the data plot). Nothing happens while a contaminant switch suppresses it or
+    ''' during the initial setup.
     ''' </summary>
     Public Sub ReturnToBasePicture()
-        Dim lPictureContent As Integer
-        Dim lclsErrorReport As clsErrorReport = Nothing
-
         If gclsEventSupression.SuppressReturnToBasePicture Then Exit Sub
         If gclsSelectionState.InitialSetup Then Exit Sub
         If gclsInterview.NumberOfSteps < 1 Then Exit Sub
-
-        lPictureContent = gclsInterview.DeterminePictureTypeBasedOnFirstStepValue(WhatIsTheFirstStep(), _
-                                                                                gclsSelectionState.interview, _
-                                                                                gclsAnalysisTypes, _
-                                                                                gclsDataQueryTools.DataSubTypes(ChemicalID))
-        If lPictureContent > 0 Then
-            Call gfrmTheMainForm.InitiateMajorMappingFunctions(lPictureContent, lclsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
-            SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
-        End If
 
         AStepHasBeenClicked(1)
     End Sub
