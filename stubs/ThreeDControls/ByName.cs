@@ -26,7 +26,8 @@ namespace ThreeDControls
         public static T Wrap<T>(object target) where T : class
         {
             if (target == null) return null;
-            return (T)handedOut.GetValue(target, t => new ByName(typeof(T), t).GetTransparentProxy());
+            // A control goes out as its own class, so that late-bound calls find its members.
+            return (T)handedOut.GetValue(target, t => new ByName(t is MarshalByRefObject ? t.GetType() : typeof(T), t).GetTransparentProxy());
         }
 
         /// <summary>A new proxy handing <paramref name="target"/> out as a <paramref name="type"/>.</summary>

@@ -56,8 +56,8 @@ namespace ThreeDControls
         /// <summary>Blocks and isosurfaces need block values.</summary>
         public bool blocksAndIsosurfaceEnabled => values != null;
 
-        public string get_Maintitle() => mainTitle;
-        public void set_Maintitle(ref string p0) => mainTitle = p0 ?? "";
+        public string Maintitle { get => mainTitle; set => mainTitle = value ?? ""; }
+        public string Subtitle { get; set; } = "";
         public string XAxisTitle { get; set; } = "";
         public string YAxisTitle { get; set; } = "";
         public string ZAxisTitle { get; set; } = "";

@@ -85,7 +85,8 @@ namespace ThreeDControls
         public enmShellMode currentShellMode { get; set; }
         public double dLevelToHitIfDrawingIsoSurface { get; set; }
         public enmPlane enmWhichPlaneToPasteTextureOn { get; set; }
-        public int maximumNumberOfShells { get; set; }
+        // The options offer 1 to this many shells, and a shell option starts at 1 shell.
+        public int maximumNumberOfShells { get; set; } = 10;
         public double MinimumValuetoView { get; set; }
         public double MaximumValuetoView { get; set; }
         public int NumberDigitsforLabels { get; set; }
