@@ -11,7 +11,9 @@ namespace ComctlLibControls
     [Guid("373FF7F0-EB8B-11CD-8820-08002B2F4F5A")]
     public class SliderControl : StandInControl, ISlider10
     {
-        private readonly TrackBar bar = new TrackBar { Dock = DockStyle.Fill, AutoSize = false };
+        // 0 to 100: the range the program's sliders were given at design time (in their ocx state,
+        // which is not carried here); its code reads and sets them as percents.
+        private readonly TrackBar bar = new TrackBar { Dock = DockStyle.Fill, AutoSize = false, Maximum = 100 };
 
         public SliderControl()
         {
