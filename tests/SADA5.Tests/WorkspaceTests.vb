@@ -3,7 +3,8 @@ Option Explicit On
 Imports System.Diagnostics
 ''' <summary>
 ''' Workspace files through the program's own code: a blank workspace made from the command line
-''' (" efc") or with New (SetUpNewBlankFile), then opened again.
+''' (" efc") or with New (SetUpNewBlankFile), then opened again; data imported from the command line
+''' (" dfe").
 ''' </summary>
 Public Class WorkspaceTests
     Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5tests-" & Guid.NewGuid().ToString("N"))
@@ -39,6 +40,27 @@ Public Class WorkspaceTests
         Dim ldb As DAO.Database = New DAO.DBEngine().Workspaces(0).OpenDatabase(lsFile)
         Assert.Equal("Version 5.0.6000", FileVersion(ldb))
         Assert.Contains("Rose Parameters", TableNames(ldb))
+        ldb.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CommandLineDfeImportsTheDescribedDataAndEnds()
+        Dim lsData As String = Path.Combine(msFolder, "data.csv")
+        File.WriteAllLines(lsData, New String() {"Name,Easting,Northing,Value", "Lead,137,582,339.13", "Lead,782,64,102.77", "Lead,420,300,55"})
+        Dim lsFile As String = Path.Combine(msFolder, "imported.sda")
+        Dim lsDescriptor As String = Path.Combine(msFolder, "import.sdx")
+        File.WriteAllLines(lsDescriptor, New String() {lsFile, lsData, "na", "0", "6", "Lead", "0", "New", "Name,1", "Easting,2", "Northing,3", "Value,4"})
+        Dim lsProgram As String = GetType(SADA5.frmTheMainForm).Assembly.Location
+        Dim lStart As New ProcessStartInfo("mono", """" & lsProgram & """ """ & lsDescriptor & " dfe""")
+        lStart.UseShellExecute = False
+        Using lProcess As Process = Process.Start(lStart)
+            Assert.True(lProcess.WaitForExit(240000), "the program did not end after dfe")
+        End Using
+        Dim ldb As DAO.Database = New DAO.DBEngine().Workspaces(0).OpenDatabase(lsFile)
+        Dim lrs As DAO.Recordset = ldb.OpenRecordset("Original Data")
+        lrs.MoveLast()
+        Assert.Equal(3, lrs.RecordCount)
+        lrs.Close()
         ldb.Close()
     End Sub
 
