@@ -1,0 +1,23 @@
+Option Strict Off
+Option Explicit On
+Imports System.Reflection
+Imports System.Windows.Forms
+' The program keeps its state in globals and forms: its tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The steps window: a click on a step's label makes that step the current one.
+''' </summary>
+Public Class StepsWindowTests
+    <Fact>
+    Public Sub AClickOnAStepLabelMakesThatStepCurrent()
+        Dim lsFile As String = Path.Combine(Path.GetTempPath(), "sada5steps-" & Guid.NewGuid().ToString("N") & ".sda")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
+        Assert.True(SADA5.modGlobalVariables.gclsInterview.NumberOfSteps >= 2)
+        Dim lLabel As Label = SADA5.modGlobalVariables.gfrmStepsWindow._lblStep_2
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lLabel, New Object() {EventArgs.Empty})
+        Assert.Equal(2, SADA5.modGlobalVariables.glCurrentStep)
+        Assert.Equal(SADA5.modGlobalVariables.gclsInterview.StepID(2), SADA5.modGlobalVariables.gclsSelectionState.CurrentStep)
+    End Sub
+End Class
