@@ -15,7 +15,7 @@ namespace BeeGridControls
 {
     /// <summary>The class created for the grid's CLSID: a proxy to a <see cref="GridControl"/>,
     /// castable to IsgGrid.</summary>
-    [Guid("97bd7a14-77e0-11d2-8eae-008048e27a77"), ByNameProxy(typeof(GridControl))]
+    [Guid("97bd7a14-77e0-11d2-8eae-008048e27a77"), ByNameProxy(typeof(GridControl), typeof(IsgGrid))]
     public class SGGridStandIn : ContextBoundObject
     {
     }

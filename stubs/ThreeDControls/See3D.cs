@@ -15,7 +15,7 @@ namespace ThreeDControls
 {
     /// <summary>The class created for the viewer's CLSID: a proxy to a <see cref="See3DControl"/>,
     /// castable to the viewer's interfaces.</summary>
-    [Guid("B6D52D18-B5B9-40FA-AA79-1D9B867F4662"), ByNameProxy(typeof(See3DControl))]
+    [Guid("B6D52D18-B5B9-40FA-AA79-1D9B867F4662"), ByNameProxy(typeof(See3DControl), typeof(_See3D))]
     public class See3DStandIn : ContextBoundObject
     {
     }

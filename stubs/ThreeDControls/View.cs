@@ -6,6 +6,7 @@ using System;
 using System.Collections.Generic;
 using System.Globalization;
 using System.Reflection;
+using ActiveXStandIn;
 using ThreeD;
 
 namespace ThreeDControls

@@ -1,6 +1,6 @@
-// Part of the stand-in for the 3D viewer: hands a plain object out as any of the viewer's
-// interfaces and forwards each call to it by member name, so the object holds only the members
-// that are called (the viewer's interfaces have some hundreds).
+// Part of the stand-ins for ActiveX controls with big interfaces (the grid, the 3D viewer): hands a
+// plain object out as any interface of the control's library and forwards each call to it by
+// member name, so the object holds only the members that are called.
 using System;
 using System.Reflection;
 using System.Runtime.CompilerServices;
@@ -10,16 +10,18 @@ using System.Runtime.Remoting.Messaging;
 using System.Runtime.Remoting.Proxies;
 using System.Runtime.Remoting.Services;
 
-namespace ThreeDControls
+namespace ActiveXStandIn
 {
     public class ByName : RealProxy, IRemotingTypeInfo
     {
         private static readonly ConditionalWeakTable<object, object> handedOut = new ConditionalWeakTable<object, object>();
         private readonly object target;
+        private readonly Assembly library;
 
-        private ByName(Type type, object target) : base(type)
+        internal ByName(Type type, object target, Assembly library) : base(type)
         {
             this.target = target;
+            this.library = library;
         }
 
         /// <summary>Hands <paramref name="target"/> out (always the same proxy for one target).</summary>
@@ -27,13 +29,13 @@ namespace ThreeDControls
         {
             if (target == null) return null;
             // A control goes out as its own class, so that late-bound calls find its members.
-            return (T)handedOut.GetValue(target, t => new ByName(t is MarshalByRefObject ? t.GetType() : typeof(T), t).GetTransparentProxy());
+            return (T)handedOut.GetValue(target, t => new ByName(t is MarshalByRefObject ? t.GetType() : typeof(T), t, typeof(T).Assembly).GetTransparentProxy());
         }
 
-        /// <summary>A new proxy handing <paramref name="target"/> out as a <paramref name="type"/>.</summary>
-        public static object For(Type type, object target)
+        /// <summary>A new proxy handing <paramref name="target"/> out as a <paramref name="type"/> (an interface).</summary>
+        public static object Wrap(Type type, object target)
         {
-            return new ByName(type, target).GetTransparentProxy();
+            return new ByName(type, target, type.Assembly).GetTransparentProxy();
         }
 
         public string TypeName
@@ -42,10 +44,10 @@ namespace ThreeDControls
             set { }
         }
 
-        /// <summary>Castable to what the target is, and to every interface of the viewer's library.</summary>
+        /// <summary>Castable to what the target is, and to every interface of the control's library.</summary>
         public bool CanCastTo(Type type, object o)
         {
-            return type.IsInstanceOfType(target) || (type.IsInterface && type.Assembly == typeof(ThreeD._See3D).Assembly);
+            return type.IsInstanceOfType(target) || (type.IsInterface && type.Assembly == library);
         }
 
         public override IMessage Invoke(IMessage msg)
@@ -90,20 +92,22 @@ namespace ThreeDControls
     }
 
     /// <summary>On a ContextBoundObject class: creating the class gives a ByName proxy to a new
-    /// <see cref="Target"/> instead.</summary>
+    /// <see cref="Target"/> instead, castable to the interfaces of <see cref="Library"/>'s assembly.</summary>
     [AttributeUsage(AttributeTargets.Class)]
     public class ByNameProxyAttribute : ProxyAttribute
     {
-        public ByNameProxyAttribute(Type target)
+        public ByNameProxyAttribute(Type target, Type library)
         {
             Target = target;
+            Library = library;
         }
 
         public Type Target { get; }
+        public Type Library { get; }
 
         public override MarshalByRefObject CreateInstance(Type serverType)
         {
-            return (MarshalByRefObject)ByName.For(serverType, Activator.CreateInstance(Target));
+            return (MarshalByRefObject)new ByName(serverType, Activator.CreateInstance(Target), Library.Assembly).GetTransparentProxy();
         }
     }
 }
