@@ -85,6 +85,13 @@ Partial Class frmInfoGrid
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Database Retrieval"
         CType(Me.Toolbar1, System.ComponentModel.ISupportInitialize).EndInit()
+        ' The toolbar's buttons (kept in its ocx state, which is not carried here), by the keys
+        ' Toolbar1_ButtonClick and ShowInformation use.
+        Me.Toolbar1.Buttons.Add(, "PrintTool", "Print")
+        Me.Toolbar1.Buttons.Add(, "CopyToFloppyTool", "Save To File")
+        Me.Toolbar1.Buttons.Add(, "excel", "Excel")
+        Me.Toolbar1.Buttons.Add(, "copy", "Copy")
+        Me.Toolbar1.Buttons.Add(, "AddToReport", "Add To Report")
         CType(Me.CommonDialog1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Grid, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ImageList2, System.ComponentModel.ISupportInitialize).EndInit()
