@@ -74,7 +74,7 @@ static double sqd(double r[3][3], double dx, double dy, double dz) {
 static double sill(const Vario *m) { double s = m->c0; for (int k = 0; k < m->nst; k++) s += m->cc[k]; return s; }
 
 /* Covariance = sill - semivariogram; structures 1 spherical, 2 exponential, 3 Gaussian, with
- * the program's own model forms (modGraphicFunctionsLibrary.7); any other structure is flat. */
+ * the program's own model forms (modGraphicFunctionsLibrary.7). */
 static double cova(const Vario *m, const Datum *a, double x, double y, double z) {
     double dx = x - a->x, dy = y - a->y, dz = z - a->z, c = 0;
     if (dx * dx + dy * dy + dz * dz < 1e-20) return sill(m);
@@ -82,8 +82,7 @@ static double cova(const Vario *m, const Datum *a, double x, double y, double z)
         double h = m->aa[k] > 0 ? sqrt(sqd((double (*)[3])m->r[k], dx, dy, dz)) / m->aa[k] : 1e30, g;
         if (m->it[k] == 1) g = h < 1 ? 1.5 * h - 0.5 * h * h * h : 1;
         else if (m->it[k] == 2) g = 1 - exp(-h);
-        else if (m->it[k] == 3) g = 1 - exp(-h * h);
-        else g = 1;
+        else g = 1 - exp(-h * h);
         c += m->cc[k] * (1 - g);
     }
     return c;
@@ -91,12 +90,13 @@ static double cova(const Vario *m, const Datum *a, double x, double y, double z)
 
 static void readvario(FILE *f, Vario *m, int nst, double c0) {
     double v[5];
-    m->nst = nst > MAXST ? MAXST : nst; m->c0 = c0;
-    for (int k = 0; k < nst; k++) {
+    m->nst = 0; m->c0 = c0;
+    for (int k = 0; k < nst; k++) {        /* a structure other than 1..3 is left out, as in the plot */
+        int j = m->nst;
         rd(f); memset(v, 0, sizeof v); nums(v, 3);
-        if (k < MAXST) { m->it[k] = (int)v[0]; m->aa[k] = v[1]; m->cc[k] = v[2]; }
+        if (j < MAXST && v[0] >= 1 && v[0] <= 3) { m->it[j] = (int)v[0]; m->aa[j] = v[1]; m->cc[j] = v[2]; m->nst++; }
         rd(f); memset(v, 0, sizeof v); nums(v, 5);
-        if (k < MAXST) setrot(v[0], v[1], v[2], v[3], v[4], m->r[k]);
+        if (j < m->nst) setrot(v[0], v[1], v[2], v[3], v[4], m->r[j]);
     }
 }
 

@@ -1,0 +1,50 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' Ordinary kriging (Interpolate my data, Ordinary Kriging): the program's routine writes the data
+''' and kriging parameter files, runs the native kriging and reads its estimates and variances back.
+''' </summary>
+Public Class InterpolationTests
+    <Fact>
+    Public Sub KrigingHonoursTheDataAndEstimatesBetweenThem()
+        ' Data at the corners and the centre of a 10 x 10 square; index 0 is unused, as in the program.
+        Dim lValues() As Double = {0, 1, 2, 3, 8, 4}
+        Dim lEastings() As Double = {0, 0, 10, 0, 10, 5}
+        Dim lNorthings() As Double = {0, 0, 0, 10, 10, 5}
+        Dim lDepths(5) As Double
+        ' A 3 x 3 grid of 5-unit blocks centred on 0, 5 and 10; one layer at depth 0.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 3 : .NumberOfY = 3 : .Xbegin = -2.5 : .Ybegin = -2.5 : .XSize = 5 : .YSize = 5
+        End With
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1
+        lParameters.Layers.AddExistingLayer(lLayer)
+        lParameters.Layers.LayerBeingInterpolatedID = 1
+        lParameters.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.Ordinarykriging
+        lParameters.MinimumData = 1 : lParameters.MaximumData = 8 : lParameters.Octant = 0
+        lParameters.SearchRadiusAlongMajorAxis = 100 : lParameters.SearchRadiusAlongMinorAxis = 100
+        lParameters.MajorAxisHorizontalSearchAngle = 0 : lParameters.MajorAxisVerticalSearchAngle = 0 : lParameters.RotationAngleAboutMajorAxis = 0
+        ' Spherical model: nugget 0.5, sill 5.5, range 20.
+        Dim lModel As New SADA5.clsVariographyCutoff
+        lModel.Nugget = 0.5
+        With lModel.CorrelationFirst
+            .StructureID = SADA5.clsGeospatialConstants.SphericalModel : .MajorRange = 20 : .MinorRange = 20 : .Contribution = 5 : .HorizontalAngle = 0
+        End With
+        lModel.CorrelationSecond.StructureID = -999
+        Dim lErrorReport As New SADA5.clsErrorReport
+        SADA5.modMiscellaneousCode.GotoApplicationDirectory()
+        SADA5.modGeneralModeling.SetupTheTemporaryDataFile(lValues, lEastings, lNorthings, lDepths, False, False, lParameters.ChosenInterpolationScheme, lErrorReport)
+        Dim lEstimates(9) As Double, lVariances(9) As Double
+        SADA5.modGeneralModeling.CalculateOrdinaryKrigingValues(False, 3, 3, -2.5, -2.5, lParameters, lModel, 0, 0, 50, 3, 3, 3, False, 3.6, lEstimates, lVariances, lErrorReport)
+        Assert.Equal(0, lErrorReport.ErrorID)
+        ' Block 1 is (0, 0), 5 the centre, 9 (10, 10): the data themselves, with no variance.
+        Assert.Equal(1.0, lEstimates(1), 9)
+        Assert.Equal(4.0, lEstimates(5), 9)
+        Assert.Equal(8.0, lEstimates(9), 9)
+        Assert.Equal(0.0, lVariances(5), 9)
+        ' Block 2 is (5, 0), between the data 1 and 2 and nearer the centre's 4 than the far 8.
+        Assert.InRange(lEstimates(2), 1.5, 3.0)
+        Assert.InRange(lVariances(2), 0.5, 5.5)
+    End Sub
+End Class
