@@ -20,6 +20,12 @@ namespace Microsoft.VisualBasic.Compatibility.VB6
         private readonly HashSet<object> addedAtDesignTime = new HashSet<object>();
         private bool initializing;
 
+        // The program's first form holds a control array, so this runs once before any dialog.
+        static BaseControlArray()
+        {
+            ModalHide.Register();
+        }
+
         protected BaseControlArray()
         {
         }
