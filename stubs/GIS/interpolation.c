@@ -266,9 +266,9 @@ void DoKrig(void) {
     Datum *d = readdata(data, ic, tmin, tmax, &n);
     int *sel, *idx; double *d2, *a, *w; void *mem = scratch(n, &sel, &idx, &d2, &a, &w);
     if (!(o = fopen(out, "w"))) { free(mem); free(d); return; }
-    for (int i = 0; i < g.nx * g.ny * g.nz; i++) {
+    for (int i = 0; i < g.nx * g.ny * g.nz; i++) {      /* no model (no positive sill): none estimated */
         double x, y, z, est = UNEST, var = UNEST; node(&g, i, &x, &y, &z);
-        int k = neighbours(d, n, &s, x, y, z, sel, idx, d2);
+        int k = sill(&m) > 0 ? neighbours(d, n, &s, x, y, z, sel, idx, d2) : 0;
         if (k > 0) {
             double c[k > 0 ? k : 1];
             for (int j = 0; j < k; j++) c[j] = cova(&m, &d[sel[j]], x, y, z);
