@@ -16,20 +16,11 @@ Partial Friend Class frmControlPanel
         Dim lStepID As Integer
         Dim liLabel As Integer
         Dim lbOk As Boolean
-        Dim lPictureContent As Integer
-        Dim lclsErrorReport As clsErrorReport = Nothing
 
         If gclsInterview Is Nothing Then Exit Sub
         If alStepIndex < 1 Or alStepIndex > gclsInterview.NumberOfSteps Then Exit Sub
 
-        If alStepIndex = 1 Then
-            lPictureContent = gclsInterview.DeterminePictureTypeBasedOnFirstStepValue(WhatIsTheFirstStep(), gclsSelectionState.interview, _
-                                                                                    gclsAnalysisTypes, gclsDataQueryTools.DataSubTypes(ChemicalID))
-            If lPictureContent > 0 Then
-                Call gfrmTheMainForm.InitiateMajorMappingFunctions(lPictureContent, lclsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
-                SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
-            End If
-        End If
+        If alStepIndex = 1 Then Call DrawTheBasePicture()
 
         lStepID = gclsInterview.StepID(alStepIndex)
         glCurrentStep = alStepIndex
@@ -85,8 +76,8 @@ Partial Friend Class frmControlPanel
     End Sub
 
     ''' <summary>
-    ''' Goes back to the first step, which draws the picture the interview's first step stands for
-    ''' (for point data the data plot). Nothing happens while a contaminant switch suppresses it or
+    ''' Draws again the picture the interview's first step stands for (for point data the data
+    ''' plot); the current step stays. Nothing happens while a contaminant switch suppresses it or
     ''' during the initial setup.
     ''' </summary>
     Public Sub ReturnToBasePicture()
@@ -94,7 +85,19 @@ Partial Friend Class frmControlPanel
         If gclsSelectionState.InitialSetup Then Exit Sub
         If gclsInterview.NumberOfSteps < 1 Then Exit Sub
 
-        AStepHasBeenClicked(1)
+        Call DrawTheBasePicture()
+    End Sub
+
+    Private Sub DrawTheBasePicture()
+        Dim lPictureContent As Integer
+        Dim lclsErrorReport As clsErrorReport = Nothing
+
+        lPictureContent = gclsInterview.DeterminePictureTypeBasedOnFirstStepValue(WhatIsTheFirstStep(), gclsSelectionState.interview, _
+                                                                                gclsAnalysisTypes, gclsDataQueryTools.DataSubTypes(ChemicalID))
+        If lPictureContent > 0 Then
+            Call gfrmTheMainForm.InitiateMajorMappingFunctions(lPictureContent, lclsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+            SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
+        End If
     End Sub
 
     ''' <summary>

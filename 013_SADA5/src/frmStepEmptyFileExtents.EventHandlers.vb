@@ -66,11 +66,13 @@ Partial Public Class frmStepEmptyFileExtents
         If Not mbThisFormIsPermittedToRespondToEvents Then Exit Sub
         If Not gcolLayerDesigns.CurrentLayerDesign.Editable Then Exit Sub
 
-        Call ShowDataLevelDeleting(gcolLayerDesigns, gcolLayerDesigns.CurrentLayerDesignName, lbDeleted)
+        Call ShowDataLevelDeleting(gcolLayerDesigns, (gcolLayerDesigns.CurrentLayerDesignName), lbDeleted)
         If lbDeleted Then
             ' The deleted design must not be chosen again as the last one viewed.
             gcolLayerDesigns.LastViewableLayerDesignName = ""
             Call ListTheLayerDesignsAndChoose("")
+            ' The first design may be the one chosen before the deleted one: its layers go to the main form all the same.
+            Call PopulateLayerComboBox(gcolLayerDesigns.CurrentLayerDesign.Layers, gfrmTheMainForm.cmbLayers)
         End If
     End Sub
 
