@@ -6,8 +6,8 @@ Partial Module modAnalysisFunctions
     ''' Sets up the ecological analysis (analysis 3): every contaminant of an ecological medium
     ''' (soil, surface water, sediment or biota) is registered under its own index, the registration
     ''' is stored in the "Ecological Indexes" table and the results gallery entries are registered
-    ''' too. The analysis is then marked as set up in AnalysisTypeTable. abOk comes in as the result
-    ''' of reading the names and goes out False when nothing could be registered.
+    ''' too. The analysis is then marked as set up in AnalysisTypeTable. abOk goes out False when
+    ''' nothing could be registered.
     ''' </summary>
     Public Sub SetupTheEcologicalRiskAssessment(ByRef adbSADAFile As DAO.Database, ByRef asContaminantNames() As String, ByRef asCasNumbers() As String, _
                                                 ByRef abContaminantIsRegisteredForEcologicalAnalysis() As Boolean, ByRef alMediaType() As Integer, _
@@ -19,10 +19,6 @@ Partial Module modAnalysisFunctions
         Dim lNumberOfRegistered As Integer
         Dim lbTableOk As Boolean
 
-        If Not abOk Then
-            MsgBox("The contaminant names could not be read. The ecological analysis was not set up.")
-            Exit Sub
-        End If
         abOk = False
 
         ' The global arrays run to the contaminant count plus the 13 pooled entries.

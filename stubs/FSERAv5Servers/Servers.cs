@@ -209,9 +209,11 @@ namespace FSERAv5Servers
     [Guid("FF805CD8-EB28-4D8E-9271-E6D7F2804EF6"), ComVisible(true), ClassInterface(ClassInterfaceType.None)]
     public class SetupCustomAnalysis : FSERAv5._SetupCustomAnalysis
     {
-        /// <summary>The library's custom analysis wizard is not rebuilt: no analysis is set up.</summary>
+        /// <summary>The library's custom analysis wizard is not rebuilt: the user is told, and no
+        /// analysis is set up.</summary>
         public void SetupACustomAnalysis(ref DAO.Database adbDataBase, ref string asTableOfOriginalNames, ref int alNameFieldIndex, ref int alCasNumberFieldIndex, ref string asCustomAnalysisName, ref int alExternalNamesColumn, ref int alExternalCasColumn, ref Array abIncludeNameinSetup, ref bool abOK)
         {
+            MessageBox.Show("The custom analysis wizard is the risk library's own, which is not part of this build: no custom analysis was set up.", "Custom Analysis");
             abOK = false;
         }
 
@@ -250,14 +252,17 @@ namespace FSERAv5Servers
         /// for; the program sets it late-bound.</summary>
         public DAO.Recordset TableOfToxicologicalProfiles { get; set; }
 
-        /// <summary>One PRG per toxicological index, into adPRGs from index 1 (called late-bound). The
-        /// PRG equations need each contaminant's toxicity values and the scenario's exposure
-        /// parameters, which are the library's own reference tables: the program hands over neither
-        /// (its profile rows name only ANATYPE, TYPE and VOL_ORG), so no PRG can be had and each
-        /// stays 0, which the callers take as a PRG that could not be had.</summary>
+        /// <summary>One PRG per toxicological index, into adPRGs from index 1 (called late-bound). A
+        /// PRG is the target risk (or hazard index) over the risk of a unit concentration, which
+        /// rests on the contaminant's toxicity values (slope factors, reference doses) and the
+        /// scenario's exposure parameters (intake rates, frequencies, durations, body weights). The
+        /// only source of both is the library's own reference databases (toxicological profiles
+        /// and scenario parameters), which this build does not hold; the program's profile rows name
+        /// only ANATYPE, TYPE and VOL_ORG. So no PRG is made up: the call fails with that reason,
+        /// which reaches the caller's error handler (Err.Description), and adPRGs is left as it is.</summary>
         public void CalculatePRGs(ref int alMediaId, ref int alScenarioId, ref int alRadId, ref int alCarcId, ref int alPathwayId, ref Array alComponentPathways, ref Array alToxicologicalIndexes, ref double adTargetRisk, ref double adTargetIndex, ref Array adPRGs)
         {
-            for (int i = 1; i <= Support.Last(adPRGs); i++) adPRGs.SetValue(0.0, i);
+            throw new COMException("No PRG can be calculated: the toxicity values and the scenario's exposure parameters are the risk library's reference databases (toxicological profiles, scenario parameters), which are not part of this build.");
         }
 
         /// <summary>The library's documentation of its risk equations is not rebuilt: nothing is written.</summary>
