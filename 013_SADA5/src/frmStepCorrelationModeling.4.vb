@@ -146,7 +146,7 @@ Partial Public Class frmStepCorrelationModeling
                             If IsNumeric(grdVariographyParameters.Array.Value(9, 2)) Then .ZAngleTolerance = grdVariographyParameters.Array.Value(9, 2)
                         End If
 
-                        If grdVariographyParameters.Array.Value(mclVariographyZBand, 2) <> "" Then
+                        If CStr(grdVariographyParameters.Array.Value(mclVariographyZBand, 2)) <> "" Then
                             If IsNumeric(grdVariographyParameters.Array.Value(mclVariographyZBand, 2)) Then .ZBandwidth = grdVariographyParameters.Array.Value(mclVariographyZBand, 2)
                         End If
 
