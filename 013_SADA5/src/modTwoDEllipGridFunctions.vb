@@ -225,7 +225,7 @@ Module modTwoDEllipGridFunctions
         Dim ErrorNum As Double
         Dim Answer As String
 
-        ErrorNum = dGridSizeReqVB(aclsElipGrid.AxisLength, aclsElipGrid.Shape, aclsElipGrid.Angle, aclsElipGrid.GridType, aclsElipGrid.Ratio, PoverP, GridLengthX, ActualProbaility)
+        ErrorNum = dGridSizeReqVB(aclsElipGrid.AxisLength, aclsElipGrid.Shape, aclsElipGrid.Angle, aclsElipGrid.GridType, 1 / aclsElipGrid.Ratio, PoverP, GridLengthX, ActualProbaility)
         Select Case ErrorNum
             Case 0 'No Error
             Case Else
@@ -270,14 +270,14 @@ Module modTwoDEllipGridFunctions
 
         Answer = Answer & vbCr & " Minimum Grid X length: " & ConvertFromMeters(GridLengthX, aclsElipGrid.UnitsXY)
         If aclsElipGrid.GridType = lclsSADAConstants.RECTANGULAR_GRID Then
-            Answer = Answer & vbCr & "Minimum Grid Y length: " & ConvertFromMeters(GridLengthX * aclsElipGrid.Ratio, aclsElipGrid.UnitsXY)
+            Answer = Answer & vbCr & "Minimum Grid Y length: " & ConvertFromMeters(GridLengthX / aclsElipGrid.Ratio, aclsElipGrid.UnitsXY)
         End If
 
         Answer = Answer & vbCr & " Actual Probability: " & Math.Round(100 * ActualProbaility, 2) & " %"
         asOutput = Answer
         aclsElipGrid.XLength = GridLengthX
         If aclsElipGrid.GridType = lclsSADAConstants.RECTANGULAR_GRID Then
-            aclsElipGrid.YLength = GridLengthX * aclsElipGrid.Ratio
+            aclsElipGrid.YLength = GridLengthX / aclsElipGrid.Ratio
         End If
 
         lclsSADAConstants = Nothing
@@ -317,7 +317,7 @@ Module modTwoDEllipGridFunctions
 		End If
 		
 		GotoApplicationDirectory()
-		ErrorNum = dGridSizeReqVB(aclsElipGrid.AxisLength, aclsElipGrid.Shape, aclsElipGrid.Angle, aclsElipGrid.GridType, aclsElipGrid.Ratio, aclsElipGrid.Probability, GridLengthX, ActualProbaility)
+		ErrorNum = dGridSizeReqVB(aclsElipGrid.AxisLength, aclsElipGrid.Shape, aclsElipGrid.Angle, aclsElipGrid.GridType, 1 / aclsElipGrid.Ratio, aclsElipGrid.Probability, GridLengthX, ActualProbaility)
 		
 		If ErrorNum <> 0 Then
 			abProceed = False
@@ -346,14 +346,14 @@ Module modTwoDEllipGridFunctions
 			
 			Answer = Answer & vbCr & " Minimum Grid X length: " & ConvertFromMeters(GridLengthX, aclsElipGrid.UnitsXY)
 			If aclsElipGrid.GridType = lclsSADAConstants.RECTANGULAR_GRID Then
-				Answer = Answer & vbCr & "Minimum Grid Y length: " & ConvertFromMeters(GridLengthX * aclsElipGrid.Ratio, aclsElipGrid.UnitsXY)
+				Answer = Answer & vbCr & "Minimum Grid Y length: " & ConvertFromMeters(GridLengthX / aclsElipGrid.Ratio, aclsElipGrid.UnitsXY)
 			End If
 			
 			Answer = Answer & vbCr & " Actual Probability: " & Math.Round(100 * ActualProbaility, 2) & " %"
 			asOutput = Answer
 			aclsElipGrid.XLength = GridLengthX
 			If aclsElipGrid.GridType = lclsSADAConstants.RECTANGULAR_GRID Then
-				aclsElipGrid.YLength = GridLengthX * aclsElipGrid.Ratio
+				aclsElipGrid.YLength = GridLengthX / aclsElipGrid.Ratio
 			End If
 			
 			lclsSADAConstants = Nothing
@@ -614,8 +614,7 @@ CalculateNumSamplesForASinglePolygonStructure_Error:
 		End If
 		
 		GotoApplicationDirectory()
-		' dElipGridVB receives 1 / Ratio here, as dGetSmallestAreaVB does, while the
-		' dGridSizeReqVB calls pass Ratio unchanged. Keep each call's convention.
+		' dElipGridVB receives 1 / Ratio (Y / X), as dGetSmallestAreaVB and dGridSizeReqVB do.
 		PoverP = dElipGridVB(aclsElipGrid.AxisLength, aclsElipGrid.Shape, aclsElipGrid.Angle, aclsElipGrid.XLength, aclsElipGrid.GridType, 1 / aclsElipGrid.Ratio)
 		
 		' A result above 1 is treated as 0 before the complement is taken, so it reports a 100%
