@@ -169,12 +169,12 @@ Module modOutputFunctions
                                 PrintLine(liTheFileNumber, .FirstX(i) & "," & .FirstY(i) & "," & .SecondX(i) & "," & .SecondY(i))
                             Next i
                         End With
-                    ' Style 2 is written as record type 2 with only the two end points of the
-                    ' first segment, one point per line.
+                    ' Style 2 is written as record type 2 with two opposite corners of the
+                    ' ellipse's box (start of the top side, end of the bottom side), one a line.
                     Case 2
                         PrintLine(liTheFileNumber, 2)
                         PrintLine(liTheFileNumber, lclsPolygonStructure.FirstX(1) & "," & lclsPolygonStructure.FirstY(1))
-                        PrintLine(liTheFileNumber, lclsPolygonStructure.SecondX(1) & "," & lclsPolygonStructure.SecondY(1))
+                        PrintLine(liTheFileNumber, lclsPolygonStructure.SecondX(2) & "," & lclsPolygonStructure.SecondY(2))
                 End Select
             End If
         Next
