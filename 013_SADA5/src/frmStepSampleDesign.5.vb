@@ -105,7 +105,7 @@ Partial Public Class frmStepSampleDesign
         Dim aclsSADAConstants As New clsSADAConstants
         If cmbxGridType.SelectedIndex = 0 Then
             ' Image.FromFile throws if the bitmap is not in the SADA directory.
-            iGridType.Image = Image.FromFile(SADADirectoryLocation() & "\squares.bmp")
+            iGridType.Image = Image.FromFile(IO.Path.Combine(SADADirectoryLocation(), "squares.bmp"))
             txtbxYLength.Enabled = False
             txtbxYLength.BackColor = Drawing.Color.Gray
             txtbxRatio.Enabled = False
@@ -122,7 +122,7 @@ Partial Public Class frmStepSampleDesign
             mclsElipGrid.GridType = aclsSADAConstants.SQUARE
         End If
         If cmbxGridType.SelectedIndex = 1 Then
-            iGridType.Image = Image.FromFile(SADADirectoryLocation() & "\triangles.bmp")
+            iGridType.Image = Image.FromFile(IO.Path.Combine(SADADirectoryLocation(), "triangles.bmp"))
             txtbxYLength.Enabled = False
             txtbxYLength.BackColor = Drawing.Color.Gray
             txtbxRatio.Enabled = False
@@ -139,7 +139,7 @@ Partial Public Class frmStepSampleDesign
             mclsElipGrid.GridType = aclsSADAConstants.TRIANGLE
         End If
         If cmbxGridType.SelectedIndex = 2 Then
-            iGridType.Image = Image.FromFile(SADADirectoryLocation() & "\rectangles.bmp")
+            iGridType.Image = Image.FromFile(IO.Path.Combine(SADADirectoryLocation(), "rectangles.bmp"))
             If glComboIndexToSampleDesignIDMapping(cmbSampleDesigns.SelectedIndex) = 18 Or glComboIndexToSampleDesignIDMapping(cmbSampleDesigns.SelectedIndex) = 25 Then
                 txtbxRatio.Enabled = abNoCanvasEventInProgress
                 txtbxRatio.BackColor = Drawing.Color.White
