@@ -35,6 +35,7 @@ static int dxf_pair(FILE *f, int *code, char *value)
     *code = atoi(line);
     if (!fgets(value, 512, f)) return 0;
     len = strcspn(value, "\r\n");
+    while (len && value[len - 1] == ' ') len--;
     value[len] = 0;
     while (*value == ' ') memmove(value, value + 1, strlen(value));
     return 1;
