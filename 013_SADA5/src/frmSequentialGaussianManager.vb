@@ -33,8 +33,9 @@ Public Class frmSequentialGaussianManager
         prgBlocks.Minimum = 0
         prgBlocks.Maximum = alNumberofBlocks
         mlNumberOfBlocks = alNumberofBlocks
-        ' Started before ShowDialog because ShowDialog blocks until someone hides the form.
-        RunSequentialGaussianModel()
+        ' Started once the dialog is up (ShowDialog blocks until someone hides the form): a worker
+        ' that ended before it was shown would hide a form not yet shown.
+        AddHandler Me.Shown, AddressOf RunSequentialGaussianModel
         Me.ShowDialog()
         abCanceled = mbcanceled
     End Sub

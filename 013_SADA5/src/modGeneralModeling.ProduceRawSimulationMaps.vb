@@ -72,9 +72,8 @@ Partial Module modGeneralModeling
 
                     lsFileName = "TemporarySimulation" & CStr(llSimulation) & ".out"
                     If System.IO.File.Exists(lsFileName) Then System.IO.File.Delete(lsFileName)
-                    Call WriteIndicatorSimulationParametersToFile(abThreeDimensional, aclsGeospatialParameters, aclsVariographySet, ldCDF, ldMinimum, ldMaximum, 1, llNumberOfNodes, llSimulation, aclsErrorReport)
+                    Call CalculateASingleIndicatorKrigingSimulation(aclsGeospatialParameters, aclsVariographySet, abThreeDimensional, ldCDF, ldMinimum, ldMaximum, llSimulation, afrmAdvancedProgress, aclsErrorReport)
                     If aclsErrorReport.ErrorID <> 0 Then Exit Sub
-                    Call sisimmmodified()
                     If System.IO.File.Exists(lsFileName) Then
                         aclsGeospatialParameters.NumberOfSuccessfulGeostatisticalSimulations = aclsGeospatialParameters.NumberOfSuccessfulGeostatisticalSimulations + 1
                     End If
