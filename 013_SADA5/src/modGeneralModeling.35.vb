@@ -103,8 +103,6 @@ Partial Module modGeneralModeling
 			FileOpen(1, SADADirectoryLocation() & "\temp.dat", OpenMode.Output)
 			For i = 1 To lNumberOfData
 				If abLogNormallyDistributed Then
-					' The 3D quadratic fit is the only layout that takes log values when the data
-					' are log-normal.
 					PrintLine(1, adDataEastings(i), adDataNorthings(i), adDataDepths(i), Log(adDataValues(i)))
 				Else
 					PrintLine(1, adDataEastings(i), adDataNorthings(i), adDataDepths(i), adDataValues(i))
@@ -118,7 +116,7 @@ Partial Module modGeneralModeling
 			' The 3D kriging and delta-N layouts start with a line holding 4 before the rows.
 			PrintLine(1, 4)
 			For i = 1 To lNumberOfData
-				PrintLine(1, adDataEastings(i), adDataNorthings(i), adDataDepths(i), adDataValues(i))
+				PrintLine(1, adDataEastings(i), adDataNorthings(i), adDataDepths(i), IIf(abLogNormallyDistributed, Log(adDataValues(i)), adDataValues(i)))
 			Next i
 			FileClose(1)
 		End If
