@@ -94,7 +94,7 @@ void sisimmmodified(void)
         if (m[k].nst > 4) m[k].nst = 4;
         if (m[k].nst < 0) m[k].nst = 0;
         for (i = 0; i < m[k].nst; i++) gs_read_struct(f, &m[k].st[i]);
-        if (gs_sill(&m[k]) <= 0) { m[k].nst = 0; m[k].c0 = 1; }
+        gs_keep_structures(&m[k]);
         m[k].use_z = g.nz > 1;
     }
     fclose(f);

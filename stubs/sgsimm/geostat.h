@@ -111,6 +111,17 @@ static double gs_reduced(const double ang[3], const double anis[2], double a, do
 typedef struct { int it; double a, cc, ang[3], anis[2]; } gs_struct;
 typedef struct { int nst; double c0; gs_struct st[4]; int use_z; } gs_model;
 
+/* Drops the structures that take no part: no model (0, or the unset -999) or no contribution;
+   a model with no sill left becomes a pure nugget of 1. */
+static void gs_keep_structures(gs_model *m)
+{
+    int i, n = 0;
+    if (m->c0 < 0) m->c0 = 0;
+    for (i = 0; i < m->nst; i++) if (m->st[i].it >= 1 && m->st[i].cc > 0) m->st[n++] = m->st[i];
+    m->nst = n;
+    if (m->c0 <= 0 && n == 0) m->c0 = 1;
+}
+
 static double gs_sill(const gs_model *m)
 {
     double s = m->c0;

@@ -108,7 +108,7 @@ static int sgs_run(sgs_callback cb)
 
     s.use_z = m.use_z = g.nz > 1;
     gs_fix_search(&s, &ndmin, &ndmax, &nodmax);
-    if (gs_sill(&m) <= 0) { m.nst = 0; m.c0 = 1; }
+    gs_keep_structures(&m);
     nd = gs_read_data(datafl, icol, tmin, tmax, &x, &y, &z, &val);
     if (nd <= 0) return nd < 0 ? 1 : 2;
 
