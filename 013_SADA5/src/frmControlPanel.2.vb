@@ -94,6 +94,8 @@ Partial Friend Class frmControlPanel
                                                                                                    gclsDataQueryTools.MediaData, _
                                                                                                    glComboIndexToStoredResultChemicalID, _
                                                                                                    gclsDataQueryTools.DataSubTypes(ChemicalID))
+            ' The correlation form's variable lists follow the interview, so they are refilled too.
+            Call gclsStepForms.SetCorrelationModelingParameters.FillInTheFormWithSelectionSpecificParameters(ChemicalID, gclsDataQueryTools.NumberOfContaminants, gcolGeospatialParameters(CStr(ChemicalID)), glCorrelationModelStructureIDIndex, glCutoffCounter, gcolVariographySets, gbShowNumberOfPairedPoints, gbShowZeroValuedPoints, gbShowZeroPairedPoints, gclsDataQueryTools.ContaminantNames, gclsDataQueryTools.MediaType, gclsDataQueryTools.DataSubTypes, gclsDataQueryTools.SADAFile, gclsSelectionState, gclsCanvasEvents, glPictureContent, NumberOfModelLines)
         End If
 
         ' The menus and toolbar are refreshed after the steps are rebuilt, and the help IDs are
