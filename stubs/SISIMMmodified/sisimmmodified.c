@@ -49,6 +49,7 @@ void sisimmmodified(void)
     double *x, *y, *z, *val, *sim, *tab = NULL, *tx, *ty, *tz;
     int icol[4], tcol[4] = {0, 0, 0, 0}, start, count, lt, mt, ut, ktype, ndmin, ndmax, nodmax, nc, nd, nn, ntab = 0;
     int i, k, ip, *dnode, *path = NULL;
+    char *known;
     gs_grid g;
     gs_model m[SIS_MAXCUT];
     gs_search s;
@@ -130,6 +131,8 @@ void sisimmmodified(void)
         dnode[kk] = i;
     }
     for (k = 0; k < nn; k++) if (dnode[k] >= 0) sim[k] = val[dnode[k]];
+    known = malloc(nn);
+    for (k = 0; k < nn; k++) known[k] = dnode[k] < 0 && sim[k] != SIS_UNKNOWN;
     if ((o = fopen("patharray.out", "r")) != NULL) {
         path = malloc(nn * sizeof(int));
         for (k = 0; k < nn && fscanf(o, "%lf", &v[0]) == 1 && v[0] >= 1 && v[0] <= nn; k++) path[k] = (int)v[0] - 1;
@@ -148,11 +151,7 @@ void sisimmmodified(void)
         gs_node_xyz(&g, kk, &x0, &y0, &z0);
         bd.n = bn.n = 0;
         for (i = 0; i < nd; i++) gs_nb_add(&bd, ndmax, &s, i, x[i] - x0, y[i] - y0, z[i] - z0);
-        for (k = 0; k < nn; k++) if (k != kk && dnode[k] < 0 && sim[k] != SIS_UNKNOWN) {
-            double x2, y2, z2;
-            gs_node_xyz(&g, k, &x2, &y2, &z2);
-            gs_nb_add(&bn, nodmax, &s, k, x2 - x0, y2 - y0, z2 - z0);
-        }
+        gs_nb_nodes(&bn, nodmax, &s, &g, kk, known);
         for (i = 0; i < bd.n; i++) { wx[n] = x[bd.idx[i]]; wy[n] = y[bd.idx[i]]; wz[n] = z[bd.idx[i]]; wv[n++] = val[bd.idx[i]]; }
         for (i = 0; i < bn.n; i++) { gs_node_xyz(&g, bn.idx[i], &wx[n], &wy[n], &wz[n]); wv[n++] = sim[bn.idx[i]]; }
 
@@ -190,11 +189,12 @@ void sisimmmodified(void)
             else zz = gs_powint(ccdf[c - 1], ccdf[c], cut[c - 1], cut[c], p, mt == 2 && mtp > 0 ? mtp : 1);
         }
         sim[kk] = zz;
+        known[kk] = 1;
     }
 
     if ((o = fopen(outfl, "w")) != NULL) {
         for (k = 0; k < nn; k++) fprintf(o, "%.9G\n", sim[k]);
         fclose(o);
     }
-    free(x); free(y); free(z); free(val); free(sim); free(dnode); free(path); free(tab);
+    free(x); free(y); free(z); free(val); free(sim); free(dnode); free(known); free(path); free(tab);
 }

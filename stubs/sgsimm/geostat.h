@@ -93,17 +93,20 @@ static double gs_gauss(gs_rng *r) { return gs_inv(gs_uniform(r)); }
    degrees, major axis length a, minor/major and vertical/major ratios. use_z 0 drops depth. */
 static double gs_reduced(const double ang[3], const double anis[2], double a, double dx, double dy, double dz, int use_z)
 {
-    double az = ang[0] * GS_PI / 180, dp = ang[1] * GS_PI / 180, rl = ang[2] * GS_PI / 180;
+    static double last[3] = {0, 0, 0}, c[6] = {0, 1, 0, 1, 0, 1};   /* sines and cosines of the last angles */
     double r1 = anis[0] > 0 ? anis[0] : 1, r2 = anis[1] > 0 ? anis[1] : 1;
     double h1, h2, h3, t1, t3, u2, u3;
+    int i;
+    if (ang[0] != last[0] || ang[1] != last[1] || ang[2] != last[2])
+        for (i = 0; i < 3; i++) { last[i] = ang[i]; c[2 * i] = sin(ang[i] * GS_PI / 180); c[2 * i + 1] = cos(ang[i] * GS_PI / 180); }
     if (!use_z) dz = 0;
-    h1 = dx * sin(az) + dy * cos(az);
-    h2 = dx * cos(az) - dy * sin(az);
+    h1 = dx * c[0] + dy * c[1];
+    h2 = dx * c[1] - dy * c[0];
     h3 = dz;
-    t1 = h1 * cos(dp) + h3 * sin(dp);
-    t3 = -h1 * sin(dp) + h3 * cos(dp);
-    u2 = h2 * cos(rl) + t3 * sin(rl);
-    u3 = -h2 * sin(rl) + t3 * cos(rl);
+    t1 = h1 * c[3] + h3 * c[2];
+    t3 = -h1 * c[2] + h3 * c[3];
+    u2 = h2 * c[5] + t3 * c[4];
+    u3 = -h2 * c[4] + t3 * c[5];
     if (a <= 0) return (t1 == 0 && u2 == 0 && u3 == 0) ? 0 : 1e30;
     return sqrt(t1 * t1 + (u2 / r1) * (u2 / r1) + (u3 / r2) * (u3 / r2)) / a;
 }
@@ -178,7 +181,7 @@ static void gs_fix_search(gs_search *s, int *ndmin, int *ndmax, int *nodmax)
 }
 
 /* Keeps the nmax nearest candidates (reduced distance <= 1), at most noct per octant. */
-typedef struct { int n, idx[GS_MAXNB]; double d[GS_MAXNB]; int oct[GS_MAXNB]; } gs_nb;
+typedef struct { int n, imax, idx[GS_MAXNB]; double d[GS_MAXNB]; int oct[GS_MAXNB]; } gs_nb;
 
 static void gs_nb_add(gs_nb *b, int nmax, const gs_search *s, int idx, double dx, double dy, double dz)
 {
@@ -191,15 +194,20 @@ static void gs_nb_add(gs_nb *b, int nmax, const gs_search *s, int idx, double dx
     o = (dx > 0) + 2 * (dy > 0) + 4 * (s->use_z && dz > 0);
     if (s->noct > 0) {
         for (i = 0; i < b->n; i++) if (b->oct[i] == o) { cnt++; if (worst < 0 || b->d[i] > b->d[worst]) worst = i; }
-        if (cnt >= s->noct) { if (b->d[worst] <= d) return; b->idx[worst] = idx; b->d[worst] = d; return; }
+        if (cnt >= s->noct) {
+            if (b->d[worst] <= d) return;
+            i = worst;
+            goto put;
+        }
     }
     if (b->n < nmax) i = b->n++;
     else {
-        for (i = 0, worst = 0; i < b->n; i++) if (b->d[i] > b->d[worst]) worst = i;
-        if (b->d[worst] <= d) return;
-        i = worst;
+        if (b->d[b->imax] <= d) return;
+        i = b->imax;
     }
+put:
     b->idx[i] = idx; b->d[i] = d; b->oct[i] = o;
+    if (b->n == nmax) for (i = 0, b->imax = 0; i < b->n; i++) if (b->d[i] > b->d[b->imax]) b->imax = i;
 }
 
 /* Solves a (n x n, row-major) w = r by Gaussian elimination with partial pivoting. */
@@ -263,6 +271,29 @@ static void gs_read_grid(FILE *f, gs_grid *g)
     if (g->nx < 1) g->nx = 1;
     if (g->ny < 1) g->ny = 1;
     if (g->nz < 1) g->nz = 1;
+}
+
+static void gs_node_xyz(const gs_grid *g, int k, double *x, double *y, double *z);
+
+/* The nmax nearest nodes marked in known[], from the box of nodes around the search ellipsoid
+   of node kk. */
+static void gs_nb_nodes(gs_nb *b, int nmax, const gs_search *s, const gs_grid *g, int kk, const char *known)
+{
+    double span = s->r * (s->anis[0] > 1 ? s->anis[0] : 1) * (s->anis[1] > 1 ? s->anis[1] : 1), x0, y0, z0;
+    int ix0 = kk % g->nx, iy0 = (kk / g->nx) % g->ny, iz0 = kk / (g->nx * g->ny), rx, ry, rz, ix, iy, iz;
+    rx = span / fabs(g->xs) < g->nx ? (int)(span / fabs(g->xs)) + 1 : g->nx;
+    ry = span / fabs(g->ys) < g->ny ? (int)(span / fabs(g->ys)) + 1 : g->ny;
+    rz = g->nz > 1 && span / fabs(g->zs) < g->nz ? (int)(span / fabs(g->zs)) + 1 : g->nz - 1;
+    gs_node_xyz(g, kk, &x0, &y0, &z0);
+    for (iz = iz0 > rz ? iz0 - rz : 0; iz <= iz0 + rz && iz < g->nz; iz++)
+    for (iy = iy0 > ry ? iy0 - ry : 0; iy <= iy0 + ry && iy < g->ny; iy++)
+    for (ix = ix0 > rx ? ix0 - rx : 0; ix <= ix0 + rx && ix < g->nx; ix++) {
+        int k2 = ix + g->nx * (iy + g->ny * iz);
+        double x2, y2, z2;
+        if (k2 == kk || !known[k2]) continue;
+        gs_node_xyz(g, k2, &x2, &y2, &z2);
+        gs_nb_add(b, nmax, s, k2, x2 - x0, y2 - y0, z2 - z0);
+    }
 }
 
 static void gs_node_xyz(const gs_grid *g, int k, double *x, double *y, double *z)

@@ -69,6 +69,7 @@ static int sgs_run(sgs_callback cb)
     double v[8], tmin, tmax, zmin, zmax, ltp, utp, *x, *y, *z, *val, *ns, *zt, *yt, *sim;
     int icol[4], lt, ut, assign, nsim, ktype, ndmin, ndmax, nodmax, nd, nt, nn, i, k, is;
     int *dnode, *path;
+    char *known;
     gs_grid g;
     gs_model m;
     gs_search s;
@@ -129,6 +130,7 @@ static int sgs_run(sgs_callback cb)
     nn = g.nx * g.ny * g.nz;
     sim = malloc(nn * sizeof(double));
     dnode = malloc(nn * sizeof(int));
+    known = malloc(nn);
     for (k = 0; k < nn; k++) dnode[k] = -1;
     if (assign) for (i = 0; i < nd; i++) {
         int kk = gs_node_of(&g, x[i], y[i], z[i]);
@@ -149,11 +151,11 @@ static int sgs_run(sgs_callback cb)
     for (is = 1; is <= nsim; is++) {
         double wx[GS_MAXNB], wy[GS_MAXNB], wz[GS_MAXNB], wv[GS_MAXNB], w[GS_MAXNB];
         int done = 0, ip;
-        for (k = 0; k < nn; k++) sim[k] = dnode[k] >= 0 ? ns[dnode[k]] : NAN;
+        for (k = 0; k < nn; k++) { sim[k] = dnode[k] >= 0 ? ns[dnode[k]] : NAN; known[k] = 0; }
         path = gs_path(nn, &rng);
         for (ip = 0; ip < nn; ip++) {
-            int kk = path[ip], n = 0, ix0, iy0, iz0, rx, ry, rz, ix, iy, iz;
-            double x0, y0, z0, mean = 0, var = 1, span;
+            int kk = path[ip], n = 0;
+            double x0, y0, z0, mean = 0, var = 1;
             gs_nb bd, bn;
             done++;
             if (cb && (done % 100 == 0 || done == nn)) cb(&done, &is);
@@ -161,22 +163,7 @@ static int sgs_run(sgs_callback cb)
             gs_node_xyz(&g, kk, &x0, &y0, &z0);
             bd.n = bn.n = 0;
             for (i = 0; i < nd; i++) gs_nb_add(&bd, ndmax, &s, i, x[i] - x0, y[i] - y0, z[i] - z0);
-            /* previously simulated nodes in the box around the search ellipsoid */
-            span = s.r * (s.anis[0] > 1 ? s.anis[0] : 1) * (s.anis[1] > 1 ? s.anis[1] : 1);
-            ix0 = kk % g.nx; iy0 = (kk / g.nx) % g.ny; iz0 = kk / (g.nx * g.ny);
-            rx = span / fabs(g.xs) < g.nx ? (int)(span / fabs(g.xs)) + 1 : g.nx;
-            ry = span / fabs(g.ys) < g.ny ? (int)(span / fabs(g.ys)) + 1 : g.ny;
-            rz = g.nz > 1 && span / fabs(g.zs) < g.nz ? (int)(span / fabs(g.zs)) + 1 : g.nz - 1;
-            for (iz = iz0 > rz ? iz0 - rz : 0; iz <= iz0 + rz && iz < g.nz; iz++)
-            for (iy = iy0 > ry ? iy0 - ry : 0; iy <= iy0 + ry && iy < g.ny; iy++)
-            for (ix = ix0 > rx ? ix0 - rx : 0; ix <= ix0 + rx && ix < g.nx; ix++) {
-                int k2;
-                double x2, y2, z2;
-                k2 = ix + g.nx * (iy + g.ny * iz);
-                if (k2 == kk || isnan(sim[k2]) || dnode[k2] >= 0) continue;
-                gs_node_xyz(&g, k2, &x2, &y2, &z2);
-                gs_nb_add(&bn, nodmax, &s, k2, x2 - x0, y2 - y0, z2 - z0);
-            }
+            gs_nb_nodes(&bn, nodmax, &s, &g, kk, known);
             for (i = 0; i < bd.n; i++) { wx[n] = x[bd.idx[i]]; wy[n] = y[bd.idx[i]]; wz[n] = z[bd.idx[i]]; wv[n++] = ns[bd.idx[i]]; }
             for (i = 0; i < bn.n; i++) { gs_node_xyz(&g, bn.idx[i], &wx[n], &wy[n], &wz[n]); wv[n++] = sim[bn.idx[i]]; }
             if (n > 0 && n >= ndmin && gs_krige(&m, n, wx, wy, wz, x0, y0, z0, ktype == 1, w, &var)) {
@@ -184,6 +171,7 @@ static int sgs_run(sgs_callback cb)
                 var /= gs_sill(&m);
             } else { mean = 0; var = 1; }
             sim[kk] = mean + sqrt(var > 0 ? var : 0) * gs_gauss(&rng);
+            known[kk] = 1;
         }
         free(path);
         for (k = 0; k < nn; k++) {
@@ -192,7 +180,7 @@ static int sgs_run(sgs_callback cb)
         }
     }
     if (fclose(o) != 0) return 2;
-    free(x); free(y); free(z); free(val); free(ns); free(zt); free(yt); free(sim); free(dnode);
+    free(x); free(y); free(z); free(val); free(ns); free(zt); free(yt); free(sim); free(dnode); free(known);
     return 0;
 }
 
