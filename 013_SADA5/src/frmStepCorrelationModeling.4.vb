@@ -299,7 +299,8 @@ Partial Public Class frmStepCorrelationModeling
                 ' The lag distance in the same column has already passed its checks, so converting
                 ' it here can't fail. Example: with a distance of 50, a tolerance of 50 is
                 ' accepted and 50.1 is rejected.
-                If CDbl(nVariogramParameterLagNumber) > CDbl(grdVariographyParameters.Array.Value(3, nRow)) Then
+                ' Both cells are read as numbers: the text form of the tolerance is rounded to 15 digits.
+                If CDbl(grdVariographyParameters.Array.Value(4, nRow)) > CDbl(grdVariographyParameters.Array.Value(3, nRow)) Then
                     abOk = False
                     MsgBox("Lag tolerance must be less than or equal to lag distance " & scaption)
                     Exit Sub
