@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Module modUtilities
-    Private Declare Function GetModuleFileName Lib "kernel32" Alias "GetModuleFileNameA" (ByVal hModule As Integer, ByRef lpFileName As String, ByVal nSize As Integer) As Integer
+    Private Declare Function GetModuleFileName Lib "kernel32" Alias "GetModuleFileNameA" (ByVal hModule As Integer, ByVal lpFileName As String, ByVal nSize As Integer) As Integer
     Public Function bRunningInVB6IDE() As Boolean
         'Used to detect if we are in the VB6 IDE or not.
         'Returns true if we are.
