@@ -351,7 +351,6 @@ ErrorHandler:
                                  ByRef adLocalResults() As Double)
         Dim alToxicologicalIndexes() As Integer
         Dim alComponentPathways() As Integer
-        Dim loRiskModel As Object
         Dim lMediaID As Integer
 
         lMediaID = aclsMediaData.MediaId
@@ -366,9 +365,7 @@ ErrorHandler:
         End If
         ReDim adLocalResults(UBound(alToxicologicalIndexes))
 
-        ' As with the profiles above, the model is reached late-bound for its calculation.
-        loRiskModel = ahHumanHealthRiskModel
-        loRiskModel.CalculatePRGs(lMediaID, aclsRiskParameters.ScenarioId, aclsRiskParameters.RadId, aclsRiskParameters.CarcId, aclsRiskParameters.PathwayId, alComponentPathways, alToxicologicalIndexes, aclsRiskParameters.TargetRisk, aclsRiskParameters.TargetIndex, adLocalResults)
+        ahHumanHealthRiskModel.CalculatePRGs(lMediaID, aclsRiskParameters.ScenarioId, aclsRiskParameters.RadId, aclsRiskParameters.CarcId, aclsRiskParameters.PathwayId, alComponentPathways, alToxicologicalIndexes, aclsRiskParameters.TargetRisk, aclsRiskParameters.TargetIndex, adLocalResults)
     End Sub
 
 End Module

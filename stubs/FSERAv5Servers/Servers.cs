@@ -258,11 +258,14 @@ namespace FSERAv5Servers
         /// scenario's exposure parameters (intake rates, frequencies, durations, body weights). The
         /// only source of both is the library's own reference databases (toxicological profiles
         /// and scenario parameters), which this build does not hold; the program's profile rows name
-        /// only ANATYPE, TYPE and VOL_ORG. So no PRG is made up: the call fails with that reason,
-        /// which reaches the caller's error handler (Err.Description), and adPRGs is left as it is.</summary>
+        /// only ANATYPE, TYPE and VOL_ORG. So no PRG is made up: the user is told, and the call fails
+        /// with that reason, which reaches the caller's error handler (Err.Description); adPRGs is
+        /// left as it is.</summary>
         public void CalculatePRGs(ref int alMediaId, ref int alScenarioId, ref int alRadId, ref int alCarcId, ref int alPathwayId, ref Array alComponentPathways, ref Array alToxicologicalIndexes, ref double adTargetRisk, ref double adTargetIndex, ref Array adPRGs)
         {
-            throw new COMException("No PRG can be calculated: the toxicity values and the scenario's exposure parameters are the risk library's reference databases (toxicological profiles, scenario parameters), which are not part of this build.");
+            const string reason = "No PRG can be calculated: the toxicity values and the scenario's exposure parameters are the risk library's reference databases (toxicological profiles, scenario parameters), which are not part of this build.";
+            MessageBox.Show(reason, "Human Health PRG");
+            throw new COMException(reason);
         }
 
         /// <summary>The library's documentation of its risk equations is not rebuilt: nothing is written.</summary>
