@@ -201,7 +201,7 @@ Public Class frmStepChooseInterpolation
 	ByRef aclsStoredModelResult As clsStoredModelResults, _
 	ByRef aclsSelectionState As clsSelectionState, _
 	ByRef asContaminantNames() As String, _
-	ByRef abContaminantMayBeIncluded() As Boolean, _
+	ByVal abContaminantMayBeIncluded() As Boolean, _
     ByRef alMediaTypeContaminantArray(,) As Integer, _
     ByRef alNumberOfMediaContaminants() As Integer, _
     ByRef aclsMediaData As clsMediaData, _
@@ -234,7 +234,8 @@ Public Class frmStepChooseInterpolation
 
 	
 		Dim lIndex As Integer
-		' locate the appropriate coanalytes
+		' locate the appropriate coanalytes (in a new array: the parameter is ByVal, so the caller's
+		' inclusion flags, which are saved with the workspace, stay as they are)
 		ReDim abContaminantMayBeIncluded(alNumberOfContaminants)
 		For lIndex = 1 To aclsGeospatialParameters.NumberOfCoAnalytes
 			abContaminantMayBeIncluded(aclsGeospatialParameters.CoAnalyteList(lIndex)) = True
