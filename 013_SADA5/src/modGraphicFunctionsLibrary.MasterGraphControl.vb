@@ -156,6 +156,12 @@ Partial Module modGraphicFunctionsLibrary
 
         lclsInformationSet = gcolInformationSets.PrimaryInformationSet
         lclsGeospatialParameters = GeospatialParametersOfAChemical(ChemicalID)
+        ' A gridded data set (an imported, elevation or user model) is drawn on its own grid and
+        ' layers, not on the workspace's editable grid the steps window gave every chemical.
+        If Not lclsGeospatialParameters Is Nothing AndAlso Not lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult Is Nothing Then
+            lclsGeospatialParameters.GridDefinition = lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult
+            lclsGeospatialParameters.Layers = lclsInformationSet.LayerCollectionUsedWhenIAmAGriddedResult
+        End If
         lcolLayers = gcolLayerDesigns.CurrentLayerDesign.Layers
         lsLayerDesignCaption = gcolLayerDesigns.CurrentLayerDesign.Caption
         lsLegendKey = LegendKeyOfAPicture(llPictureContent, ChemicalID)
