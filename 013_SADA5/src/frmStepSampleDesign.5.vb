@@ -270,7 +270,8 @@ Partial Public Class frmStepSampleDesign
                 alIndexToSampleIDMapping(8) = aclsSADAConstants.PREVIOUSDESIGN
             End If
 
-            If alDataType = aclsSADAConstants.QUANT Then
+            ' Pooled sample data are sampled data too and take the same designs.
+            If alDataType = aclsSADAConstants.QUANT Or alDataType = clsDataTypes.PooledSampleData Then
                 If alAnalysisType = aclsSADAConstants.SINGPOINT Then
                     ReDim alIndexToSampleIDMapping(5)
 
