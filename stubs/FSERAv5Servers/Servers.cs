@@ -252,7 +252,7 @@ namespace FSERAv5Servers
         /// for; the program sets it late-bound.</summary>
         public DAO.Recordset TableOfToxicologicalProfiles { get; set; }
 
-        /// <summary>One PRG per toxicological index, into adPRGs from index 1 (called late-bound). A
+        /// <summary>One PRG per toxicological index, into adPRGs from index 1. A
         /// PRG is the target risk (or hazard index) over the risk of a unit concentration, which
         /// rests on the contaminant's toxicity values (slope factors, reference doses) and the
         /// scenario's exposure parameters (intake rates, frequencies, durations, body weights). The
