@@ -8,7 +8,7 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Module modGraphicFunctionsLibrary
     ''' <summary>
-    ''' Returns True only for the listed picture types; any other type returns False. For variograms
+    ''' Returns True for the listed picture types and this program's data view maps. For variograms
     ''' the result depends on the sampling design and on hard data being present.
     ''' </summary>
     Public Function ContainsDataValues(ByRef alPictureContent As Integer, ByRef abSADAFileHasHardData As Boolean, ByRef alSamplingChoice As Integer, ByRef alChemicalId As Integer) As Boolean
@@ -62,6 +62,10 @@ Partial Module modGraphicFunctionsLibrary
                 ContainsDataValues = True
             Case lclsPictureTypes.VarioFirstRun, lclsPictureTypes.VarioCutoffRun
                 ContainsDataValues = True
+            Case Else
+                ' This program's own pictures drawn from the data points (its data view maps, the
+                ' empty site map aside) hold point values; the names above are none of them.
+                ContainsDataValues = alPictureContent <> clsPictureTypes.EmptyPlotMap And IsaDataViewMap(alPictureContent, alSamplingChoice)
         End Select
 
 
