@@ -186,8 +186,9 @@ ErrHand:
 	
 	
 	''' <summary>
-	''' Returns the text after the last backslash, or the whole input when there is none. An input
-	''' ending in a backslash gives an empty string. For example "C:\a\b.txt" gives "b.txt".
+	''' Returns the text after the last backslash or slash (a file dialog's path under Mono), or the
+	''' whole input when there is none. An input ending in one gives an empty string. For example
+	''' "C:\a\b.txt" gives "b.txt".
 	''' </summary>
 	Public Function FileNameWithPathStrippedOff(ByRef asFullFileLocation As String) As String
 		
@@ -201,7 +202,7 @@ ErrHand:
 		sfilename = asFullFileLocation
 		llPosition = Len(asFullFileLocation)
 		For l = llPosition To 1 Step -1
-			If Mid(asFullFileLocation, l, 1) = "\" Then
+			If Mid(asFullFileLocation, l, 1) = "\" Or Mid(asFullFileLocation, l, 1) = "/" Then
 				sfilename = Right(asFullFileLocation, llPosition - l)
 				Exit For
 			End If
@@ -237,8 +238,8 @@ ErrHand:
 		
 	End Function
 	''' <summary>
-	''' Here the trailing backslash is kept: "C:\a\b.txt" gives "C:\a\". Input without a backslash
-	''' is returned unchanged.
+	''' Here the trailing backslash (or slash) is kept: "C:\a\b.txt" gives "C:\a\". Input without
+	''' one is returned unchanged.
 	''' </summary>
 	Public Function PathWithFileNameStrippedOff(ByRef asFullFileLocation As String) As String
 		
@@ -253,7 +254,7 @@ ErrHand:
 		sFilePath = asFullFileLocation
 		llPosition = Len(asFullFileLocation)
 		For l = llPosition To 1 Step -1
-			If Mid(asFullFileLocation, l, 1) = "\" Then
+			If Mid(asFullFileLocation, l, 1) = "\" Or Mid(asFullFileLocation, l, 1) = "/" Then
 				sFilePath = Left(asFullFileLocation, l)
 				Exit For
 			End If
