@@ -13,6 +13,6 @@ export MONO_IOMAP=all
 # A test stopped by a modal message box would wait forever: the run is bounded.
 status=0
 timeout 1500 xvfb-run -a -s "-screen 0 1400x1000x24" mono "$xunit" "${tests[@]}" -noshadow -nocolor | tee /tmp/sada5-tests.log || status=$?
-sed -nE 's/.*Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+).*/\1 \2 \3 \4/p' /tmp/sada5-tests.log |
+sed -nE 's/.*Total: +([0-9]+), Errors: +([0-9]+), Failed: +([0-9]+), Skipped: +([0-9]+).*/\1 \2 \3 \4/p' /tmp/sada5-tests.log |
   awk '{t+=$1; e+=$2; f+=$3; s+=$4} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, f+e, s}'
 exit $status
