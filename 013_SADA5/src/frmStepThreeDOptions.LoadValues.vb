@@ -149,7 +149,7 @@ Partial Public Class frmStepThreeDOptions
                 liPointSize = .PointSize_Pixels
                 loadPointSizesComboBox(CInt(cview3d.getSee3D.getMaximumPointSize), liPointSize)
             End With
-            LoadTextBoxValue(cview3d, index_txt_DataPoints_PointSize_Pixels)
+            LoadTextBoxValue((cview3d), index_txt_DataPoints_PointSize_Pixels)
         End If
 
         bEnabled = Not currentlySelectedPointGroup Is Nothing
