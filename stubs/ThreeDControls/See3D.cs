@@ -74,6 +74,7 @@ namespace ThreeDControls
         {
             grid.Setup(numberXValues, numberYValues, xBegin, yBegin, xDelta, yDelta, zvalues, bInterpretPositiveZasNegativeZ);
             view.SetMinandMaxValuetoViewQuietly(ref dMintoView, ref dMaxtoView);
+            view.Clipping.Start(grid.xMin, grid.yMin, grid.zMin);
             if (bUpdateViewToDefault && !bRetainCurrentView) view.SetViewtoDefault();
             values = include = remediation = null;
             AskForMissingArrays();

@@ -121,6 +121,7 @@ namespace ThreeDControls
         public clsText3DOpenGL getClsText3DOpenGL() => ByName.Wrap<clsText3DOpenGL>(text);
 
         internal Text3D Text => text;
+        internal ClippingPlanes Clipping => clipping;
 
         public void SetMinandMaxValuetoViewQuietly(ref double dNewMinValuetoView, ref double dNewMaxValuetoView)
         {
@@ -281,6 +282,18 @@ namespace ThreeDControls
         private readonly double[,] planes = new double[6, 4];
         private readonly bool[] enabled = new bool[6];
         private readonly CLIP_WHICH_SIDE[] sides = { CLIP_WHICH_SIDE.LowerSide, CLIP_WHICH_SIDE.LowerSide, CLIP_WHICH_SIDE.LowerSide, CLIP_WHICH_SIDE.LowerSide, CLIP_WHICH_SIDE.LowerSide, CLIP_WHICH_SIDE.LowerSide };
+
+        /// <summary>A new grid: the x, y and z planes (0 to 2) lie across their axis at the grid's low edge.</summary>
+        internal void Start(double x, double y, double z)
+        {
+            double[] at = { x, y, z };
+            for (int i = 0; i < 3; i++)
+            {
+                planes[i, 0] = planes[i, 1] = planes[i, 2] = 0;
+                planes[i, i] = 1;
+                planes[i, 3] = -at[i];
+            }
+        }
 
         public void set_whichSideToClip(ref CLIP_PLANES whichPlane, ref CLIP_WHICH_SIDE side) => sides[(int)whichPlane] = side;
         public CLIP_WHICH_SIDE whichSideToClip(ref CLIP_PLANES whichPlane) => sides[(int)whichPlane];
