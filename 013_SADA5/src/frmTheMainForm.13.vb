@@ -36,6 +36,7 @@ Partial Friend Class frmTheMainForm
         If bSelectDataOkay = True Then
             gclsAnalysisTypes.Setup(3) = True
             gclsAnalysisTypes.SelectedAnalysis = 3
+            gclsSelectionState.AnalysisType = 3
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
         End If
         ' Any change in risk set-up that would affect the automatic documentation disables adding
