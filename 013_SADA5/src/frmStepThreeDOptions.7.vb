@@ -823,6 +823,8 @@ Partial Public Class frmStepThreeDOptions
         'Control all of the objects with regards to their Parent form
         'and position_______________________________
 
+        ' Each tab page gets its window before its frame goes in, so the frame's window is put inside it (Mono).
+        For Each tp As TabPage In New TabPage() {tabBasicOptions, tabHinges, TabClippingPlanes_PlanarOnly, tabLabels, tabViews, TabScaling, TabDataPoints, TabElevationGrids, Tab2DValueGrids, TabMirrors, TabAxes, TabPerspective, TabRotation, TabTranslation, tabClippingPlanes_Other} : tp.Handle.ToString() : Next
         tabBasicOptions.Controls.Add(frameControl(i_Frame_BasicOptions))
         ' Each frame fills its tab. The tabs show in the order of the TabPages.Add calls below.
         frameControl(i_Frame_BasicOptions).Dock = Windows.Forms.DockStyle.Fill
