@@ -10,7 +10,9 @@ Partial Module modGraphicFunctionsLibrary
     ''' aclsGeospatialParameters with the layer tops as its Z levels. The viewer asks the map viewer
     ''' for the block values of the current picture (its NeedArrays events) once the grid is set;
     ''' point pictures pass a single block spanning the data, which holds no values
-    ''' (abTheGridHoldsModelValues False). Saved views go to the open workspace file.
+    ''' (abTheGridHoldsModelValues False). The workspace's elevation models go to the viewer as
+    ''' elevation grids, one value per block centre, under their model names. Saved views go to
+    ''' the open workspace file.
     ''' </summary>
     Public Sub UseTheThreeDViewer(ByRef alPictureContent As Integer, ByRef aTheMap As clsMapStructure, ByRef abTheGridHoldsModelValues As Boolean, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef adPointValues() As Double, ByRef abIncludePoint() As Boolean, ByRef adX() As Double, ByRef adY() As Double, ByRef adZ() As Double, ByRef acolElevationModels As colElevationModels, ByRef aclsSiteBoundaries As clsDataSpatialExtent, ByRef adbSADAFile As DAO.Database)
 
@@ -34,6 +36,13 @@ Partial Module modGraphicFunctionsLibrary
         Dim lsGroupName As String = "Default"
         Dim lbEnsureTable As Boolean = True
         Dim lclsLayer As clsLayer
+        Dim lclsElevation As clsSimpleSpatialModelResult
+        Dim lobjSee3D As ThreeD.See3D
+        Dim ldElevations(,) As Double
+        Dim llRow As Integer
+        Dim llColumn As Integer
+        Dim llColor As Integer = RGB(160, 120, 80)
+        Dim lbUpdateDisplayNow As Boolean = False
 
         If aTheMap.The3dViewer Is Nothing Then Exit Sub
         lobjViewer = aTheMap.The3dViewer
@@ -92,6 +101,31 @@ Partial Module modGraphicFunctionsLibrary
         lbRetainCurrentView = Not gbUseDefaultThreeDView
 
         lobjViewer.setupGrid(llNumberOfX, llNumberOfY, ldXBegin, ldYBegin, ldXDelta, ldYDelta, ldZLevels, ldMinimumToView, ldMaximumToView, lbTreatZAsDepth, lbRetainCurrentView, lbUpdateViewToDefault, ldTwiddle, ldTwiddle, ldTwiddle)
+
+        ' The elevation models, each as a grid of its block values (layer 1) at the block centres.
+        If acolElevationModels Is Nothing Then Exit Sub
+        lobjSee3D = aTheMap.The3dViewer.getCView3D.getSee3D
+        For Each lclsElevation In acolElevationModels
+            lclsElevation.RecoverModelResults(adbSADAFile)
+            If lclsElevation.ModelResultsHaveBeenRecovered Then
+                With lclsElevation.BasicParameters.GridDefinition
+                    llNumberOfX = .NumberOfX
+                    llNumberOfY = .NumberOfY
+                    ldXDelta = .XSize
+                    ldYDelta = .YSize
+                    ldXBegin = .Xbegin + ldXDelta / 2
+                    ldYBegin = .Ybegin + ldYDelta / 2
+                    ReDim ldElevations(llNumberOfX - 1, llNumberOfY - 1)
+                    For llColumn = 1 To llNumberOfX
+                        For llRow = 1 To llNumberOfY
+                            ldElevations(llColumn - 1, llRow - 1) = lclsElevation.ModelResults(.BlockLocationInSingleArrayGivenRowAndColumnID(1, llRow, llColumn))
+                        Next llRow
+                    Next llColumn
+                End With
+                lsText = lclsElevation.BasicParameters.ModelResultsName
+                lobjSee3D.addReplaceElevationGrid(lsText, llNumberOfX, ldXBegin, ldXDelta, llNumberOfY, ldYBegin, ldYDelta, ldElevations, llColor, lbUpdateDisplayNow)
+            End If
+        Next lclsElevation
 
     End Sub
 

@@ -1,6 +1,6 @@
 // Stands in for the 3D viewer ActiveX control (CLSID B6D52D18-B5B9-40FA-AA79-1D9B867F4662), the
 // ocx behind AxThreeD.AxSee3D. Nothing is rendered: it keeps what the program passes (the block
-// grid, the block values, the sample points, the GIS layers, the titles), hands out the view and
+// grid, the block values, the sample points, the elevation grids, the GIS layers, the titles), hands out the view and
 // the other viewer objects keeping their values, saves and loads views, and raises NeedArrays,
 // NeedValueAndIncludeArrays or NeedValueArray when it lacks block values to show (after a new
 // grid, or when asked to update the plot).
@@ -26,7 +26,7 @@ namespace ThreeDControls
         private readonly PictureBox picture = new PictureBox();
         private readonly View3D view;
         private readonly BlockGrid grid = new BlockGrid();
-        private readonly NoGrids elevationGrids = new NoGrids();
+        private readonly ElevationGridList elevationGrids = new ElevationGridList();
         private readonly NoGrids valueGrids = new NoGrids();
         private readonly PointGroupList pointGroups = new PointGroupList();
         private readonly GISLayers gisLayers = new GISLayers();
@@ -112,6 +112,15 @@ namespace ThreeDControls
         public void addPointsSpecifyInclude(ref Array X, ref Array Y, ref Array Z, ref Array Value, ref bool bTreatZAsDepth, ref Array bIncludePoint, ref string groupName)
         {
             pointGroups.Add(new PointGroupState(groupName, X, Y, Z, Value, bTreatZAsDepth, bIncludePoint));
+        }
+
+        /// <summary>An elevation grid: one added under an existing name replaces it.</summary>
+        public CElevationGrid addReplaceElevationGrid(ref string gridName, ref int numberXValues, ref double xBegin, ref double x_Delta, ref int numberYValues, ref double yBegin, ref double y_Delta, ref Array elevationData_2D, ref int theColor, ref bool updateDisplayNow)
+        {
+            var grid = new ElevationGridState(gridName, numberXValues, xBegin, x_Delta, numberYValues, yBegin, y_Delta, elevationData_2D, theColor);
+            elevationGrids.Add(grid);
+            if (updateDisplayNow) picture.Invalidate();
+            return ByName.Wrap<CElevationGrid>(grid);
         }
 
         public clsGISStructurePrint AddGISLayer(ref clsGISStructurePrint clsGIS, ref string Key, ref bool bReDrawImmediatelY)
@@ -246,13 +255,72 @@ namespace ThreeDControls
         }
     }
 
-    /// <summary>Elevation grids and 2D value grids (CElevationGrids, CValueGrid2Ds): the program
-    /// adds none, so the list stays empty.</summary>
+    /// <summary>2D value grids (CValueGrid2Ds): the program adds none, so the list stays empty.</summary>
     public class NoGrids
     {
         public void getGridNames(ref Array gridNames) => gridNames = new[] { "" };
         public object getGrid(ref string gridName) => null;
         public void deleteGrid(ref string gridName) { }
+    }
+
+    /// <summary>An elevation grid (CElevationGrid): values over nx by ny points from (xBegin,
+    /// yBegin), with the colour (OLE), transparency (0 to 1) and visibility the options form sets.</summary>
+    public class ElevationGridState
+    {
+        private bool visible = true;
+
+        public ElevationGridState(string name, int nx, double xBegin, double xDelta, int ny, double yBegin, double yDelta, Array values, int color)
+        {
+            gridName = name;
+            NumberX = nx;
+            XBegin = xBegin;
+            XDelta = xDelta;
+            NumberY = ny;
+            YBegin = yBegin;
+            YDelta = yDelta;
+            Values = values;
+            theColor = color;
+        }
+
+        public string gridName { get; set; }
+        public int NumberX { get; }
+        public double XBegin { get; }
+        public double XDelta { get; }
+        public int NumberY { get; }
+        public double YBegin { get; }
+        public double YDelta { get; }
+        public Array Values { get; }
+        public int theColor { get; set; }
+        public double transparency { get; set; }
+
+        public bool getIsVisible() => visible;
+        public void setIsVisible(ref bool @bool) => visible = @bool;
+    }
+
+    /// <summary>The elevation grids (CElevationGrids), by name.</summary>
+    public class ElevationGridList
+    {
+        private readonly List<ElevationGridState> grids = new List<ElevationGridState>();
+
+        internal void Add(ElevationGridState grid)
+        {
+            grids.Remove(Find(grid.gridName));
+            grids.Add(grid);
+        }
+
+        private ElevationGridState Find(string name) => grids.Find(g => string.Equals(g.gridName, name, StringComparison.OrdinalIgnoreCase));
+
+        /// <summary>The grids' names, from index 1 (index 0 is left empty).</summary>
+        public void getGridNames(ref Array gridNames)
+        {
+            var names = new List<string> { "" };
+            foreach (ElevationGridState g in grids) names.Add(g.gridName);
+            gridNames = names.ToArray();
+        }
+
+        public object getGrid(ref string gridName) => ByName.Wrap<CElevationGrid>(Find(gridName));
+
+        public void deleteGrid(ref string gridName) => grids.Remove(Find(gridName));
     }
 
     /// <summary>A group of sample points with its drawing options (PointGroup).</summary>
