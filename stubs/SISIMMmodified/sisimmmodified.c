@@ -77,13 +77,7 @@ void sisimmmodified(void)
     rng.s = (unsigned long long)gs_num(f);
     gs_read_grid(f, &g);
     gs_line(f, buf);
-    s.noct = (int)gs_num(f);
-    s.r = gs_num(f);
-    v[0] = v[1] = v[2] = 0; v[3] = v[4] = 1; gs_nums(f, v, 5);
-    for (i = 0; i < 3; i++) s.ang[i] = v[i];
-    s.anis[0] = v[3]; s.anis[1] = v[4];
-    v[0] = 0; v[1] = 16; gs_nums(f, v, 2); ndmin = (int)v[0]; ndmax = (int)v[1];
-    nodmax = (int)gs_num(f);
+    gs_read_search(f, &s, &ndmin, &ndmax, &nodmax);
     gs_line(f, buf);
     gs_line(f, buf);
     nc = (int)gs_num(f);

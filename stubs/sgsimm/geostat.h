@@ -180,6 +180,21 @@ static void gs_fix_search(gs_search *s, int *ndmin, int *ndmax, int *nodmax)
     if (*nodmax > GS_MAXNB / 2) *nodmax = GS_MAXNB / 2;
 }
 
+/* The search lines both parameter files hold: octant limit, radius, three angles and two
+   ratios, minimum and maximum data, maximum previously simulated nodes. */
+static void gs_read_search(FILE *f, gs_search *s, int *ndmin, int *ndmax, int *nodmax)
+{
+    double v[5] = {0, 0, 0, 1, 1};
+    int i;
+    s->noct = (int)gs_num(f);
+    s->r = gs_num(f);
+    gs_nums(f, v, 5);
+    for (i = 0; i < 3; i++) s->ang[i] = v[i];
+    s->anis[0] = v[3]; s->anis[1] = v[4];
+    v[0] = 0; v[1] = 16; gs_nums(f, v, 2); *ndmin = (int)v[0]; *ndmax = (int)v[1];
+    *nodmax = (int)gs_num(f);
+}
+
 /* Keeps the nmax nearest candidates (reduced distance <= 1), at most noct per octant. */
 typedef struct { int n, imax, idx[GS_MAXNB]; double d[GS_MAXNB]; int oct[GS_MAXNB]; } gs_nb;
 

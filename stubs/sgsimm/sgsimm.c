@@ -94,13 +94,7 @@ static int sgs_run(sgs_callback cb)
     nsim = (int)gs_num(f);
     gs_read_grid(f, &g);
     ktype = (int)gs_num(f);
-    s.noct = (int)gs_num(f);
-    s.r = gs_num(f);
-    v[0] = v[1] = v[2] = 0; v[3] = v[4] = 1; gs_nums(f, v, 5);
-    for (i = 0; i < 3; i++) s.ang[i] = v[i];
-    s.anis[0] = v[3]; s.anis[1] = v[4];
-    v[0] = 0; v[1] = 16; gs_nums(f, v, 2); ndmin = (int)v[0]; ndmax = (int)v[1];
-    nodmax = (int)gs_num(f);
+    gs_read_search(f, &s, &ndmin, &ndmax, &nodmax);
     v[0] = 1; v[1] = 0; gs_nums(f, v, 2); m.nst = (int)v[0]; m.c0 = v[1];
     if (m.nst > 4) m.nst = 4;
     if (m.nst < 0) m.nst = 0;
