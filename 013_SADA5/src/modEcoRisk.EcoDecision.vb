@@ -4,8 +4,8 @@ Partial Module modEcoRisk
 
     ''' <summary>
     ''' The ecological decision value of one contaminant. A dose-based framework (DecisionBasis 2)
-    ''' takes the contaminant's dose criterion, kept in the EcologicalDoseCriteria column of its
-    ''' "Geospatial Parameters" row (TableIndexer = chemical ID). A benchmark-based framework asks
+    ''' takes the contaminant's dose criterion as the Ecological Framework step keeps it, in
+    ''' gdEcologicalDoseCriteria (by chemical ID). A benchmark-based framework asks
     ''' the ecological benchmark screening for the contaminant's benchmark in the medium, letting the
     ''' user choose the benchmark type when none is chosen yet. abOk is False when no value can be
     ''' had or the user canceled; the result is then -100000.
@@ -19,7 +19,6 @@ Partial Module modEcoRisk
             ByRef abOk As Boolean, _
             ByRef aclsSADAConstants As clsSADAConstants) As Double
 
-        Dim lrsGeospatialParameters As DAO.Recordset
         Dim lIndex As Integer
         Dim ldValue As Double
         Dim lBenchmarkScreening As FSERAv5.EcoBenchmarkScreening
@@ -45,21 +44,13 @@ Partial Module modEcoRisk
             End If
             If alChemicalIndex <= 0 Then Exit Function
 
-            lrsGeospatialParameters = aadoWorkspace.OpenRecordset("Geospatial Parameters")
-            lrsGeospatialParameters.Index = "TableIndexer"
-            lrsGeospatialParameters.Seek("=", alChemicalIndex)
-            If Not lrsGeospatialParameters.NoMatch Then
-                If Not IsDBNull(lrsGeospatialParameters.Fields("EcologicalDoseCriteria").Value) Then
-                    ldValue = lrsGeospatialParameters.Fields("EcologicalDoseCriteria").Value
-                    ' A criterion still holding the missing-value marker was never entered.
-                    If ldValue <> aclsSADAConstants.MissingParameterValue And ldValue > 0 Then
-                        aclsEcoRiskParameters.DoseCriteria = ldValue
-                        GetECORiskDecisionFromTableGivenID = ldValue
-                        abOk = True
-                    End If
-                End If
+            ldValue = gdEcologicalDoseCriteria(alChemicalIndex)
+            ' A criterion still holding the missing-value marker was never entered.
+            If ldValue <> aclsSADAConstants.MissingParameterValue And ldValue > 0 Then
+                aclsEcoRiskParameters.DoseCriteria = ldValue
+                GetECORiskDecisionFromTableGivenID = ldValue
+                abOk = True
             End If
-            lrsGeospatialParameters.Close()
             If Not abOk Then MsgBox("No ecological dose criterion has been entered for " & asContaminantName & IIf(asSpeciesName = "", "", " (" & asSpeciesName & ")") & ".")
         Else
             lsBenchmarkType = aclsEcoRiskParameters.BenchmarkChoice

@@ -173,13 +173,15 @@ Partial Module modGeneralModeling
                     End If
                     If aclsAnalysisTypes.SelectedAnalysis = 3 Then
                         ' Decision basis 1 converts samples to ecological ratios, and basis 2
-                        ' converts them to doses. Any other value leaves PointValues as they were.
+                        ' converts them and the estimated grid to doses. Any other value leaves
+                        ' PointValues as they were.
                         If aclsEcologicalRiskParameters.DecisionBasis = 1 Then
                             ConvertPointValuesToEcologicalRatios(aclsStandardSampleData.SampledValue, aclsDataQueryTools.SADAFile, aclsDataQueryTools.MediaData, asContaminantNames(alChemicalID), aclsEcologicalRiskParameters, aclsResultDocumentation.MapResult.PointValues, False, bEcoUnSuccessful, aclsResultDocumentation)
                         End If
 
                         If aclsEcologicalRiskParameters.DecisionBasis = 2 Then
                             ConvertPointValuesToEcologicalDose(aclsStandardSampleData.SampledValue, aclsDataQueryTools.SADAFile, aclsDataQueryTools.MediaData, asContaminantNames(alChemicalID), aclsResultDocumentation.MapResult.PointValues, False, aclsEcologicalRiskParameters, bEcoUnSuccessful)
+                            If bEcoUnSuccessful Then ConvertPointValuesToEcologicalDose(CType(aclsResultDocumentation.MapResult.RawEstimatedValues.Clone(), Double()), aclsDataQueryTools.SADAFile, aclsDataQueryTools.MediaData, asContaminantNames(alChemicalID), aclsResultDocumentation.MapResult.RawEstimatedValues, False, aclsEcologicalRiskParameters, bEcoUnSuccessful)
                         End If
                     End If
                 End If

@@ -94,6 +94,42 @@ Public Class RiskTests
     End Sub
 
     <Fact>
+    Public Sub ADoseBasedAreaOfConcernTakesTheTypedCriterionAndScreensTheDoses()
+        ' Arsenic 4 at easting 0 and 24 at easting 10: the centres of a 2 x 2 grid of 10-unit blocks.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "arsenic.sda", New String() {"Name,Easting,Northing,Value,Media", "Arsenic,0,0,4,SO", "Arsenic,10,0,24,SO", "Arsenic,0,10,4,SO", "Arsenic,10,10,24,SO"})
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        CloseMessageBoxes(Sub() lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty))
+        SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis = 3
+        SADA5.modGlobalVariables.gclsEcologicalRiskParameters.CommonSpeciesName = "Short-tailed shrew"
+        With SADA5.modGlobalVariables.gclsDataQueryTools
+            Dim lArsenic As Integer = Array.IndexOf(.ContaminantNames, "Arsenic")
+            ' Step 34: based on dose, 0.4 typed; the workspace is not saved.
+            With SADA5.modGlobalVariables.gclsStepForms.SetEcologicalFramework
+                .optEcoDecisionDoseBased.Checked = True
+                .txtDoseCriteria.Text = "0.4"
+                .HalfwayLoadParameters(SADA5.modGlobalVariables.gclsEcologicalRiskParameters, SADA5.modGlobalVariables.gdEcologicalDoseCriteria(lArsenic), New SADA5.clsSADAConstants)
+            End With
+            With SADA5.modGlobalVariables.gcolGeospatialParameters(CStr(lArsenic))
+                .ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NearestNeighbor
+                .GridDefinition.NumberOfX = 2 : .GridDefinition.NumberOfY = 2 : .GridDefinition.Xbegin = -5 : .GridDefinition.Ybegin = -5 : .GridDefinition.XSize = 10 : .GridDefinition.YSize = 10
+                .Layers = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
+            End With
+            SADA5.modGlobalVariables.gclsRemedialDesign.DecisionFrameworkScale = 1
+            Dim lErrorReport As New SADA5.clsErrorReport
+            Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
+            CloseMessageBoxes(Sub() SADA5.modGeneralModeling.DevelopRemedialMap(SADA5.modGlobalVariables.gclsStoredModelResults, SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gclsAnalysisTypes, .ContaminantNames,
+                SADA5.modGlobalVariables.gclsRiskParameters, SADA5.modGlobalVariables.gclsEcologicalRiskParameters, lArsenic, SADA5.modGlobalVariables.gclsRemedialDesign, False, SADA5.modGlobalVariables.glAnalysisIndexes, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis,
+                False, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, .LogTransformed, SADA5.modGlobalVariables.gcolVariographySets, SADA5.modGlobalVariables.gcolGeospatialParameters, lMain.StatusBar1, SADA5.modGlobalVariables.gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign,
+                lErrorReport, New SADA5.frmAdvancedProgress, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, lDocumentation, SADA5.modGlobalVariables.gclsColorPreferencesForVariousItems))
+            Assert.Equal(0, lErrorReport.ErrorID)
+            Assert.Equal(0.4, SADA5.modGlobalVariables.gclsRemedialDesign.TheSingleDecisionGoal)
+            ' The shrew's doses: 0.159377 mg/kg/day at 4 mg/kg, 0.626299 at 24: only the eastern blocks exceed 0.4.
+            Assert.Equal(New Double() {0, 3, 1, 3, 1}, lDocumentation.MapResult.FinalMapValues)
+        End With
+    End Sub
+
+    <Fact>
     Public Sub TheBenchmarkRatiosAreTheConcentrationsOverTheBenchmark()
         Dim lMain As New SADA5.frmTheMainForm
         Dim lMedia As New SADA5.clsMediaData With {.MediaId = 2}
