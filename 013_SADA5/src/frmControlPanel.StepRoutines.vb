@@ -39,11 +39,12 @@ Partial Friend Class frmControlPanel
             Select Case lStepID
                 Case .SetBackGround
                     ' The match is kept per contaminant and written to the Background Matches
-                    ' table, so the choice is saved with the workspace.
+                    ' table, so the choice is saved with the workspace. The background sets the
+                    ' user has included are offered: no analysis registers them.
                     If ChemicalID >= 1 And ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
                         Call GetBackgroundDataMatch(gclsDataQueryTools.ContaminantNames, _
                                                     gclsDataQueryTools.MediaTypeContaminantArray, _
-                                                    gclsDataQueryTools.ContaminantIsIncluded, _
+                                                    gclsDataQueryTools.ContaminantMayBeIncluded, _
                                                     gclsDataQueryTools.NumberOfMediaContaminants(11), _
                                                     glBackGroundMatch(ChemicalID))
                         Call ConstructBackGroundMatchTable(gclsDataQueryTools.SADAFile, gclsDataQueryTools.NumberOfContaminants, gclsDataQueryTools.ContaminantNames, glBackGroundMatch, lbOk)

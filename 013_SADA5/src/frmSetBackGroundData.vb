@@ -19,7 +19,6 @@ Friend Class frmSetBackGroundData
     Private mbAllowUnload As Boolean
 	
 	Public Sub PopulateBackgroundListBox(ByRef asContaminantNames() As String, ByRef alNumberOfBackGroundContaminants As Integer, ByRef alMediaTypeContaminantArray(,) As Integer, ByRef abContaminantIsIncluded() As Boolean, ByRef alComboBoxToContaminantListArray() As Integer)
-		'need to register the background data since we do not store that info in the scenario file
 		Dim objMediaTypes As New clsMediaTypes
         Dim lIndex As Integer
         Dim lBackListCount As Integer

@@ -77,24 +77,23 @@ Public Class MARSSIMTests
         Assert.Contains("24.9615", lsReport)
     End Sub
 
-    <Fact>
-    Public Sub MARSSIMDataAnalysisSetupMatchesTheLockedDesignToTheChosenContaminant()
-        Dim lsFile As String = ImportedWorkspace(msFolder, "soil.sda", New String() {"Name,Easting,Northing,Value,Media", "Cs137,10,10,3.1,SO", "Cs137,90,10,4.2,SO", "Cs137,50,90,3.7,SO", "Lead,10,10,20,SO", "Lead,90,10,100,SO", "Lead,50,90,60,SO"})
+    ''' <summary>Opens the workspace of <paramref name="asDataLines"/>, locks the design MD1 (statistical
+    ''' test <paramref name="alTest"/>) and runs Setup > MARSSIM Data Analysis: <paramref name="asContaminant"/>
+    ''' is chosen for MD1 and OK pressed; the message box that follows is closed.</summary>
+    Private Function SetUpTheMARSSIMAnalysis(ByVal asDataLines As String(), ByVal alTest As Integer, ByVal asContaminant As String) As SADA5.frmTheMainForm
+        Dim lsFile As String = ImportedWorkspace(msFolder, "soil.sda", asDataLines)
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-        Dim lLead As Integer = Array.IndexOf(SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, "Lead")
         ' A locked design, as naming a MARSSIM design leaves it.
-        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
+        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
         lDesign.LockTheDesign()
         SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Add(lDesign)
-        ' Setup > MARSSIM Data Analysis: Lead is chosen for MD1 and OK pressed; the message box that
-        ' follows is closed.
         Dim lTimer As New Timer With {.Interval = 200}
         AddHandler lTimer.Tick, Sub()
                                     For Each lForm As Form In Application.OpenForms
                                         If TypeOf lForm Is SADA5.frmMARSSIMDataAnalysisMatchup AndAlso lForm.Visible Then
                                             With CType(lForm, SADA5.frmMARSSIMDataAnalysisMatchup)
-                                                .lstSoilContaminants.SelectedItem = "Lead"
+                                                .lstSoilContaminants.SelectedItem = asContaminant
                                                 .cmdOK.PerformClick()
                                             End With
                                             Exit For
@@ -107,10 +106,44 @@ Public Class MARSSIMTests
         lTimer.Start()
         lMain.mnuMARSSIMDataAnalysis_Click(Nothing, EventArgs.Empty)
         lTimer.Stop()
+        Return lMain
+    End Function
+
+    <Fact>
+    Public Sub MARSSIMDataAnalysisSetupMatchesTheLockedDesignToTheChosenContaminant()
+        Dim lMain As SADA5.frmTheMainForm = SetUpTheMARSSIMAnalysis(New String() {"Name,Easting,Northing,Value,Media", "Cs137,10,10,3.1,SO", "Cs137,90,10,4.2,SO", "Cs137,50,90,3.7,SO", "Lead,10,10,20,SO", "Lead,90,10,100,SO", "Lead,50,90,60,SO"}, 1, "Lead")
+        Dim lLead As Integer = Array.IndexOf(SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, "Lead")
         Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(5), "the MARSSIM analysis was not set up")
         Assert.Equal(lLead, SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Item("MD1").ChemicalID)
         Assert.True(SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis(lLead))
         Assert.Equal(5, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
         Assert.Equal(SADA5.modGlobalVariables.gclsAnalysisTypes.Name(5), lMain.cmbAnalysisType.Text)
+    End Sub
+
+    <Fact>
+    Public Sub MARSSIMBackgroundStepOffersTheIncludedBackgroundDataSet()
+        ' A WRS design matched to the survey unit's Zinc; the reference area's Zinc is a data set of
+        ' the Background medium, included but matched to no design.
+        SetUpTheMARSSIMAnalysis(New String() {"Name,Easting,Northing,Value,Media", "Zinc,10,10,60,SO", "Zinc,90,10,62,SO", "Zinc,50,90,58,SO", "Zinc,20,20,40,Background", "Zinc,80,20,42,Background"}, 2, "Zinc")
+        Dim lsOffered As String() = Nothing
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If TypeOf lForm Is SADA5.frmSetBackGroundData AndAlso lForm.Visible Then
+                                            lTimer.Stop()
+                                            lsOffered = CType(lForm, SADA5.frmSetBackGroundData).cmbBackGroundData.Items.Cast(Of String)().ToArray()
+                                            CType(lForm, SADA5.frmSetBackGroundData).cmdOK.PerformClick()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        SADA5.modGlobalVariables.ChemicalID = SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Item("MD1").ChemicalID
+        With SADA5.modGlobalVariables.gclsInterview
+            SADA5.modGlobalVariables.gfrmStepsWindow.AStepHasBeenClicked(Enumerable.Range(1, .NumberOfSteps).First(Function(i) .StepID(i) = New SADA5.clsSADAConstants().InterviewSteps.SetBackGround))
+        End With
+        lTimer.Stop()
+        Assert.Equal(New String() {"Zinc", "(none)"}, lsOffered)
+        Assert.Equal(SADA5.modGlobalVariables.gclsDataQueryTools.MediaTypeContaminantArray(11, 1), SADA5.modGlobalVariables.glBackGroundMatch(SADA5.modGlobalVariables.ChemicalID))
     End Sub
 End Class
