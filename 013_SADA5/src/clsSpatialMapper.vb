@@ -1884,8 +1884,9 @@ L0:
     lImageAttributes.SetColorMatrix(lColorMatrix1, Imaging.ColorMatrixFlag.Default, Imaging.ColorAdjustType.Bitmap)
 
 
-    ' The photo is read from the layer's temporary file on every redraw.
-    lImage = Image.FromFile(aclsGISInternal.MyTemporaryFileName)
+    ' The photo is read from the layer's temporary file on every redraw, into a 32-bit ARGB copy:
+    ' libgdiplus darkens a 24-bit picture drawn with the alpha above instead of blending it.
+    lImage = New Bitmap(Image.FromFile(aclsGISInternal.MyTemporaryFileName))
 
     x2 = aclsGISInternal.OrthoQuadData.PinDownLocation.X
     y2 = aclsGISInternal.OrthoQuadData.PinDownLocation.Y

@@ -73,6 +73,7 @@ Partial Friend Class frmControlPanel
                                                          gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, _
                                                          gcolLayerDesigns.CurrentLayerDesign, gclsStepForms, glPictureContent, _
                                                          gclsEnvironmentalPreferences)
+        gclsStepForms.CurrentStepForm.AutoScrollPosition = New System.Drawing.Point(0, 0)
     End Sub
 
     ''' <summary>
