@@ -174,14 +174,16 @@ Public Class clsGeospatialConstants
     ZEqZmaxZLEEqZ1WithProbUser = UseHyperbolicModelForSimulation + 1
   End Enum
   ''' <summary>
-  ''' Spatial models the simulation checks compare with the chosen model. No code ties them to the
-  ''' scheme codes above, so they take codes no scheme has (101 to 108) and match none; direct
-  ''' cokriging is the cokriging scheme the interpolation step passes.
+  ''' Spatial models the simulation checks compare with the chosen model: the independent random
+  ''' field (checked against the normal score model) is Gaussian simulation and the indicator random
+  ''' field indicator simulation, the simulations the simulation step offers; direct cokriging is
+  ''' the cokriging scheme the interpolation step passes. The others are no scheme of this program
+  ''' and take codes no scheme has.
   ''' </summary>
   Public Const SimpleRandomFieldSimulation As Integer = 101
-  Public Const IndependentRandomField As Integer = 102
+  Public Const IndependentRandomField As Integer = GaussianSimulation
   Public Const LocalMeanRandomnFieldSimulation As Integer = 103
-  Public Const IndicatorRandomFieldSimulation As Integer = 104
+  Public Const IndicatorRandomFieldSimulation As Integer = IndicatorSimulation
   Public Const ProbabilityFieldSimulation As Integer = 105
   Public Const DirectCokriging As Integer = Cokriging
   Public Const ElipticalTurningBands2003 As Integer = 107
