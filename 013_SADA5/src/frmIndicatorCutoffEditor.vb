@@ -69,7 +69,7 @@ Friend Class frmIndicatorCutoffEditor
     Private Sub DeleteCutoff(ByRef alCutoffIndex As Integer, _
                              ByRef aclsVariographySet As clsVariographySet)
 
-        aclsVariographySet.DeleteCutoff(aclsVariographySet(alCutoffIndex).Cutoff)
+        aclsVariographySet.DeleteCutoff((aclsVariographySet(alCutoffIndex).Cutoff))
 
     End Sub
 

@@ -311,21 +311,19 @@ ErrHandler:
             Next liBinIndex
 
             ' Each entry counts the valid values strictly below that bin's start, so these are
-            ' cumulative counts; bin 1 starts at the minimum, so its count is always 0.
+            ' cumulative counts; bin 1 starts at the minimum, so its count is always 0. The top bin
+            ' starts at the maximum, so its entry counts every valid value, each one at the maximum
+            ' included.
             For liBinIndex = 1 To alNumberOfIncrements
                 ldGreaterthanXArray(liBinIndex) = 0
                 For liIndex = 1 To livDataNumber
                     If ldDataArray(liIndex) <> NODATA Then
-                        If ldDataArray(liIndex) < adTheBins(liBinIndex) Then
+                        If ldDataArray(liIndex) < adTheBins(liBinIndex) Or liBinIndex = alNumberOfIncrements Then
                             ldGreaterthanXArray(liBinIndex) = ldGreaterthanXArray(liBinIndex) + 1
                         End If
                     End If
                 Next liIndex
             Next liBinIndex
-            ' The top bin starts exactly at the maximum, and the counts above use a strict "<", so
-            ' the maximum itself is never counted; this adds one for it to the last cumulative
-            ' count.
-            ldGreaterthanXArray(alNumberOfIncrements) = ldGreaterthanXArray(alNumberOfIncrements) + 1
             ' Frequency of bin i is the number of values from its own start up to the next bin
             ' start, so the top bin, which starts at the maximum, stays 0. Example: data 1,2,3,4
             ' with 4 increments gives bins 1,2,3,4, cumulative counts 0,1,2,4 and frequencies

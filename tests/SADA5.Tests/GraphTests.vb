@@ -23,9 +23,10 @@ Public Class GraphTests
 
     <Fact>
     Public Sub HistogramBarsHoldTheirIntervalsAndTicksStandAtTheirValues()
-        ' Seven values over 0..9: ten bins start 1 apart, so the nine intervals [0,1) .. [8,9] hold
-        ' 1, 2, 3, 0, 0, 0, 0, 0 and 1 values, and the tenth bin, which starts at the maximum, none.
-        Dim lsFile As String = ImportedWorkspace(msFolder, "lead.sda", New String() {"Name,Easting,Northing,Value", "Lead,10,10,0", "Lead,20,10,1", "Lead,30,10,1.5", "Lead,10,20,2", "Lead,20,20,2.5", "Lead,30,20,2.9", "Lead,10,30,9"}, "Lead")
+        ' Nine values over 0..9, three of them tied at the maximum: ten bins start 1 apart, so the
+        ' nine intervals [0,1) .. [8,9] hold 1, 2, 3, 0, 0, 0, 0, 0 and 3 values, and the tenth bin,
+        ' which starts at the maximum, none.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "lead.sda", New String() {"Name,Easting,Northing,Value", "Lead,10,10,0", "Lead,20,10,1", "Lead,30,10,1.5", "Lead,10,20,2", "Lead,20,20,2.5", "Lead,30,20,2.9", "Lead,10,30,9", "Lead,20,30,9", "Lead,30,30,9"}, "Lead")
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         lMain.ShowHistogramMenu_Click(Nothing, EventArgs.Empty)
@@ -35,7 +36,7 @@ Public Class GraphTests
         For i As Integer = 1 To 10
             lCounts(i - 1) = CInt(lGraph.YValues(1, i))
         Next
-        Assert.Equal(New Integer() {1, 2, 3, 0, 0, 0, 0, 0, 1, 0}, lCounts)
+        Assert.Equal(New Integer() {1, 2, 3, 0, 0, 0, 0, 0, 3, 0}, lCounts)
 
         ' Tick i of n stands i/n of the way from the plot origin to the axis end: the x ticks below
         ' the x axis, the y ticks left of the y axis.

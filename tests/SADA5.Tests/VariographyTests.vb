@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' Correlation modeling's autofit: the spherical, exponential and Gaussian models are fitted to
-''' the experimental semivariogram and the best fit is kept as the first correlation structure.
+''' the experimental semivariogram and the best fit is kept as the first correlation structure;
+''' the indicator cutoff editor.
 ''' </summary>
 Public Class VariographyTests
     <Fact>
@@ -19,5 +20,40 @@ Public Class VariographyTests
         Assert.InRange(lCutoff.CorrelationFirst.MajorRange, 25.0, 40.0)
         Assert.Equal(lCutoff.CorrelationFirst.MajorRange, lCutoff.CorrelationFirst.MinorRange)
         Assert.InRange(lCutoff.Nugget, 1.5, 2.5)
+    End Sub
+
+    <Fact>
+    Public Sub TheCutoffEditorDeletesTheChosenCutoffAndTheOthersKeepTheirModels()
+        ' Cutoffs 5, 57.17, 63.39 and 67.05, each with a nugget of its own (1, 2, 3, 4).
+        Dim lSet As New SADA5.clsVariographySet
+        Dim lCutoffs() As Double = {5, 57.17, 63.39, 67.05}
+        For lIndex As Integer = 0 To 3
+            Dim lCutoff As New SADA5.clsVariographyCutoff
+            lCutoff.ReSetClass(-999, 2)
+            lCutoff.Cutoff = lCutoffs(lIndex)
+            lCutoff.Nugget = lIndex + 1
+            lSet.AddIndicatorCutoff(lCutoff)
+        Next
+        ' The editor shows the set with its first row chosen: Delete, Yes to the question, then OK.
+        Dim lEditor As New SADA5.frmIndicatorCutoffEditor
+        AddHandler lEditor.Shown, Sub()
+                                      lEditor.cmdDelete.PerformClick()
+                                      lEditor.cmdOk.PerformClick()
+                                  End Sub
+        Dim lTimer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+                                        If lForm.GetType().Name.Contains("MessageBox") Then
+                                            AllControls(lForm).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "Yes").PerformClick()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        lEditor.ShowCutoffEditor(lSet, New Double() {0, 1}, New Double() {0, 1}, New Double() {0, 0}, New Double() {0, 10}, New Boolean() {False, True}, False)
+        lTimer.Stop()
+        Assert.Equal(3, lSet.IndicatorTransformCount())
+        Assert.Equal(New Double() {57.17, 63.39, 67.05}, {lSet(1).Cutoff, lSet(2).Cutoff, lSet(3).Cutoff})
+        Assert.Equal(New Double() {2, 3, 4}, {lSet(1).Nugget, lSet(2).Nugget, lSet(3).Nugget})
     End Sub
 End Class
