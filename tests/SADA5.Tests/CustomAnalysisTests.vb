@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 ''' <summary>
 ''' Setup > Custom: a custom analysis made from a csv of screening values.
 ''' </summary>

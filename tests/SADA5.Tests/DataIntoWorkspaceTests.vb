@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 ''' <summary>
 ''' Data into a workspace that holds data: Data > Import Sampled Data appends a second data set, and
 ''' Data > Data Set Management > Edit sampled data table marks a bad value in its own cell and writes

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' Modal dialogs that end with Me.Hide(): the program's windows can be used again afterwards.

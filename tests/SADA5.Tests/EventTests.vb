@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Reflection
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' Events a user walks in the steps window: the site setup's Apply redraws the base picture and

@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.ComponentModel
-Imports System.Windows.Forms
 ''' <summary>
 ''' Export To Excel (the information window's and the polygon area report's toolbar): the grid's
 ''' captions and cells go to a workbook, written out as a CSV file by the Excel stand-in.

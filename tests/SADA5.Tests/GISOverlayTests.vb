@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Drawing
-Imports System.Windows.Forms
 ''' <summary>
 ''' Photo overlays (Set GIS overlays): a picture added as a layer is drawn on the map, and two-point
 ''' georeferencing turns and scales it about its pin.

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Drawing
 ''' <summary>
 ''' The map viewer's graphs: Statistics > Show Histogram on a workspace of known values, imported
 ''' from the command line (dfe).

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' MARSSIM: the survey unit design the program asks of the risk library (CalculateMARSSIMSampleDesign),

@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Linq
-Imports System.Windows.Forms
 ''' <summary>
 ''' Reports: the Report Manager opens an existing page as the current report, and a result written
 ''' while the Report Viewer is hidden is added to what the report already holds.

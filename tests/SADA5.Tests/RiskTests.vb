@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 ''' <summary>
 ''' The risk analyses: Setup, Ecological Risk registers a workspace's soil contaminants; the
 ''' ecological daily dose, benchmark ratios and benchmark decision value.

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Windows.Forms
 ''' <summary>
 ''' Develop sample design: the Area of Concern Boundary design places its new samples on the edge
 ''' of the area whose nearest-neighbour map exceeds the decision goal.

@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.ComponentModel
-Imports System.Windows.Forms
 ''' <summary>
 ''' Save To File (the information window's and the polygon area report's toolbar): the grid goes to
 ''' the csv file chosen in the save dialog, whose path is written with slashes under Mono.

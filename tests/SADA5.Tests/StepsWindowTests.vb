@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Reflection
-Imports System.Windows.Forms
 ' The program keeps its state in globals and forms: its tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

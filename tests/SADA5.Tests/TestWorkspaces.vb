@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Diagnostics
-Imports System.Windows.Forms
 ''' <summary>
 ''' What the tests share: a workspace of data imported from the command line as an import
 ''' descriptor does it (dfe), and the controls of a dialog the tests answer.

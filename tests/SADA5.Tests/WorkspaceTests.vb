@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Diagnostics
 ''' <summary>
 ''' Workspace files through the program's own code: a blank workspace made from the command line
 ''' (" efc") or with New (SetUpNewBlankFile), then opened again; data imported from the command line
