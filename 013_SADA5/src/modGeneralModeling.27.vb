@@ -354,6 +354,8 @@ DevelopAnalyteAndCoAnalyteData_ErrorHandler:
         clsStandardSampleData = aclsInformationSet.StandardSampledData
         lInitialPrecision = 18
         ' The map uses the sample include flags, so excluded samples are not drawn.
+        Call DetermineDataInclusion(clsStandardSampleData.Easting, clsStandardSampleData.Northing, clsStandardSampleData.Depth, clsStandardSampleData.Include, acolLayers, aclsDataQueryTools.MediaData.MediaId, aclsErrorReport, False)
+        If aclsErrorReport.ErrorID <> 0 Then Exit Sub
         aclsResultDocumentation.MapResult.IncludePoint = clsStandardSampleData.Include
         'Set the cursor.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -406,6 +408,7 @@ DevelopAnalyteAndCoAnalyteData_ErrorHandler:
                     abOk = False
                     Exit Sub
                 End If
+                aclsResultDocumentation.MapResult.IncludePoint = clsStandardSampleData.Include
             Else
                 'Take action to sum the total point risk for the chemical under consideration.
                 aclsComputationalHealthModel = New FSERAv5.HumanHealthModelClass

@@ -129,6 +129,36 @@ Public Class RiskTests
     End Sub
 
     <Fact>
+    Public Sub ThePointRiskMapAfterAnAreaOfConcernMapIncludesTheSamples()
+        ' The area of concern map leaves the samples' include flags off (its picture includes no points).
+        ADoseBasedAreaOfConcernTakesTheTypedCriterionAndScreensTheDoses()
+        SADA5.modGlobalVariables.gclsEcologicalRiskParameters.BenchmarkChoice = "Region 5 ESL"
+        Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
+        Dim lbOk As Boolean
+        ' The ratio map asks for the benchmark: Region 5 ESL is preselected and OK pressed.
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If lForm.Text = "Benchmark Type" AndAlso lForm.Visible Then
+                                            lForm.DialogResult = DialogResult.OK
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        With SADA5.modGlobalVariables.gclsDataQueryTools
+            SADA5.modGeneralModeling.DevelopTotalPointRiskMap(SADA5.modGlobalVariables.gclsDataQueryTools, Array.IndexOf(.ContaminantNames, "Arsenic"), .ContaminantNames, SADA5.modGlobalVariables.gclsAnalysisTypes, .NumberOfMediaContaminants(.MediaData.MediaId), .LogTransformed, .MediaTypeContaminantArray,
+                SADA5.modGlobalVariables.glAnalysisIndexes, .ContaminantIsIncluded, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, False, SADA5.modGlobalVariables.gclsRiskParameters, "Arsenic", SADA5.modGlobalVariables.gclsEcologicalRiskParameters,
+                SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, SADA5.modGlobalVariables.gcolGeospatialParameters, lbOk, New SADA5.clsErrorReport, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, lDocumentation)
+        End With
+        lTimer.Stop()
+        Assert.True(lbOk)
+        ' The four samples are in the site, at their ratios to arsenic's 5.7 mg/kg.
+        Assert.Equal(New Boolean() {False, True, True, True, True}, lDocumentation.MapResult.IncludePoint)
+        Assert.Equal(24 / 5.7, lDocumentation.MapResult.PointValues(2), 6)
+    End Sub
+
+    <Fact>
     Public Sub TheBenchmarkRatiosAreTheConcentrationsOverTheBenchmark()
         Dim lMain As New SADA5.frmTheMainForm
         Dim lMedia As New SADA5.clsMediaData With {.MediaId = 2}
