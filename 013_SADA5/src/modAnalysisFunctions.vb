@@ -240,6 +240,9 @@ errhandler:
             Call CreateAnalysisAssociationTable(adbSADAFile, aclsAnalysisTypes.Name(5) & " Indexes", asContaminantNames, asCasNumbers, _
                                                 abContaminantIsRegisteredForMARSSIMAnalysis, _
                                                 alAnalysisIndexes, UBound(asContaminantNames) - 13, abOk)
+            ' The designs' matches (ChemicalID) are stored with them, for the library to find a
+            ' contaminant's design.
+            Call ConstructMARSSIMDesignNamesTable(adbSADAFile, acolMARSSIMSampleDesigns, abOk, clsConstants.DataManagementConstants.TableNameForLockedMARSSIMParameters)
 
             Call RegisterAllResultsForAnAnalysisType(adbSADAFile, aclsAnalysisTypes.Name(5), alMediaType, abContaminantIsRegisteredForMARSSIMAnalysis)
 

@@ -1,6 +1,7 @@
 // Stands in for the risk library's MARSSIM server (MARSSIMClass): the final status survey tests of
 // NUREG-1575 (MARSSIM) chapter 8, the Sign test and the Wilcoxon rank sum test, computed here; the
-// survey unit design is in MARSSIMDesign.cs. The library's stored parameters are not rebuilt.
+// survey unit design is in MARSSIMDesign.cs. The library's own stored parameters are not rebuilt:
+// the parameters asked of it are those of the workspace's locked designs.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -18,10 +19,33 @@ namespace FSERAv5Servers
         /// <summary>The grid area of the last design made (0 before one).</summary>
         public double HotSpotGridArea => hotSpotGridArea;
 
-        /// <summary>No parameters of the library's own are stored: none are found.</summary>
+        /// <summary>The parameters of the locked design that Setup > MARSSIM Data Analysis matched to
+        /// the contaminant: the design's ChemicalID in [MARSSIM Design Names] is the row
+        /// (TableIndexer) of the contaminant in [MARSSIM Data Analysis Indexes]. None are found for
+        /// a contaminant matched to no design.</summary>
         public void GetMARSSIMParameters(ref DAO.Database adbDataBase, ref string asContaminantSelected, ref double adDCGLw, ref double adDCGLemc, ref double adLBGR, ref double adSigma, ref double adAlpha, ref double adBeta, ref bool abProceed)
         {
             abProceed = false;
+            var matched = new HashSet<int>();
+            DAO.Recordset indexes = adbDataBase.OpenRecordset("MARSSIM Data Analysis Indexes");
+            for (; !indexes.EOF; indexes.MoveNext())
+                if (Convert.ToBoolean(indexes.Fields["Officially Assigned"].Value) && Convert.ToString(indexes.Fields["Assigned Contaminant Names"].Value) == asContaminantSelected)
+                    matched.Add(Convert.ToInt32(indexes.Fields["TableIndexer"].Value));
+            indexes.Close();
+            DAO.Recordset designs = adbDataBase.OpenRecordset("MARSSIM Design Names");
+            for (; !designs.EOF; designs.MoveNext())
+                if (Convert.ToBoolean(designs.Fields["Locked"].Value) && matched.Contains(Convert.ToInt32(designs.Fields["ChemicalID"].Value)))
+                {
+                    adDCGLw = Convert.ToDouble(designs.Fields["DCGL"].Value);
+                    adDCGLemc = Convert.ToDouble(designs.Fields["DCGLemc"].Value);
+                    adLBGR = Convert.ToDouble(designs.Fields["LBGR"].Value);
+                    adSigma = Convert.ToDouble(designs.Fields["Sigma"].Value);
+                    adAlpha = Convert.ToDouble(designs.Fields["Alpha"].Value);
+                    adBeta = Convert.ToDouble(designs.Fields["Beta"].Value);
+                    abProceed = true;
+                    break;
+                }
+            designs.Close();
         }
 
         /// <summary>The Sign test of the survey unit's measurements adSurveyData(1..n) against

@@ -83,8 +83,8 @@ Public Class MARSSIMTests
         Dim lsFile As String = ImportedWorkspace(msFolder, "soil.sda", asDataLines)
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-        ' A locked design, as naming a MARSSIM design leaves it.
-        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
+        ' A locked Class II design (DCGLw 60), as naming a MARSSIM design leaves it.
+        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .Classification = 1, .DCGL = 60, .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
         lDesign.LockTheDesign()
         SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Add(lDesign)
         Dim lTimer As New Timer With {.Interval = 200}
@@ -117,6 +117,27 @@ Public Class MARSSIMTests
         Assert.True(SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis(lLead))
         Assert.Equal(5, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
         Assert.Equal(SADA5.modGlobalVariables.gclsAnalysisTypes.Name(5), lMain.cmbAnalysisType.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SignTestVsDecisionCriteriaUnderTheMARSSIMAnalysisTakesTheMatchedDesignsDCGLw()
+        Dim lMain As SADA5.frmTheMainForm = SetUpTheMARSSIMAnalysis(New String() {"Name,Easting,Northing,Value,Media", "Lead,10,10,20,SO", "Lead,90,10,100,SO", "Lead,50,90,50,SO"}, 1, "Lead")
+        ' Lead chosen under the analysis makes its design the current one; the goal's message box is closed.
+        SADA5.modGlobalVariables.gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign = SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Item("MD1")
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If lForm.GetType().Name.Contains("MessageBox") Then
+                                            lForm.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        lMain.mnuSignTest_Click(Nothing, EventArgs.Empty)
+        lTimer.Stop()
+        Assert.Equal(60.0, SADA5.modGlobalVariables.gclsRemedialDesign.TheSingleDecisionGoal)
+        Assert.Equal("Your DCGLw is currently 60", SADA5.modGlobalVariables.gclsRemedialDesign.DecisionGoalDescription)
     End Sub
 
     <Fact>
