@@ -150,7 +150,7 @@ Partial Class frmStepCost
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.AutoScroll = True
         Me.BackColor = System.Drawing.Color.White
-        Me.ClientSize = New System.Drawing.Size(140, 582)
+        Me.ClientSize = New System.Drawing.Size(424, 582)
         Me.Controls.Add(Me.cmdHelp)
         Me.Controls.Add(Me.CostInformationFrame)
         Me.Cursor = System.Windows.Forms.Cursors.Default
