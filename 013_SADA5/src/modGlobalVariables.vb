@@ -454,6 +454,8 @@ Module modGlobalVariables
         gclsPictureProperties = New clsPictureProperties
         gclsPictureProperties.ThePictureIsZoomed = False
         glPictureContent = Nothing
+        ' The map keeps the points of the last picture that set them; the next project starts with none.
+        TheMap.NumberOfData = Nothing
         glLabelFieldId = Nothing
         glSingleIDs = Nothing
         glNumberOfSingleIDs = Nothing
