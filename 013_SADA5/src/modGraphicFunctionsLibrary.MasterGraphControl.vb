@@ -165,10 +165,11 @@ Partial Module modGraphicFunctionsLibrary
 
         lclsInformationSet = gcolInformationSets.PrimaryInformationSet
         lclsGeospatialParameters = GeospatialParametersOfAChemical(ChemicalID)
-        ' A gridded data set's own picture (an imported, elevation or user model, its area of concern
-        ' or its map arithmetic: its Develop routine reads the data set's values) is drawn on the data
-        ' set's grid and layers, not on the workspace's editable grid the steps window gave every chemical.
-        If (llPictureContent = 15 Or llPictureContent = 16 Or llPictureContent = 39 Or llPictureContent = 48 Or llPictureContent = 49) AndAlso Not lclsGeospatialParameters Is Nothing AndAlso Not lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult Is Nothing Then
+        ' A gridded data set's own picture (an imported, elevation or user model, its area of concern,
+        ' its map arithmetic or a sample design over it: its Develop routine reads the data set's values)
+        ' is drawn on the data set's grid and layers, not on the workspace's editable grid the steps
+        ' window gave every chemical.
+        If (llPictureContent = 13 Or llPictureContent = 15 Or llPictureContent = 16 Or llPictureContent = 39 Or llPictureContent = 48 Or llPictureContent = 49) AndAlso Not lclsGeospatialParameters Is Nothing AndAlso Not lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult Is Nothing Then
             lclsGeospatialParameters.GridDefinition = lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult
             lclsGeospatialParameters.Layers = lclsInformationSet.LayerCollectionUsedWhenIAmAGriddedResult
         End If
