@@ -33,7 +33,7 @@ Public Class frmMARSSIMQuickDataChoice
 
         If abNeedBackGroundData Then
             lMediaOfInterest = 11
-            AlphabetizeContaminantNamesForGivenMedia(aclsDataQueryTools.ContaminantIsIncluded, aclsDataQueryTools.SADAFile, aclsDataQueryTools.NumberOfMediaContaminants(lMediaOfInterest), aclsDataQueryTools.MediaTypeContaminantArray, lMediaOfInterest, aclsDataQueryTools.ContaminantNames, saContaminantNames, lBackgroundIDArray)
+            AlphabetizeContaminantNamesForGivenMedia(aclsDataQueryTools.ContaminantMayBeIncluded, aclsDataQueryTools.SADAFile, aclsDataQueryTools.NumberOfMediaContaminants(lMediaOfInterest), aclsDataQueryTools.MediaTypeContaminantArray, lMediaOfInterest, aclsDataQueryTools.ContaminantNames, saContaminantNames, lBackgroundIDArray)
             PopulateComboBox(saContaminantNames, cmbBackgroundChoices)
         End If
 

@@ -67,7 +67,8 @@ namespace FSERAv5Servers
             };
 
             int used = n, alternative = n;
-            double areaFactor = adAreaFactor, dcglemc = adDCGLemc, revised = area / n;
+            // Class 2 and 3 have no elevated measurement comparison: area factor and DCGLemc 0 (none).
+            double areaFactor = 0, dcglemc = 0, revised = area / n;
             bool passed = true;
             if (classOne)
             {
