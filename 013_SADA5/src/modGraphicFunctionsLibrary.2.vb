@@ -500,6 +500,8 @@ Partial Module modGraphicFunctionsLibrary
             End With
             'made the output picture visible
             gfrmGraphicsViewer.pnlSimulationViews.Visible = True
+            ' A border change makes the viewer's window anew, its picture box on top of the panel.
+            gfrmGraphicsViewer.GraphicsPicturebox.SendToBack()
         End If
         '-----------------------------------------------------
         '-----------------------------------------------------
