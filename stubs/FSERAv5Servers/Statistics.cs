@@ -1,11 +1,14 @@
 // Stands in for the risk library's Statistics server (StatisticsClass): the statistical routines
-// the program calls, computed here. The arrays follow the program's convention: 1-based, element
-// 0 unused; grid blocks are numbered column fastest, then row, then layer, from 1.
+// the program calls, computed here, and its Sign and WRS sample size forms. The arrays follow the
+// program's convention: 1-based, element 0 unused; grid blocks are numbered column fastest, then
+// row, then layer, from 1.
 using System;
 using System.Collections.Generic;
+using System.Drawing;
 using System.Globalization;
 using System.Linq;
 using System.Runtime.InteropServices;
+using System.Windows.Forms;
 using static FSERAv5Servers.Support;
 
 namespace FSERAv5Servers
@@ -238,17 +241,18 @@ namespace FSERAv5Servers
             Report(asHTMLReportName, "Univariate Statistics", new[] { "Contaminant", "Number", "Detects", "Minimum", "Maximum", "Mean", "Median", "Standard Deviation" }, rows.ToArray());
         }
 
-        /// <summary>The Sign test sample size (NUREG-1575 eq. 5-2): N = (Z(1-a) + Z(1-b))^2 /
+        /// <summary>The Sign test sample size form (NUREG-1575 eq. 5-2): N = (Z(1-a) + Z(1-b))^2 /
         /// (4 (Sign p - 0.5)^2), Sign p = Phi(delta / sigma), delta = decision criterion - LBGR,
-        /// raised by 20% and rounded up.</summary>
+        /// raised by 20% and rounded up. The user sets alpha, beta, sigma and the LBGR, which come
+        /// back on OK; Cancel changes nothing and answers abOK False.</summary>
         public void ReturnSignTestSampleSizeForm(ref DAO.Database adbDataBase, ref double adAlpha, ref double adBeta, ref string asAnalyte, ref double adDecisionCriterion, ref string asDecisionCriterionDescription, ref double adStandardDeviation, ref double adLBGR, ref double adRatio_Delta_SD, ref bool abEmptySADAFile, ref int alSADAAnalysisType, ref int alSignTestSampleSize, ref string asHTMLReportDirectory, ref string asHTMLReportName, ref bool abOK)
         {
-            abOK = SampleSizeInputs(adAlpha, adBeta, adDecisionCriterion, adLBGR, adStandardDeviation, out double zSum, out double delta);
-            if (!abOK) { alSignTestSampleSize = 0; return; }
-            adRatio_Delta_SD = delta / adStandardDeviation;
-            double signP = NormalCdf(adRatio_Delta_SD);
-            double n = zSum * zSum / (4 * (signP - 0.5) * (signP - 0.5));
-            alSignTestSampleSize = (int)Math.Ceiling(1.2 * n - 1e-9);
+            double criterion = adDecisionCriterion;
+            abOK = AskSampleSize("Sign Test Sample Size", asAnalyte, asDecisionCriterionDescription, criterion, ref adAlpha, ref adBeta, ref adStandardDeviation, ref adLBGR,
+                (a, b, s, l) => SignTestSize(a, b, criterion, l, s) is int n && n > 0 ? "Number of samples (with 20% added): " + n : null);
+            if (!abOK) return;
+            adRatio_Delta_SD = (adDecisionCriterion - adLBGR) / adStandardDeviation;
+            alSignTestSampleSize = SignTestSize(adAlpha, adBeta, adDecisionCriterion, adLBGR, adStandardDeviation);
             if (!string.IsNullOrEmpty(asHTMLReportName))
                 Report(asHTMLReportName, "Sign Test Sample Size: " + asAnalyte, null, new[]
                 {
@@ -261,16 +265,17 @@ namespace FSERAv5Servers
                 });
         }
 
-        /// <summary>The WRS test sample size (NUREG-1575 eq. 5-1): N = (Z(1-a) + Z(1-b))^2 /
+        /// <summary>The WRS test sample size form (NUREG-1575 eq. 5-1): N = (Z(1-a) + Z(1-b))^2 /
         /// (3 (Pr - 0.5)^2), Pr = Phi(delta / (sigma sqrt 2)); N / 2 in each of the survey unit and
-        /// the reference area, raised by 20% and rounded up.</summary>
+        /// the reference area, raised by 20% and rounded up. OK and Cancel as the Sign test's.</summary>
         public void ReturnWRSTestSampleSizeForm(ref DAO.Database adbDataBase, ref double adAlpha, ref double adBeta, ref string asAnalyte, ref double adDecisionCriterion, ref string asDecisionCriterionDescription, ref double adStandardDeviation, ref double adLBGR, ref bool abEmptySADAFile, ref int alSADAAnalysisType, ref int alWRSTestSampleSize, ref int alWRSTestSurveySampleSize, ref int alWRSTestReferenceSampleSize, ref string asHTMLReportDirectory, ref string asHTMLReportName, ref bool abOK)
         {
-            abOK = SampleSizeInputs(adAlpha, adBeta, adDecisionCriterion, adLBGR, adStandardDeviation, out double zSum, out double delta);
-            if (!abOK) { alWRSTestSampleSize = alWRSTestSurveySampleSize = alWRSTestReferenceSampleSize = 0; return; }
-            double pr = NormalCdf(delta / (adStandardDeviation * Math.Sqrt(2)));
-            double n = zSum * zSum / (3 * (pr - 0.5) * (pr - 0.5));
-            alWRSTestSurveySampleSize = alWRSTestReferenceSampleSize = (int)Math.Ceiling(1.2 * n / 2 - 1e-9);
+            double criterion = adDecisionCriterion;
+            abOK = AskSampleSize("Wilcoxon Rank Sum Test Sample Size", asAnalyte, asDecisionCriterionDescription, criterion, ref adAlpha, ref adBeta, ref adStandardDeviation, ref adLBGR,
+                (a, b, s, l) => WRSTestSize(a, b, criterion, l, s) is int n && n > 0 ? "Survey unit: " + n + ", reference area: " + n + ", total: " + 2 * n : null);
+            if (!abOK) return;
+            double delta = adDecisionCriterion - adLBGR;
+            alWRSTestSurveySampleSize = alWRSTestReferenceSampleSize = WRSTestSize(adAlpha, adBeta, adDecisionCriterion, adLBGR, adStandardDeviation);
             alWRSTestSampleSize = alWRSTestSurveySampleSize + alWRSTestReferenceSampleSize;
             if (!string.IsNullOrEmpty(asHTMLReportName))
                 Report(asHTMLReportName, "Wilcoxon Rank Sum Test Sample Size: " + asAnalyte, null, new[]
@@ -286,6 +291,27 @@ namespace FSERAv5Servers
                 });
         }
 
+        /// <summary>The Sign test's N with 20% added, rounded up; 0 when the inputs give none.</summary>
+        private static int SignTestSize(double alpha, double beta, double criterion, double lbgr, double sd)
+        {
+            if (!SampleSizeInputs(alpha, beta, criterion, lbgr, sd, out double zSum, out double delta)) return 0;
+            double signP = NormalCdf(delta / sd);
+            return RoundedUp(1.2 * zSum * zSum / (4 * (signP - 0.5) * (signP - 0.5)));
+        }
+
+        /// <summary>The WRS test's N / 2 (each area) with 20% added, rounded up; 0 when the inputs give none.</summary>
+        private static int WRSTestSize(double alpha, double beta, double criterion, double lbgr, double sd)
+        {
+            if (!SampleSizeInputs(alpha, beta, criterion, lbgr, sd, out double zSum, out double delta)) return 0;
+            double pr = NormalCdf(delta / (sd * Math.Sqrt(2)));
+            return RoundedUp(1.2 * zSum * zSum / (3 * (pr - 0.5) * (pr - 0.5)) / 2);
+        }
+
+        private static int RoundedUp(double n)
+        {
+            return n < int.MaxValue ? (int)Math.Ceiling(n - 1e-9) : 0;
+        }
+
         private static bool SampleSizeInputs(double alpha, double beta, double criterion, double lbgr, double sd, out double zSum, out double delta)
         {
             delta = criterion - lbgr;
@@ -293,6 +319,47 @@ namespace FSERAv5Servers
             if (!(alpha > 0 && alpha < 1 && beta > 0 && beta < 1 && sd > 0 && delta > 0)) return false;
             zSum = NormalQuantile(1 - alpha) + NormalQuantile(1 - beta);
             return true;
+        }
+
+        /// <summary>The sample size dialog: the analyte and decision criterion, alpha, beta, the
+        /// standard deviation and the LBGR in boxes, and the number of samples (from
+        /// <paramref name="result"/>: alpha, beta, sd, LBGR; null for no number) as they change.
+        /// OK (only with a number) writes the boxes back; False when canceled.</summary>
+        private static bool AskSampleSize(string title, string analyte, string description, double criterion, ref double alpha, ref double beta, ref double sd, ref double lbgr, Func<double, double, double, double, string> result)
+        {
+            using (Form form = Choices.NewForm(title))
+            {
+                var table = new TableLayoutPanel { Dock = DockStyle.Fill, ColumnCount = 2, Padding = new Padding(8) };
+                table.Controls.Add(new Label { Text = "Analyte: " + analyte + "\nDecision criterion (" + description + "): " + Num(criterion), AutoSize = true }, 0, 0);
+                table.SetColumnSpan(table.Controls[0], 2);
+                TextBox Add(string label, double value)
+                {
+                    var box = new TextBox { Width = 150, Text = value.ToString("R", CultureInfo.InvariantCulture) };
+                    table.Controls.Add(new Label { Text = label, AutoSize = true, Anchor = AnchorStyles.Left });
+                    table.Controls.Add(box);
+                    return box;
+                }
+                TextBox[] boxes = { Add("Alpha", alpha), Add("Beta", beta), Add("Standard deviation", sd), Add("LBGR", lbgr) };
+                var answer = new Label { AutoSize = true, MaximumSize = new Size(380, 0) };
+                table.Controls.Add(answer);
+                table.SetColumnSpan(answer, 2);
+                var ok = (Button)form.AcceptButton;
+                var v = new double[4];
+                void Update(object s, EventArgs e)
+                {
+                    string text = boxes.Select((b, i) => double.TryParse(b.Text.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out v[i])).All(x => x) ? result(v[0], v[1], v[2], v[3]) : null;
+                    ok.Enabled = text != null;
+                    answer.Text = text ?? "No number of samples: alpha and beta must lie between 0 and 1, the standard deviation above 0 and the LBGR below the decision criterion.";
+                }
+                foreach (TextBox box in boxes) box.TextChanged += Update;
+                Update(null, EventArgs.Empty);
+                form.Controls.Add(table);
+                table.BringToFront();
+                form.ClientSize = new Size(400, 260);
+                if (form.ShowDialog() != DialogResult.OK || !ok.Enabled) return false;
+                alpha = v[0]; beta = v[1]; sd = v[2]; lbgr = v[3];
+                return true;
+            }
         }
 
         /// <summary>The two-sample Wilcoxon rank sum test of the first set against the second
