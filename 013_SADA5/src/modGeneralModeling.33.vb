@@ -504,7 +504,8 @@ ErrorHandler:
         'Default to - * 10^20
         For llLoop1 = 1 To alNumberOfData
             ' -1E20 marks a pooled point that no primary sample has matched yet. The first match
-            ' resets it to 0 before adding, so the marker is never summed into a risk.
+            ' with a risk resets it to 0 before adding; a contaminant's -1E20 risk (no PRG for the
+            ' route) adds nothing, so the marker is never summed into a risk.
             adTotalPointRisk(llLoop1) = -1.0E+20
         Next llLoop1
 
@@ -540,18 +541,18 @@ ErrorHandler:
                                 ' sample is added for each contaminant, so later samples at the
                                 ' same spot are ignored.
                                 If adPooledX(llLoop1) = ladPrimaryX(llLoop2) And adPooledY(llLoop1) = ladPrimaryY(llLoop2) And adPooledZ(llLoop1) = ladPrimaryZ(llLoop2) Then
-                                    If adTotalPointRisk(llLoop1) = -1.0E+20 Then
+                                    If adTotalPointRisk(llLoop1) = -1.0E+20 And larrTheSingleCOCRisk(llLoop2) <> -1.0E+20 Then
                                         adTotalPointRisk(llLoop1) = 0
                                     End If
-                                    adTotalPointRisk(llLoop1) = adTotalPointRisk(llLoop1) + larrTheSingleCOCRisk(llLoop2)
+                                    If larrTheSingleCOCRisk(llLoop2) <> -1.0E+20 Then adTotalPointRisk(llLoop1) = adTotalPointRisk(llLoop1) + larrTheSingleCOCRisk(llLoop2)
                                     Exit For 'so now to get the next points on this pass
                                 End If
                             Else
                                 If adPooledX(llLoop1) = ladPrimaryX(llLoop2) And adPooledY(llLoop1) = ladPrimaryY(llLoop2) Then
-                                    If adTotalPointRisk(llLoop1) = -1.0E+20 Then
+                                    If adTotalPointRisk(llLoop1) = -1.0E+20 And larrTheSingleCOCRisk(llLoop2) <> -1.0E+20 Then
                                         adTotalPointRisk(llLoop1) = 0
                                     End If
-                                    adTotalPointRisk(llLoop1) = adTotalPointRisk(llLoop1) + larrTheSingleCOCRisk(llLoop2)
+                                    If larrTheSingleCOCRisk(llLoop2) <> -1.0E+20 Then adTotalPointRisk(llLoop1) = adTotalPointRisk(llLoop1) + larrTheSingleCOCRisk(llLoop2)
                                     Exit For 'so now to get the next points on this pass
                                 End If
                             End If
@@ -569,8 +570,8 @@ ErrorHandler:
         'Apply Inclusion Rules:
         Call DetermineDataInclusion(adPooledX, adPooledY, adPooledZ, abIncludePooledPoint, acolLayers, aclsDataQueryTools.MediaData.MediaId, lclsErrorReport, False)
         ' This must run after DetermineDataInclusion, which overwrites abIncludePooledPoint. A
-        ' point that matched no sample for any contaminant is excluded even when it lies inside
-        ' the layers.
+        ' point that matched no sample with a risk for any contaminant is excluded even when it
+        ' lies inside the layers.
         For llLoop1 = 1 To alNumberOfData
             If adTotalPointRisk(llLoop1) = -1.0E+20 Then
                 abIncludePooledPoint(llLoop1) = False

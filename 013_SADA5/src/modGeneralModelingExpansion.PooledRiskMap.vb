@@ -41,6 +41,7 @@ Partial Module modGeneralModelingExpansion
         Dim ldPostRisk As Double
         Dim lhModel As FSERAv5.HumanHealthModel
         Dim lbPointsOk As Boolean
+        Dim lbSummed As Boolean
         Dim lsErrorLocation As String
         Dim lbUsePostRemediation As Boolean
         Dim llNumberOfMediaContaminants As Integer
@@ -106,17 +107,20 @@ Partial Module modGeneralModelingExpansion
                 Exit Sub
             End If
 
-            ' Concentration to risk, added block by block.
+            ' Concentration to risk, added block by block. A contaminant with no PRG for the route
+            ' (risk -1E20 where its concentration is estimated) adds nothing; with none summed at
+            ' all, every block is left out.
             lhModel = Nothing
             Call modRiskFunctions.MultiplePointRiskModel(lhModel, aclsDataQueryTools.SADAFile, llChemical, aclsDataQueryTools.NumberOfContaminants, aclsDataQueryTools.MediaData, llNumberOfMediaContaminants, aclsDataQueryTools.MediaTypeContaminantArray, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, abContaminantIsIncluded, aclsRiskParameters, False, lclsEstimate.MapResult.FinalMapValues, ldRisk)
             For llBlock = 1 To llBlocks
                 If Not abIncludeBlock(llBlock) Then Continue For
                 If llBlock > UBound(ldRisk) Then
                     abIncludeBlock(llBlock) = False
-                ElseIf ldRisk(llBlock) = NODATA Or Not lclsEstimate.MapResult.IncludeBlock(llBlock) Then
+                ElseIf lclsEstimate.MapResult.FinalMapValues(llBlock) = NODATA Or Not lclsEstimate.MapResult.IncludeBlock(llBlock) Then
                     abIncludeBlock(llBlock) = False
-                Else
+                ElseIf ldRisk(llBlock) <> NODATA Then
                     adPooledRiskMap(llBlock) = adPooledRiskMap(llBlock) + ldRisk(llBlock)
+                    lbSummed = True
                 End If
             Next llBlock
 
@@ -131,6 +135,7 @@ Partial Module modGeneralModelingExpansion
         Next llPooled
 
         For llBlock = 1 To llBlocks
+            If Not lbSummed Then abIncludeBlock(llBlock) = False
             If Not abIncludeBlock(llBlock) Then adPooledRiskMap(llBlock) = NODATA
             adPostRemediationRisk(llBlock) = ldPostRisk
         Next llBlock

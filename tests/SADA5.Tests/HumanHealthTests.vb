@@ -82,4 +82,39 @@ Public Class HumanHealthTests
         lRisk.PathwayId = 5
         Assert.Equal(0.0, PRG())
     End Sub
+
+    <Fact>
+    Public Sub ThePooledCarcinogenicPointRiskLeavesOutAContaminantWithNoSlopeFactor()
+        ' Cadmium's profile has an inhalation unit risk but no oral slope factor: by ingestion it adds no cancer risk.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "pooled.sda", New String() {"Name,CAS,Easting,Northing,Value,Media", "Arsenic,7440-38-2,0,0,2,SO", "Arsenic,7440-38-2,100,100,12,SO", "Benzo(a)pyrene,50-32-8,0,0,0.1,SO", "Benzo(a)pyrene,50-32-8,100,100,0.5,SO", "Cadmium,7440-43-9,0,0,5,SO", "Cadmium,7440-43-9,100,100,50,SO"})
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        ' The setup wizard (profiles preselected by CAS number) and the scenario dialog are answered OK.
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If (lForm.Text = "Human Health Risk Setup" Or lForm.Text = "Human Health Scenario") AndAlso lForm.Visible Then lForm.DialogResult = DialogResult.OK : Exit For
+                                    Next
+                                End Sub
+        lTimer.Start()
+        lMain.mnuHumanHealthRiskSetup_Click(Nothing, EventArgs.Empty)
+        Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
+        Dim lbOk As Boolean
+        With SADA5.modGlobalVariables.gclsDataQueryTools
+            lMain.SwitchToNewContaminantInformation(SADA5.modGlobalVariables.ChemicalID, .NumberOfContaminants + 1, True, False, lbOk)
+            ' Residential / Ingestion / Carcinogenic / Nonradionuclide.
+            With SADA5.modGlobalVariables.gclsRiskParameters
+                .ScenarioId = 1 : .PathwayId = 1 : .CarcId = 1 : .RadId = 2
+            End With
+            SADA5.modGeneralModeling.DevelopTotalPointRiskMap(SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.ChemicalID, .ContaminantNames, SADA5.modGlobalVariables.gclsAnalysisTypes, .NumberOfMediaContaminants(.MediaData.MediaId), .LogTransformed, .MediaTypeContaminantArray,
+                SADA5.modGlobalVariables.glAnalysisIndexes, .ContaminantIsIncluded, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, False, SADA5.modGlobalVariables.gclsRiskParameters, "Pooled Data", SADA5.modGlobalVariables.gclsEcologicalRiskParameters,
+                SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, SADA5.modGlobalVariables.gcolGeospatialParameters, lbOk, New SADA5.clsErrorReport, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, lDocumentation)
+        End With
+        lTimer.Stop()
+        Assert.True(lbOk)
+        ' Each location's risk is As/0.463492 + BaP/0.695238 (x 1E-06), the program's own ingestion PRGs.
+        Assert.Equal(New Boolean() {False, True, True}, lDocumentation.MapResult.IncludePoint)
+        Assert.Equal(2 / 0.463492 + 0.1 / 0.695238, lDocumentation.MapResult.PointValues(1) * 1000000.0, 4)
+        Assert.Equal(12 / 0.463492 + 0.5 / 0.695238, lDocumentation.MapResult.PointValues(2) * 1000000.0, 4)
+    End Sub
 End Class
