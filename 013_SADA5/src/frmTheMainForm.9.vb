@@ -465,8 +465,9 @@ Partial Friend Class frmTheMainForm
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
                     gbReDrawTrueThreeD = True
                     glPictureContent = lLocalPictureContent
-                    ' After a new simulation run, the viewer starts at realization 1.
+                    ' After a new simulation run, the viewer and its number box (< and > count from it) start at realization 1.
                     gclsStoredModelResults.SimulationResults.CurrentSimulationResult.CurrentSimulationNumber = 1
+                    gfrmGraphicsViewer.txtSimulationNumber.Text = "1"
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
