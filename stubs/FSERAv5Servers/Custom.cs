@@ -1,7 +1,8 @@
 // Part of the stand-in for the risk library's COM servers: the custom analysis work its classes
 // SetupCustomAnalysis, SingleCustomValue and DeleteAnalysis hand on to. A custom analysis is a
-// table of the user's values (a csv file, or a table of a database file) in the workspace, the
-// data set's contaminants matched to its rows in "<name> Indexes", and its AnalysisTypeTable row.
+// table of the user's values, kept as text (a csv file, or a table of a database file), in the
+// workspace, the data set's contaminants matched to its rows in "<name> Indexes", and its
+// AnalysisTypeTable row.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -54,8 +55,8 @@ namespace FSERAv5Servers
                 DAO.TableDef values = NewTable(db, name);
                 for (int c = 0; c < headers.Length; c++)
                 {
-                    DAO.Field field = values.CreateField(headers[c], numeric[c] ? DAO.DataTypeEnum.dbDouble : DAO.DataTypeEnum.dbText);
-                    if (!numeric[c]) field.AllowZeroLength = true;
+                    DAO.Field field = values.CreateField(headers[c], DAO.DataTypeEnum.dbText);
+                    field.AllowZeroLength = true;
                     values.Fields.Append(field);
                 }
                 db.TableDefs.Append(values);
@@ -65,7 +66,7 @@ namespace FSERAv5Servers
                     records.AddNew();
                     records.Fields["TableIndexer"].Value = r + 1;
                     for (int c = 0; c < headers.Length; c++)
-                        if (rows[r][c] != "") records.Fields[headers[c]].Value = numeric[c] ? (object)double.Parse(rows[r][c], CultureInfo.InvariantCulture) : rows[r][c];
+                        if (rows[r][c] != "") records.Fields[headers[c]].Value = rows[r][c];
                     records.Update();
                 }
                 records.Close();
