@@ -124,18 +124,7 @@ Public Class MARSSIMTests
         Dim lMain As SADA5.frmTheMainForm = SetUpTheMARSSIMAnalysis(New String() {"Name,Easting,Northing,Value,Media", "Lead,10,10,20,SO", "Lead,90,10,100,SO", "Lead,50,90,50,SO"}, 1, "Lead")
         ' Lead chosen under the analysis makes its design the current one; the goal's message box is closed.
         SADA5.modGlobalVariables.gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign = SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Item("MD1")
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        lMain.mnuSignTest_Click(Nothing, EventArgs.Empty)
-        lTimer.Stop()
+        CloseMessageBoxes(Sub() lMain.mnuSignTest_Click(Nothing, EventArgs.Empty))
         Assert.Equal(60.0, SADA5.modGlobalVariables.gclsRemedialDesign.TheSingleDecisionGoal)
         Assert.Equal("Your DCGLw is currently 60", SADA5.modGlobalVariables.gclsRemedialDesign.DecisionGoalDescription)
     End Sub

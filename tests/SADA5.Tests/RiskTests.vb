@@ -42,25 +42,6 @@ Public Class RiskTests
         lrs.Close()
     End Sub
 
-    ''' <summary>Runs an action, closing each message box it shows: their titles, joined.</summary>
-    Private Function CloseMessageBoxes(ByVal aAction As Action) As String
-        Dim lsTitles As String = ""
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lsTitles &= lForm.Text
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        aAction()
-        lTimer.Stop()
-        Return lsTitles
-    End Function
-
     <Fact>
     Public Sub TheDailyDoseFollowsTheReceptorsBodyWeight()
         Dim lsFile As String = Path.Combine(Path.GetTempPath(), "sada5dose-" & Guid.NewGuid().ToString("N") & ".sda")

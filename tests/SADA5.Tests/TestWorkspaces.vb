@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' What the tests share: a workspace of data imported from the command line as an import
-''' descriptor does it (dfe), and the controls of a dialog the tests answer.
+''' descriptor does it (dfe), the controls of a dialog the tests answer, and message boxes closed
+''' while an action runs.
 ''' </summary>
 Friend Module TestWorkspaces
     ''' <summary>Writes the data lines (a heading, then rows) beside the workspace, imports them into
@@ -27,5 +28,24 @@ Friend Module TestWorkspaces
     ''' <summary>The controls of a form or control, each followed by its own, in order.</summary>
     Friend Function AllControls(ByVal aParent As Control) As IEnumerable(Of Control)
         Return aParent.Controls.Cast(Of Control)().SelectMany(Function(c) (New Control() {c}).Concat(AllControls(c)))
+    End Function
+
+    ''' <summary>Runs an action, closing each message box it shows: their titles, joined.</summary>
+    Friend Function CloseMessageBoxes(ByVal aAction As Action) As String
+        Dim lsTitles As String = ""
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If lForm.GetType().Name.Contains("MessageBox") Then
+                                            lsTitles &= lForm.Text
+                                            lForm.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        aAction()
+        lTimer.Stop()
+        Return lsTitles
     End Function
 End Module
