@@ -318,11 +318,19 @@ static void gs_node_xyz(const gs_grid *g, int k, double *x, double *y, double *z
     *z = g->zmn + (k / (g->nx * g->ny)) * g->zs;
 }
 
+/* u, in blocks from the lower edge of a grid of n blocks, moved into the edge block when it lies
+   on the grid's lower or outer edge to within rounding (the data box is the grid's edge). */
+static double gs_on_edge(double u, int n)
+{
+    return u < 0 && u > -1e-6 ? 0 : u >= n && u < n + 1e-6 ? n - 0.5 : u;
+}
+
 /* The node whose block holds (x,y,z), or -1 outside the grid. */
 static int gs_node_of(const gs_grid *g, double x, double y, double z)
 {
-    int ix = (int)floor((x - g->xmn) / g->xs + 0.5), iy = (int)floor((y - g->ymn) / g->ys + 0.5);
-    int iz = g->nz > 1 ? (int)floor((z - g->zmn) / g->zs + 0.5) : 0;
+    int ix = (int)floor(gs_on_edge((x - g->xmn) / g->xs + 0.5, g->nx));
+    int iy = (int)floor(gs_on_edge((y - g->ymn) / g->ys + 0.5, g->ny));
+    int iz = g->nz > 1 ? (int)floor(gs_on_edge((z - g->zmn) / g->zs + 0.5, g->nz)) : 0;
     if (ix < 0 || iy < 0 || iz < 0 || ix >= g->nx || iy >= g->ny || iz >= g->nz) return -1;
     return ix + g->nx * (iy + g->ny * iz);
 }

@@ -3,17 +3,18 @@ Option Explicit On
 ''' <summary>
 ''' Geostatistical simulation (the simulation maps' ProduceRawSimulationMaps): sequential Gaussian
 ''' and sequential indicator realizations of a few points on a 10 x 10 grid, each one honouring the
-''' data in the data's blocks and keeping near the data's mean.
+''' data in the data's blocks (a datum on the grid's outer corner in the corner block) and keeping
+''' near the data's mean.
 ''' </summary>
 Public Class SimulationTests
     <Theory>
     <InlineData(7)>
     <InlineData(8)>
     Public Sub RealizationsHonourTheDataAndTheirMean(ByVal alScheme As Integer)
-        Dim ldX() As Double = {0, 15, 75, 45, 85, 25, 55, 95, 5}
-        Dim ldY() As Double = {0, 15, 25, 45, 85, 75, 65, 5, 95}
-        Dim ldZ(8) As Double
-        Dim ldV() As Double = {0, 3, 8, 5, 12, 6, 7, 9, 4}
+        Dim ldX() As Double = {0, 15, 75, 45, 85, 25, 55, 95, 5, 100}
+        Dim ldY() As Double = {0, 15, 25, 45, 85, 75, 65, 5, 95, 100}
+        Dim ldZ(9) As Double
+        Dim ldV() As Double = {0, 3, 8, 5, 12, 6, 7, 9, 4, 11}
         Dim lParameters As New SADA5.clsGeospatialParameters
         lParameters.ChosenSimulationScheme = alScheme
         lParameters.NumberOfRequestedGeostatisticalSimulations = 3
@@ -45,8 +46,8 @@ Public Class SimulationTests
         For liSimulation As Integer = 1 To 3
             Dim ldBlocks() As Double = Array.ConvertAll(File.ReadAllLines(Path.Combine(SADA5.modMiscellaneousCode.SADADirectoryLocation(), "TemporarySimulation" & liSimulation & ".out")), Function(s) Double.Parse(s, Globalization.CultureInfo.InvariantCulture))
             Assert.Equal(100, ldBlocks.Length)
-            For liPoint As Integer = 1 To 8
-                Assert.Equal(ldV(liPoint), ldBlocks(CInt(Int(ldX(liPoint) / 10) + 10 * Int(ldY(liPoint) / 10))))
+            For liPoint As Integer = 1 To 9
+                Assert.Equal(ldV(liPoint), ldBlocks(CInt(Math.Min(Int(ldX(liPoint) / 10), 9) + 10 * Math.Min(Int(ldY(liPoint) / 10), 9))))
             Next
             Assert.InRange(ldBlocks.Average(), 5.0, 9.0)
             lRealizations.Add(ldBlocks)
