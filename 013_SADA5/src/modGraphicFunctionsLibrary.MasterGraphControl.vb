@@ -113,27 +113,31 @@ Partial Module modGraphicFunctionsLibrary
         '------------------------------------------------------------------------------
         ' Point the map and graph structures at the form
         '------------------------------------------------------------------------------
-        With aTheMap
-            .PictureBox = apbxPictureBox
-            .PictureBoxBitmap = aPictureBitmap
-            .GraphicsCanvas = aPictureGraphics
-            .ColorLegendPictureBox = apbxLegendBox
-            .LegendBitmap = aLegendBitmap
-            .LegendGraphicsCanvas = aLegendGraphics
-            .TheForm = afrmTheForm
-            .StatusBar = lStatusBar
-            .GISInternals = gcolGISInternals
-            .PictureProperties = gclsPictureProperties
-            If Not gclsColorPreferencesForVariousItems Is Nothing Then .ColorPreferencesForVariousItems = gclsColorPreferencesForVariousItems
-            .TwoDimensionalViewerState = gclsPictureProperties.TwoDimensionalViewerState
-            ' The engineering layouts hide the default legend box: their colour legend goes in the
-            ' right lower annotation box.
-            If Not lfrmMap Is Nothing AndAlso gclsPictureProperties.AnnotationShouldBeShown Then
-                .ColorLegendPictureBox = lfrmMap.pbxAnnotationRightLower
-                .LegendBitmap = lfrmMap.mEngineeringAnnotationsRightLowerBitmap
-                .LegendGraphicsCanvas = lfrmMap.mEngineeringAnnotationsRightLowerGraphics
-            End If
-        End With
+        ' The profiles are drawn with the graph alone: the map stays pointed at the map viewer,
+        ' whose mouse positions it turns into map coordinates.
+        If Not TypeOf afrmTheForm Is frmAuxiliaryGraphics Then
+            With aTheMap
+                .PictureBox = apbxPictureBox
+                .PictureBoxBitmap = aPictureBitmap
+                .GraphicsCanvas = aPictureGraphics
+                .ColorLegendPictureBox = apbxLegendBox
+                .LegendBitmap = aLegendBitmap
+                .LegendGraphicsCanvas = aLegendGraphics
+                .TheForm = afrmTheForm
+                .StatusBar = lStatusBar
+                .GISInternals = gcolGISInternals
+                .PictureProperties = gclsPictureProperties
+                If Not gclsColorPreferencesForVariousItems Is Nothing Then .ColorPreferencesForVariousItems = gclsColorPreferencesForVariousItems
+                .TwoDimensionalViewerState = gclsPictureProperties.TwoDimensionalViewerState
+                ' The engineering layouts hide the default legend box: their colour legend goes in the
+                ' right lower annotation box.
+                If Not lfrmMap Is Nothing AndAlso gclsPictureProperties.AnnotationShouldBeShown Then
+                    .ColorLegendPictureBox = lfrmMap.pbxAnnotationRightLower
+                    .LegendBitmap = lfrmMap.mEngineeringAnnotationsRightLowerBitmap
+                    .LegendGraphicsCanvas = lfrmMap.mEngineeringAnnotationsRightLowerGraphics
+                End If
+            End With
+        End If
         With aTheGraph
             .PictureBox = apbxPictureBox
             .SourcePictureBox = apbxPictureBox

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' The map viewer's graphs: Statistics > Show Histogram on a workspace of known values, imported
-''' from the command line (dfe).
+''' from the command line (dfe), and the vertical profiles shown beside the map.
 ''' </summary>
 Public Class GraphTests
     Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5graph-" & Guid.NewGuid().ToString("N"))
@@ -45,5 +45,32 @@ Public Class GraphTests
                 Assert.True(DarkAt(lGraph, .PlotOriginInGraphicsCoordinates.X - .YAxisTickMarkSize / 4, .PlotOriginInGraphicsCoordinates.Y + (.MaximumYInGraphicsCoordinates - .PlotOriginInGraphicsCoordinates.Y) * i / .NumberOfTickMarks), "y tick " & i)
             Next
         End With
+    End Sub
+
+    <Fact>
+    Public Sub TheMapKeepsItsCoordinatesAfterTheVerticalProfiles()
+        ' Two boreholes: Show All Vertical Profiles (picture 53) over the data plot, its modal form
+        ' closed; a point of the map viewer then reads the same map coordinates as before.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "bores.sda", New String() {"Name,Easting,Northing,Depth,Value", "Lead,0,0,0,1", "Lead,0,0,3,2", "Lead,100,100,0,3", "Lead,100,100,3,4"}, "Lead")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        lMain.InitiateMajorMappingFunctions(1, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        Dim lBox As PictureBox = SADA5.modGlobalVariables.gfrmGraphicsViewer.GraphicsPicturebox
+        Dim lScreen As Point = lBox.PointToScreen(New Point(lBox.Width \ 2, lBox.Height \ 2))
+        Dim lBefore, lAfter As PointF
+        SADA5.modGlobalVariables.TheMap.ConvertScreenXYCoordinatesToMapCoordinates(lScreen, lBefore)
+        Assert.InRange(lBefore.X, 1.0F, 99.0F)
+
+        Dim lTimer As New Timer With {.Interval = 500}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms
+                                        If TypeOf lForm Is SADA5.frmAuxiliaryGraphics Then lForm.Close() : Exit For
+                                    Next
+                                End Sub
+        lTimer.Start()
+        lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        lTimer.Stop()
+        SADA5.modGlobalVariables.TheMap.ConvertScreenXYCoordinatesToMapCoordinates(lScreen, lAfter)
+        Assert.Equal(lBefore, lAfter)
     End Sub
 End Class
