@@ -19,21 +19,7 @@ Public Class RiskTests
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         ' A refusal comes as a message box: it is closed and its text kept, so the test fails, not waits.
-        Dim lsMessage As String = ""
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lsMessage &= "a message box: " & lForm.Text
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty)
-        lTimer.Stop()
-        Assert.Equal("", lsMessage)
+        Assert.Equal("", CloseMessageBoxes(Sub() lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty)))
         Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(3))
         Assert.Contains("Ecological", lMain.cmbAnalysisType.Items.Cast(Of String)())
         Dim lrs As DAO.Recordset = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile.OpenRecordset("Select * from [Ecological Indexes] where [Officially Assigned] <> 0")

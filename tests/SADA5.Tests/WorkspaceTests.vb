@@ -90,21 +90,7 @@ Public Class WorkspaceTests
         Next
         SADA5.modGlobalizedRoutines.SaveTheWorkspace()
         ' A failed open says so in a message box: it is closed and its text kept, so the test fails, not waits.
-        Dim lsMessage As String = ""
-        Dim lTimer As New System.Windows.Forms.Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lsMessage &= "a message box: " & lForm.Text
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-        lTimer.Stop()
-        Assert.Equal("", lsMessage)
+        Assert.Equal("", CloseMessageBoxes(Sub() SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)))
         Dim lNames As New List(Of String)
         For Each lLayer As SADA5.clsGISInternal In SADA5.modGlobalVariables.gcolGISInternals
             lNames.Add(lLayer.FileName)
