@@ -101,8 +101,8 @@ Public Class frmAuxiliaryGraphics
                 Dim dbGetPrint As DialogResult = llPrintDialog.ShowDialog()
 
                 If dbGetPrint = DialogResult.OK Then
-                    llImageToSave = GetPictureBoxImage(pbxGraphics)
-                    llImageToSave2 = GetPictureBoxImage(pbxLegendBox)
+                    llImageToSave = mTwoDViewerBitmap
+                    llImageToSave2 = mLegendBitmap
                     ' The legend is appended to the right of the graph, so the output matches the
                     ' on-screen layout.
                     llAppendedImage = AppendTwoBitmapsTogetherSideBySide(llImageToSave, llImageToSave2)

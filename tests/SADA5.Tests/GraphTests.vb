@@ -73,4 +73,54 @@ Public Class GraphTests
         SADA5.modGlobalVariables.TheMap.ConvertScreenXYCoordinatesToMapCoordinates(lScreen, lAfter)
         Assert.Equal(lBefore, lAfter)
     End Sub
+
+    <Fact>
+    Public Sub AProfilePrintsItsGraphBesideItsLegendAsDrawn()
+        ' Show All Vertical Profiles, the profile window's Print button, OK once the dialog is
+        ' drawn: the page holds the window's graph with its legend on its right, pixel for pixel,
+        ' nothing of the dialog over them. The picture is handed on before the printer is asked,
+        ' which a machine with no printer refuses.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "print.sda", New String() {"Name,Easting,Northing,Depth,Value", "Lead,0,0,0,1", "Lead,0,0,3,2", "Lead,100,100,0,3", "Lead,100,100,3,4"}, "Lead")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        lMain.InitiateMajorMappingFunctions(1, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        Dim lProfiles As SADA5.frmAuxiliaryGraphics = Nothing
+        Dim lTimer As New Timer With {.Interval = 500}
+        Dim lPrintTimer As New Timer With {.Interval = 500}
+        AddHandler lPrintTimer.Tick, Sub()
+                                         For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                             If lForm.Text = "Print" Then
+                                                 lForm.Refresh()
+                                                 lForm.AcceptButton.PerformClick()
+                                             End If
+                                         Next
+                                     End Sub
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        If TypeOf lForm Is SADA5.frmAuxiliaryGraphics AndAlso lProfiles Is Nothing Then
+                                            lProfiles = CType(lForm, SADA5.frmAuxiliaryGraphics)
+                                            Try
+                                                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lProfiles.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(lProfiles.btnPrint)})
+                                            Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.Drawing.Printing.InvalidPrinterException
+                                            End Try
+                                            lProfiles.Close()
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        lPrintTimer.Start()
+        lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        lTimer.Stop()
+        lPrintTimer.Stop()
+
+        Dim lPage As Bitmap = CType(GetType(SADA5.modPrint).GetField("mCurrentBitMapPage", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Bitmap)
+        Dim lGraph As Bitmap = lProfiles.mTwoDViewerBitmap
+        Assert.Equal(lGraph.Width + lProfiles.mLegendBitmap.Width, lPage.Width)
+        For lY As Integer = 0 To lPage.Height - 1
+            For lX As Integer = 0 To lPage.Width - 1
+                Dim lDrawn As Color = If(lX < lGraph.Width, lGraph.GetPixel(lX, lY), lProfiles.mLegendBitmap.GetPixel(lX - lGraph.Width, lY))
+                If lPage.GetPixel(lX, lY).ToArgb() <> lDrawn.ToArgb() Then Assert.True(False, "pixel " & lX & "," & lY)
+            Next
+        Next
+    End Sub
 End Class
