@@ -18,31 +18,18 @@ Public Class CustomAnalysisTests
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
 
         ' The wizard's pages are answered as a user would: the name and the file, then the columns and
-        ' the matches it proposes. A message box (a refusal) is closed and its text kept.
-        Dim lsMessage As String = ""
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lsMessage &= "a message box: " & lForm.Text
-                                            lForm.Close()
-                                        ElseIf lForm.Text.StartsWith("Custom Analysis:") AndAlso lForm.Visible Then
-                                            If lForm.Text.EndsWith("Values") Then
-                                                Dim lBoxes As TextBox() = AllControls(lForm).OfType(Of TextBox)().ToArray()
-                                                lBoxes(0).Text = "Screening Levels"
-                                                lBoxes(1).Text = lsValues
-                                            End If
-                                            CType(lForm.AcceptButton, Button).PerformClick()
-                                        Else
-                                            Continue For
-                                        End If
-                                        Exit For
-                                    Next
-                                End Sub
-        lTimer.Start()
-        mMain.mnuCustomAnalysis_Click(Nothing, EventArgs.Empty)
-        lTimer.Stop()
-        Assert.Equal("", lsMessage)
+        ' the matches it proposes. A message box (a refusal) is closed and its title kept.
+        Assert.Equal("", CloseMessageBoxes(Sub() mMain.mnuCustomAnalysis_Click(Nothing, EventArgs.Empty),
+                                           Function(lForm)
+                                               If Not lForm.Text.StartsWith("Custom Analysis:") Then Return False
+                                               If lForm.Text.EndsWith("Values") Then
+                                                   Dim lBoxes As TextBox() = AllControls(lForm).OfType(Of TextBox)().ToArray()
+                                                   lBoxes(0).Text = "Screening Levels"
+                                                   lBoxes(1).Text = lsValues
+                                               End If
+                                               CType(lForm.AcceptButton, Button).PerformClick()
+                                               Return True
+                                           End Function))
         Assert.Contains("Screening Levels", mMain.cmbAnalysisType.Items.Cast(Of String)())
         Assert.Equal("Screening Levels", SADA5.modGlobalVariables.gclsAnalysisTypes.Name(6))
         ' Arsenic is matched by its CAS number to row 3, Lead to row 1; Benzo(a)pyrene has no row.
@@ -63,33 +50,25 @@ Public Class CustomAnalysisTests
     Public Sub TheSumOfFractionsDividesEachContaminantByItsCustomCriterion()
         CustomSetupMatchesTheContaminantsToTheValues()
         ' The analysis, Pooled Data, and Screening Level chosen from the criteria list; message boxes are closed.
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.GetType().Name.Contains("MessageBox") Then
-                                            lForm.Close()
-                                        ElseIf TypeOf lForm Is SADA5.frmChooseAnythingFromAList AndAlso lForm.Visible Then
-                                            CType(lForm, SADA5.frmChooseAnythingFromAList).lstCustomOptions.SelectedItem = "Screening Level"
-                                            CType(lForm, SADA5.frmChooseAnythingFromAList).cmdOK.PerformClick()
-                                        Else
-                                            Continue For
-                                        End If
-                                        Exit For
-                                    Next
-                                End Sub
         Dim lErrorReport As New SADA5.clsErrorReport
         Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
-        lTimer.Start()
-        mMain.cmbAnalysisType.SelectedItem = "Screening Levels"
-        mMain.AnalyteComboBox.SelectedItem = "Pooled Data"
-        With SADA5.modGlobalVariables.gclsDataQueryTools
-            Dim lPooled As Integer = SADA5.modGlobalVariables.ChemicalID
-            SADA5.modGeneralModeling.DevelopSumOfFractionsMap(lPooled, False, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, .ContaminantNames, SADA5.modGlobalVariables.gcolGeospatialParameters(CStr(lPooled)), SADA5.modGlobalVariables.gclsRemedialDesign,
-                SADA5.modGlobalVariables.gclsEcologicalRiskParameters, SADA5.modGlobalVariables.gclsAnalysisTypes, SADA5.modGlobalVariables.gclsRiskParameters, .MediaData, .NumberOfMediaContaminants(.MediaData.MediaId), .MediaTypeContaminantArray, SADA5.modGlobalVariables.glAnalysisIndexes,
-                SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, .ContaminantIsIncluded, .ContaminantNames(lPooled), SADA5.modGlobalVariables.gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, lErrorReport, New SADA5.clsSADAConstants,
-                SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, lDocumentation)
-        End With
-        lTimer.Stop()
+        CloseMessageBoxes(Sub()
+                              mMain.cmbAnalysisType.SelectedItem = "Screening Levels"
+                              mMain.AnalyteComboBox.SelectedItem = "Pooled Data"
+                              With SADA5.modGlobalVariables.gclsDataQueryTools
+                                  Dim lPooled As Integer = SADA5.modGlobalVariables.ChemicalID
+                                  SADA5.modGeneralModeling.DevelopSumOfFractionsMap(lPooled, False, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, .ContaminantNames, SADA5.modGlobalVariables.gcolGeospatialParameters(CStr(lPooled)), SADA5.modGlobalVariables.gclsRemedialDesign,
+                                      SADA5.modGlobalVariables.gclsEcologicalRiskParameters, SADA5.modGlobalVariables.gclsAnalysisTypes, SADA5.modGlobalVariables.gclsRiskParameters, .MediaData, .NumberOfMediaContaminants(.MediaData.MediaId), .MediaTypeContaminantArray, SADA5.modGlobalVariables.glAnalysisIndexes,
+                                      SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, .ContaminantIsIncluded, .ContaminantNames(lPooled), SADA5.modGlobalVariables.gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, lErrorReport, New SADA5.clsSADAConstants,
+                                      SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, lDocumentation)
+                              End With
+                          End Sub,
+                          Function(lForm)
+                              If Not TypeOf lForm Is SADA5.frmChooseAnythingFromAList Then Return False
+                              CType(lForm, SADA5.frmChooseAnythingFromAList).lstCustomOptions.SelectedItem = "Screening Level"
+                              CType(lForm, SADA5.frmChooseAnythingFromAList).cmdOK.PerformClick()
+                              Return True
+                          End Function)
         ' Arsenic over 10 plus lead over 400: 2/10 + 50/400 at (0,0), 12/10 + 800/400 at (100,50).
         Assert.Equal(New Double() {0.325, 3.2}, lDocumentation.MapResult.PointValues.Skip(1).Select(Function(d) Math.Round(d, 9)).ToArray())
     End Sub

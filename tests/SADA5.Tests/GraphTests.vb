@@ -85,33 +85,25 @@ Public Class GraphTests
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         lMain.InitiateMajorMappingFunctions(1, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
         Dim lProfiles As SADA5.frmAuxiliaryGraphics = Nothing
-        Dim lTimer As New Timer With {.Interval = 500}
-        Dim lPrintTimer As New Timer With {.Interval = 500}
-        AddHandler lPrintTimer.Tick, Sub()
-                                         For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                             If lForm.Text = "Print" Then
-                                                 lForm.Refresh()
-                                                 lForm.AcceptButton.PerformClick()
-                                             End If
-                                         Next
-                                     End Sub
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If TypeOf lForm Is SADA5.frmAuxiliaryGraphics AndAlso lProfiles Is Nothing Then
-                                            lProfiles = CType(lForm, SADA5.frmAuxiliaryGraphics)
-                                            Try
-                                                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lProfiles.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(lProfiles.btnPrint)})
-                                            Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.Drawing.Printing.InvalidPrinterException
-                                            End Try
-                                            lProfiles.Close()
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        lPrintTimer.Start()
-        lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
-        lTimer.Stop()
-        lPrintTimer.Stop()
+        CloseMessageBoxes(Sub() lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent),
+                          Function(lForm)
+                              If Not TypeOf lForm Is SADA5.frmAuxiliaryGraphics Then Return False
+                              lProfiles = CType(lForm, SADA5.frmAuxiliaryGraphics)
+                              CloseMessageBoxes(Sub()
+                                                    Try
+                                                        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lProfiles.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(lProfiles.btnPrint)})
+                                                    Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.Drawing.Printing.InvalidPrinterException
+                                                    End Try
+                                                End Sub,
+                                                Function(lDialog)
+                                                    If lDialog.Text <> "Print" Then Return False
+                                                    lDialog.Refresh()
+                                                    lDialog.AcceptButton.PerformClick()
+                                                    Return True
+                                                End Function)
+                              lProfiles.Close()
+                              Return True
+                          End Function)
 
         Dim lPage As Bitmap = CType(GetType(SADA5.modPrint).GetField("mCurrentBitMapPage", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Bitmap)
         Dim lGraph As Bitmap = lProfiles.mTwoDViewerBitmap

@@ -87,24 +87,15 @@ Public Class MARSSIMTests
         Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .Classification = 1, .DCGL = 60, .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
         lDesign.LockTheDesign()
         SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Add(lDesign)
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If TypeOf lForm Is SADA5.frmMARSSIMDataAnalysisMatchup AndAlso lForm.Visible Then
-                                            With CType(lForm, SADA5.frmMARSSIMDataAnalysisMatchup)
-                                                .lstSoilContaminants.SelectedItem = asContaminant
-                                                .cmdOK.PerformClick()
-                                            End With
-                                            Exit For
-                                        ElseIf lForm.GetType().Name.Contains("MessageBox") Then
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        lMain.mnuMARSSIMDataAnalysis_Click(Nothing, EventArgs.Empty)
-        lTimer.Stop()
+        CloseMessageBoxes(Sub() lMain.mnuMARSSIMDataAnalysis_Click(Nothing, EventArgs.Empty),
+                          Function(lForm)
+                              If Not TypeOf lForm Is SADA5.frmMARSSIMDataAnalysisMatchup Then Return False
+                              With CType(lForm, SADA5.frmMARSSIMDataAnalysisMatchup)
+                                  .lstSoilContaminants.SelectedItem = asContaminant
+                                  .cmdOK.PerformClick()
+                              End With
+                              Return True
+                          End Function)
         Return lMain
     End Function
 

@@ -65,22 +65,13 @@ Public Class ReportTests
         Assert.False(SADA5.modGlobalVariables.gfrmHTMLReport.Visible)
         ' Statistics > Statistical Tests > Sign Test, decision goal 45; a message box (no report to
         ' write into) is closed, so the test fails, not waits.
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If lForm.Visible AndAlso TypeOf lForm Is SADA5.frmUserDefinedDecisionCriteria Then
-                                            CType(lForm, SADA5.frmUserDefinedDecisionCriteria).txtUserDefinedDecisionCriteria.Text = "45"
-                                            CType(lForm, SADA5.frmUserDefinedDecisionCriteria).cmdOK.PerformClick()
-                                            Exit For
-                                        ElseIf lForm.GetType().Name.Contains("MessageBox") Then
-                                            lForm.Close()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        lMain.mnuSignTest_Click(Nothing, EventArgs.Empty)
-        lTimer.Stop()
+        CloseMessageBoxes(Sub() lMain.mnuSignTest_Click(Nothing, EventArgs.Empty),
+                          Function(lForm)
+                              If Not TypeOf lForm Is SADA5.frmUserDefinedDecisionCriteria Then Return False
+                              CType(lForm, SADA5.frmUserDefinedDecisionCriteria).txtUserDefinedDecisionCriteria.Text = "45"
+                              CType(lForm, SADA5.frmUserDefinedDecisionCriteria).cmdOK.PerformClick()
+                              Return True
+                          End Function)
         Dim lsText As String = File.ReadAllText(SADA5.modGlobalVariables.gcolHTMLReports.CurrentWorkingReportName)
         Assert.Contains("EARLIER RESULTS", lsText)
         Assert.Contains("Sign Test: Lead against User Defined = 45", lsText)

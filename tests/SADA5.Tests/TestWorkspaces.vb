@@ -30,8 +30,9 @@ Friend Module TestWorkspaces
         Return aParent.Controls.Cast(Of Control)().SelectMany(Function(c) (New Control() {c}).Concat(AllControls(c)))
     End Function
 
-    ''' <summary>Runs an action, closing each message box it shows: their titles, joined.</summary>
-    Friend Function CloseMessageBoxes(ByVal aAction As Action) As String
+    ''' <summary>Runs an action, closing each message box it shows: their titles, joined. Each other
+    ''' visible form is handed to <paramref name="aAnswer"/>, which says whether it answered it.</summary>
+    Friend Function CloseMessageBoxes(ByVal aAction As Action, Optional ByVal aAnswer As Func(Of Form, Boolean) = Nothing) As String
         Dim lsTitles As String = ""
         Dim lTimer As New Timer With {.Interval = 200}
         AddHandler lTimer.Tick, Sub()
@@ -39,6 +40,8 @@ Friend Module TestWorkspaces
                                         If lForm.GetType().Name.Contains("MessageBox") Then
                                             lsTitles &= lForm.Text
                                             lForm.Close()
+                                            Exit For
+                                        ElseIf aAnswer IsNot Nothing AndAlso lForm.Visible AndAlso aAnswer(lForm) Then
                                             Exit For
                                         End If
                                     Next
