@@ -83,15 +83,12 @@ namespace ComctlLib
 		System.Int32 hWnd {get; set;}
 
 		/// <summary>
-		/// With PreserveSig, the native return value is used directly and a failing HRESULT is not
-		/// turned into an exception. The optional ref parameters take Type.Missing when omitted.
+		/// The optional ref parameters take Type.Missing when omitted.
 		/// </summary>
-		[PreserveSig]
 		[DispId(19)]
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
 		ComctlLib.ListItem FindItem([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]string sz, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)]ref object Where, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)]ref object Index, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)]ref object fPartial);
 
-		[PreserveSig]
 		[DispId(20)]
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
 		ComctlLib.ListItem GetFirstVisible();
@@ -99,7 +96,6 @@ namespace ComctlLib
 		/// <summary>
 		/// The x and y coordinates are single-precision values passed through unchanged.
 		/// </summary>
-		[PreserveSig]
 		[DispId(21)]
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
 		ComctlLib.ListItem HitTest(System.Single x, System.Single y);
