@@ -47,7 +47,7 @@ Public Class clsDataSubTypes
     ' Names the code compares a data set's subtype with, the codes above. User-defined models
     ' are the user grids (1 estimates, 2 probability, 9 habitat) and the geobayesian model (3), as
     ' clsStandardUserGridModel and modImportData use them; sampled data are 6 and pooled data 4
-    ' (modGeneralModeling.19); stored models 10 and elevation models 11.
+    ' (modGeneralModeling.CostEffectivenessAndDataMaps); stored models 10 and elevation models 11.
     Public Const USER_ESTIMATES_ID As Integer = StandardEstimates
     Public Const USER_PROBABILITY_ID As Integer = StandardProbability
     Public Const USER_BAYESIASN_ID As Integer = Geobayesian

@@ -5,7 +5,9 @@
  * arguments: they read the parameter files id.par, kt3d.par, ik3d.par and postik.par and the data
  * file they name (x y z value rows; a row with too few fields, such as the leading column count,
  * is skipped) from the current directory, and write id.out, kt3d.out, ik3d.out and postik.out
- * there, in the layouts the program's writers and readers fix (modGeneralModeling.13/.14/.31/.44/.45).
+ * there, in the layouts the program's writers and readers fix (modGeneralModeling.LISARankAndSuperBlockValues
+ * /.KrigingValuesAndRemedialAreas/.PostIKResultsAndDecisionCriteria/.ArraySortsAndParameterFileWriters
+ * /.KrigingParameterFileWriters).
  * Unestimated nodes are -999. Ordinary cokriging (DoCoKrig) is in cokriging.h, included at the end. */
 #include <math.h>
 #include <stdio.h>
