@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' The user-defined models (colUserDefinedModels holds them); only declared
-''' (modDatabaseOperations.26), it holds nothing yet.
+''' (modDatabaseOperations.VariographyTablesAndDataSummary), it holds nothing yet.
 ''' </summary>
 Public Class clsUserDefinedModels
 End Class
