@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' The main toolbar's buttons, compared with ToolBarButton.Tag. Each value is the Tag the
-''' designer gives the button (frmTheMainForm.6.vb). The button named RiskTool carries the Tag
+''' designer gives the button (frmTheMainForm.InitializeComponent.vb). The button named RiskTool carries the Tag
 ''' "ScreenTool" and DataRiskTool carries "RiskTool".
 ''' </summary>
 Public Class clsMainToolBarConstants
