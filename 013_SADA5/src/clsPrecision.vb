@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' Display precision settings; only declared (modGraphicFunctionsLibrary.2), it holds nothing yet.
+''' Display precision settings; only declared (modGraphicFunctionsLibrary.SetupThePictureStructureForModeledMaps), it holds nothing yet.
 ''' </summary>
 Public Class clsPrecision
 End Class

@@ -76,7 +76,7 @@ static double sqd(double r[3][3], double dx, double dy, double dz) {
 static double sill(const Vario *m) { double s = m->c0; for (int k = 0; k < m->nst; k++) s += m->cc[k]; return s; }
 
 /* Covariance = sill - semivariogram; structures 1 spherical, 2 exponential, 3 Gaussian, with
- * the program's own model forms (modGraphicFunctionsLibrary.7). */
+ * the program's own model forms (modGraphicFunctionsLibrary.ConstructHistogramAndCorrelationModelValues). */
 static double cova(const Vario *m, const Datum *a, double x, double y, double z) {
     double dx = x - a->x, dy = y - a->y, dz = z - a->z, c = 0;
     if (dx * dx + dy * dy + dz * dz < 1e-20) return sill(m);
