@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' A layer window; the map's mouse handler only declares one (frmMap.10), so it holds nothing yet.
+''' A layer window; the map's mouse handler only declares one (frmMap.GraphicsPictureBoxMouseMove), so it holds nothing yet.
 ''' </summary>
 Public Class frmLayer
     Inherits System.Windows.Forms.Form
