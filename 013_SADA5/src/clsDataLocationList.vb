@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' A list of data locations; only declared (frmControlPanel.5), it holds nothing yet.
+''' A list of data locations; only declared (frmControlPanel.CheckStepFormParameters), it holds nothing yet.
 ''' </summary>
 Public Class clsDataLocationList
 End Class
