@@ -1,5 +1,0 @@
-namespace ThreeD
-{
-    using System.Runtime.InteropServices;
-
-}

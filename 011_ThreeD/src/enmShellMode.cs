@@ -1,5 +1,0 @@
-using System;
-using System.Runtime.InteropServices;
-namespace ThreeD
-{
-}
