@@ -4,7 +4,7 @@
 Public Class clsContiguousRegions
 
     Private hashTableOfRegions_key_is_level_Value_is_Array As New Hashtable
-    Private m_DiagondalriMexeighbors As Boolean = False
+    Private m_DiagonalsAreNeighbors As Boolean = False
     Private m_nextIndex As Integer = 0
     Private m_StoreIndicesOfBlocks As Boolean = False
 
@@ -15,7 +15,7 @@ Public Class clsContiguousRegions
         Dim regions() As clsRegion
         Dim ii As Long
         levels = getLevels()
-        sReport = sReport & "Diagonals are neighbors: " & m_DiagondalriMexeighbors
+        sReport = sReport & "Diagonals are neighbors: " & m_DiagonalsAreNeighbors
         sReport = sReport & vbCrLf & "Total Volume: " & getTotalVolume()
         ' getLevels also leaves index 0 unused, so UBound is the number of levels.
         sReport = sReport & vbCrLf & "Number Levels: " & UBound(levels)
@@ -82,9 +82,9 @@ Public Class clsContiguousRegions
         Return totalVolume
     End Function
 
-    Public Sub New(ByVal storeIndicesOfBlocks As Boolean, ByVal diagondalriMexeighbors As Boolean)
+    Public Sub New(ByVal storeIndicesOfBlocks As Boolean, ByVal diagonalsAreNeighbors As Boolean)
         m_StoreIndicesOfBlocks = storeIndicesOfBlocks
-        m_DiagondalriMexeighbors = diagondalriMexeighbors
+        m_DiagonalsAreNeighbors = diagonalsAreNeighbors
     End Sub
 
     ''' <summary>
