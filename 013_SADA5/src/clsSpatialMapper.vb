@@ -280,8 +280,8 @@ L0:
   Private Sub MakeTitleAndTickMarks(ByRef ThePicture As clsMapStructure)
     Dim liIndex As Integer
     Dim lBrush As SolidBrush
-    Dim ttrip As Double
-    Dim ttrap As Double
+    Dim lStartX As Double
+    Dim lStartY As Double
     Dim lTickEndX As Double
     Dim lTickEndY As Double
     Dim lMatrix As Drawing2D.Matrix
@@ -399,12 +399,12 @@ L0:
     For liIndex = 0 To ThePicture.NumberOfTickMarks
       ' Tick positions are relative to Left, but the tick values below are absolute, so the labels
       ' show real map coordinates.
-      ttrip = ThePicture.HorizontalPlotMinimum - ThePicture.Left + ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
-      ttrap = ThePicture.XAxisTickStartVerticalPosition - ThePicture.Bottom
-      lTickEndX = ttrip
+      lStartX = ThePicture.HorizontalPlotMinimum - ThePicture.Left + ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
+      lStartY = ThePicture.XAxisTickStartVerticalPosition - ThePicture.Bottom
+      lTickEndX = lStartX
       ' X ticks start at XAxisTickStartVerticalPosition and run down by XAxisTickMarkSize.
       lTickEndY = ThePicture.XAxisTickStartVerticalPosition - ThePicture.Bottom - ThePicture.XAxisTickMarkSize
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
       lTickMarkValue = ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex + ThePicture.HorizontalPlotMinimum
 
       lString = mclsGeneralAxisAndTitleCalculationTools.TickFormatter(lTickMarkValue, ThePicture.XAxisNumberFormat)
@@ -423,7 +423,7 @@ L0:
 
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
-      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ttrip), CSng(ThePicture.XAxisLabelVerticalPosition - ThePicture.Bottom - lSizeOfTitles.Height / 2))
+      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(lStartX), CSng(ThePicture.XAxisLabelVerticalPosition - ThePicture.Bottom - lSizeOfTitles.Height / 2))
       'Sequentially apply the transformation
       lMatrix = ThePicture.mMatrixUsedForRelativeDrawing.Clone()
       lMatrix.Multiply(lMatrix2)
@@ -442,17 +442,17 @@ L0:
     lFontStyle = ThePicture.AxisFormat.YAxisFont.Style
     lFont = New Font(lFontFamily, ThePicture.YAxisFontSizeScaled, lFontStyle)
     For liIndex = 0 To ThePicture.NumberOfTickMarks
-      ttrip = ThePicture.YAxisTickStartHorizontalPosition - ThePicture.Left
-      ttrap = ThePicture.VerticalPlotMinimum - ThePicture.Bottom + ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
+      lStartX = ThePicture.YAxisTickStartHorizontalPosition - ThePicture.Left
+      lStartY = ThePicture.VerticalPlotMinimum - ThePicture.Bottom + ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
       ' Y ticks start at YAxisTickStartHorizontalPosition and run right by YAxisTickMarkSize.
       lTickEndX = ThePicture.YAxisTickStartHorizontalPosition - ThePicture.Left + ThePicture.YAxisTickMarkSize
-      lTickEndY = ttrap
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lTickEndY = lStartY
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
       lTickMarkValue = ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex + ThePicture.VerticalPlotMinimum
       lString = mclsGeneralAxisAndTitleCalculationTools.TickFormatter(lTickMarkValue, ThePicture.YAxisNumberFormat)
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
-      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ThePicture.YAxisLabelsHorizontalPosition - ThePicture.Left), CSng(ttrap))
+      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ThePicture.YAxisLabelsHorizontalPosition - ThePicture.Left), CSng(lStartY))
       'Sequentially apply the transformation
       lMatrix = ThePicture.mMatrixUsedForRelativeDrawing.Clone()
       lMatrix.Multiply(lMatrix2)
@@ -480,8 +480,8 @@ L0:
   Private Sub MakeTitleAndTickMarksOriginal(ByRef ThePicture As clsMapStructure)
     Dim liIndex As Integer
     Dim lBrush As SolidBrush
-    Dim ttrip As Double
-    Dim ttrap As Double
+    Dim lStartX As Double
+    Dim lStartY As Double
     Dim lTickEndX As Double
     Dim lTickEndY As Double
     Dim lMatrix As Drawing2D.Matrix
@@ -583,11 +583,11 @@ L0:
     lFont = New Font(lFontFamily, ThePicture.XAxisFontSizeScaled, lFontStyle)
 
     For liIndex = 0 To ThePicture.NumberOfTickMarks
-      ttrip = ThePicture.HorizontalPlotMinimum + ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
-      ttrap = ThePicture.XAxisTickStartVerticalPosition
-      lTickEndX = ttrip
+      lStartX = ThePicture.HorizontalPlotMinimum + ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
+      lStartY = ThePicture.XAxisTickStartVerticalPosition
+      lTickEndX = lStartX
       lTickEndY = ThePicture.XAxisTickStartVerticalPosition - ThePicture.XAxisTickMarkSize
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
       lTickMarkValue = ((ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex + ThePicture.HorizontalPlotMinimum
 
       lString = mclsGeneralAxisAndTitleCalculationTools.TickFormatter(lTickMarkValue, ThePicture.XAxisNumberFormat)
@@ -604,7 +604,7 @@ L0:
 
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
-      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ttrip), CSng(ThePicture.XAxisLabelVerticalPosition - lSizeOfTitles.Height / 2))
+      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(lStartX), CSng(ThePicture.XAxisLabelVerticalPosition - lSizeOfTitles.Height / 2))
       'Sequentially apply the transformation
       lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
       lMatrix.Multiply(lMatrix2)
@@ -623,16 +623,16 @@ L0:
     lFontStyle = ThePicture.AxisFormat.YAxisFont.Style
     lFont = New Font(lFontFamily, ThePicture.YAxisFontSizeScaled, lFontStyle)
     For liIndex = 0 To ThePicture.NumberOfTickMarks
-      ttrip = ThePicture.YAxisTickStartHorizontalPosition
-      ttrap = ThePicture.VerticalPlotMinimum + ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
+      lStartX = ThePicture.YAxisTickStartHorizontalPosition
+      lStartY = ThePicture.VerticalPlotMinimum + ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex
       lTickEndX = ThePicture.YAxisTickStartHorizontalPosition + ThePicture.YAxisTickMarkSize
-      lTickEndY = ttrap
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lTickEndY = lStartY
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
       lTickMarkValue = ((ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / ThePicture.NumberOfTickMarks) * liIndex + ThePicture.VerticalPlotMinimum
       lString = mclsGeneralAxisAndTitleCalculationTools.TickFormatter(lTickMarkValue, ThePicture.XAxisNumberFormat)
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
-      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ThePicture.YAxisLabelsHorizontalPosition), CSng(ttrap))
+      lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, CSng(ThePicture.YAxisLabelsHorizontalPosition), CSng(lStartY))
       'Sequentially apply the transformation
       lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
       lMatrix.Multiply(lMatrix2)
@@ -660,8 +660,8 @@ L0:
     Dim liXRangeBetweenMinAndMaxData As Double
     Dim liIndex As Integer
     Dim lBrush As SolidBrush
-    Dim ttrip As Double
-    Dim ttrap As Double
+    Dim lStartX As Double
+    Dim lStartY As Double
     Dim lHorizontalPlotMaximum As Double
     Dim lHorizontalPlotMinimum As Double
     Dim lMaximumHeight As Double
@@ -729,11 +729,11 @@ L0:
     lFont = New Font(lFontFamily, ThePicture.XAxisFontSizeScaled, lFontStyle)
 
     For liIndex = 0 To ThePicture.NumberOfTickMarks
-      ttrip = ThePicture.HorizontalPlotMinimum + (liXRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex
-      ttrap = ThePicture.VerticalPlotMinimum + liHorizontalTMarkSize / 2
+      lStartX = ThePicture.HorizontalPlotMinimum + (liXRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex
+      lStartY = ThePicture.VerticalPlotMinimum + liHorizontalTMarkSize / 2
       lTickEndX = ThePicture.HorizontalPlotMinimum + (liXRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex
       lTickEndY = ThePicture.VerticalPlotMinimum - liHorizontalTMarkSize / 2
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
       'I also need to format the titles.
       lTickMarkValue = liXRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks * liIndex + ThePicture.HorizontalPlotMinimum
       'Resolve LegendNumberFormat
@@ -741,7 +741,7 @@ L0:
       lStringSize = lGraphicsCanvas.MeasureString(lString, lFont)
       ' The tallest X label sets how far below the axis the X title goes.
       lMaximumHeight = Math.Max(lStringSize.Height, lMaximumHeight)
-      lHorizontalPositionForString = CSng(ttrip - lStringSize.Width / 2)
+      lHorizontalPositionForString = CSng(lStartX - lStringSize.Width / 2)
       lVerticalPositionForString = CSng(ThePicture.VerticalPlotMinimum - Math.Abs(ThePicture.ScaleHeight) * ThePicture.HorizontalTickMarkPercentSize)
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
@@ -763,11 +763,11 @@ L0:
     lFontStyle = ThePicture.AxisFormat.YAxisFont.Style
     lFont = New Font(lFontFamily, ThePicture.YAxisFontSizeScaled, lFontStyle)
     For liIndex = 0 To ThePicture.NumberOfTickMarks
-      ttrip = ThePicture.HorizontalPlotMinimum - liVerticalTMarkSize / 2
-      ttrap = ThePicture.VerticalPlotMinimum + (liYRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex
+      lStartX = ThePicture.HorizontalPlotMinimum - liVerticalTMarkSize / 2
+      lStartY = ThePicture.VerticalPlotMinimum + (liYRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex
       lTickEndX = ThePicture.HorizontalPlotMinimum + liVerticalTMarkSize / 2
       lTickEndY = (liYRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks) * liIndex + ThePicture.VerticalPlotMinimum
-      lGraphicsCanvas.DrawLine(lPen, CSng(ttrip), CSng(ttrap), CSng(lTickEndX), CSng(lTickEndY))
+      lGraphicsCanvas.DrawLine(lPen, CSng(lStartX), CSng(lStartY), CSng(lTickEndX), CSng(lTickEndY))
 
       lTickMarkValue = CDbl(CStr((liYRangeBetweenMinAndMaxData / ThePicture.NumberOfTickMarks * liIndex + ThePicture.VerticalPlotMinimum)))
 
@@ -775,8 +775,8 @@ L0:
       lStringSize = lGraphicsCanvas.MeasureString(lString, lFont)
       ' The widest Y label sets how far left of the axis the Y title goes.
       lLongestYTick = Math.Max(lStringSize.Width, lLongestYTick)
-      lHorizontalPositionForString = CSng(ttrip - lStringSize.Width)
-      lVerticalPositionForString = CSng(ttrap + lStringSize.Height / 2)
+      lHorizontalPositionForString = CSng(lStartX - lStringSize.Width)
+      lVerticalPositionForString = CSng(lStartY + lStringSize.Height / 2)
       'Transform x coordinate syste to the windows coordinate system.  Transform the x axis label to show
       'their real position.  Give a matrix the origin for the requested string.
       lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, lHorizontalPositionForString, lVerticalPositionForString)
@@ -801,11 +801,11 @@ L0:
     lFont = New Font(lFontFamily, ThePicture.XTitleFontSizeScaled, lFontStyle)
 
     lStringSize = lGraphicsCanvas.MeasureString(ThePicture.XAxisTitle, lFont)
-    ttrip = ThePicture.HorizontalPlotMinimum + (ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / 2 - lStringSize.Width / 2
-    ttrap = ThePicture.VerticalPlotMinimum - lMaximumHeight - liHorizontalTMarkSize / 2
+    lStartX = ThePicture.HorizontalPlotMinimum + (ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / 2 - lStringSize.Width / 2
+    lStartY = ThePicture.VerticalPlotMinimum - lMaximumHeight - liHorizontalTMarkSize / 2
 
-    lHorizontalPositionForString = CSng(ttrip)
-    lVerticalPositionForString = CSng(ttrap)
+    lHorizontalPositionForString = CSng(lStartX)
+    lVerticalPositionForString = CSng(lStartY)
     lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, lHorizontalPositionForString, lVerticalPositionForString)
     lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
     lMatrix.Multiply(lMatrix2)
@@ -826,11 +826,11 @@ L0:
     lStringSize = lGraphicsCanvas.MeasureString(ThePicture.YAxisTitle, lFont)
     ' Half the measured width is taken off the midpoint because, after the 270-degree turn, the
     ' title's length runs along Y.
-    ttrap = ThePicture.VerticalPlotMaximum - (ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / 2 - lStringSize.Width / 2
-    ttrip = ThePicture.HorizontalPlotMinimum - liVerticalTMarkSize / 2 - lLongestYTick - lStringSize.Height
+    lStartY = ThePicture.VerticalPlotMaximum - (ThePicture.VerticalPlotMaximum - ThePicture.VerticalPlotMinimum) / 2 - lStringSize.Width / 2
+    lStartX = ThePicture.HorizontalPlotMinimum - liVerticalTMarkSize / 2 - lLongestYTick - lStringSize.Height
 
-    lHorizontalPositionForString = CSng(ttrip)
-    lVerticalPositionForString = CSng(ttrap)
+    lHorizontalPositionForString = CSng(lStartX)
+    lVerticalPositionForString = CSng(lStartY)
     lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, lHorizontalPositionForString, lVerticalPositionForString)
     lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
     lMatrix.Multiply(lMatrix2)
@@ -853,11 +853,11 @@ L0:
     lFont = New Font(lFontFamily, ThePicture.MainTitleFontSizeScaled, lFontStyle)
 
     lStringSize = lGraphicsCanvas.MeasureString(ThePicture.Maintitle, lFont)
-    ttrip = ThePicture.HorizontalPlotMinimum + (ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / 2 - lStringSize.Width / 2
-    ttrap = ThePicture.VerticalPlotMaximum + lStringSize.Height + liHorizontalTMarkSize
+    lStartX = ThePicture.HorizontalPlotMinimum + (ThePicture.HorizontalPlotMaximum - ThePicture.HorizontalPlotMinimum) / 2 - lStringSize.Width / 2
+    lStartY = ThePicture.VerticalPlotMaximum + lStringSize.Height + liHorizontalTMarkSize
 
-    lHorizontalPositionForString = CSng(ttrip)
-    lVerticalPositionForString = CSng(ttrap)
+    lHorizontalPositionForString = CSng(lStartX)
+    lVerticalPositionForString = CSng(lStartY)
     lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, lHorizontalPositionForString, lVerticalPositionForString)
     lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
     lMatrix.Multiply(lMatrix2)
