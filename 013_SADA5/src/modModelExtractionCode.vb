@@ -134,13 +134,13 @@ NoErrorHandler:
     Public Sub ExtractBlobDirectlyToTextFile(ByRef adbDatabase As Database, ByVal tableName As String, ByVal blobfieldname As String, ByVal indexFieldName As String, ByVal indexValue As Integer, ByRef asFileName As String, ByRef abOk As Boolean)
         Dim LocalField As Field
         Dim lrecordset As Recordset
-        Dim lsaiWQL As String
+        Dim lsSQL As String
 
         ' Brackets allow names with spaces. The numeric key goes in unquoted, for example "Where
         ' [TableIndexer] =7".
-        lsaiWQL = "Select [" & blobfieldname & "] From [" & tableName & "] Where [" & indexFieldName & "] =" & indexValue
+        lsSQL = "Select [" & blobfieldname & "] From [" & tableName & "] Where [" & indexFieldName & "] =" & indexValue
 
-        lrecordset = adbDatabase.OpenRecordset(lsaiWQL)
+        lrecordset = adbDatabase.OpenRecordset(lsSQL)
 
         LocalField = lrecordset.Fields(blobfieldname)
 
@@ -150,12 +150,12 @@ NoErrorHandler:
     Public Sub ExtractBlobDirectlyToTextFile(ByRef adbDatabase As Database, ByVal tableName As String, ByVal blobfieldname As String, ByVal indexFieldName As String, ByVal indexValue As String, ByRef asFileName As String, ByRef abOk As Boolean)
         Dim LocalField As Field
         Dim lrecordset As Recordset
-        Dim lsaiWQL As String
+        Dim lsSQL As String
 
         ' Doubling single quotes keeps a key such as O'Neil a valid literal: 'O''Neil'.
-        lsaiWQL = "Select [" & blobfieldname & "] From [" & tableName & "] Where [" & indexFieldName & "] ='" & Replace(indexValue, "'", "''") & "'"
+        lsSQL = "Select [" & blobfieldname & "] From [" & tableName & "] Where [" & indexFieldName & "] ='" & Replace(indexValue, "'", "''") & "'"
 
-        lrecordset = adbDatabase.OpenRecordset(lsaiWQL)
+        lrecordset = adbDatabase.OpenRecordset(lsSQL)
 
         LocalField = lrecordset.Fields(blobfieldname)
 
