@@ -32,7 +32,7 @@ namespace BeeGrid10
 			// A failing call throws before m_ConnectionPoint is assigned, so the field stays null
 			// and the next add runs Init again.
 			m_ConnectionPointContainer.FindConnectionPoint(ref IID_IDispatch, out pCP);
-			m_ConnectionPoint = (System.Runtime.InteropServices.UCOMIConnectionPoint) pCP;
+			m_ConnectionPoint = pCP;
 			// A new list each time Init runs. The remove methods null it together with the
 			// connection point.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();

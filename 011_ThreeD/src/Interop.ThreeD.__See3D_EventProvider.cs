@@ -55,7 +55,7 @@ namespace ThreeD {
                 ref tmp_guid, out pcp);
             // FindConnectionPoint hands back the connection point through an out parameter. It is
             // kept here for the Advise and Unadvise calls that follow.
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.UCOMIConnectionPoint)pcp;
+            this.m_ConnectionPoint = pcp;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         public void add_dataPointPicked(__See3D_dataPointPickedEventHandler handler) {

@@ -37,7 +37,7 @@ namespace ThreeD
 			// If the container has no point for this id, the call throws before any field is set,
 			// so m_ConnectionPoint stays null and the next add tries again.
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_valueChanged (__CPointRange_valueChangedEventHandler theHandler) {
@@ -113,7 +113,7 @@ namespace ThreeD
 				0xF6, 0x43, 0x1D, 0x0D, 0xC4, 0xD0, 0xB9, 0x40,
 				0x90, 0x63, 0x86, 0x77, 0x2E, 0xEA, 0x6D, 0x95 } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_LightingPropertiesChanged 				(__CLighting_LightingPropertiesChangedEventHandler theHandler) {
@@ -175,7 +175,7 @@ namespace ThreeD
 				0x7A, 0xBE, 0x83, 0x7E, 0x3E, 0x60, 0x52, 0x45,
 				0xB0, 0x02, 0x7D, 0xAC, 0x42, 0xF3, 0xA8, 0x46 } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_propertyValueChanged (__clsNorthArrow_propertyValueChangedEventHandler theHandler) {
@@ -237,7 +237,7 @@ namespace ThreeD
 				0xF7, 0x14, 0x10, 0xA4, 0x12, 0xAB, 0xE6, 0x49,
 				0x8A, 0x55, 0xD3, 0x50, 0x0C, 0x46, 0xD7, 0x03 } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_ValuesChanged (__CPerspective_ValuesChangedEventHandler theHandler) {
@@ -299,7 +299,7 @@ namespace ThreeD
 				0x7C, 0xAD, 0x20, 0x0D, 0xF0, 0x0C, 0xB7, 0x40,
 				0x82, 0x34, 0x44, 0xEF, 0x2F, 0x82, 0xB4, 0x7C } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_pointRendering (__PointGroup_pointRenderingEventHandler theHandler) {
@@ -362,7 +362,7 @@ namespace ThreeD
 				0x7D, 0xFA, 0x74, 0x45, 0x14, 0x58, 0xF6, 0x44,
 				0xA0, 0x0E, 0x3A, 0xCB, 0xD7, 0x64, 0x58, 0x08 } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_NewDXFFile (__clsGISStructurePrints_NewDXFFileEventHandler theHandler) {
@@ -466,7 +466,7 @@ namespace ThreeD
 				0x77, 0x53, 0x21, 0x2E, 0xF8, 0xBC, 0x73, 0x48,
 				0xA1, 0xD1, 0x32, 0x99, 0xFB, 0x6C, 0x2F, 0xEB } );
 			m_ConnectionPointContainer.FindConnectionPoint( ref tmp_EventGuid , out tmp_ConnectionPoint ) ;
-			m_ConnectionPoint = (UCOMIConnectionPoint) tmp_ConnectionPoint ;
+			m_ConnectionPoint = tmp_ConnectionPoint ;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		public void add_ImageTextureChanged (__clsImageTextureSee3D_ImageTextureChangedEventHandler theHandler) {

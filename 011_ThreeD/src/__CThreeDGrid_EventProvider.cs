@@ -34,7 +34,7 @@ namespace ThreeD{
                     0x30, 0xB3, 0x23, 0x19, 0x1B, 0x10);
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, 
                     out tmpConnectionPoint);
-            m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -28,7 +28,7 @@ namespace ThreeD{
                     0x73, 0x2D, 0xDE, 0x4D, 0x1F, 0xA6);
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, 
                     out tmpConnectionPoint);
-            m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

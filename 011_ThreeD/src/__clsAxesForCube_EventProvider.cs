@@ -38,7 +38,7 @@ namespace ThreeD{
                     0xA9, 0xFF, 0x1E, 0xB9, 0x42, 0x8A);
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, 
                     out tmpConnectionPoint);
-            m_ConnectionPoint = (UCOMIConnectionPoint)tmpConnectionPoint;
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 
