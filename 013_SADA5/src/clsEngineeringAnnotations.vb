@@ -684,8 +684,8 @@ Public Class clsEngineeringAnnotations
                 lfYcoordinate = CSng(0.4 * Me.BottomBitmap.Height)
                 ldScaleBarHeight = 0.3 * Me.BottomBitmap.Height
                 lfXcoordinate = CSng(ldWidthOfTrueNorthArrowDisplay)
-                Me.BottomAnnotationCanvas.DrawLine(llThePen, CSng(lfXcoordinate), CSng(lfYcoordinate), CSng(lfXcoordinate + ldScaleBarLength), CSng(lfYcoordinate))
-                Me.BottomAnnotationCanvas.DrawLine(llThePen, CSng(lfXcoordinate), CSng(lfYcoordinate - ldScaleBarHeight / 2), CSng(lfXcoordinate), CSng(lfYcoordinate + ldScaleBarHeight / 2))
+                Me.BottomAnnotationCanvas.DrawLine(llThePen, lfXcoordinate, lfYcoordinate, CSng(lfXcoordinate + ldScaleBarLength), lfYcoordinate)
+                Me.BottomAnnotationCanvas.DrawLine(llThePen, lfXcoordinate, CSng(lfYcoordinate - ldScaleBarHeight / 2), lfXcoordinate, CSng(lfYcoordinate + ldScaleBarHeight / 2))
                 Me.BottomAnnotationCanvas.DrawLine(llThePen, CSng(lfXcoordinate + ldScaleBarLength), CSng(lfYcoordinate - ldScaleBarHeight / 2), CSng(lfXcoordinate + ldScaleBarLength), CSng(lfYcoordinate + ldScaleBarHeight / 2))
                 Me.BottomAnnotationCanvas.DrawLine(llThePen, CSng(lfXcoordinate + ldScaleBarLength / 2), CSng(lfYcoordinate - ldScaleBarHeight / 3), CSng(lfXcoordinate + ldScaleBarLength / 2), CSng(lfYcoordinate + ldScaleBarHeight / 3))
                 Me.BottomAnnotationCanvas.DrawLine(llThePen, CSng(lfXcoordinate + ldScaleBarLength / 4), CSng(lfYcoordinate - ldScaleBarHeight / 4), CSng(lfXcoordinate + ldScaleBarLength / 4), CSng(lfYcoordinate + ldScaleBarHeight / 4))

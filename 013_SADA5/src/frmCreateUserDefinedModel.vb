@@ -63,7 +63,7 @@ Friend Class frmCreateUserDefinedModel
 
         FillInGridSpecs(aclsGridDefinition, optGridSpec.Item(0), optGridSpec.Item(1), txtSizeEasting, txtSizeNorthing, txtNumberEasting, txtNumberNorthing)
 
-        txtName.Text = CStr(asName)
+        txtName.Text = asName
         PopulateLayerDesignComboBox(acolLayerDesigns, cmbLayerDesigns, True, acolLayerDesigns.CurrentLayerDesignName, Nothing)
 
         ' Errors are skipped from here on, so a failed ShowDialog still goes on to read

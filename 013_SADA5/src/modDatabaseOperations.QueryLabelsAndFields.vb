@@ -80,14 +80,14 @@ Partial Module modDatabaseOperations
 			rsData = aclsDataQueryTools.SADAFile.OpenRecordset(sDistinctSQL)
 			lCurrentNumberOfData = SureWayOfGettingRecordCountButTheRecordPointerIsPlacedAtTheFirstRecord(rsData)
 			If lCurrentNumberOfData > 0 Then
-				ReDim aFLAGS_SELECTED_DATA(CInt(lCurrentNumberOfData))
-				ReDim aAuto(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_X(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_Y(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_V(CInt(lCurrentNumberOfData))
-				ReDim abDetected(CInt(lCurrentNumberOfData))
-				ReDim asLabel(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_Z(CInt(lCurrentNumberOfData))
+				ReDim aFLAGS_SELECTED_DATA(lCurrentNumberOfData)
+				ReDim aAuto(lCurrentNumberOfData)
+				ReDim dLOCAL_X(lCurrentNumberOfData)
+				ReDim dLOCAL_Y(lCurrentNumberOfData)
+				ReDim dLOCAL_V(lCurrentNumberOfData)
+				ReDim abDetected(lCurrentNumberOfData)
+				ReDim asLabel(lCurrentNumberOfData)
+				ReDim dLOCAL_Z(lCurrentNumberOfData)
 			Else
 				' No distinct locations: the output arrays are emptied and the sub returns before
 				' any array is indexed.
@@ -217,13 +217,13 @@ Partial Module modDatabaseOperations
 				End If
 				aclsDataQueryTools.DuplicatesData.NumberOfData = lCurrentNumberOfData
 				
-				ReDim dLOCAL_X(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_Y(CInt(lCurrentNumberOfData))
-				ReDim abDetected(CInt(lCurrentNumberOfData))
+				ReDim dLOCAL_X(lCurrentNumberOfData)
+				ReDim dLOCAL_Y(lCurrentNumberOfData)
+				ReDim abDetected(lCurrentNumberOfData)
 				ReDim aAuto(lCurrentNumberOfData)
-				ReDim dLOCAL_V(CInt(lCurrentNumberOfData))
-				ReDim asLabel(CInt(lCurrentNumberOfData))
-				ReDim dLOCAL_Z(CInt(lCurrentNumberOfData))
+				ReDim dLOCAL_V(lCurrentNumberOfData)
+				ReDim asLabel(lCurrentNumberOfData)
+				ReDim dLOCAL_Z(lCurrentNumberOfData)
 				If lTempNumberOfData > 0 Then 'There are data
 					'The non duplicate values are at the top of the array
 					rsData.MoveFirst()

@@ -287,7 +287,7 @@ Partial Module modGeneralModeling
         ' This is the number of blocks (cores), not the number of points now in adNewX, which can
         ' be larger.
         aclsNewSampleParameters.NumberOfSuccessfulNewSamples = lNumberOfDataPoints
-        MsgBox(CInt(lNumberOfDataPoints) & " new samples (or cores) generated.")
+        MsgBox(lNumberOfDataPoints & " new samples (or cores) generated.")
         Exit Sub
 L0:
         'If there is an error, put the error information into the error object
