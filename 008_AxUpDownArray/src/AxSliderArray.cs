@@ -34,8 +34,7 @@ namespace AxSliderArray
 
         public short GetIndex(AxComctlLib.AxSlider o)
         {
-            var GetIndex = BaseGetIndex(o);
-            return GetIndex;
+            return BaseGetIndex(o);
         }
 
         [System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)]
@@ -47,8 +46,7 @@ namespace AxSliderArray
         [System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)]
         public bool ShouldSerializeIndex(AxComctlLib.AxSlider o)
         {
-            var ShouldSerializeIndex = BaseShouldSerializeIndex(o);
-            return ShouldSerializeIndex;
+            return BaseShouldSerializeIndex(o);
         }
 
         [System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)]
@@ -61,15 +59,13 @@ namespace AxSliderArray
         {
             get
             {
-                AxComctlLib.AxSlider b = (AxComctlLib.AxSlider)BaseGetItem(Index);
-                return b;
+                return (AxComctlLib.AxSlider)BaseGetItem(Index);
             }
         }
 
         protected override System.Type GetControlInstanceType()
         {
-            System.Type GetControlInstanceType = typeof(AxComctlLib.AxSlider);
-            return GetControlInstanceType;
+            return typeof(AxComctlLib.AxSlider);
         }
 
         protected override void HookUpControlEvents(object o)

@@ -81,8 +81,7 @@ namespace AxUpDownArray
         /// </summary>
         public short GetIndex(AxComCtl2.AxUpDown o)
         {
-            var GetIndex = BaseGetIndex(o);
-            return GetIndex;
+            return BaseGetIndex(o);
         }
 
         /// <summary>
@@ -103,8 +102,7 @@ namespace AxUpDownArray
         [System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)]
         public bool ShouldSerializeIndex(AxComCtl2.AxUpDown o)
         {
-            var ShouldSerializeIndex = BaseShouldSerializeIndex(o);
-            return ShouldSerializeIndex;
+            return BaseShouldSerializeIndex(o);
         }
 
         /// <summary>
@@ -126,8 +124,7 @@ namespace AxUpDownArray
             {
                 // A direct cast, so anything the base returns that is not an AxUpDown throws
                 // InvalidCastException rather than giving null.
-                AxComCtl2.AxUpDown b = (AxComCtl2.AxUpDown)BaseGetItem(Index);
-                return b;
+                return (AxComCtl2.AxUpDown)BaseGetItem(Index);
             }
         }
 
@@ -137,8 +134,7 @@ namespace AxUpDownArray
         /// </summary>
         protected override System.Type GetControlInstanceType()
         {
-            System.Type GetControlInstanceType = typeof(AxComCtl2.AxUpDown);
-            return GetControlInstanceType;
+            return typeof(AxComCtl2.AxUpDown);
         }
 
         /// <summary>
