@@ -99,7 +99,7 @@ Partial Friend Class frmTheMainForm
             .set_InstallationPath(SADADirectoryLocation())
             .set_ChemicalDatabaseName(gsChemicalDatabaseName)
             .set_ScenarioDatabaseName(gsScenarioDatabaseName)
-            .set_RiskHasBeenPreviouslySetup(gbAnalysiswasSetup(2))
+            .set_RiskHasBeenPreviouslySetup(gbAnalysiswasSetup(clsAnalysisTypeConstants.HumanHealth))
             For lCounter = 1 To gclsDataQueryTools.NumberOfContaminants
                 .set_SetOfContaminantNames(lCounter, asDataHeadings(lCounter))
                 .set_SetOfCasNumbers(lCounter, asCASNumbers(lCounter))
@@ -118,14 +118,14 @@ Partial Friend Class frmTheMainForm
         End With
 
         If bSelectDataOkay = True Then
-            Call CreateAnalysisAssociationTable(gclsDataQueryTools.SADAFile, gclsAnalysisTypes.Name(2) & " Indexes", asDataHeadings, asCASNumbers, abContaminantIsRegistered, alMyAnalysisIndexes, gclsDataQueryTools.NumberOfContaminants, bSelectDataOkay)
+            Call CreateAnalysisAssociationTable(gclsDataQueryTools.SADAFile, gclsAnalysisTypes.Name(clsAnalysisTypeConstants.HumanHealth) & " Indexes", asDataHeadings, asCASNumbers, abContaminantIsRegistered, alMyAnalysisIndexes, gclsDataQueryTools.NumberOfContaminants, bSelectDataOkay)
             ' The linked profiles become the workspace's Chemical Parameters, which the risk readers query.
             Call BuildTheChemicalParameters(abContaminantIsRegistered, alMyAnalysisIndexes)
-            gclsAnalysisTypes.Setup(2) = True
-            gbAnalysiswasSetup(2) = True
+            gclsAnalysisTypes.Setup(clsAnalysisTypeConstants.HumanHealth) = True
+            gbAnalysiswasSetup(clsAnalysisTypeConstants.HumanHealth) = True
             Call ConstructAnalysisTypeTable(gclsDataQueryTools.SADAFile, gclsAnalysisTypes, bSelectDataOkay)
-            gclsAnalysisTypes.SelectedAnalysis = 2
-            gclsSelectionState.AnalysisType = 2
+            gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
+            gclsSelectionState.AnalysisType = clsAnalysisTypeConstants.HumanHealth
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
         End If
         mbEnableTheAddToReportButton = mbEnableTheAddToReportButton And Not (AChangeInRiskWouldAffectAutoDocumentation(glPictureContent, gbAnalysisBasedDecisionFramework, gclsAnalysisTypes.SelectedAnalysis))
