@@ -22,7 +22,7 @@ Public Class CostCurveTests
                 .Layers = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
             End With
             With SADA5.modGlobalVariables.gclsRemedialDesign
-                .DecisionFrameworkScale = 1
+                .DecisionFrameworkScale = SADA5.clsGeospatialConstants.BlockScale
                 .CostingInformation.CostLineResolution = 5
                 ReDim .CostingInformation.CostPerContaminatedUnit(lLead) : ReDim .CostingInformation.CostPerOverBurdenUnit(lLead)
                 .CostingInformation.CostPerContaminatedUnit(lLead) = 10 : .CostingInformation.CostPerOverBurdenUnit(lLead) = 2

@@ -23,7 +23,7 @@ Public Class ProbabilityUpdateTests
         lPrior.UserDefinedModel.ConstructADefaultInformationSet(2, "Prior", lGrid, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign, True, 2, False)
         ' Lead (1) is the helper, with the indicator cutoff 60 and no correlation model.
         Dim lParameters As New SADA5.clsGeospatialParameters
-        lParameters.ChosenInterpolationScheme = 11
+        lParameters.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.MarkovBayes
         lParameters.SearchRadiusAlongMajorAxis = 200
         lParameters.NumberOfCoAnalytes = 1
         lParameters.CoAnalyteList(1) = 1

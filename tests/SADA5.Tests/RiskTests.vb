@@ -9,8 +9,7 @@ Public Class RiskTests
 
     ''' <summary>A workspace holding soil data of lead and zinc, imported from the command line (dfe).</summary>
     Private Function SoilWorkspace() As String
-        Dim lsFile As String = ImportedWorkspace(msFolder, "soil.sda", New String() {"Name,Easting,Northing,Value,Media", "Lead,137,582,339.13,SO", "Lead,782,64,102.77,SO", "Lead,420,300,55,SO", "Zinc,137,582,12,SO", "Zinc,782,64,40,SO", "Zinc,420,300,7.5,SO"})
-        Return lsFile
+        Return ImportedWorkspace(msFolder, "soil.sda", New String() {"Name,Easting,Northing,Value,Media", "Lead,137,582,339.13,SO", "Lead,782,64,102.77,SO", "Lead,420,300,55,SO", "Zinc,137,582,12,SO", "Zinc,782,64,40,SO", "Zinc,420,300,7.5,SO"})
     End Function
 
     <Fact>
@@ -66,7 +65,7 @@ Public Class RiskTests
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         CloseMessageBoxes(Sub() lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty))
-        SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis = 3
+        SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis = SADA5.clsAnalysisTypeConstants.Ecological
         SADA5.modGlobalVariables.gclsEcologicalRiskParameters.CommonSpeciesName = "Short-tailed shrew"
         With SADA5.modGlobalVariables.gclsDataQueryTools
             Dim lArsenic As Integer = Array.IndexOf(.ContaminantNames, "Arsenic")
@@ -81,7 +80,7 @@ Public Class RiskTests
                 .GridDefinition.NumberOfX = 2 : .GridDefinition.NumberOfY = 2 : .GridDefinition.Xbegin = -5 : .GridDefinition.Ybegin = -5 : .GridDefinition.XSize = 10 : .GridDefinition.YSize = 10
                 .Layers = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
             End With
-            SADA5.modGlobalVariables.gclsRemedialDesign.DecisionFrameworkScale = 1
+            SADA5.modGlobalVariables.gclsRemedialDesign.DecisionFrameworkScale = SADA5.clsGeospatialConstants.BlockScale
             Dim lErrorReport As New SADA5.clsErrorReport
             Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
             CloseMessageBoxes(Sub() SADA5.modGeneralModeling.DevelopRemedialMap(SADA5.modGlobalVariables.gclsStoredModelResults, SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gclsAnalysisTypes, .ContaminantNames,

@@ -20,7 +20,7 @@ Public Class SampleDesignTests
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
 
         With SADA5.modGlobalVariables.gcolGeospatialParameters.Item(CStr(SADA5.modGlobalVariables.ChemicalID))
-            .ChosenInterpolationScheme = 1
+            .ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NearestNeighbor
             .GridDefinition.Xbegin = 10 : .GridDefinition.Ybegin = 10 : .GridDefinition.XSize = 5 : .GridDefinition.YSize = 5
             .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
         End With
