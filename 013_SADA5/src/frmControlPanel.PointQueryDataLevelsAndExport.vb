@@ -233,7 +233,7 @@ Partial Friend Class frmControlPanel
 
     Private Sub cmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext.Click
 
-        ' bug #27. Exit when current step is last step.
+        ' Exit when current step is last step.
         If glCurrentStep < gclsInterview.NumberOfSteps Then
             Call AStepHasBeenClicked(glCurrentStep + 1)
         End If

@@ -35,7 +35,7 @@ Partial Module modDatabaseOperations
             'now move back to the top of the set
             lDataRecordSet.MoveFirst()
             'Read in the variogram set information
-            'TargetRelease#5: I needed to alter how I was doing things in SADA5 relative to SADA4. No longer 
+            'I needed to alter how I was doing things in SADA5 relative to SADA4. No longer 
             'did I want to populate a collection of variograms as a function primary and secondary variable.
             'Rather I wanted to populate a collection of variogram sets. So what do I do? Basically, I want to create
             'An instance of SADA4.clsVariogramSet and fill that with all the information previously pulled

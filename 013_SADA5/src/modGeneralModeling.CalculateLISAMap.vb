@@ -66,7 +66,6 @@ Partial Module modGeneralModeling
         ' must stay before On Error GoTo LISAError.
         Kill("id.out")
 
-        'Bug #7376
         If Err.Number > 0 Then
             Err.Clear()
         End If
