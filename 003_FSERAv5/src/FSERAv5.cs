@@ -75,7 +75,7 @@ namespace FSERAv5
 				Monitor.Enter(this);
 				try
 				{
-					int num = this.m_aEventSinkHelpers.Count;
+					int num = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < num)
 					{
@@ -170,7 +170,7 @@ namespace FSERAv5
 				Monitor.Enter(this);
 				try
 				{
-					int num = this.m_aEventSinkHelpers.Count;
+					int num = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < num)
 					{
@@ -258,7 +258,7 @@ namespace FSERAv5
 				Monitor.Enter(this);
 				try
 				{
-					int num = this.m_aEventSinkHelpers.Count;
+					int num = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < num)
 					{
