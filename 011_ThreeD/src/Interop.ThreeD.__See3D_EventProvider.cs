@@ -89,7 +89,7 @@ namespace ThreeD {
             lock (this) {
                 // The count is taken once before the loop. That is enough here because every path
                 // that removes an element breaks out right away.
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
@@ -149,7 +149,7 @@ namespace ThreeD {
         /// </summary>
         public void remove_CView3DChanged(__See3D_CView3DChangedEventHandler handler) {
             lock (this) {
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
@@ -197,7 +197,7 @@ namespace ThreeD {
         /// </summary>
         public void remove_AnnounceMessage(__See3D_AnnounceMessageEventHandler handler) {
             lock (this) {
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
@@ -245,7 +245,7 @@ namespace ThreeD {
         /// </summary>
         public void remove_NeedValueArray(__See3D_NeedValueArrayEventHandler handler) {
             lock (this) {
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
@@ -293,7 +293,7 @@ namespace ThreeD {
         /// </summary>
         public void remove_NeedValueAndIncludeArrays(__See3D_NeedValueAndIncludeArraysEventHandler handler) {
             lock (this) {
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
@@ -341,7 +341,7 @@ namespace ThreeD {
         /// </summary>
         public void remove_NeedArrays(__See3D_NeedArraysEventHandler handler) {
             lock (this) {
-                System.Int32 n = m_aEventSinkHelpers.Count;
+                System.Int32 n = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (System.Int32 i = 0; (i < n); (i)++) {
                     ThreeD.__See3D_SinkHelper tmp_SinkHelper =
                         ((ThreeD.__See3D_SinkHelper)
