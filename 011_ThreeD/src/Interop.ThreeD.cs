@@ -65,7 +65,7 @@ namespace ThreeD
 		public void remove_valueChanged (__CPointRange_valueChangedEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__CPointRange_SinkHelper tmp_EventSinkHelper = (__CPointRange_SinkHelper) m_aEventSinkHelpers[intIndex];
 					// Delegate equality compares target and method, so a new delegate built from
@@ -133,7 +133,7 @@ namespace ThreeD
 		public void remove_LightingPropertiesChanged 			(__CLighting_LightingPropertiesChangedEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__CLighting_SinkHelper tmp_EventSinkHelper = (__CLighting_SinkHelper) m_aEventSinkHelpers[intIndex];
 					if ( tmp_EventSinkHelper.m_LightingPropertiesChangedDelegate != null && tmp_EventSinkHelper.m_LightingPropertiesChangedDelegate.Equals( theHandler ) ) {
@@ -195,7 +195,7 @@ namespace ThreeD
 		public void remove_propertyValueChanged (__clsNorthArrow_propertyValueChangedEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__clsNorthArrow_SinkHelper tmp_EventSinkHelper = (__clsNorthArrow_SinkHelper) m_aEventSinkHelpers[intIndex];
 					if ( tmp_EventSinkHelper.m_propertyValueChangedDelegate != null && tmp_EventSinkHelper.m_propertyValueChangedDelegate.Equals( theHandler ) ) {
@@ -257,7 +257,7 @@ namespace ThreeD
 		public void remove_ValuesChanged (__CPerspective_ValuesChangedEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__CPerspective_SinkHelper tmp_EventSinkHelper = (__CPerspective_SinkHelper) m_aEventSinkHelpers[intIndex];
 					if ( tmp_EventSinkHelper.m_ValuesChangedDelegate != null && tmp_EventSinkHelper.m_ValuesChangedDelegate.Equals( theHandler ) ) {
@@ -319,7 +319,7 @@ namespace ThreeD
 		public void remove_pointRendering (__PointGroup_pointRenderingEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__PointGroup_SinkHelper tmp_EventSinkHelper = (__PointGroup_SinkHelper) m_aEventSinkHelpers[intIndex];
 					if ( tmp_EventSinkHelper.m_pointRenderingDelegate != null && tmp_EventSinkHelper.m_pointRenderingDelegate.Equals( theHandler ) ) {
@@ -383,7 +383,7 @@ namespace ThreeD
 		public void remove_NewDXFFile (__clsGISStructurePrints_NewDXFFileEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__clsGISStructurePrints_SinkHelper tmp_EventSinkHelper = (__clsGISStructurePrints_SinkHelper) m_aEventSinkHelpers[intIndex];
 					// Helpers added through add_AboutToRemoveClsGIS sit in this same list with
@@ -421,7 +421,7 @@ namespace ThreeD
 		public void remove_AboutToRemoveClsGIS 				(__clsGISStructurePrints_AboutToRemoveClsGISEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__clsGISStructurePrints_SinkHelper tmp_EventSinkHelper = (__clsGISStructurePrints_SinkHelper) m_aEventSinkHelpers[intIndex];
 					// Both events of this class share one connection point and one helper list,
@@ -486,7 +486,7 @@ namespace ThreeD
 		public void remove_ImageTextureChanged (__clsImageTextureSee3D_ImageTextureChangedEventHandler theHandler) {
 			lock (this) {
 				int intIndex, nCount ;
-				nCount = m_aEventSinkHelpers.Count ;
+				nCount = ( null == m_aEventSinkHelpers ) ? 0 : m_aEventSinkHelpers.Count ;
 				for( intIndex = 0 ; intIndex < nCount ; intIndex++ ) {
 					__clsImageTextureSee3D_SinkHelper tmp_EventSinkHelper = (__clsImageTextureSee3D_SinkHelper) m_aEventSinkHelpers[intIndex];
 					if ( tmp_EventSinkHelper.m_ImageTextureChangedDelegate != null && tmp_EventSinkHelper.m_ImageTextureChangedDelegate.Equals( theHandler ) ) {
