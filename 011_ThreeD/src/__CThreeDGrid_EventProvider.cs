@@ -73,7 +73,7 @@ namespace ThreeD{
                 __CThreeDGrid_DoneRenderingEventHandler stopDelegate) {
             lock(this) {
                 // Read before RemoveAt, so it still counts the helper being removed.
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
@@ -132,7 +132,7 @@ namespace ThreeD{
                 __CThreeDGrid_AnnounceRenderingMessageEventHandler 
                 stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
@@ -177,7 +177,7 @@ namespace ThreeD{
         public void remove_AnnounceMessage(
                 __CThreeDGrid_AnnounceMessageEventHandler stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
@@ -222,7 +222,7 @@ namespace ThreeD{
         public void remove_SomethingModified(
                 __CThreeDGrid_SomethingModifiedEventHandler stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
@@ -270,7 +270,7 @@ namespace ThreeD{
                 __CThreeDGrid_AllNumberValuesSetToAtLeastTwoEventHandler 
                 stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
@@ -320,7 +320,7 @@ namespace ThreeD{
                 __CThreeDGrid_NumberValuesSetToLessThanTwoEventHandler 
                 stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CThreeDGrid_SinkHelper tmpSinkHelper =
                             (__CThreeDGrid_SinkHelper)m_aEventSinkHelpers[i];
