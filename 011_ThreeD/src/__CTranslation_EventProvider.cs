@@ -60,7 +60,7 @@ namespace ThreeD{
         public void remove_ValuesChanged(
                 __CTranslation_ValuesChangedEventHandler stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = null == m_aEventSinkHelpers ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __CTranslation_SinkHelper tmpSinkHelper =
                             (__CTranslation_SinkHelper)m_aEventSinkHelpers[i];
