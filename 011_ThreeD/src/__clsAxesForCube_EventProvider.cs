@@ -71,7 +71,7 @@ namespace ThreeD{
         public void remove_NewCubeSet(
                 __clsAxesForCube_NewCubeSetEventHandler stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __clsAxesForCube_SinkHelper tmpSinkHelper =
                             (__clsAxesForCube_SinkHelper)m_aEventSinkHelpers[i];
@@ -122,7 +122,7 @@ namespace ThreeD{
                 __clsAxesForCube_NorthArrowOptionsChangedEventHandler 
                 stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __clsAxesForCube_SinkHelper tmpSinkHelper =
                             (__clsAxesForCube_SinkHelper)m_aEventSinkHelpers[i];
@@ -171,7 +171,7 @@ namespace ThreeD{
                 __clsAxesForCube_DrawingNumbersOptionsChangedEventHandler 
                 stopDelegate) {
             lock(this) {
-                int intCount = m_aEventSinkHelpers.Count;
+                int intCount = (null == m_aEventSinkHelpers) ? 0 : m_aEventSinkHelpers.Count;
                 for(int i = 0; i < intCount; i++) {
                     __clsAxesForCube_SinkHelper tmpSinkHelper =
                             (__clsAxesForCube_SinkHelper)m_aEventSinkHelpers[i];
