@@ -106,7 +106,7 @@ namespace WebClientCtrl
                         //
                         // Check if the list is empty.
                         //
-                        int count = m_aEventSinkHelpers.Count;
+                        int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                         // This guard lets the do-while below read index 0 before testing the
                         // bound.
                         if (0 == count)
@@ -198,7 +198,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -270,7 +270,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -341,7 +341,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -413,7 +413,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -484,7 +484,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -556,7 +556,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -627,7 +627,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -698,7 +698,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -770,7 +770,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -841,7 +841,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -913,7 +913,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -984,7 +984,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1055,7 +1055,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1126,7 +1126,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1197,7 +1197,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1269,7 +1269,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1340,7 +1340,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1411,7 +1411,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1482,7 +1482,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1553,7 +1553,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1626,7 +1626,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1697,7 +1697,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
@@ -1769,7 +1769,7 @@ namespace WebClientCtrl
 						//
 						// Check if the list is empty.
 						//
-						int count = m_aEventSinkHelpers.Count;
+						int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 						if( 0 == count )
 							return;
 
