@@ -41,12 +41,12 @@ Module ModScaletopicBox
         ' Double division does not throw. A zero interior side gives Infinity, or NaN when both
         ' sides are zero, and NaN makes both comparisons false.
         dRatioOfHeights = adExteriorBoxHeight / adInteriorBoxHeight
-        If dRatioOfWidths < dRatioOfHeights Then
+        If dRatioOfWidths <= dRatioOfHeights Then
             adRatioFactor = dRatioOfWidths
             adExteriorBoxScaleWidth = dRatioOfWidths * adInteriorBoxWidth
             adExteriorBoxScaleHeight = dRatioOfWidths * adInteriorBoxHeight
         End If
-        ' When the ratios are equal, neither branch runs and all three outputs keep the values
+        ' When a ratio is NaN, neither branch runs and all three outputs keep the values
         ' passed in.
         If dRatioOfWidths > dRatioOfHeights Then
             adRatioFactor = dRatioOfHeights
