@@ -21,8 +21,11 @@ Public Class TELVIMEXUtils
         Dim objReader As StreamReader
         objReader = New StreamReader(FullPath)
 
-        strContents = objReader.ReadToEnd()
-        objReader.Close()
+        Try
+            strContents = objReader.ReadToEnd()
+        Finally
+            objReader.Close()
+        End Try
 
         Return strContents
     End Function
@@ -35,9 +38,11 @@ Public Class TELVIMEXUtils
         Dim objWriter As StreamWriter
         objWriter = New StreamWriter(FullPath)
 
-        objWriter.Write(strData)
-
-        objWriter.Close()
+        Try
+            objWriter.Write(strData)
+        Finally
+            objWriter.Close()
+        End Try
         bAns = True
 
         Return bAns
