@@ -26,7 +26,7 @@ Partial Public Class clsCalcContiguousRegions
         ' Entries 1 to 9 of row 1 are the 3 x 3 block in the layer at k + 1, including the one
         ' directly above. Entries 10 to 18 are the same pattern at k - 1. Entries 19 to 26 are the
         ' eight in the same layer.
-        numberNeighbors(INDEX_DIAGONAL_IS_NEIGHBOR) = 28
+        numberNeighbors(INDEX_DIAGONAL_IS_NEIGHBOR) = 26
         neighbor_i(0, 1) = 0
         neighbor_j(0, 1) = 0
         neighbor_k(0, 1) = -1
@@ -367,41 +367,41 @@ Partial Public Class clsCalcContiguousRegions
                 GetTheRegions(alArrayOfIntegerValuesAllBlocks, dNodalSpacing, dAverageLayerThickness, adLayerTopElevationArray, bDiagonalIsNeighbor, _
                   abPrintThisBlockAsExceedance, aaRegions, aClsContiguousRegions)
 
-                ' Regions are classified and both summary counters are incremented only in this
-                ' branch. With export off, the counters stay 0 and no files are written.
+                ' Regions are classified and both summary counters are incremented for every
+                ' simulation. Files are written only when export is on.
+                aClsRegions = aClsContiguousRegions.getRegionsAtLevel(1)
+                ' A fresh zero-filled array for each simulation, so blocks outside every
+                ' region are written as 0.
+                ReDim alStateValue(.BasicParameters.Layers.NumberOfLayers * _
+                  .BasicParameters.GridDefinition.NumberOfGridNodes)
+
+                ' Starts at 1, so element 0 is skipped. With no regions the loop does not run
+                ' and this simulation counts as having no exceedance.
+                For lAtKnt = 1 To aClsRegions.GetUpperBound(0)
+                    ahValueForRegion = 0
+                    abContaminantIsPresentAtThisSimulation = True
+                    ' Strictly greater: a region exactly at the permitted volume is marked 1,
+                    ' not 2.
+                    If aClsRegions(lAtKnt).Volume > adMaximumContiguousVolume Then
+                        abContaminantIsGreaterThanAllowableVolumeAtThisSimulation = True
+                        ahValueForRegion = 2
+                    Else
+                        ahValueForRegion = 1
+                    End If
+                    clsBlockIndices = aClsRegions(lAtKnt).getBlockIndices
+                    For lBlockKnt = 1 To clsBlockIndices.GetUpperBound(0)
+                        alStateValue(.BasicParameters.GridDefinition.BlockLocationInSingleArrayGivenRowAndColumnID _
+                        ( _
+                         clsBlockIndices(lBlockKnt).k, clsBlockIndices(lBlockKnt).j, clsBlockIndices(lBlockKnt).i _
+                        )) = ahValueForRegion
+                    Next lBlockKnt
+                Next lAtKnt
+
+                'Summarize the number of simulations with exceedances
+                aclsPostSummaryResults.NumOfSimWithExceedances = aclsPostSummaryResults.NumOfSimWithExceedances + Math.Abs(CInt(abContaminantIsPresentAtThisSimulation))
+                aclsPostSummaryResults.NumOfSimWithExceedVolsTooLarge = aclsPostSummaryResults.NumOfSimWithExceedVolsTooLarge + Math.Abs(CInt(abContaminantIsGreaterThanAllowableVolumeAtThisSimulation))
+
                 If abExportDirtyRegionsOutAsNewSimulation = True Then
-                    aClsRegions = aClsContiguousRegions.getRegionsAtLevel(1)
-                    ' A fresh zero-filled array for each simulation, so blocks outside every
-                    ' region are written as 0.
-                    ReDim alStateValue(.BasicParameters.Layers.NumberOfLayers * _
-                      .BasicParameters.GridDefinition.NumberOfGridNodes)
-
-                    ' Starts at 1, so element 0 is skipped. With no regions the loop does not run
-                    ' and this simulation counts as having no exceedance.
-                    For lAtKnt = 1 To aClsRegions.GetUpperBound(0)
-                        ahValueForRegion = 0
-                        abContaminantIsPresentAtThisSimulation = True
-                        ' Strictly greater: a region exactly at the permitted volume is marked 1,
-                        ' not 2.
-                        If aClsRegions(lAtKnt).Volume > adMaximumContiguousVolume Then
-                            abContaminantIsGreaterThanAllowableVolumeAtThisSimulation = True
-                            ahValueForRegion = 2
-                        Else
-                            ahValueForRegion = 1
-                        End If
-                        clsBlockIndices = aClsRegions(lAtKnt).getBlockIndices
-                        For lBlockKnt = 1 To clsBlockIndices.GetUpperBound(0)
-                            alStateValue(.BasicParameters.GridDefinition.BlockLocationInSingleArrayGivenRowAndColumnID _
-                            ( _
-                             clsBlockIndices(lBlockKnt).k, clsBlockIndices(lBlockKnt).j, clsBlockIndices(lBlockKnt).i _
-                            )) = ahValueForRegion
-                        Next lBlockKnt
-                    Next lAtKnt
-
-                    'Summarize the number of simulations with exceedances
-                    aclsPostSummaryResults.NumOfSimWithExceedances = aclsPostSummaryResults.NumOfSimWithExceedances + Math.Abs(CInt(abContaminantIsPresentAtThisSimulation))
-                    aclsPostSummaryResults.NumOfSimWithExceedVolsTooLarge = aclsPostSummaryResults.NumOfSimWithExceedVolsTooLarge + Math.Abs(CInt(abContaminantIsGreaterThanAllowableVolumeAtThisSimulation))
-
                     'write the block states of this simulation:
                     'non-exceeding value, exceeding and not too large, exceeding but too large
                     sOutfile = "TemporarySimulation" & lSimuKnt & ".out"
@@ -439,6 +439,7 @@ Partial Public Class clsCalcContiguousRegions
             aClsSimulationResult_Temporary.PopulateModelResultWithBasicParameters(adbSADAFile, _
             5, acolSimulationResults.CurrentSimulationResult.BasicParameters.GridDefinition, _
             "TemporarySimulation", acolLayerDesigns, acolSimulationResults.CurrentSimulationResult.BasicParameters.ChemicalId, aclsErrorReport)
+            If aclsErrorReport.ThereAreErrors Then Exit Sub
             ' Added to the caller's collection after all simulations are processed, so it appears
             ' only when every simulation succeeded.
             acolSimulationResults.Add(aClsSimulationResult_Temporary)
