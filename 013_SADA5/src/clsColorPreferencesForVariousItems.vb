@@ -481,6 +481,8 @@ Public Class clsColorPreferencesForVariousItems
         BlockIsOverburden.ColorValue = System.Drawing.Color.LightGray
         BlockMightFail.Transparency = 255
         BlockMightFail.ColorValue = System.Drawing.Color.DarkGreen
+        BlockMightNotFail.Transparency = 255
+        BlockMightNotFail.ColorValue = System.Drawing.Color.DarkGreen
         NewSampleColor.Transparency = 255
         ' NewSampleColor has no NoMatch fallback in Read. This default holds only until a stored
         ' row 2 is read.
