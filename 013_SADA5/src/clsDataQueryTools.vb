@@ -130,6 +130,9 @@ Public Class clsDataQueryTools
     
     lNewQueryTools.VerticalAveragingInterval = VerticalAveragingInterval
     lNewQueryTools.VerticalAveragingWindow = VerticalAveragingWindow
+    lNewQueryTools.VerticalAveragingStart = VerticalAveragingStart
+    lNewQueryTools.VerticalAveragingUnIncludedDataOption = VerticalAveragingUnIncludedDataOption
+    lNewQueryTools.VerticalAveraging_Surround = VerticalAveraging_Surround
 
     ' The database is shared by reference, not copied.
     lNewQueryTools.SADAFile = mdbSADAFile
@@ -617,6 +620,7 @@ Public Class clsCrossValidationInformation
       mdMeanError = -1.0E+20
       mdAbsoluteMeanError = -1.0E+20
       mdMeanSquaredError = -1.0E+20
+      mlUnestimatedPoints = 0
     Else
       mdMeanError = 0
       mdAbsoluteMeanError = 0
