@@ -175,26 +175,31 @@ Public Class clsEngineeringAnnotations
             lsTextToMeasure = Me.Name.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.Name.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.Title.Show Then
             lsTextToMeasure = Me.Title.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.Title.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.PictureTypeText.Show Then
             lsTextToMeasure = Me.PictureTypeText.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.PictureTypeText.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.GISLayers.Show Then
             lsTextToMeasure = Me.GISLayers.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.GISLayers.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.SpatialUnits.Show Then
             lsTextToMeasure = Me.SpatialUnits.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.SpatialUnits.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -210,16 +215,19 @@ Public Class clsEngineeringAnnotations
             lsTextToMeasure = Me.PreparedBy.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.PreparedBy.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.Author.Show Then
             lsTextToMeasure = Me.Author.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.Author.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.PreparedFor.Show Then
             lsTextToMeasure = Me.PreparedFor.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.PreparedFor.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -234,16 +242,19 @@ Public Class clsEngineeringAnnotations
             lsTextToMeasure = Me.ProjectName.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.ProjectName.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.Version.Show Then
             lsTextToMeasure = Me.Version.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.Version.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
         If Me.UserDate.Show Then
             lsTextToMeasure = Me.UserDate.Description & lsAfter
             lclTheFont = Me.BuildTheFont(Me.UserDate.Font)
             adMaximumWidth = Math.Max(adMaximumWidth, mclsTextWritingSupport.WidthOfText(aGraphicsCanvas, lsTextToMeasure, lclTheFont))
+            lclTheFont.Dispose()
         End If
     End Sub
     Public Function BuildTheFont(ByRef aclsSADAFont As clsFont) As System.Drawing.Font
@@ -327,36 +338,36 @@ Public Class clsEngineeringAnnotations
         If Me.Title.Show = True Then
             lfXcoordinate = 0
             lsTextToDraw = Me.Title.Description & ": "
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Title.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfXcoordinate = CSng(ldMaximumWidthOfTitle)
             'Save off the largest height of the annotations
             ldTallestTextHeightInPixels = ldHeightOfTitle
             lsTextToDraw = Me.Title.Value
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Title.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfYcoordinate = CSng(Math.Max(ldTallestTextHeightInPixels, ldHeightOfTitle) + ldHeightOfTitleEditBox)
         End If
         If Me.PictureTypeText.Show Then
             lfXcoordinate = 0
             lsTextToDraw = Me.PictureTypeText.Description & ": "
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.PictureTypeText.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfXcoordinate = CSng(ldMaximumWidthOfTitle)
             'Save off the largest height of the annotations
             ldTallestTextHeightInPixels = ldHeightOfTitle
             ' The stored Value is turned into display text through PictureDescription, not drawn
             ' as it is.
             lsTextToDraw = lclSADAConstants.PictureTypes.PictureDescription(Me.PictureTypeText.Value)
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.PictureTypeText.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfYcoordinate = CSng(Math.Max(ldTallestTextHeightInPixels, ldHeightOfTitle) + ldHeightOfTitleEditBox)
         End If
         If Me.SpatialUnits.Show = True Then
             lfXcoordinate = 0
             lsTextToDraw = Me.SpatialUnits.Description & ": "
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.SpatialUnits.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfXcoordinate = CSng(ldMaximumWidthOfTitle)
             'Save off the largest height of the annotations
             ldTallestTextHeightInPixels = ldHeightOfTitle
             lsTextToDraw = Me.SpatialUnits.Value
-            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.Name.Font, ldHeightOfTitle, ldWidthOfTitle)
+            mclsTextWritingSupport.WriteSomeTextAtTheCurrentXandY(lsTextToDraw, lfXcoordinate, lfYcoordinate, Me.mMatrixUsedToScaleUpperRightCanvas, False, llGraphicsCanvas, Me.SpatialUnits.Font, ldHeightOfTitle, ldWidthOfTitle)
             lfYcoordinate = CSng(Math.Max(ldTallestTextHeightInPixels, ldHeightOfTitle) + ldHeightOfTitleEditBox)
 
         End If
@@ -610,6 +621,7 @@ Public Class clsEngineeringAnnotations
 
         'To be used in the second stages
         ldDisplacementForCurrentSecondAnnotationType = 0
+        lfYcoordinate = 0
         If Me.ProjectName.Show Then
             lfXcoordinate = CSng(ldStartingYValue + ldHeightOfTitleEditBox)
             lfYcoordinate = 0
@@ -751,6 +763,7 @@ Public Class clsEngineeringAnnotations
             End If
         End If
         llThePen.Dispose()
+        lclSolidBrush.Dispose()
         lclSADAConstants = Nothing
 
     End Sub
@@ -783,9 +796,12 @@ Public Class clsEngineeringAnnotations
                     lClippingRectangle.Width = Me.LowercornerPictureBox.Width
                     lClippingRectangle.Y = 0
                     lClippingRectangle.Height = Me.LowercornerPictureBox.Height
-                    lClippedLowerCornerGraphics.Clip = New Drawing.Region(lClippingRectangle)
+                    Dim lClippingRegion As New Drawing.Region(lClippingRectangle)
+                    lClippedLowerCornerGraphics.Clip = lClippingRegion
                     'The image is centered in the picture box area.
                     lClippedLowerCornerGraphics.DrawImage(Me.NotesBitmap, CInt(Me.LowercornerPictureBox.Width / 2 - Me.NotesBitmap.Width / 2), CInt(Me.LowercornerPictureBox.Height / 2 - Me.NotesBitmap.Height / 2))
+                    lClippedLowerCornerGraphics.Dispose()
+                    lClippingRegion.Dispose()
                     LowerCornerBitmap = lLowerCornerBitmap
             End Select
         End If
@@ -939,8 +955,8 @@ Public Class clsEngineeringAnnotations
                 Me.PercentHeightMemoLabel = CDbl(.Fields("MemoHeightField").Value)
                 Me.AnnotationOption = CInt(.Fields("Annotation Option").Value)
             End With
-            lrsEngineeringAnnotationsII.Close()
         End If
+        lrsEngineeringAnnotationsII.Close()
 
     End Sub
     ''' <summary>
@@ -1257,9 +1273,12 @@ Public Class clsEngineeringAnnotations
         ' The bitmap is replaced only when bytes were extracted. Otherwise the caller's bitmap is
         ' left as it was.
         If lbDataWasExtracted Then
-            aBitmap = Image.FromFile(lsNameOfTempBitmapFile)
+            Dim lLoadedImage As Image = Image.FromFile(lsNameOfTempBitmapFile)
+            aBitmap = New Bitmap(lLoadedImage)
+            lLoadedImage.Dispose()
             Call Kill(lsNameOfTempBitmapFile)
         End If
+        llSADARecordset.Close()
     End Sub
     Public Sub New()
         ' Builds the element collection and its defaults before any caller reads a property.
