@@ -39,16 +39,13 @@ Public Class clsGeneralAxisAndTileCalculationTools
         Dim dXRot1 As Double
         Dim dYRot0 As Double
         Dim dYRot1 As Double
-        Dim dXRot2 As Double
-        Dim dYRot2 As Double
         RotateAPointAboutAZero_ZeroOrigin(aTextSize.Width, 0, adAngleOfRotation, dXRot0, dYRot0)
-        RotateAPointAboutAZero_ZeroOrigin(0, aTextSize.Height, adAngleOfRotation, dXRot1, dYRot0)
+        RotateAPointAboutAZero_ZeroOrigin(0, aTextSize.Height, adAngleOfRotation, dXRot1, dYRot1)
 
-        ' Horizontal span between the rotated width edge and the rotated height edge.
-        aRotatedTextSize.Width = Math.Abs(dXRot0 - dXRot1)
-        RotateAPointAboutAZero_ZeroOrigin(aTextSize.Width, aTextSize.Height, adAngleOfRotation, dXRot2, dYRot2)
-        ' Vertical reach of the rotated far corner.
-        aRotatedTextSize.Height = Math.Abs(dYRot2)
+        ' Horizontal span: sum of the horizontal projections of the rotated width and height edges.
+        aRotatedTextSize.Width = Math.Abs(dXRot0) + Math.Abs(dXRot1)
+        ' Vertical span: sum of the vertical projections of the rotated width and height edges.
+        aRotatedTextSize.Height = Math.Abs(dYRot0) + Math.Abs(dYRot1)
     End Sub
 
 End Class
