@@ -357,10 +357,12 @@ ErrorHandler:
       Dim loRecordSet As DAO.Recordset
 
       abOk = False
-      ' Errors are ignored from here on, so a missing table on the first save does not stop the
-      ' rebuild.
+      ' Errors are ignored only for this delete, so a missing table on the first save does not
+      ' stop the rebuild.
       On Error Resume Next
       aWorkingBase.TableDefs.Delete(asName & " AlphaBetaIndexValues")
+      Err.Clear()
+      On Error GoTo ErrorHandler
 
       loTableDefinition = aWorkingBase.CreateTableDef(asName & " AlphaBetaIndexValues")
       loNewField = loTableDefinition.CreateField("Alpha", DAO.DataTypeEnum.dbDouble)
@@ -404,6 +406,11 @@ ErrorHandler:
       loRecordSet = Nothing
 
       abOk = True
+      Exit Sub
+
+ErrorHandler:
+
+      MsgBox("An error (" + Err.Description + ") has occurred updating the SADA file.")
 
    End Sub
 
@@ -566,8 +573,10 @@ ErrorHandler:
       ReDim lalAttributeIndeces(AttributeIndexesForEachNode.GetUpperBound(0))
 
       ' Each node gets the position whose entry equals its old index. For example, with entries 3,
-      ' 1, 2, a node at old 1 becomes 2. A node whose old index appears in no entry is left at 0.
+      ' 1, 2, a node at old 1 becomes 2. A node at -999 keeps -999; any other node whose old index
+      ' appears in no entry is left at 0.
       For llCount = 1 To lalAttributeIndeces.GetUpperBound(0)
+         If AttributeIndexesForEachNode(llCount) = -999 Then lalAttributeIndeces(llCount) = -999
          For llCount2 = 1 To llNumberOfValues
             If AttributeIndexesForEachNode(llCount) = lalIndexValues(llCount2) Then
                lalAttributeIndeces(llCount) = llCount2
@@ -607,6 +616,7 @@ ErrorHandler:
       ReDim lalAttributeIndeces(AttributeIndexesForEachNode.GetUpperBound(0))
 
       For llCount = 1 To lalAttributeIndeces.GetUpperBound(0)
+         If AttributeIndexesForEachNode(llCount) = -999 Then lalAttributeIndeces(llCount) = -999
          For llCount2 = 1 To llNumberOfValues
             If AttributeIndexesForEachNode(llCount) = lalIndexValues(llCount2) Then
                lalAttributeIndeces(llCount) = llCount2
@@ -629,6 +639,7 @@ ErrorHandler:
                                 ByRef alPostDeletionReplacementIndex As Integer)
       Dim llCountX As Integer
       Dim llCountY As Integer
+      Dim llCountZ As Integer
       Dim llCount As Integer
 
 
@@ -640,6 +651,7 @@ ErrorHandler:
       ' The counter starts at 0 by default. Nodes on the deleted attribute take the replacement
       ' index as given, and nodes above it shift down by one. For example, deleting 3 moves nodes
       ' at 5 to 4.
+      For llCountZ = 1 To mclsLayerDesign.Layers.NumberOfLayers
       For llCountY = 1 To mclsGridDefinition.NumberOfY
          For llCountX = 1 To mclsGridDefinition.NumberOfX
             llCount = llCount + 1
@@ -654,6 +666,7 @@ ErrorHandler:
             End If
          Next llCountX
       Next llCountY
+      Next llCountZ
    End Sub
 
    Public Property Threshold() As Double
