@@ -5430,9 +5430,9 @@ Public Class clsInterview
             ' choice 26 and a locked MARSSIM design. In those cases the stored site boundaries
             ' replace the extent frame.
             bShowCombo = aclsSelectionState.MediaType = 10 _
-            Or aclsSelectionState.AnalysisType = 5 _
-            Or (aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 _
-                And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)
+            OrElse aclsSelectionState.AnalysisType = 5 _
+            OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)
 
             bHideFromList = aclsCurrentLayerDesign.HideFromList
 
@@ -5452,13 +5452,13 @@ Public Class clsInterview
             ' analysis type 5 and the locked MARSSIM case.
             ._lblClickToEdit_0.Visible = (bShowPolygonSummaries _
                                         And Not (aclsSelectionState.AnalysisType = 5 _
-                                        Or (aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 _
-                                        And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
+                                        OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             ._lblClickToEdit_3.Visible = (bHideFromList _
                                         And Not (aclsSelectionState.AnalysisType = 5 _
-                                        Or (aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 _
-                                        And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
+                                        OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             .chkShowOnlyActivePolygons.Visible = True
             ' The selected-data filter appears only while SpaceDefinitionsFrame is shown.
