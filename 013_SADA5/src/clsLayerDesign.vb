@@ -150,7 +150,7 @@ Public Class clsLayerDesign
         aclsNewLayerDesign.Name = "Copy of " & msName
 
         'Now copy the other aspects of this PLAN (layout) class
-        aclsNewLayerDesign.CurrentNonPJLayerDesign = aclsNewLayerDesign.CurrentNonPJLayerDesign
+        aclsNewLayerDesign.CurrentNonPJLayerDesign = mbCurrentNonPJLayerDesign
 
         aclsNewLayerDesign.HideFromList = mbHideFromList
 
