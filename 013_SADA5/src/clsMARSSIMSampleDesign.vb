@@ -68,6 +68,7 @@ Public Class clsMARSSIMSampleDesign
         ' Deleting first makes a repeated lock replace the rows. When the table does not exist,
         ' the error is ignored under On Error Resume Next.
         mdbSADAFile.TableDefs.Delete(Name & " Sample Results")
+        Err.Clear()
 
         'Create the Table
         ldbNewTableDef = mdbSADAFile.CreateTableDef(Name & " Sample Results")
@@ -108,7 +109,7 @@ Public Class clsMARSSIMSampleDesign
             lrecDesignTable.Update()
         Next llIndex
         lrecDesignTable.Close()
-        abOk = True
+        abOk = (Err.Number = 0)
     End Sub
     Property AlternativeNumberOfSamples() As Integer
         Get
@@ -440,6 +441,9 @@ Public Class clsMARSSIMSampleDesign
     ''' calls must stay paired.
     ''' </summary>
     Public Sub LockTheDesign()
+        Dim lbOk As Boolean
+        AddSamplesTableToDatabase(lbOk)
+        If Not lbOk Then Exit Sub
         mbMARSSIMDesignWasLocked = True
         mbRemindUserMARSSIMDesignWasLocked = True
         mclsLayerDesign.Editable = False
@@ -450,8 +454,6 @@ Public Class clsMARSSIMSampleDesign
         Else
             msPolygonLevelName = ""
         End If
-        ' The success flag is not read here.
-        AddSamplesTableToDatabase(False)
     End Sub
     Public Sub UnlockTheDesign()
         mbMARSSIMDesignWasLocked = False
