@@ -1582,6 +1582,8 @@ Public Class clsMapStructure
                 End If
             End If
         End With 'aclsPolygonStructure
+        lDrawingPen.Dispose()
+        gobjON.Dispose()
     End Sub
     ''' <summary>
     ''' Draws a suggested sample as a red triangle with a black outline, in pixels, on a temporary
@@ -1638,6 +1640,9 @@ Public Class clsMapStructure
 
         lDrawingBrush.Color = System.Drawing.Color.Black
         gobjON.FillEllipse(lDrawingBrush, lTop, lLeft - ((lBottom - lLeft) / 2), lRight - lTop, lBottom - lLeft)
+        lDrawingBrush.Dispose()
+        lDrawingPen.Dispose()
+        gobjON.Dispose()
     End Sub
     ''' <summary>
     ''' Sets alVertexId to the marker under the click, or 0 when there is none. It uses the same
@@ -1840,16 +1845,17 @@ Public Class clsMapStructure
 		Dim lDrawingPen As New Pen(aIDColor)
 		Dim gobjON As System.Drawing.Graphics
 		gobjON = mvarPictureBox.CreateGraphics 'the graphics canvas
-		' This resets GraphicsCanvas to absolute scaling and updates the stored scale that
-		' PenWidthScaled uses.
+		' This resets GraphicsCanvas to absolute scaling.
 		SetGraphicsCanvasScalingForAbsoluteDrawing()
-		lDrawingPen.Width = PenWidthScaled(1) 'make the width of the border for the circle a single pixel
+		lDrawingPen.Width = 1 'make the width of the border for the circle a single pixel
 		' lTop receives the left pixel X and lBottom the lower pixel Y. The next call puts the
 		' right X in lRight and the upper Y in lLeft, which is why lLeft serves as the rectangle's
 		' top.
 		ConvertMapXYCoordinatesToGraphicsBoxCoordinatesB(adNewXInMapCoordinates - adRadius, adNewYInMapCoordinates - adRadius, lTop, lBottom)
 		ConvertMapXYCoordinatesToGraphicsBoxCoordinatesB(adNewXInMapCoordinates + adRadius, adNewYInMapCoordinates + adRadius, lRight, lLeft)
 		gobjON.DrawRectangle(lDrawingPen, lTop, lLeft, System.Math.Abs(lRight - lTop), System.Math.Abs(lLeft - lBottom))
+		lDrawingPen.Dispose()
+		gobjON.Dispose()
     End Sub
 
 End Class
