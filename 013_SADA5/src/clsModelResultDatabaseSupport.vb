@@ -74,6 +74,7 @@ L0:
         lrs.Fields("X Number").Value = aclsGridDefinition.NumberOfX
         lrs.Fields("Y Number").Value = aclsGridDefinition.NumberOfY
         lrs.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
+        lrs.Close()
 
         Exit Sub
 
@@ -163,6 +164,7 @@ L0:
             aclsGridDefinition.NumberOfY = CInt(CDbl(lrs.Fields("Y Number").Value))
 
         End If
+        lrs.Close()
 
         Exit Sub
 
@@ -588,6 +590,7 @@ L0:
 
         lrs.Seek("=", alChemicalID)
         If (lrs.NoMatch) Then
+            lrs.Close()
             lErrorRep.ErrorID = -1
             lErrorRep.ErrorDescription = "This model result was not found."
             aclsErrorReport = lErrorRep.Clone()
@@ -689,6 +692,7 @@ L0:
             Exit Sub
         End If
         If (lrs.RecordCount = 0) Then
+            lrs.Close()
             lErrorRep.ErrorID = -1
             lErrorRep.ErrorDescription = "This model result was not found."
             aclsErrorReport = lErrorRep.Clone()
@@ -840,10 +844,12 @@ L0:
         Exit Sub
 L0:
 
-        ' In this routine the failure is displayed and aclsErrorReport is left unchanged.
+        ' In this routine the failure is displayed and also copied to aclsErrorReport.
         lErrorRep.ErrorID = Err.Number
         lErrorRep.ErrorDescription = Err.Description
+        If (tempgrid <> 0) Then FileClose(tempgrid)
         lErrorRep.DisplayErrorMessage()
+        aclsErrorReport = lErrorRep.Clone()
 
     End Sub
     ''' <summary>
