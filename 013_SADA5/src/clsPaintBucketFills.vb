@@ -197,7 +197,7 @@ Public Class clsPaintBucketFills
 					' whole level.
 					For	Each lclsPolygonStructure In aclsPolygonLevelForStructuresContainingPoint.CollectionOfPolygonsAtThisLevel
 						If Not lclsPolygonStructure.Exclude Then
-							lbIsInPolyLevel = abIncludeBlock(lIndexOfLayer + lIndexOfNodeLocation) Or lclsPolygonStructure.InThisPolygon(lCenterY, lCenterX)
+							lbIsInPolyLevel = lbIsInPolyLevel Or lclsPolygonStructure.InThisPolygon(lCenterY, lCenterX)
 						End If
 					Next lclsPolygonStructure
 					abIncludeBlock(lIndexOfLayer + lIndexOfNodeLocation) = lbIsInPolyLevel
