@@ -78,6 +78,8 @@ Public Class clsPictureProperties
         Dim pProps As New clsPictureProperties
 
         pProps.HideSiteBoundaries = HideSiteBoundaries
+        pProps.DrawVerticalSamplesInOrder = DrawVerticalSamplesInOrder
+        pProps.PolygonAreaAccuracy = PolygonAreaAccuracy
         pProps.UpdateMapWhenDrawingShapes = UpdateMapWhenDrawingShapes
         pProps.ShowDataPlotWithLogValues = ShowDataPlotWithLogValues
         pProps.CorrelationEditBoxXMax = CorrelationEditBoxXMax
