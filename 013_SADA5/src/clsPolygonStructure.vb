@@ -776,7 +776,7 @@ End Function
         mdSecondY(alLineId + 1) = mdSecondY(alLineId)
         mdSecondX(alLineId) = adXPoint
         mdSecondY(alLineId) = adYPoint
-        If alLineId + 1 = mlNumberOfLines Then
+        If alLineId = mlNumberOfLines Then
             'If this routine is used with no previous "partioned lines" existing, then the difference between the
             'the Second and First X, Y coordinate pair is the same precise value.
             mdSecondX(alLineId + 1) = mdFirstX(1)
