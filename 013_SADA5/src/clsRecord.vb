@@ -43,10 +43,10 @@ Public Class clsRecord
 			mclsPoints(llCounter) = New clsPoint
 			mclsPoints(llCounter).X = aclsNew.Points(llCounter).X
 			mclsPoints(llCounter).Y = aclsNew.Points(llCounter).Y
-			' Z values are copied only for shape types 11, 13, 18 and 31, and M values only for
-			' 21, 23, 28 and 31. For any other type, this record keeps its current Z and M arrays.
-			If mlShapeType = 11 Or mlShapeType = 13 Or mlShapeType = 18 Or mlShapeType = 31 Then ZArray(llCounter) = aclsNew.ZArray(llCounter)
-			If mlShapeType = 21 Or mlShapeType = 23 Or mlShapeType = 28 Or mlShapeType = 31 Then MArray(llCounter) = aclsNew.MArray(llCounter)
+			' Z values are copied only for shape types 11, 13, 15, 18 and 31, and M values only for
+			' 21, 23, 25, 28 and 31. For any other type, this record keeps its current Z and M arrays.
+			If mlShapeType = 11 Or mlShapeType = 13 Or mlShapeType = 15 Or mlShapeType = 18 Or mlShapeType = 31 Then ZArray(llCounter) = aclsNew.ZArray(llCounter)
+			If mlShapeType = 21 Or mlShapeType = 23 Or mlShapeType = 25 Or mlShapeType = 28 Or mlShapeType = 31 Then MArray(llCounter) = aclsNew.MArray(llCounter)
 		Next llCounter
 		
 		'*************
