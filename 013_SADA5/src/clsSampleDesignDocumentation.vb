@@ -765,7 +765,7 @@ L0:
                                      & "<td>" & CStr(.XLength) & "</td></tr>" & ChrW(13) _
                                      & "<tr>" & ChrW(13) _
                                      & "<td>" & "Y Length" & "</td>" & ChrW(13) _
-                                     & "<td>" & CStr(.XLength) & "</td></tr>" & ChrW(13) _
+                                     & "<td>" & CStr(.YLength) & "</td></tr>" & ChrW(13) _
                                      & "<tr>" & ChrW(13) _
                                      & "<td>" & "Ratio" & "</td>" & ChrW(13) _
                                      & "<td>" & CStr(.Ratio) & "</td></tr>" & ChrW(13) _
@@ -794,7 +794,7 @@ L0:
         On Error GoTo L0
         With aclsSampleDesign.TwoDimensionalEllipgridParameters
             asSampleDesignString = "<p>" & ChrW(13) _
-                                    & "<b>" & "Hot Spot: Determine Probability" & "</b><br>" & ChrW(13) _
+                                    & "<b>" & "Hot Spot: Determine Hotspot" & "</b><br>" & ChrW(13) _
                                     & "<table border=" & Chr(34) & "1" & Chr(34) & ">" & ChrW(13) _
                                     & "<tr>" & ChrW(13) _
                                     & "<td>" & "Parameter" & "</td>" & ChrW(13) _
@@ -813,7 +813,7 @@ L0:
                                     & "<td>" & CStr(.XLength) & "</td></tr>" & ChrW(13) _
                                     & "<tr>" & ChrW(13) _
                                     & "<td>" & "Y Length" & "</td>" & ChrW(13) _
-                                    & "<td>" & CStr(.XLength) & "</td></tr>" & ChrW(13) _
+                                    & "<td>" & CStr(.YLength) & "</td></tr>" & ChrW(13) _
                                     & "<tr>" & ChrW(13) _
                                     & "<td>" & "Ratio" & "</td>" & ChrW(13) _
                                     & "<td>" & CStr(.Ratio) & "</td></tr>" & ChrW(13) _
