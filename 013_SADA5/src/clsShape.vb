@@ -123,13 +123,13 @@ Public Class clsShape
             If IsReference(Value) = True And Not TypeOf CObj(Value) Is String Then
                 If alIndex >= UBound(mclsRecords) Then
                     ReDim Preserve mclsRecords(alIndex + 1)
-                    mclsRecords(alIndex) = New clsRecord
+                    Call FillRecs(alIndex)
                 End If
                 Call mclsRecords(alIndex).SetClass(Value)
             Else
                 If alIndex >= UBound(mclsRecords) Then
                     ReDim Preserve mclsRecords(alIndex + 1)
-                    mclsRecords(alIndex) = New clsRecord
+                    Call FillRecs(alIndex)
                 End If
                 Call mclsRecords(alIndex).SetClass(Value)
             End If
@@ -182,6 +182,13 @@ Public Class clsShape
 			mcColor = Value
 		End Set
 	End Property
+	
+	Private Sub FillRecs(ByVal alTo As Integer)
+		Dim i As Integer
+		For i = 0 To alTo
+			If mclsRecords(i) Is Nothing Then mclsRecords(i) = New clsRecord
+		Next i
+	End Sub
 	
 	Public Sub New()
 		
