@@ -93,7 +93,7 @@ Public Class clsSimpleSpatialModelResult
                         ' the ReDim.
                         Call .BlockRowAndColumnGivenXAndY(adX(i), adY(i), lRowID, lColumnID, True)
                         If lRowID > 0 And lRowID <= .NumberOfY Then
-                            If lColumnID < 0 Then
+                            If lColumnID < 1 Then
                                 adEstimatedModelValue(i) = ModelResults(.BlockLocationInSingleArrayGivenRowAndColumnID(1, lRowID, 1))
                             End If
                             If lColumnID > .NumberOfX Then
@@ -101,7 +101,7 @@ Public Class clsSimpleSpatialModelResult
                             End If
                         End If
                         If lColumnID > 0 And lColumnID <= .NumberOfX Then
-                            If lRowID < 0 Then
+                            If lRowID < 1 Then
                                 adEstimatedModelValue(i) = ModelResults(.BlockLocationInSingleArrayGivenRowAndColumnID(1, 1, lColumnID))
                             End If
                             If lRowID > .NumberOfY Then
@@ -153,7 +153,7 @@ ErrorHandler:
             Call mclsModelResultDatabaseSupport.RecoverModelResultsNew(adbSADAFile, lCount, ModelResults, lError, mclsModelStorageBasicParameters.ChemicalId, IncludeID)
 
             'if there was no error in obtaining results from the database.
-            If lError.ErrorID = 0 Then
+            If lError.ErrorID = 0 And Err.Number = 0 Then
                 'assign values to the storage here.
                 'thereby keeping the getresults procedure short.
                 mbModelResultsHaveBeenRecovered = True
