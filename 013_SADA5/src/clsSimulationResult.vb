@@ -65,18 +65,25 @@ Public Class clsSimulationResult
         For llSimulationNumber = 1 To BasicParameters.NumberOfSimulations
             Kill(BasicParameters.ModelResultsName & CStr(llSimulationNumber) & ".out")
         Next llSimulationNumber
+        DeleteMySelfFromTheDatabase = True
     End Function
 
     Public Function CompleteSimulationCopyIncludingDatabaseTables(ByRef adbDatabase As Database, ByRef asNewCopyName As String, ByRef alChemicalID As Integer, ByRef acolLayerDesigns As colLayerDesigns, ByRef aclsErrorReport As clsErrorReport) As clsSimulationResult
         Dim lclsSADAConstants As New clsSADAConstants
+        Dim llOriginalNumberOfSimulations As Integer
         CompleteSimulationCopyIncludingDatabaseTables = Clone
         CompleteSimulationCopyIncludingDatabaseTables.BasicParameters = BasicParameters.CompleteCopyOfBasicParametersGridsAndLayersIncludingDatabaseTables(adbDatabase, acolLayerDesigns, asNewCopyName, alChemicalID, aclsErrorReport)
+        llOriginalNumberOfSimulations = BasicParameters.NumberOfSimulations
         With BasicParameters
-            ' This runs on this instance. The temporary-or-stored decision and any reduced
-            ' simulation count come from, and are written to, this object's parameters rather than
-            ' the returned copy's.
+            ' This runs on this instance, so the temporary-or-stored decision comes from this
+            ' object's parameters. Any reduced simulation count is then moved to the returned copy
+            ' and this object's count is restored.
             Call CompleteCopyOfSimulationResults(adbDatabase, .ModelResultsName, asNewCopyName, aclsErrorReport, True)
         End With
+        If BasicParameters.NumberOfSimulations <> llOriginalNumberOfSimulations Then
+            CompleteSimulationCopyIncludingDatabaseTables.NumberOfSimulations = BasicParameters.NumberOfSimulations
+            BasicParameters.NumberOfSimulations = llOriginalNumberOfSimulations
+        End If
         lclsSADAConstants = Nothing
     End Function
 
@@ -144,6 +151,8 @@ Public Class clsSimulationResult
                     ' property, so mbExtractedFromDatabase is not resized here. It changes this
                     ' object's parameters, not those of any copy made from it.
                     BasicParameters.NumberOfSimulations = llNumberOfSimulationsStored
+                    ' A copy with no simulation stored is an error, left in the report by the last store.
+                    If llNumberOfSimulationsStored = 0 Then GoTo ErrorHandler
                 End If
             Else
                 lsSimulationResultTableName = asSimulationFileName & " Simulation Results"
@@ -156,8 +165,8 @@ Public Class clsSimulationResult
             GoTo ErrorHandler
         End If
 
-        ' Reaching here reports success to the caller, whatever the store loop or the table copy
-        ' left in the local report. Only raised errors reach the handler.
+        ' Reaching here reports success to the caller. Raised errors, and a store that kept no
+        ' simulation, go to the handler.
         aclsErrorReport.ErrorID = 0
         aclsErrorReport.ErrorDescription = CStr(0)
 
@@ -197,7 +206,7 @@ ErrorHandler:
         ' ignored.
         adbDATAbase.TableDefs.Delete(lsTableName)
 
-        On Error Resume Next
+        On Error GoTo ErrorHandler
 
         ladbTable = adbDATAbase.CreateTableDef(lsTableName)
         With ladbTable
@@ -221,6 +230,10 @@ ErrorHandler:
         adbDATAbase.TableDefs.Append(ladbTable)
 
         abOk = True
+        Exit Sub
+
+ErrorHandler:
+        ' abOk stays False when creating or appending the table fails.
     End Sub
 
     Public Sub StoreSimulationFilesInSADAFileAsBinarys(ByRef adbSADAFile As Database, ByRef alSimulationNumber As Integer, ByRef asSimulationFileName As String, ByRef asSimulationName As String, ByRef aclsErrorReport As clsErrorReport)
@@ -246,9 +259,9 @@ ErrorHandler:
         End If
 ErrorHandler:
         'errors are bad
-        lclsErrorReport.SetMyErrorProperties(VB.Err())
+        If Err.Number <> 0 Then lclsErrorReport.SetMyErrorProperties(VB.Err())
         'here we can optionally bomb the progam or display the error message an allow constant running.
-        Call aclsErrorReport.DisplayErrorMessage()
+        Call lclsErrorReport.DisplayErrorMessage()
         aclsErrorReport = lclsErrorReport.Clone
     End Sub
 
@@ -323,6 +336,7 @@ ErrorHandler:
 
     Public Sub ExtractAllSimulationsFromDatabaseAtOnce(ByRef adbSADAfile As Database, ByRef afrmAdvancedProgressBar_Uses4thBar As frmAdvancedProgress)
         Dim llSimulationNumber As Integer
+        Dim lbAllExtracted As Boolean = True
         With afrmAdvancedProgressBar_Uses4thBar
             ' The bar runs from 0 to NumberOfSimulations and starts at 1.
             Call .SetFourthBarInformation(True, "Extracting 1 of " & CStr(BasicParameters.NumberOfSimulations) & "...", 0, BasicParameters.NumberOfSimulations, 1, False, False, False, False)
@@ -332,12 +346,13 @@ ErrorHandler:
                 ' through the NumberOfSimulations or AllHaveBeenExtracted setters, not when
                 ' BasicParameters is assigned directly.
                 Call ExtractSimulationResultFromTable(adbSADAfile, BasicParameters.ModelResultsName, llSimulationNumber, mbExtractedFromDatabase(llSimulationNumber))
+                If Not mbExtractedFromDatabase(llSimulationNumber) Then lbAllExtracted = False
             Next llSimulationNumber
             Call .SetFourthBarInformation(True, "Finished.", 0, BasicParameters.NumberOfSimulations, BasicParameters.NumberOfSimulations, False, False, False, False)
         End With
-        ' This is set even when single extractions failed. Afterwards RetrieveASimulationResult no
+        ' This is set only when every single extraction succeeded. Afterwards RetrieveASimulationResult no
         ' longer tries to extract and reads whatever file is on disk.
-        mbAllHaveBeenExtracted = True
+        mbAllHaveBeenExtracted = lbAllExtracted
     End Sub
 
     Public Property AllHaveBeenExtracted() As Boolean
@@ -393,8 +408,8 @@ ErrorHandler:
                 End With
             End If
         End If
-        ' If extraction did not succeed, the routine returns without touching adSimulationValues
-        ' and without setting an error.
+        ' If extraction did not succeed, the routine returns an error without touching
+        ' adSimulationValues.
         If (mbExtractedFromDatabase(alSimulationNumber) Or mbAllHaveBeenExtracted) Then
 
             ' The file is opened by bare name from the application directory chosen above. The
@@ -416,6 +431,10 @@ ErrorHandler:
                 Input(llOUTFileNumber, adSimulationValues(llElementNumber))
             Next llElementNumber
             FileClose(llOUTFileNumber)
+        Else
+            lclsErrorReport.ErrorDescription = "The simulation could not be extracted from the database."
+            lclsErrorReport.ErrorID = -1
+            aclsErrorReport = lclsErrorReport.Clone
         End If
         Exit Sub
 
@@ -424,6 +443,7 @@ ErrorHandler:
         If lclsErrorReport.ShowErrorMessagingInThisSubroutine Then
             MsgBox("An error occured while retrieving the simulation (" & Err.Description & ").")
         End If
+        If llOUTFileNumber <> 0 Then FileClose(llOUTFileNumber)
         lclsErrorReport.ErrorDescription = Err.Description
         ' Here the error number itself is reported, not the -1 used elsewhere.
         lclsErrorReport.ErrorID = Err.Number
