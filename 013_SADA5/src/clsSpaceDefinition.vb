@@ -46,17 +46,19 @@ Public Class clsSpaceDefinition
             Exit Sub
         End If
 
-        ' Errors at any level are skipped, and abOk is still set True afterwards.
+        ' Levels without the shape are skipped, and abOk is True only if at least one level was renamed.
+        abOk = False
         On Error Resume Next
         For Each clsPolygonLevel In PolygonLevels
             clsExistingPolygon = clsPolygonLevel.CollectionOfPolygonsAtThisLevel.Item(asOldName)
-            clsExistingPolygon.Clone(clsPolygon)
-            clsPolygon.Name = asNewName
-            clsPolygonLevel.CollectionOfPolygonsAtThisLevel.Remove(asOldName)
-            clsPolygonLevel.CollectionOfPolygonsAtThisLevel.AddAnExistingPolygonStructureToTheCollection(clsPolygon)
+            If Not clsExistingPolygon Is Nothing Then
+                clsExistingPolygon.Clone(clsPolygon)
+                clsPolygon.Name = asNewName
+                clsPolygonLevel.CollectionOfPolygonsAtThisLevel.Remove(asOldName)
+                clsPolygonLevel.CollectionOfPolygonsAtThisLevel.AddAnExistingPolygonStructureToTheCollection(clsPolygon)
+                abOk = True
+            End If
         Next clsPolygonLevel
-
-        abOk = True
 
     End Sub
 
