@@ -24,10 +24,12 @@ Public Class clsSpatialData
 
         Clone = New clsSpatialData
         With Clone
-            .EastingCoordinate = EastingCoordinate.Clone()
-            .NorthingCoordinate = NorthingCoordinate.Clone()
-            .VerticalCoordinate = VerticalCoordinate.Clone()
-            .Values = Values.Clone()
+            .mlNumberOfData = mlNumberOfData
+            .mbDataAreAvailable = mbDataAreAvailable
+            If EastingCoordinate IsNot Nothing Then .EastingCoordinate = EastingCoordinate.Clone()
+            If NorthingCoordinate IsNot Nothing Then .NorthingCoordinate = NorthingCoordinate.Clone()
+            If VerticalCoordinate IsNot Nothing Then .VerticalCoordinate = VerticalCoordinate.Clone()
+            If Values IsNot Nothing Then .Values = Values.Clone()
         End With
 
     End Function
