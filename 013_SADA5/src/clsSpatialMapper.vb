@@ -150,6 +150,8 @@ L0:
     lBitmap = ThePicture.StaticCopyOfBaseBitmap.Clone()
 
     ThePicture.PictureBoxBitmap = lBitmap
+    ThePicture.GraphicsCanvas = Graphics.FromImage(ThePicture.PictureBoxBitmap)
+    ThePicture.SetMatrixScalingForRelativeDrawing()
     'Setup the graphics canvas and the picturebox.
     'When I try to redraw the original bit map, I shall use the original MOST-at-the-time picture box size.
     'That way I shall never compound the results of this.
@@ -161,6 +163,7 @@ L0:
 
     Me.DrawJustNewSamples(ThePicture)
 
+    ThePicture.SetGraphicsCanvasScalingForAbsoluteDrawing()
     ThePicture.PictureBox.Image = ThePicture.PictureBoxBitmap
 
 
@@ -269,6 +272,8 @@ L0:
 
     lPen.Dispose()
     lBrush.Dispose()
+    lFlaggedPen.Dispose()
+    lGridPen.Dispose()
 
   End Sub
 
@@ -943,6 +948,7 @@ L0:
     'Switch to normalized scaling mode.
 
     ThePicture.SetMatrixScalingForRelativeDrawing()
+    lGraphicsCanvas = ThePicture.GraphicsCanvas
 
     If ThePicture.GISInternals.SADAResultLayer().ShowLayer = True Then
       'Draw the site boundaries.
@@ -1355,6 +1361,7 @@ L0:
     lFailBrush.Dispose()
     lIsOverburdenBrush.Dispose()
     lBlackBrush.Dispose()
+    lMightNotFailBrush.Dispose()
 
     lclsSADAConstants = Nothing
     Exit Sub
@@ -1363,6 +1370,15 @@ L0:
 ' message, and the canvas is put back to absolute scaling.
 L0:
     ThePicture.SetGraphicsCanvasScalingForAbsoluteDrawing()
+    lWhiteBrush.Dispose()
+    lBlackPen.Dispose()
+    lMightFailBrush.Dispose()
+    lBlackPenAroundNumbers.Dispose()
+    lBackPen.Dispose()
+    lFailBrush.Dispose()
+    lIsOverburdenBrush.Dispose()
+    lBlackBrush.Dispose()
+    lMightNotFailBrush.Dispose()
     lclsSADAConstants = Nothing
   End Sub
   ''' <summary>
@@ -1886,7 +1902,9 @@ L0:
 
     ' The photo is read from the layer's temporary file on every redraw, into a 32-bit ARGB copy:
     ' libgdiplus darkens a 24-bit picture drawn with the alpha above instead of blending it.
-    lImage = New Bitmap(Image.FromFile(aclsGISInternal.MyTemporaryFileName))
+    Dim lFileImage As Image = Image.FromFile(aclsGISInternal.MyTemporaryFileName)
+    lImage = New Bitmap(lFileImage)
+    lFileImage.Dispose()
 
     x2 = aclsGISInternal.OrthoQuadData.PinDownLocation.X
     y2 = aclsGISInternal.OrthoQuadData.PinDownLocation.Y
@@ -1915,13 +1933,18 @@ L0:
     End With
 
     lGraphics.Transform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas
+    lGraphics.Dispose()
+    lImage.Dispose()
+    lImageAttributes.Dispose()
 
     Dim lTransformedBitmap As Bitmap
     lTransformedBitmap = CType(lBitmap.Clone(), Bitmap)
+    lBitmap.Dispose()
     DetermineTheTargetAndSourceRectangleDomainsForGISLayerDrawings(aclsPictureProperties, ThePicture, tmprectif, trectif, lTransformedBitmap)
     ' A zero-sized source or target means nothing of the layer is in view. The routine returns
     ' here, before the pin is drawn.
     If (tmprectif.Width = 0 Or tmprectif.Height = 0 Or trectif.Width = 0 Or trectif.Height = 0) Then
+      lTransformedBitmap.Dispose()
       Exit Sub
     End If
     ' The copied pixels are already screen-oriented. A second Y flip anchored at the target's
@@ -1936,6 +1959,7 @@ L0:
     tmprectif.Y = 0
     ' The source rectangle is in pixels and the target in map units, so the copy is scaled to fit.
     ThePicture.GraphicsCanvas.DrawImage(lTransformedBitmap, tmprectif, trectif, GraphicsUnit.Pixel)
+    lTransformedBitmap.Dispose()
 
     ThePicture.GraphicsCanvas.Transform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas
     If aclsGISInternal.OrthoQuadData.ShowPin = True Then
@@ -2207,7 +2231,7 @@ L0:
         lLinePen.Color = Color.Black
         lBrush.Color = Color.Black
 
-        For i = 0 To lShape.NumOfRecs
+        For i = 0 To lShape.NumOfRecs - 1
           With lShape.Records(i)
             aThePicture.GraphicsCanvas.FillEllipse(lBrush, CSng(.Points(0).X), CSng(.Points(0).Y), CSng(lPenWidth / 2), CSng(lPenWidth / 2))
           End With
@@ -2761,7 +2785,11 @@ L0:
         lMatrix.Multiply(lMatrix2)
         lGraphicsCanvas.Transform = lMatrix
         Dim lString As String
-        lString = ThePicture.LabelInformation(liIndex).ToString()
+        If ThePicture.LabelInformation(liIndex) Is Nothing Then
+          lString = ""
+        Else
+          lString = ThePicture.LabelInformation(liIndex).ToString()
+        End If
         ' Numeric labels are shown in the legend's number format.
         If IsNumeric(lString) = True Then
           lString = Format(CDbl(lString), ThePicture.Legend.ResolvedLegendNumberFormat)
@@ -2886,7 +2914,11 @@ L0:
       'Show Label information information
       If ThePicture.ShowLabels = True Then
         Dim lSize As SizeF
-        lSize = lGraphicsCanvas.MeasureString(ThePicture.LabelInformation(liIndex).ToString(), lLabelFont)
+        If ThePicture.LabelInformation(liIndex) Is Nothing Then
+          lSize = lGraphicsCanvas.MeasureString("", lLabelFont)
+        Else
+          lSize = lGraphicsCanvas.MeasureString(ThePicture.LabelInformation(liIndex).ToString(), lLabelFont)
+        End If
         liTextXPosition = CSng(lX + ThePicture.PlotRadius)
         liTextYPosition = CSng(ly)
         If liTextXPosition + lSize.Width > ThePicture.HorizontalPlotMaximum - ThePicture.Left Then
@@ -2900,7 +2932,11 @@ L0:
         lMatrix.Multiply(lMatrix2)
         lGraphicsCanvas.Transform = lMatrix
         Dim lString As String
-        lString = ThePicture.LabelInformation(liIndex).ToString()
+        If ThePicture.LabelInformation(liIndex) Is Nothing Then
+          lString = ""
+        Else
+          lString = ThePicture.LabelInformation(liIndex).ToString()
+        End If
         If IsNumeric(lString) = True Then
           lString = Format(CDbl(lString), ThePicture.Legend.ResolvedLegendNumberFormat)
         End If
@@ -2909,7 +2945,7 @@ L0:
       End If
 
       If -(ThePicture.PointDataScreenedOut(liIndex) = True) Then
-        lGraphicsCanvas.DrawRectangle(lCircleRadiusPen, CSng(lX - 2 * ThePicture.PlotRadius), CSng(ly + 2 * ThePicture.PlotRadius), CSng(4 * ThePicture.PlotRadius), CSng(-2 * ThePicture.PlotRadius))
+        lGraphicsCanvas.DrawRectangle(lCircleRadiusPen, CSng(lX - 2 * ThePicture.PlotRadius), CSng(ly - ThePicture.PlotRadius), CSng(4 * ThePicture.PlotRadius), CSng(2 * ThePicture.PlotRadius))
       End If
 
       'Also draw the cluster lines, if any
