@@ -187,7 +187,7 @@ Public Class clsStandardUserGridModel
     End If
   End Sub
 
-  Public Sub UpdateUserDefinedModelsManagerTable(ByVal adbSADAFile As DAO.Database, ByVal abOk As Boolean)
+  Public Sub UpdateUserDefinedModelsManagerTable(ByVal adbSADAFile As DAO.Database, ByRef abOk As Boolean)
     If Me.IsGeobayesian Then
       Me.mclsGeobayesianModel.UpdateSADAFile(adbSADAFile, abOk)
     End If
