@@ -112,7 +112,7 @@ Public Class clsStepForms
 
   ''' <summary>
   ''' Collection keys must be strings, hence the conversion. Adding a key that is already present
-  ''' raises an error rather than replacing the form.
+  ''' replaces the form.
   ''' </summary>
   Private Sub AddFormToCollection(ByVal afrmFormToAdd As System.Windows.Forms.Form, ByVal alStepId As Integer)
 
@@ -120,6 +120,7 @@ Public Class clsStepForms
     strStepID = CStr(alStepId)
     ' Look forms up by the string key: Item("1") is the data entry form, but Item(1) is the first
     ' form added in New, which is the grid specs form (key "12").
+    If mcolForms.Contains(strStepID) Then mcolForms.Remove(strStepID)
     mcolForms.Add(afrmFormToAdd, strStepID)
   End Sub
 
@@ -152,6 +153,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepPostProcessSimulations)
       mfrmStepPostProcessSimulations = Value
+      AddFormToCollection(mfrmStepPostProcessSimulations, 45)
     End Set
   End Property
 
