@@ -43,7 +43,7 @@ Public Property MetaDataIsAnalysisDependent() As Boolean
 	Set(ByVal Value As Boolean)
 		
 		
-		mbMetaDataIsAnalysisDependent = False
+		mbMetaDataIsAnalysisDependent = Value
 		
 	End Set
 End Property
