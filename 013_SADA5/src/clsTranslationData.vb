@@ -170,8 +170,8 @@ ErrHandler:
 		' The caller's report is replaced by the copy, which carries the extended location and the
 		' error description.
 		aclsErrorReport = lclsErrorReport.Clone
-		aclsErrorReport.ErrorDescription = Err.Description
-		If aclsErrorReport.ShowErrorMessagingInThisSubroutine = True Then MsgBox(Err.Description)
+		If Err.Number <> 0 Then aclsErrorReport.ErrorDescription = Err.Description
+		If aclsErrorReport.ShowErrorMessagingInThisSubroutine = True Then MsgBox(aclsErrorReport.ErrorDescription)
 		
 	End Sub
 End Class
