@@ -175,6 +175,8 @@ Public Class clsUserDefinedMap
         ' Any existing table of the same name is dropped first so the append below does not
         ' collide. Under Resume Next, a missing table is passed over.
         aWorkingBase.TableDefs.Delete(MyLegendName() & " User Defined Attribute")
+        Err.Clear()
+        On Error GoTo ErrHand
 
         lTabdefNewTable = aWorkingBase.CreateTableDef(MyLegendName() & " User Defined Attribute")
         'The new table to hold the grid is added to the database here.
@@ -219,7 +221,10 @@ Public Class clsUserDefinedMap
         lRecordsetTable.Close()
 
         abOk = True
+        Exit Sub
 
+ErrHand:
+        MsgBox("An error (" & Err.Description & ") has occurred updating the SADA file.")
     End Sub
     Public Sub DeleteMySelf(ByRef adbSADAFile As Database, ByRef acolLayerDesigns As colLayerDesigns)
         ' The manager row is keyed by ChemicalID, while the attribute and index tables are keyed
@@ -380,6 +385,7 @@ Public Class clsUserDefinedMap
         Dim lclsDataSubtypes As New clsDataSubTypes
         Dim llOk As Boolean
         mlDataSubtype = alDataSubtype
+        DataSubtype = alDataSubtype
         mlChemicalID = alChemicalID
 
         ' Order matters. The manager row supplies the grid, the layer design name and Name, which
@@ -462,6 +468,7 @@ Public Class clsUserDefinedMap
         Dim lColumnID As Integer
         Dim lRowID As Integer
         Dim lNodeID As Integer
+        Dim lLayerID As Integer
         Dim llOk As Boolean
 
 
@@ -476,8 +483,9 @@ Public Class clsUserDefinedMap
         ' if the node is already set to a lower attribute than the one being deleted, leave it alone.
 
         lNodeID = 0
-        ' Node IDs are counted row by row, column within row, starting at 1, matching the order
-        ' used when the index table is written.
+        ' Node IDs are counted layer by layer, row within layer, column within row, starting at 1,
+        ' matching the order used when the index table is written.
+        For lLayerID = 1 To mclsLayerDesign.Layers.NumberOfLayers
         For lRowID = 1 To mclsGridDefinition.NumberOfY
             For lColumnID = 1 To mclsGridDefinition.NumberOfX
                 lNodeID = lNodeID + 1
@@ -493,6 +501,7 @@ Public Class clsUserDefinedMap
                 End If
             Next lColumnID
         Next lRowID
+        Next lLayerID
 
         Me.UpdateNodeAttributeValues()
     End Sub
@@ -517,7 +526,7 @@ Public Class clsUserDefinedMap
 
     Private Sub ReadUserDefinedAttributeTable(ByRef aWorkingBase As Database, ByRef asName As String, ByRef aclsStandardAttributeValue As clsStandardAttributeValues, ByRef abOk As Boolean)
         abOk = False
-        On Error Resume Next
+        On Error GoTo ErrHand
         Dim lAttributeIndex As Integer
         Dim lRecordsetTable As Recordset
 
@@ -539,13 +548,16 @@ Public Class clsUserDefinedMap
         lRecordsetTable.Close()
 
         abOk = True
+        Exit Sub
 
+ErrHand:
+        MsgBox("An error (" & Err.Description & ") has occurred updating the SADA file.")
     End Sub
 
     Private Sub ReadUserDefinedMapIndexTable(ByRef aWorkingBase As Database, ByRef asName As String, ByRef abOk As Boolean, ByRef alAttributeIndexesForEachNode() As Integer, ByRef aclsGridDefinition As clsGridDefinition, ByRef aclsLayerDesign As clsLayerDesign)
         abOk = False
 
-        On Error Resume Next
+        On Error GoTo ErrHand
         Dim lLayerID As Integer
         Dim lRowID As Integer
         Dim lColumnID As Integer
