@@ -90,6 +90,7 @@ Public Class clsVariographyCutoff
             .TransformType = mlTransformType
             .PrimaryAndSecondaryVariableSpatialTolerance = mdPrimaryAndSecondaryVariableSpatialTolerance
             .mbResultsAlreadyAvailable = mbResultsAlreadyAvailable
+            .mdMissingVal = mdMissingVal
         End With
         Clone = lclsNew
     End Function
