@@ -371,8 +371,8 @@ Public Class clsVariographyDirection
 
     End Sub
     ''' <summary>
-    ''' Copies settings element by element, so no arrays are shared with aclsNew. All six arrays are
-    ''' sized from aclsNew.NumOfLags, so raw bins above that bound are not copied. The missing value
+    ''' Copies settings element by element, so no arrays are shared with aclsNew. The averaged arrays
+    ''' are sized from aclsNew.NumOfLags and the raw arrays from aclsNew's raw array bounds. The missing value
     ''' is not copied; this instance keeps its own.
     ''' </summary>
     Public Sub SetClass(ByRef aclsNew As clsVariographyDirection)
@@ -404,19 +404,19 @@ Public Class clsVariographyDirection
                 mlNumberOfPairs(llIndex) = .NumberOfPairs(llIndex)
             Next llIndex
 
-            ReDim mlRawNumberOfPairs(.NumOfLags)
-            For llIndex = 1 To .NumOfLags
+            ReDim mlRawNumberOfPairs(.mlRawNumberOfPairs.GetUpperBound(0))
+            For llIndex = 1 To .mlRawNumberOfPairs.GetUpperBound(0)
                 mlRawNumberOfPairs(llIndex) = .RawNumberOfPairs(llIndex)
             Next llIndex
 
 
-            ReDim mdRawSumOfActualLagDistances(.NumOfLags)
-            For llIndex = 1 To .NumOfLags
+            ReDim mdRawSumOfActualLagDistances(.mdRawSumOfActualLagDistances.GetUpperBound(0))
+            For llIndex = 1 To .mdRawSumOfActualLagDistances.GetUpperBound(0)
                 mdRawSumOfActualLagDistances(llIndex) = .RawSumOfActualLagDistances(llIndex)
             Next llIndex
 
-            ReDim mdRawSemiVariogramValues(.NumOfLags)
-            For llIndex = 1 To .NumOfLags
+            ReDim mdRawSemiVariogramValues(.mdRawSemiVariogramValues.GetUpperBound(0))
+            For llIndex = 1 To .mdRawSemiVariogramValues.GetUpperBound(0)
                 mdRawSemiVariogramValues(llIndex) = .RawSemiVariogramValues(llIndex)
             Next llIndex
         End With
