@@ -368,9 +368,15 @@ Public Class clsVariographySet
     End Sub
     Public Function ReturnCutoffAssociatedWithCutoffValue(ByRef adCutoffValue As Double) As clsVariographyCutoff
         Dim lCounter As Integer
+        ' Uses an exact Double comparison. Indicator slots 1 to 10 are scanned first, so a value
+        ' shared with a non-indicator slot returns the indicator slot.
+        For lCounter = 1 To 10
+            If adCutoffValue = mclsCutoffs(lCounter).Cutoff Then
+                ReturnCutoffAssociatedWithCutoffValue = mclsCutoffs(lCounter)
+                Exit Function
+            End If
+        Next lCounter
         For lCounter = 0 To 12
-            ' Uses an exact Double comparison and scans from slot 0, so a value of 0 returns slot
-            ' 0 before any indicator slot.
             If adCutoffValue = mclsCutoffs(lCounter).Cutoff Then
                 ReturnCutoffAssociatedWithCutoffValue = mclsCutoffs(lCounter)
                 Exit Function
