@@ -22,6 +22,7 @@ Public Class colCollectionOfLineCollections
 		' The item's Key is kept equal to its collection key.
 		acolLines.Key = asKey
 		mCol.Add(acolLines, asKey)
+		Add = acolLines
 	End Function
 	
 	''' <summary>
