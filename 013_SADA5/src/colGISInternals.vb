@@ -38,6 +38,13 @@ Partial Public Class colGISInternals
 		mCol.Remove(CStr(alIndex))
 	End Function
 
+	Private Function PositionOf(ByVal aLayer As SADA5.clsGISInternal) As Integer
+		For i As Integer = 1 To mCol.Count
+			If mCol.Item(i) Is aLayer Then Return i
+		Next i
+		Return 0
+	End Function
+
 	''' <summary>
 	''' Matches on each layer's Index property, not the collection key, and returns Nothing when no
 	''' layer matches.
@@ -105,7 +112,7 @@ Partial Public Class colGISInternals
 			' into 2 and 3. Only Index changes; each layer keeps the key it was added under.
 			If Not vbVariable.Translated Then
 				lIndex = vbVariable.Index
-				mCol.Remove((vbVariable.Index))
+				mCol.Remove(PositionOf(vbVariable))
                 For Each GISLayer In mCol
                     If GISLayer.Index > lIndex Then
                         GISLayer.Index = GISLayer.Index - 1
@@ -232,11 +239,11 @@ Partial Public Class colGISInternals
 		End With
 		
 		aclsMinimumExtent.X = aclsSiteBoundaries.EastingMinimum
-		aclsMinimumExtent.Y = aclsSiteBoundaries.NorthingMinimum
+		aclsMinimumExtent.Y = aclsSiteBoundaries.NorthingMaximum - aclsOrthoQuadData.Dimension.Y
 		aclsMaximumExtent.X = aclsMinimumExtent.X + aclsOrthoQuadData.Dimension.X
-		' The extent is measured up from the minimum northing using the image height, which can
+		' The extent is measured down from the maximum northing using the image height, which can
 		' differ from the site's northing range.
-		aclsMaximumExtent.Y = aclsMinimumExtent.Y + aclsOrthoQuadData.Dimension.Y
+		aclsMaximumExtent.Y = aclsSiteBoundaries.NorthingMaximum
 		pic.Dispose()
 		abOK = True
 	End Sub
