@@ -8,6 +8,7 @@ Public Class colGeospatialParameters
 	Public Function Add(ByRef asKey As String, ByRef aclsGeospatialParameters As clsGeospatialParameters) As clsGeospatialParameters
 		Dim sTemp As String
 		mCol.Add(aclsGeospatialParameters, asKey)
+		Add = aclsGeospatialParameters
 	End Function
 	
 	Default Public ReadOnly Property Item(ByVal alChemicalID As String) As clsGeospatialParameters
