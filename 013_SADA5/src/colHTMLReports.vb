@@ -12,6 +12,7 @@ Public Class colHTMLReports
 	Public Function Add(ByRef aclsHTMLReport As clsHTMLReport) As clsHTMLReport
 		' ReportName is the key, so a duplicate report name raises an error.
 		mCol.Add((aclsHTMLReport), aclsHTMLReport.ReportName)
+		Add = aclsHTMLReport
 	End Function
 	
 	Public Sub ChangeCurrentReport(ByRef asCurrentReportName As String)
