@@ -163,7 +163,7 @@ Public Class colLayer
 				lclsLayer.PolygonLevel = aclsPolygonLayers(LayerIndex)
 			End If
 			' Orientation 2 reverses the order: with 3 layers, index 1 gets ZOrder 3. Any other
-			' value keeps ZOrder equal to the index. The key is always the index, not the ZOrder.
+			' value keeps ZOrder equal to the index. The key is always the ZOrder, not the index.
 			If alVerticalOrientation = 1 Then
 				lclsLayer.ZOrder = LayerIndex
 			End If
@@ -171,7 +171,7 @@ Public Class colLayer
 				lclsLayer.ZOrder = nLayers - LayerIndex + 1
 			End If
 			lclsLayer.Interpolate = abInterpolate(LayerIndex)
-			mCol.Add(lclsLayer, CStr(LayerIndex))
+			mCol.Add(lclsLayer, CStr(lclsLayer.ZOrder))
 		Next LayerIndex
 		lclsSADAConstants = Nothing
 	End Function
