@@ -155,10 +155,10 @@ Public Class colLayerDesigns
 	Public Function LayerDesignNameAlreadyExists(ByRef asCandidateLayerDesignName As String) As Boolean
 		Dim lclsLayerDesign As clsLayerDesign
 		LayerDesignNameAlreadyExists = False
-		' This comparison is case-sensitive, but Collection keys are not. A name differing only in
-		' case returns False here, yet Add still raises for it.
+		' This comparison ignores case, as Collection keys do. A name differing only in
+		' case returns True here, since Add would raise for it.
 		For	Each lclsLayerDesign In mCol
-			If lclsLayerDesign.Name = asCandidateLayerDesignName Then
+			If String.Compare(lclsLayerDesign.Name, asCandidateLayerDesignName, True) = 0 Then
 				LayerDesignNameAlreadyExists = True
 				Exit For
 			End If
