@@ -11,7 +11,7 @@ Public Class colPoints
 	End Function
 	
 	Public Function Remove(ByRef alIndex As Integer) As Object
-		mCol.Remove(alIndex)
+		mCol.Remove(CStr(alIndex))
 	End Function
 	
 	''' <summary>
