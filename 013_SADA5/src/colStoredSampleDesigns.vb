@@ -63,7 +63,7 @@ Public Class colStoredSampleDesigns
         'CHECK FOR ERRORS IN SAVE.
         If aclsErrorReport.ThereAreErrors Then
             'ALERT THE USER OF ANY ERRORS.
-            MsgBox("An error (" & Err.Description & ") occured while storing your results. The results were not stored.")
+            MsgBox("An error (" & aclsErrorReport.ErrorDescription & ") occured while storing your results. The results were not stored.")
         Else
             'ADD THE CURRENT RESULT INTO THE COLLECTION.
             Me.Add(lclsTemp)
@@ -106,7 +106,7 @@ Public Class colStoredSampleDesigns
     End Sub
     ''' <summary>
     ''' Fills asNames from index 1 in name order, and leaves it as passed when the table is empty.
-    ''' If the table cannot be opened it is created first.
+    ''' If the table is missing it is created first.
     ''' </summary>
     Public Sub ReadNamesFromSampleDesignTable(ByRef adbSADAFile As DAO.Database, _
                                                 ByRef aclsErrorReport As clsErrorReport, _
@@ -128,13 +128,16 @@ Public Class colStoredSampleDesigns
 
         lrecSADA = adbSADAFile.OpenRecordset("Stored Sample Design Results")
 
-        ' Any error from the open leads to the create call, not only a missing table.
+        ' An error from the open leads to the create call only when the table is missing.
         If Err.Number > 0 Then
+            If modDBUtilities.bTableExists(adbSADAFile, "Stored Sample Design Results") Then GoTo ErrorHandler
+            On Error GoTo ErrorHandler
             Call CreateStoredSampleDesignTable(adbSADAFile, _
                                                    aclsErrorReport)
             lrecSADA = adbSADAFile.OpenRecordset("Stored Sample Design Results")
         End If
 
+        On Error GoTo ErrorHandler
         lrecSADA.Close()
 
         'READ IN SAMPLE ORGANIZATION INFO.
@@ -161,6 +164,18 @@ Public Class colStoredSampleDesigns
         lrecSADA.Close()
         Exit Sub
 
+ErrorHandler:
+        'DISPLAY ERROR INFORMATION (IF NECESSARY).
+        If lclsErrorReporting.ShowErrorMessagingInThisSubroutine Then
+            MsgBox("An error (" & Err.Description & ") occured while reading your stored results. Process terminated.")
+        End If
+
+        lclsErrorReporting.ErrorDescription = Err.Description
+        lclsErrorReporting.ErrorID = Err.Number
+
+        'ALERT CALLING ROUTINE OF ADDITIONAL ERROR INFORMATION.
+        aclsErrorReport = lclsErrorReporting.Clone
+
     End Sub
     ''' <summary>
     ''' Drops any existing table of this name, including its stored designs. It then adds Result,
@@ -178,11 +193,12 @@ Public Class colStoredSampleDesigns
         lclsErrorReporting.ErrorDescription = ""
         lclsErrorReporting.ErrorID = 0
 
-        ' From here errors are skipped, so deleting an absent table does not stop creation.
-        ' ErrorHandler only covers the setup lines above.
+        ' Errors are skipped for the delete only, so deleting an absent table does not stop creation.
+        ' ErrorHandler covers the setup lines above and the creation below.
         On Error Resume Next
 
         adbSADAFile.TableDefs.Delete("Stored Sample Design Results")
+        On Error GoTo ErrorHandler
 
         Dim tblD As DAO.TableDef
         Dim fldVarField As DAO.Field
