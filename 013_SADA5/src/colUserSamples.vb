@@ -40,6 +40,7 @@ Public Class colUserSamples
         'DESCRIPTION:   This function adds a clsUserSample object
         '               to the current collection.
         mCol.Add(aclsUserSample, sKey)
+        Add = aclsUserSample
     End Function
 
     Default Public ReadOnly Property Item(ByVal vntIndexKey As Object) As clsUserSample
