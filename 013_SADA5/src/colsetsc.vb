@@ -364,6 +364,7 @@ Public Class colRoseParameters
     End Function
     Public Function Add(ByRef aclsRoseParameters As clsRoseParameters, ByRef sKey As String) As clsRoseParameters
         mCol.Add(aclsRoseParameters, sKey)
+        Add = aclsRoseParameters
     End Function
 	''' <summary>
 	''' Accepts either a 1-based position or a string key.
