@@ -18,6 +18,7 @@ Public Class frmAbout
     Private Sub cmdLicenseAgreements_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLicenseAgreements.Click
         Dim loForm As New frmLicenseAgreements
         loForm.ShowDialog(Me)
+        loForm.Dispose()
         loForm = Nothing
     End Sub
 End Class
