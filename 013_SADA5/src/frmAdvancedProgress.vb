@@ -571,11 +571,18 @@ Public Class frmAdvancedProgress
     ''' that call.
     ''' </summary>
     Public Sub AllocateBitmap()
+        Dim oldBitmap As Bitmap
 
+        If Me.mProgressViewerGraphics IsNot Nothing Then Me.mProgressViewerGraphics.Dispose()
+        oldBitmap = Me.mProgressViewerBitmap
         Call AllocateBitmapNew(Me.mProgressViewerBitmap, Me.pbxProgress, True)
+        If oldBitmap IsNot Nothing AndAlso oldBitmap IsNot Me.mProgressViewerBitmap AndAlso oldBitmap IsNot Me.pbxProgress.Image Then oldBitmap.Dispose()
         Me.mProgressViewerGraphics = Graphics.FromImage(Me.mProgressViewerBitmap)
 
+        If Me.mProgressViewerLegendGraphics IsNot Nothing Then Me.mProgressViewerLegendGraphics.Dispose()
+        oldBitmap = Me.mProgressViewerLegendBitmap
         Call AllocateBitmapNew(Me.mProgressViewerLegendBitmap, Me.pbxLegend, True)
+        If oldBitmap IsNot Nothing AndAlso oldBitmap IsNot Me.mProgressViewerLegendBitmap AndAlso oldBitmap IsNot Me.pbxLegend.Image Then oldBitmap.Dispose()
         Me.mProgressViewerLegendGraphics = Graphics.FromImage(Me.mProgressViewerLegendBitmap)
 
     End Sub
