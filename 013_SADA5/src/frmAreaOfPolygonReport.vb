@@ -69,7 +69,7 @@ Public Class frmAreaOfPolygonReport
                 Else
                     If clsLayer.PolygonLevel.CollectionOfPolygonsAtThisLevel.Count = 0 Then
                         grdReportGrid.Array.Value(lLayerCounter - 1, 3) = clsLayer.PolygonLevel.Name
-                        grdReportGrid.Array.Value(lLayerCounter - 1, 4) = dExcludedArea
+                        grdReportGrid.Array.Value(lLayerCounter - 1, 4) = acolLayers.SiteBoundary.EastingRange * acolLayers.SiteBoundary.NorthingRange
                         If clsLayer.ZThickness = 0 Then
                             grdReportGrid.Array.Value(lLayerCounter - 1, 5) = "0"
                         Else
