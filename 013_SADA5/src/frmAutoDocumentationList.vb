@@ -44,10 +44,10 @@ Friend Class frmAutoDocumentationList
         With loHTMLReport
             .ReportDirectory = asReportDirectory
             .ReportName = asReportName
-            acolHTMLReports.Add(loHTMLReport)
             ' Copies the chosen page to the working file; closing a report later deletes only this
             ' copy.
             FileCopy(.FullReportName, .WorkingReportName)
+            acolHTMLReports.Add(loHTMLReport)
             PopulateReportCombo(acolHTMLReports, asReportName)
             cmbDeleteReport.Enabled = True
         End With
@@ -129,6 +129,9 @@ Deleting_Error:
         Next loHTMLReport
 
         UpdateReportList(gcolHTMLReports, lsReportName, lsReportDirectory)
+        If Err.Number > 0 Then
+            MsgBox("Error while Opening Report.  Error: " & Err.Description)
+        End If
     End Sub
 
     Private Sub frmAutoDocumentationList_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
