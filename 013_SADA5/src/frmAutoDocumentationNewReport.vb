@@ -32,7 +32,7 @@ Friend Class frmAutoDocumentationNewReport
         If mbCanceled Then
             ShowForm = False
         Else
-            asReportName = msRawName
+            asReportName = msNewReportName
             asReportDirectory = msNewReportDirectory
             ShowForm = True
         End If
@@ -115,10 +115,10 @@ Friend Class frmAutoDocumentationNewReport
 
             lsReportName = txtReportName.Text
 
-            ' Rejects "\" and ":" anywhere before the first "."; the loop stops at that dot, so
-            ' characters after it are not checked.
+            ' Rejects "\" and ":" anywhere in the name; the loop stops at the first "." to find
+            ' the extension.
             For llStringLocation = 1 To Len(lsReportName)
-                If Mid(lsReportName, llStringLocation, 1) = "\" Or Mid(lsReportName, llStringLocation, 1) = ":" Then
+                If InStr(lsReportName, "\") > 0 Or InStr(lsReportName, ":") > 0 Then
                     MsgBox("Invalid report name.  Please enter just your report name into the entry box without any path information.  Your path information should be entered in the drive and folder boxes below.")
                     Exit Sub
                 ElseIf Mid(lsReportName, llStringLocation, 1) = "." Then
