@@ -37,6 +37,8 @@ Public Class frmAuxiliaryGraphics
     End Sub
 
     Public Sub AllocateBitmap()
+        If mTwoDViewerGraphics IsNot Nothing Then mTwoDViewerGraphics.Dispose()
+        If mLegendGraphics IsNot Nothing Then mLegendGraphics.Dispose()
         Call AllocateBitmapNew(mTwoDViewerBitmap, pbxGraphics, True)
         ' The Graphics objects are recreated because AllocateBitmap replaces the bitmaps they draw
         ' on.
@@ -106,7 +108,7 @@ Public Class frmAuxiliaryGraphics
                     ' The legend is appended to the right of the graph, so the output matches the
                     ' on-screen layout.
                     llAppendedImage = AppendTwoBitmapsTogetherSideBySide(llImageToSave, llImageToSave2)
-                    PrintABitmapToPrinter(llAppendedImage, PrintDoc)
+                    PrintABitmapToPrinter(llAppendedImage, llPrintDialog.PrinterSettings)
                 End If
 
             Case "CopyToClipBoard"
