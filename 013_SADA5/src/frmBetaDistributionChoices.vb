@@ -83,6 +83,9 @@ Friend Class frmBetaDistributionChoices
         'directly.  This is nice so we do not need to redraw on
         'every change of focus, except at startup.
 
+        If mMyGraphics IsNot Nothing Then
+            mMyGraphics.Dispose()
+        End If
         AllocateBitmapNew(mMyBitmap, pbxProfessionalJudgementEntry, True)
         mMyGraphics = Graphics.FromImage(mMyBitmap)
         Me.ShowDialog()
@@ -112,6 +115,9 @@ Friend Class frmBetaDistributionChoices
     Public Sub AllocateBitmap()
 
         'Settup so we can draw to a bitmap instead of the screen directly.
+        If mMyGraphics IsNot Nothing Then
+            mMyGraphics.Dispose()
+        End If
         AllocateBitmapNew(mMyBitmap, pbxProfessionalJudgementEntry, True)
         mMyGraphics = Graphics.FromImage(mMyBitmap)
 
