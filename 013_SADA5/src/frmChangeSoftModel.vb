@@ -73,7 +73,7 @@ Friend Class frmChangeSoftModel
             ReDim mbContaminantIsIncluded(lNumberOfContaminants)
             ReDim mlMediaTypeContaminantArray(lNumberOfMediaTypes, lNumberOfContaminants)
             ReDim mlNumberOfMediaTypes(lNumberOfMediaTypes)
-            For K = 1 To lNumberOfContaminants - 13
+            For K = 1 To lNumberOfContaminants
                 msContaminantNames(K) = asContaminantNames(K)
                 mbContaminantIsIncluded(K) = abContaminantIsIncluded(K)
             Next K
