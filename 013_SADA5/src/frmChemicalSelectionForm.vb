@@ -119,7 +119,7 @@ Friend Class frmChemicalSelectionForm
 		List1(1).Items().Clear()
 		
 		lIndex = 0
-		' Same 1-based order as the Paint handler, which Command2_Click relies on to map
+		' Same 1-based order as the VisibleChanged handler, which Command2_Click relies on to map
 		' selections back to the arrays.
 		For I = 1 To mlNumberOfContaminants
 			If mbContaminantIsRetained(I) Then 'retain list
@@ -222,8 +222,10 @@ Friend Class frmChemicalSelectionForm
     End Sub
 
 
-    Private Sub frmChemicalSelectionForm_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmChemicalSelectionForm_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.VisibleChanged
         Dim I As Integer
+
+        If Not Me.Visible Then Exit Sub
 
         List1(0).Items().Clear()
         List1(1).Items().Clear()
