@@ -58,7 +58,7 @@ Friend Class frmChooseMARSSIMDataAnalysisFile
 			'do nothing
 		Else
 			
-			If Microsoft.VisualBasic.Right(txtMARSSIMDataAnalysisFileName.Text, 4) = ".mdb" Then
+			If LCase(Microsoft.VisualBasic.Right(txtMARSSIMDataAnalysisFileName.Text, 4)) = ".mdb" Then
 				'do nothing
 			Else
 				txtMARSSIMDataAnalysisFileName.Text = txtMARSSIMDataAnalysisFileName.Text & ".mdb"
