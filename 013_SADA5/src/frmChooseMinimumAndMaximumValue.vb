@@ -10,6 +10,7 @@ Public Class frmChooseMinimumAndMaximumValue
         ByRef abUserCanceled As Boolean)
 
         abUserCanceled = True
+        mbUserCanceled = True
 
         ' Prefills with the caller's current bounds; they are only overwritten after OK.
         txtMinimumValue.Text = CStr(adLower)
