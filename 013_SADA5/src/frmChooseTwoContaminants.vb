@@ -188,6 +188,7 @@ Friend Class frmChooseTwoContaminants
             End If
         Next i
         
+        abOk = True
     End Sub
     ''' <summary>
     ''' Painting through a back buffer avoids flicker while the maps are redrawn.
@@ -251,11 +252,13 @@ Friend Class frmChooseTwoContaminants
 		aclsMapStructure.ColorLegendPictureBox = apbxLegendPictureBoxToUse
         ' Graphics.FromImage throws when the bitmap is Nothing, so AllocateBitmap must have run
         ' before any call.
-        aclsMapStructure.LegendGraphicsCanvas = Graphics.FromImage(aLegendBitMaptoDrawOn)
+        Dim gLegendCanvas As Graphics = Graphics.FromImage(aLegendBitMaptoDrawOn)
+        aclsMapStructure.LegendGraphicsCanvas = gLegendCanvas
 		aclsMapStructure.LegendBitmap = aLegendBitMaptoDrawOn
 		
 		aclsMapStructure.PictureBoxBitmap = aBitMapToDrawOn
-        aclsMapStructure.GraphicsCanvas = Graphics.FromImage(aclsMapStructure.PictureBoxBitmap)
+        Dim gMapCanvas As Graphics = Graphics.FromImage(aclsMapStructure.PictureBoxBitmap)
+        aclsMapStructure.GraphicsCanvas = gMapCanvas
 		aclsMapStructure.PictureBox = apbxPictureBoxToUse
 		
 		aclsMapStructure.TheForm = Me
@@ -280,6 +283,8 @@ Friend Class frmChooseTwoContaminants
 		' do an analysis model.
 		
         DrawADataPlot(aclsDataQueryTools, aclsDataQueryTools.ContaminantNames(aclsInformationSet.ChemicalID), aclsDataQueryTools.CASNumbers(aclsInformationSet.ChemicalID), aclsMapStructure, 1, aclsInformationSet.ChemicalID, aclsSiteBoundaries, aclsDataExtent, aclsPictureProperties, acolLegends, asLegendKey, acolCurrentLayers, acolAxisFormats, acolTitleFormats, aclsAnalysisTypes, aclsDataQueryTools.TotalNumberOfImportcolumns + 100, bOK, 0, False, True, aclsStoreModelResults, aclsInformationSet, aclsResultDocumentation, asLayerDesignCaption)
+        gLegendCanvas.Dispose()
+        gMapCanvas.Dispose()
 
 	End Sub
 	
@@ -338,11 +343,11 @@ Friend Class frmChooseTwoContaminants
 		PopulateLayerDesignComboBox(acolLayerDesigns, cmbFirstDataLayeringScheme, True, acolLayerDesigns.CurrentLayerDesignName, sEmptyLayerDesigns)
 		PopulateLayerDesignComboBox(acolLayerDesigns, cmbSecondDataLayeringScheme, True, acolLayerDesigns.CurrentLayerDesignName, sEmptyLayerDesigns)
 		
-		mcolCurrentFirstDataLayer = mcolLayerDesigns(cmbFirstDataLayeringScheme.Text).Layers
+		mcolCurrentFirstDataLayer = mcolLayerDesigns(cmbFirstDataLayeringScheme.Text).Layers.Clone
 		mcolCurrentFirstDataLayer.CurrentLayerZOrder = 1
 		PopulateLayerComboBox(mcolCurrentFirstDataLayer, cmbFirstDataLayer)
 		
-		mcolCurrentSecondDataLayer = mcolLayerDesigns(cmbSecondDataLayeringScheme.Text).Layers
+		mcolCurrentSecondDataLayer = mcolLayerDesigns(cmbSecondDataLayeringScheme.Text).Layers.Clone
 		mcolCurrentSecondDataLayer.CurrentLayerZOrder = 1
 		PopulateLayerComboBox(mcolCurrentSecondDataLayer, cmbSecondDataLayer)
 		
@@ -520,7 +525,7 @@ Friend Class frmChooseTwoContaminants
 		If mbThisFormIsPermittedToRespondToEvents Then
 			' A new scheme resets to its first layer before the layer list is refilled and the
 			' plot redrawn.
-			mcolCurrentFirstDataLayer = mcolLayerDesigns(cmbFirstDataLayeringScheme.Text).Layers
+			mcolCurrentFirstDataLayer = mcolLayerDesigns(cmbFirstDataLayeringScheme.Text).Layers.Clone
 			mcolCurrentFirstDataLayer.CurrentLayerZOrder = 1
 			PopulateLayerComboBox(mcolCurrentFirstDataLayer, cmbFirstDataLayer)
 			DrawTheDataPlot(Me.mclsFirstInformationSet, mclsFirstMediaDataQueryTools, mclsFirstDataExtent, mclsSiteBoundaries, mcolCurrentFirstDataLayer, mcolLegends, msLegendKey, mcolAxisFormats, mcolTitleFormats, FirstViewerBitmap, pbxFirstData, FirstLegendBitmap, pbxFirstColorLegend, StatusBar1, mclsPictureProperties, mclsStoredModelResults, "", mcolGISInternals)
@@ -569,7 +574,7 @@ msLegendKey, mcolAxisFormats, mcolTitleFormats, SecondViewerBitmap, pbxSecondDat
 	
 	Private Sub cmbSecondDataLayeringScheme_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSecondDataLayeringScheme.SelectedIndexChanged
 		If mbThisFormIsPermittedToRespondToEvents Then
-			mcolCurrentSecondDataLayer = mcolLayerDesigns(cmbSecondDataLayeringScheme.Text).Layers
+			mcolCurrentSecondDataLayer = mcolLayerDesigns(cmbSecondDataLayeringScheme.Text).Layers.Clone
 			mcolCurrentSecondDataLayer.CurrentLayerZOrder = 1
 			PopulateLayerComboBox(mcolCurrentSecondDataLayer, cmbSecondDataLayer)
 			DrawTheDataPlot(Me.mclsSecondInformationSet, mclsSecondMediaDataQueryTools, mclsSecondDataExtent, mclsSiteBoundaries, mcolCurrentSecondDataLayer, mcolLegends, msLegendKey, mcolAxisFormats, mcolTitleFormats, SecondViewerBitmap, pbxSecondData, SecondLegendBitmap, pbxSecondColorLegendBox, StatusBar1, mclsPictureProperties, mclsStoredModelResults, "", mcolGISInternals)
