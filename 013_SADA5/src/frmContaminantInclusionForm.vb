@@ -119,7 +119,7 @@ Friend Class frmContaminantInclusionForm
         For i = 1 To aclsDataQueryTools.NumberOfMediaContaminants(Index)
             temp = aclsDataQueryTools.MediaTypeContaminantArray(Index, i)
             ' The flag is keyed by contaminant id alone, not by media type.
-            If aclsDataQueryTools.ContaminantMayBeIncluded(temp) Then
+            If aclsDataQueryTools.ContaminantMayBeIncluded(temp) And aclsDataQueryTools.ContaminantIsDeleted(temp) = False Then
                 aclsDataQueryTools.NumberOfIncludedContaminants(Index) = aclsDataQueryTools.NumberOfIncludedContaminants(Index) + 1
             End If
         Next i
