@@ -249,6 +249,7 @@ Friend Class frmContaminantMatch
 			' Item 0 is always "(None)" and choice k is added as item k. A Combo2 SelectedIndex is
 			' therefore also an index into msContaminantMatchupChoices, which
 			' mlRegisteredContaminantIndex and mlSmartMatchIndexRecommendations rely on.
+			Combo2(llCombo).Items.Clear()
 			Combo2(llCombo).Items.Add("(None)")
 			Dim lFirstEntry As Integer = 1
 			Dim lLastEntry As Integer = UBound(msContaminantMatchupChoices)
@@ -389,6 +390,7 @@ Friend Class frmContaminantMatch
 				' entries, so the choices are added again.
 				If Combo2(mlSmartMatchResults(llUniqueChemicalid)).Items.Count = 0 Then
 					For llEntries = 0 To 2
+						Combo2(llEntries).Items.Clear()
 						Combo2(llEntries).Items.Add("(None)")
 						Dim lFirstEntry As Integer = 1
 						Dim lLastEntry As Integer = UBound(msContaminantMatchupChoices)
@@ -439,7 +441,7 @@ Friend Class frmContaminantMatch
 			' entries, checked from Matched down to No Match. alComboId is ByRef, so a caller
 			' passing mlCurrentCombo sees the new group.
 			For llEntry = 2 To 0 Step -1
-				If Combo1(llEntry).Enabled = True Then
+				If Combo1(llEntry).Enabled = True AndAlso Combo1(llEntry).Items.Count > 0 Then
 					llUseThisKey = True
 					alComboId = llEntry
 					Exit For
@@ -565,7 +567,9 @@ Friend Class frmContaminantMatch
 	Private Sub Label1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label1.Click
 		Dim Index As Short = Label1.GetIndex(eventSender)
 		' Labels 2 to 4 map to groups 0 to 2.
-		Call Combo2_Enter(Combo2(Index - 2), New System.EventArgs())
+		If Index >= 2 And Index <= 4 Then
+			Call Combo2_Enter(Combo2(Index - 2), New System.EventArgs())
+		End If
 	End Sub
 	
 	Private Sub frmContaminantMatch_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
