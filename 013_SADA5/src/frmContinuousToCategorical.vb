@@ -52,10 +52,11 @@ Public Class frmContinuousToCategorical
         Call PopulateComboBox(mcolContinuousToCategory, mdbSADAFile)
         ' The handler does not fire for the selection made in PopulateComboBox, because events are
         ' still off. This call fills the form for that first name instead.
-        Call FillInTheForm(mcolContinuousToCategory.Item(cmbConverterChart.Text))
+        mcolContinuousToCategory.CurrentContinuousCategory = mcolContinuousToCategory.Item(cmbConverterChart.Text)
+        Call FillInTheForm(mcolContinuousToCategory.CurrentContinuousCategory)
 
         'Show the form
-        mbUserCanceled = False
+        mbUserCanceled = True
         Me.mbThisFormCanRespondToEvents = True
         Me.ShowDialog(afrmOwner)
 
@@ -200,14 +201,18 @@ Public Class frmContinuousToCategorical
 
             'Otherwise, save to a new form
             clsAddOne = New clsContinuousToCategory
-            clsAddOne = mcolContinuousToCategory.Item(mcolContinuousToCategory.DefaultName).Clone
+            clsAddOne = mcolContinuousToCategory.Item(cmbConverterChart.Text).Clone
 
             clsAddOne.Name = strConvertername
             Call mcolContinuousToCategory.Add(clsAddOne)
             Call MsgBox("Saved.")
 
+            Me.mbThisFormCanRespondToEvents = False
             'Refill the combo box
             Call PopulateComboBox(mcolContinuousToCategory, mdbSADAFile)
+            mcolContinuousToCategory.CurrentContinuousCategory = mcolContinuousToCategory.Item(cmbConverterChart.Text)
+            Call FillInTheForm(mcolContinuousToCategory.CurrentContinuousCategory)
+            Me.mbThisFormCanRespondToEvents = True
             Exit Sub
         End If
     End Sub
@@ -237,6 +242,7 @@ Public Class frmContinuousToCategorical
         If bLoadOK = False Then Exit Sub
 
 
+        Me.mbUserCanceled = False
         Me.Hide()
     End Sub
     ''' <summary>
