@@ -493,9 +493,9 @@ Partial Friend Class frmControlPanel
             ' to be in trouble.
             gfrmPointQueryResults.grdPointInformation.Clear()
 
-            ' Replays from step 1 after the grid is cleared, so the point information is rebuilt
+            ' Replays the current step after the grid is cleared, so the point information is rebuilt
             ' for the new data level.
-            gfrmStepsWindow.AStepHasBeenClicked(1)
+            gfrmStepsWindow.AStepHasBeenClicked(lCurrentStep)
         End If
     End Sub
 End Class
