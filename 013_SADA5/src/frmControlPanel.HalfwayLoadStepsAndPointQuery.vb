@@ -185,6 +185,7 @@ Partial Friend Class frmControlPanel
                     End If
                 Next i
 
+                bFoundAStepNumber = False
                 ' find the value of the last recorded step.
                 For i = 1 To aclsInterview.NumberOfSteps
                     ' Step(i) holds step codes, so the saved code is mapped back to its position
