@@ -279,6 +279,7 @@ Partial Friend Class frmControlPanel
 ErrorTrap:
             With aclsErrorHandlingParent
                 Call .SetMyErrorProperties(Err)
+                If lExportParameterFile <> 0 Then FileClose(lExportParameterFile)
                 Call .DisplayErrorMessage()
                 aclsErrorReport = .Clone
             End With
@@ -314,6 +315,7 @@ ErrorTrap:
 ErrorTrap:
             With aclsErrorHandlingParent
                 Call .SetMyErrorProperties(Err)
+                If lExportParameterFile <> 0 Then FileClose(lExportParameterFile)
                 Call .DisplayErrorMessage()
                 aclsErrorReport = .Clone
             End With
