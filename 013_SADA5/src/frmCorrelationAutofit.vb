@@ -28,6 +28,7 @@ Friend Class frmCorrelationAutofit
 
         ' CheckState 1 means Checked, and hiding the form ends ShowDialog in ShowForm.
         If chkbxSpherical.CheckState = 1 Or chkbxExponential.CheckState = 1 Or chkbxGaussian.CheckState = 1 Then
+            mbCancel = False
             Me.Hide()
         Else
             MsgBox("At least one of the models must be selected.")
@@ -37,7 +38,7 @@ Friend Class frmCorrelationAutofit
 
     Public Sub ShowForm(ByRef abAutoFitBoth As Boolean, ByRef abAutoFitModels() As Boolean, ByRef abAllowSpherical As Boolean, ByRef abAllowExponential As Boolean, ByRef abAllowGaussian As Boolean, ByRef abAllowNestedModels As Boolean, ByRef abCancel As Boolean)
 
-        mbCancel = abCancel
+        mbCancel = True
 
         rbtnBoth.Checked = abAutoFitBoth
         rbtnBoth.Visible = abAllowNestedModels
@@ -66,6 +67,7 @@ Friend Class frmCorrelationAutofit
             chkbxSpherical.Visible = False
         End If
         If abAllowExponential Then
+            chkbxExponential.Visible = True
             If abAutoFitModels(2) Then
                 chkbxExponential.CheckState = 1
             Else
@@ -88,8 +90,7 @@ Friend Class frmCorrelationAutofit
         ' afterward.
         Me.ShowDialog()
 
-        ' Choices are written back only if abCancel came in False and OK closed the dialog,
-        ' because OK leaves mbCancel unchanged.
+        ' Choices are written back only if OK closed the dialog.
         abCancel = mbCancel
         If Not abCancel Then
             abAutoFitBoth = rbtnBoth.Checked
