@@ -143,9 +143,15 @@ Friend Class frmDataEditor
             ' The table name is fixed, so each confirmed edit builds a table under the same name,
             ' and the result comes back as a recordset on it.
             ConstructDatabaseStructureGivenFieldNamesAndTypes(adbSADAFile, lFieldNames, lFieldTypes, "", sTempTableName)
+            ' The build leaves its own skipped errors (no old table to drop), so only the fill is checked.
+            Err.Clear()
             AddGridResultsToRecordSet(adbSADAFile, lFieldNames, sTempTableName, Grid)
             arsEditedTable = adbSADAFile.OpenRecordset(sTempTableName)
-            abOk = True
+            If Err.Number = 0 Then
+                abOk = True
+            Else
+                arsEditedTable = Nothing
+            End If
         Else
             arsEditedTable = Nothing
         End If
@@ -163,6 +169,7 @@ Friend Class frmDataEditor
 
         lrsRecordSet = adbSADAFile.OpenRecordset(asTableName)
 
+        Try
         For lRowCounter = 0 To aGrid.DataRowCount - 1
             lrsRecordSet.AddNew()
             For lFieldCounter = 0 To aGrid.DataColCount - 1
@@ -173,7 +180,9 @@ Friend Class frmDataEditor
             lrsRecordSet.Update(, False)
         Next lRowCounter
 
-        lrsRecordSet.Close()
+        Finally
+            lrsRecordSet.Close()
+        End Try
 
     End Sub
 
@@ -334,7 +343,7 @@ Friend Class frmDataEditor
         abErrorsExist = False
 
         frmTempSingleProgress.ShowTheForm("Checking values...", 0, aGrid.DataRowCount * aGrid.DataColCount, "", True)
-        For lColumnCounter = 0 To aGrid.DataColCount - 2
+        For lColumnCounter = 0 To aGrid.DataColCount - 1
             ' Requirements are keyed by the 1-based column number as text; data column 0 uses key
             ' "1".
             lDataValueRequirements = acolDataRequirements.Item(CStr(lColumnCounter + 1))
@@ -415,10 +424,10 @@ Friend Class frmDataEditor
         Dim aRow As BeeGrid10.SGRow
 
         For Each aRow In aGrid.Rows
-            If adX >= aRow.Top And adX <= aRow.Bottom Then
+            If adY >= aRow.Top And adY <= aRow.Bottom Then
 
                 For Each aColumn In aGrid.Columns
-                    If adY >= aColumn.Left And adY <= aColumn.Right Then
+                    If adX >= aColumn.Left And adX <= aColumn.Right Then
                         alRowID = aRow.Position
                         alColumnId = aColumn.Position
                         Exit For
