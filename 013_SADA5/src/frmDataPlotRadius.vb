@@ -12,6 +12,7 @@ Friend Class frmDataPlotRadius
 
         ' OK and Cancel hide the form, which ends ShowDialog. mbOK records which button was
         ' pressed.
+        mbOK = False
         Me.ShowDialog(afrmOwner)
         abOk = mbOK
 
