@@ -169,7 +169,7 @@ Public Class frmDataViewer2
 
                 'Check if exceeded maximum allowed to show
 
-                If n > alMaximumToShow Then
+                If n >= alMaximumToShow Then
                     Exit Do
                 End If
 
