@@ -18,6 +18,7 @@ Friend Class frmDateIntervalChange
 		
 		' Returns once the form is hidden; the ByRef dates are written back only when mbCanceled
 		' is False.
+		mbCanceled = True
 		Me.ShowDialog()
 		
 		If mbCanceled Then
