@@ -142,11 +142,13 @@ Public Class frmDeleteContaminants
                     mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = -1 'initialize
                 End If
             Next lCounter
-            MsgBox("Data set(s) have been deleted.")
-            ' This is set whenever the user confirms, even if no item was checked.
-            mbSomeWhereDeleted = True 'code has removed some entries from the table
+            If Me.lstContaminants.CheckedItems.Count > 0 Then
+                MsgBox("Data set(s) have been deleted.")
+                ' This is set only when the user confirms with at least one item checked.
+                mbSomeWhereDeleted = True 'code has removed some entries from the table
+            End If
             'Removed entries by setting 'media is good' to false so they no longer appear on the list of allowable contaminants
-            PopulateContaminantListForGivenMediaType(mclsDataQueryTools, mlMediaComboToIndexArray(cmbAvailableMedia.SelectedIndex), mlIDAssociatedWithListBoxSelection)
+            If cmbAvailableMedia.SelectedIndex >= 0 Then PopulateContaminantListForGivenMediaType(mclsDataQueryTools, mlMediaComboToIndexArray(cmbAvailableMedia.SelectedIndex), mlIDAssociatedWithListBoxSelection)
         End If
 
     End Sub
