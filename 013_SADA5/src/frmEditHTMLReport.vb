@@ -167,7 +167,9 @@ Friend Class frmEditHTMLReport
 LoadTheFileError: 
 		
 		Err.Clear()
-		Call SetupTheReportForm(alNumberOfReports, asFileDirectory, asFileName, asTemporaryFileName, abFileHasChanged, alReportId, atxtHTMLSourceCodeBox, awebHTMLReportViewer)
+		If alReportId <> 1 Then
+			Call SetupTheReportForm(alNumberOfReports, asFileDirectory, asFileName, asTemporaryFileName, abFileHasChanged, alReportId, atxtHTMLSourceCodeBox, awebHTMLReportViewer)
+		End If
 	End Sub
 	Property FileDirectory() As String
 		Get
@@ -330,9 +332,9 @@ SaveTheFileError:
 					liSourceFileNumber = FreeFile
 					FileOpen(liSourceFileNumber, lsFilePathName, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
 					While EOF(liSourceFileNumber) = False
-						' LineInput drops line endings and each line gets a leading CR, so lines
-						' "a","b" become CR a CR b, with a leading CR and no LF.
-						lsTheText = lsTheText & Chr(13) & LineInput(liSourceFileNumber)
+						' LineInput drops line endings, so a line break is put back between lines.
+						If lsTheText IsNot Nothing Then lsTheText = lsTheText & vbCrLf
+						lsTheText = lsTheText & LineInput(liSourceFileNumber)
 					End While
 					
 					FileClose(liSourceFileNumber)
@@ -397,9 +399,9 @@ SaveTheFileError:
 		End Select
 	End Sub
 	
-	Private Sub frmEditHTMLReport_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+	Private Sub frmEditHTMLReport_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
 		
-		If mclsCurrentViewedHTMLReport Is Nothing = False Then
+		If Me.Visible AndAlso mclsCurrentViewedHTMLReport Is Nothing = False Then
 			UpdateViewableContent(mclsCurrentViewedHTMLReport)
 			NetWebBrowser.Navigate(mclsCurrentViewedHTMLReport.WorkingReportName)
 		End If
