@@ -168,7 +168,7 @@ Friend Class frmEditLayerDesign
 		
         For liLayer = 0 To txtbxLowerBound.Count() - 1
 
-            If (Not IsNumeric(txtbxLowerBound(liLayer).Text)) And (txtbxUpperBound(liLayer).Text <> "") Then
+            If (Not IsNumeric(txtbxLowerBound(liLayer).Text)) And (txtbxLowerBound(liLayer).Text <> "") Then
                 txtbxLowerBound(liLayer).BackColor = System.Drawing.Color.Red
                 lblnPass = False
             End If
@@ -246,7 +246,7 @@ Friend Class frmEditLayerDesign
 		
         ' For clearing out the unneeded vertical layers
 
-        For liLayer = llNumberOfLayers + 1 To Me.txtbxLowerBound.Count() - 1
+        For liLayer = Math.Max(llNumberOfLayers, 1) To Me.txtbxLowerBound.Count() - 1
             Me.txtbxLowerBound.Unload(liLayer)
             Me.txtbxUpperBound.Unload(liLayer)
             Me.cmbxPolygon.Unload(liLayer)
@@ -650,7 +650,7 @@ ErrorLabel:
                 mclsLayerDesign = ReadUnsortedLayerDesign()
                 mclsLayerDesign.VerticalOrientation = mlVerticalOrientation
                 If mclsLayerDesign.Layers.Count > 0 Then
-                    Me.SortAUnsortedLayerDesign(mclsLayerDesign, mlVerticalOrientation)
+                    mclsLayerDesign = Me.SortAUnsortedLayerDesign(mclsLayerDesign, mlVerticalOrientation)
                 End If
             Else
                 Me.FillMyGrid(mclsLayerDesign, msPolygonSchemes)
