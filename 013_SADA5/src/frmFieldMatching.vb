@@ -155,6 +155,11 @@ Friend Class frmFieldMatching
 					Exit For ' nothing to highligh
 				End If
 				
+				If lIndex = alMatchID And abUsedSecondNames(lIndex) Then ' suggested name already taken
+					lCtr = 0
+					Exit For
+				End If
+				
 				If Not abUsedSecondNames(lIndex) Then lCtr = lCtr + 1
 				
 			Next lIndex
@@ -338,12 +343,13 @@ Friend Class frmFieldMatching
 		PopulateAcceptedMatchesBox(msFirstSetOfNames, msSecondSetOfNames, mbAcceptedMatches, mlMatchIds)
 		
 		lIndex1 = 0
-		' Each pass accepts the first remaining name with its suggested match, which removes it
-		' from the first box and is what ends the loop.
-		Do While cmbFirstSetOfNames.Items.Count > 0
+		' Each pass accepts the next remaining name with its suggested match, which removes it
+		' from the first box; a name whose rematch is declined stays and is stepped past.
+		Do While cmbFirstSetOfNames.Items.Count > lIndex1
 			lNameID = NameIDGivenListIndexInFirstBox(lIndex1, mbAcceptedMatches)
 			lIndex2 = ListIndexToHighlightInSecondBox(mlMatchIds(lNameID), mbUsedSecondSetNames)
 			AcceptNameMatch(lIndex1, lIndex2, mbAcceptedMatches, mbUsedSecondSetNames, mlMatchIds, msFirstSetOfNames, msSecondSetOfNames)
+			If Not mbAcceptedMatches(lNameID) Then lIndex1 = lIndex1 + 1
 			PopulateComboBoxes(msFirstSetOfNames, mbAcceptedMatches, cmbFirstSetOfNames)
 			PopulateComboBoxes(msSecondSetOfNames, mbUsedSecondSetNames, cmbSecondSetOfNames)
 			PopulateAcceptedMatchesBox(msFirstSetOfNames, msSecondSetOfNames, mbAcceptedMatches, mlMatchIds)
