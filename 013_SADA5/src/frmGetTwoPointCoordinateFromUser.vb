@@ -13,6 +13,7 @@ Public Class frmGetTwoPointCoordinateFromUser
 
 	
 	Public Sub ShowTheForm(ByRef aclsMapCoordinate As System.Drawing.PointF, ByRef abOk As Boolean)
+		mbOk = False
 
 
 		txtEasting.Text = CStr(aclsMapCoordinate.X)
