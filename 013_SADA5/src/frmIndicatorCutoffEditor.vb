@@ -139,6 +139,7 @@ Friend Class frmIndicatorCutoffEditor
             ReDim mbInclude(lNumberOfDataPoints)
 
             mbUseOnlySelectedData = abUseOnlySelectedData
+            mbRecommendationsAlreadyCalculated = False
 
             For lLoop = 1 To lNumberOfDataPoints
 
@@ -330,7 +331,7 @@ Friend Class frmIndicatorCutoffEditor
         Dim lCurrentNumberOfCutoffs As Integer
         Dim lRecommendedCDFCount As Integer
 
-        ' Recommendations are worked out once per form instance; later clicks reuse
+        ' Recommendations are worked out once per data set; later clicks reuse
         ' mdRecommendedCDFValues.
         If Not mbRecommendationsAlreadyCalculated Then
             lUBoundOfdmdSortedPeakValues = mdV.GetUpperBound(0)
