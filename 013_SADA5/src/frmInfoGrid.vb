@@ -227,6 +227,7 @@ Friend Class frmInfoGrid
                     ' Allocates indexes 0 to llZcount. Rows use only 0 to llZcount - 1.
                     ReDim mlChemicalIdByRow(llZcount)
 
+                    lrsData.Close()
                     lrsData = gclsDataQueryTools.SADAFile.OpenRecordset("Selected Data")
                     lrsData.Index = "TableIndexer"
 
@@ -247,6 +248,7 @@ Friend Class frmInfoGrid
 
                             abOk = False
                             .UnloadTheForm()
+                            lrsData.Close()
 
                             Exit Sub
                         End If
@@ -417,10 +419,10 @@ Friend Class frmInfoGrid
 
                 .UnloadTheForm()
 
-                ' Removes one spare row from the count. When no block was included, the count
-                ' stays at 2.
-                If Grid.DataRowCount > 2 Then
-                    Grid.DataRowCount = Grid.DataRowCount - 1
+                ' Removes the two spare rows from the count, leaving one row per included block.
+                ' When no block was included, the count becomes 0.
+                If Grid.DataRowCount >= 2 Then
+                    Grid.DataRowCount = Grid.DataRowCount - 2
                 End If
 
             End If
