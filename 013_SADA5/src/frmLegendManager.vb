@@ -293,6 +293,7 @@ Partial Friend Class frmLegendManager
         '   get a graphics canvas to draw the legend on and
         '   make sure the picturebox is set to it
         '************************************************************
+        If mMyGraphicsCanvas IsNot Nothing Then mMyGraphicsCanvas.Dispose()
         Call AllocateBitmapNew(mMyBitmap, pbxLegend, True)
 
         mMyGraphicsCanvas = System.Drawing.Graphics.FromImage(mMyBitmap)
@@ -605,8 +606,8 @@ Partial Friend Class frmLegendManager
         ' zero.
         If grpFixedLimits.Visible Then
             aclsCurrentLegend.FixedContinuousLegend = chkFixedLegend.Checked
-            aclsCurrentLegend.FixedContinuousLegendMaximum = CDbl(txtFixedContinousMaximum.Text)
-            aclsCurrentLegend.FixedContinuousLegendMinimum = CDbl(txtFixedContinousMinimum.Text)
+            If txtFixedContinousMaximum.Text <> "" Then aclsCurrentLegend.FixedContinuousLegendMaximum = CDbl(txtFixedContinousMaximum.Text)
+            If txtFixedContinousMinimum.Text <> "" Then aclsCurrentLegend.FixedContinuousLegendMinimum = CDbl(txtFixedContinousMinimum.Text)
         Else
             aclsCurrentLegend.FixedContinuousLegend = False
             aclsCurrentLegend.FixedContinuousLegendMaximum = 0
