@@ -24,6 +24,7 @@ Friend Class frmMARSSIMDataAnalysisMatchup
         'initialize internal OR return variables
         abOk = False
         mbOk = False
+        mbSkipped = False
 
         lblExplanation.Text = asMARSSIMSampleDesignName
 
