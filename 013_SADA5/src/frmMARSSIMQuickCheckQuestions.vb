@@ -74,6 +74,7 @@ Public Class frmMARSSIMQuickCheckQuestions
 		oSamplingDesigns = Nothing
 	
 		Call SetEnabledProperties()
+		mbUserPressedCancel = True
 		ShowDialog(afrmOwner)
 		
 		abUserPressedCancel = mbUserPressedCancel
