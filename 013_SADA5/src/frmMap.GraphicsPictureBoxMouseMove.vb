@@ -153,6 +153,7 @@ Partial Friend Class frmMap
 
                     ' draw a dashed rectangle
                     GraphicsPictureBoxObject.DrawRectangle(penPolyline, lX1, lY1, Math.Abs(lX2 - lX1), Math.Abs(lY2 - lY1))
+                    GraphicsPictureBoxObject.Dispose()
 
                     cceZoomInTool = gclsCanvasEvents
                     lX1 = System.Math.Min(cceZoomInTool.FirstPointInMapCoordinates.X, cceZoomInTool.SecondPointInMapCoordinates.X)
@@ -163,6 +164,8 @@ Partial Friend Class frmMap
                     cceZoomInTool = Nothing
                     ' Exit here so that zoom dragging does nothing else on this move. This also
                     ' leaves the status bar coordinates as they were.
+                    penPolyline.Dispose()
+                    penConstruction.Dispose()
                     Exit Sub
                 End If
 
@@ -188,6 +191,7 @@ Partial Friend Class frmMap
 
                     ' draw a dashed rectangle
                     GraphicsPictureBoxObject.DrawRectangle(penPolyline, lX1, lY1, Math.Abs(lX2 - lX1), Math.Abs(lY2 - lY1))
+                    GraphicsPictureBoxObject.Dispose()
 
                     cceZoomOutTool = gclsCanvasEvents
                     lX1 = System.Math.Min(cceZoomOutTool.FirstPointInMapCoordinates.X, cceZoomOutTool.SecondPointInMapCoordinates.X)
@@ -196,6 +200,8 @@ Partial Friend Class frmMap
                     lY2 = System.Math.Max(cceZoomOutTool.FirstPointInMapCoordinates.Y, cceZoomOutTool.SecondPointInMapCoordinates.Y)
 
                     cceZoomOutTool = Nothing
+                    penPolyline.Dispose()
+                    penConstruction.Dispose()
                     Exit Sub
                 End If
 
@@ -227,6 +233,8 @@ Partial Friend Class frmMap
                     gclsCanvasEvents.SecondPointInScreenCoordinates = System.Windows.Forms.Control.MousePosition
 
                     ControlShiftingThePicture()
+                    penPolyline.Dispose()
+                    penConstruction.Dispose()
                     Exit Sub
 
                 End If
@@ -249,6 +257,8 @@ Partial Friend Class frmMap
                 End If
                 ' Measuring mode always exits here, even when no measurement is in progress, so
                 ' the status bar coordinates stay the same while this tool is active.
+                penPolyline.Dispose()
+                penConstruction.Dispose()
                 Exit Sub
 
             ElseIf gclsCanvasEvents.InEditUserModelMode Then
@@ -263,6 +273,8 @@ Partial Friend Class frmMap
                     ControlModelEditing(gclsCanvasEvents, gcolLayerDesigns, gcolInformationSets.PrimaryInformationSet.UserDefinedModel, gclsStepForms, mTwoDViewerBitmap, mTwoDViewerGraphics, GraphicsPicturebox, mclsSpatialMapper)
                 End If
                 ' User model edit mode always ends the move here.
+                penPolyline.Dispose()
+                penConstruction.Dispose()
                 Exit Sub
             End If  ' added 4.11.05'
         End If ' added 4.11.05'
@@ -291,6 +303,7 @@ Partial Friend Class frmMap
                 ' draw a dashed rectangle
                 penPolyline.Color = TheMap.ColorPreferencesForVariousItems.SiteBoundaryBoxColor.ColorValue
                 GraphicsPictureBoxObject.DrawRectangle(penPolyline, lX1, lY1, Math.Abs(lX2 - lX1), Math.Abs(lY2 - lY1))
+                GraphicsPictureBoxObject.Dispose()
 
                 oCanvasEvents = gclsCanvasEvents
                 lX1 = System.Math.Min(oCanvasEvents.FirstPointInMapCoordinates.X, oCanvasEvents.SecondPointInMapCoordinates.X)
