@@ -69,6 +69,7 @@ Partial Friend Class frmMap
 				gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()
 				MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 				' The redrawn image is copied to be the base for the next pan.
+				If mSimpleTwoDViewerBitmapForShifting IsNot Nothing Then mSimpleTwoDViewerBitmapForShifting.Dispose()
 				mSimpleTwoDViewerBitmapForShifting = New System.Drawing.Bitmap(Me.GraphicsPicturebox.Image)
 			End If
 		End If
