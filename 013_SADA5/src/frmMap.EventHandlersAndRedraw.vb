@@ -152,6 +152,7 @@ Partial Friend Class frmMap
                 ' it.
                 mGraphics = GraphicsPicturebox.CreateGraphics()
                 mGraphics.DrawImage(TheMap.PictureBoxBitmap, 0, 0)
+                mGraphics.Dispose()
             End If
         End If
     End Sub
@@ -163,6 +164,7 @@ Partial Friend Class frmMap
             If Not TheGraph.PictureBoxBitmap Is Nothing Then
                 mGraphics = GraphicsPicturebox.CreateGraphics()
                 mGraphics.DrawImage(TheGraph.PictureBoxBitmap, 0, 0)
+                mGraphics.Dispose()
             End If
         End If
     End Sub
@@ -293,9 +295,9 @@ Partial Friend Class frmMap
         Dim bOK As Boolean
 
         Call CheckSimulationNumberTextBox(bOK)
-        If bOK Then
-            ' The current text is checked, but the incremented value is not. Staying in range
-            ' relies on Next being disabled at NumberOfSimulations.
+        If bOK AndAlso CInt(txtSimulationNumber.Text) < gclsStoredModelResults.SimulationResults.CurrentSimulationResult.NumberOfSimulations Then
+            ' The current text is checked, and the increment happens only below
+            ' NumberOfSimulations.
             txtSimulationNumber.Text = CStr(CInt(txtSimulationNumber.Text) + 1)
 
             Call SetEnabledPropertiesForSimulationAdvanceButtons()
@@ -312,8 +314,8 @@ Partial Friend Class frmMap
 
         Call CheckSimulationNumberTextBox(bOK)
 
-        If bOK Then
-            ' This relies on Previous being disabled at 1, so the value does not drop to 0.
+        If bOK AndAlso CInt(txtSimulationNumber.Text) > 1 Then
+            ' The decrement happens only above 1, so the value does not drop to 0.
             txtSimulationNumber.Text = CStr(CInt(txtSimulationNumber.Text) - 1)
             Call SetEnabledPropertiesForSimulationAdvanceButtons()
             gbReDrawTrueThreeD = True
