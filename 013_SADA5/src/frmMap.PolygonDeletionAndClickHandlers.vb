@@ -57,7 +57,7 @@ Public Sub ControlPolygonDeletion()
           If gclsPictureProperties.UpdateMapWhenDrawingShapes = True Then
             ' ChemicalID is the key into the geospatial parameters, so zero or less skips
             ' rebuilding the spatial inclusions.
-            If ChemicalID > 0 Then
+            If ChemicalID > 0 AndAlso Not gcolInformationSets.PrimaryInformationSet Is Nothing Then
               Call ConfigureSpatialInclusions(glPictureContent, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Depth, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters.Item(CStr(ChemicalID)).GridDefinition, gcolResultDocuments.Item(CStr(glPictureContent)).MapResult.IncludeBlock, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Include, gcolResultDocuments.Item(CStr(glPictureContent)).MapResult.IncludePoint, lclsErrorReport, gclsDataQueryTools.MediaData, gclsNewSampleDesignParameters.NewSampleDesignID, True)
             End If
           End If
