@@ -82,27 +82,34 @@ Partial Friend Class frmMap
 	''' </summary>
 	Public Sub AllocateBitmap()
 
+		If Not mTwoDViewerGraphics Is Nothing Then mTwoDViewerGraphics.Dispose()
 		Call AllocateBitmapNew(mTwoDViewerBitmap, GraphicsPicturebox, True)
 		mTwoDViewerGraphics = Graphics.FromImage(mTwoDViewerBitmap)
+		If Not mDefaultLegendGraphics Is Nothing Then mDefaultLegendGraphics.Dispose()
 		Call AllocateBitmapNew(mDefaultLegendBitmap, pbxDefaultViewLegendBox, True)
 		mDefaultLegendGraphics = Graphics.FromImage(mDefaultLegendBitmap)
 
+		If Not mEngineeringAnnotationsHorizontalGraphics Is Nothing Then mEngineeringAnnotationsHorizontalGraphics.Dispose()
 		Call AllocateBitmapNew(mEngineeringAnnotationsHorizontalBitmap, pbxAnnotationBottom, True)
 
 		mEngineeringAnnotationsHorizontalGraphics = Graphics.FromImage(mEngineeringAnnotationsHorizontalBitmap)
 
+		If Not mEngineeringAnnotationsRightUpperGraphics Is Nothing Then mEngineeringAnnotationsRightUpperGraphics.Dispose()
 		Call AllocateBitmapNew(mEngineeringAnnotationsRightUpperBitmap, pbxAnnotationRightUpper, True)
 
 		mEngineeringAnnotationsRightUpperGraphics = Graphics.FromImage(mEngineeringAnnotationsRightUpperBitmap)
 
+		If Not mEngineeringAnnotationsRightLowerGraphics Is Nothing Then mEngineeringAnnotationsRightLowerGraphics.Dispose()
 		Call AllocateBitmapNew(mEngineeringAnnotationsRightLowerBitmap, pbxAnnotationRightLower, True)
 
 		mEngineeringAnnotationsRightLowerGraphics = Graphics.FromImage(mEngineeringAnnotationsRightLowerBitmap)
 
+		If Not mEngineeringAnnotationsLowerCornerGraphics Is Nothing Then mEngineeringAnnotationsLowerCornerGraphics.Dispose()
 		Call AllocateBitmapNew(mEngineeringAnnotationsLowerCornerBitMap, pbxLowerRightCorner, True)
 
 		mEngineeringAnnotationsLowerCornerGraphics = Graphics.FromImage(mEngineeringAnnotationsLowerCornerBitMap)
 
+		If Not mEngineeringAnnotationsMemoContentGraphics Is Nothing Then mEngineeringAnnotationsMemoContentGraphics.Dispose()
 		Call AllocateBitmapNew(mEngineeringAnnotationsMemoContentBitmap, pbxMemo, True)
 
 		mEngineeringAnnotationsMemoContentGraphics = Graphics.FromImage(mEngineeringAnnotationsMemoContentBitmap)
