@@ -56,6 +56,8 @@ Partial Class frmMap
         Next alLine
 
         For alLine = 1 To aclsGraphStructure.NumberOfLines
+            adHotSpot.Y = adVerticalYValue(alLine)
+            aclsGraphStructure.TranslateRealWorldCoordinatesIntoScreenCoordinates(adHotSpot, adScreenPoint2)
             priorYs(alLine).X = adScreenPoint2.X
             priorYs(alLine).Y = adScreenPoint2.Y
 
@@ -445,9 +447,9 @@ Partial Class frmMap
 
         lclsErrorReport = New clsErrorReport
 
-        ' A vertex is removed only while more than two segments remain, so the polygon never drops
+        ' A vertex is removed only while more than three segments remain, so the polygon never drops
         ' below three segments.
-        If aclsActivePolygonStructure.NumberOfLines > 2 Then
+        If aclsActivePolygonStructure.NumberOfLines > 3 Then
             aclsActivePolygonStructure.RemoveALineSegment(alVertexID)
             SetTheVertices(aclsActivePolygonStructure)
             SetPolygonLines(aclsActivePolygonStructure)
