@@ -64,6 +64,8 @@ Partial Friend Class frmMap
 
         ' The base bitmap is cloned so that each call redraws the new samples on a clean copy and
         ' never marks the static base.
+        Dim oOldBitmap As Drawing.Image = aclsThePicture.PictureBoxBitmap
+        If Not aclsThePicture.GraphicsCanvas Is Nothing AndAlso Not aclsThePicture.GraphicsCanvas Is mTwoDViewerGraphics Then aclsThePicture.GraphicsCanvas.Dispose()
         aclsThePicture.PictureBoxBitmap = CType(aclsThePicture.StaticCopyOfBaseBitmap.Clone, Drawing.Bitmap)
         aclsThePicture.GraphicsCanvas = Drawing.Graphics.FromImage(aclsThePicture.PictureBoxBitmap)
         ' New samples are drawn with the relative-drawing matrix, then the flip-and-scale matrix
@@ -74,6 +76,7 @@ Partial Friend Class frmMap
 
 
         GraphicsPicturebox.Image = aclsThePicture.PictureBoxBitmap
+        If Not oOldBitmap Is Nothing AndAlso Not oOldBitmap Is mTwoDViewerBitmap Then oOldBitmap.Dispose()
         GraphicsPicturebox.Refresh()
 
     End Sub
