@@ -15,9 +15,9 @@ Partial Friend Class frmMap
     ''' </summary>
     Public Sub ControlEditingTheCorrelationStructure()
         Dim aVariographyClass As clsVariographyCutoff
-        Dim ScreenXYCoordinatesOfNugget As Point
-        Dim ScreenXYCoordinatesOfCornerfOfTheCorrelationBox As Point
-        Dim ScreenXYCoordinatesOfMinorRangeCorner As Point
+        Dim ScreenXYCoordinatesOfNugget As PointF
+        Dim ScreenXYCoordinatesOfCornerfOfTheCorrelationBox As PointF
+        Dim ScreenXYCoordinatesOfMinorRangeCorner As PointF
 
         Dim ScreenXYCoordinatesOfMoveNugget As Point
         Dim ScreenXYCoordinatesOfMoveCorner As Point
@@ -119,7 +119,7 @@ Partial Friend Class frmMap
                         End If
 
                         RedrawTwoDPictureBoxForGraphs()
-                        TheGraph.DrawACorrelationEditBoxOverTheMap(0, aVariographyClass.Nugget, System.Drawing.Color.Red)
+                        TheGraph.DrawACorrelationEditBoxOverTheMap(0, aVariographyClass.Nugget, System.Drawing.Color.Gray)
                         If gclsCanvasEvents.CorrelationModelingSelectionId = 3 Then
                             TheGraph.DrawACorrelationEditBoxOverTheMap(aVariographyClass.CorrelationFirst.MajorRange, aVariographyClass.CorrelationFirst.Contribution + aVariographyClass.Nugget, System.Drawing.Color.Red)
                         Else
@@ -149,8 +149,8 @@ Partial Friend Class frmMap
 
             'IF A POINT IS BETWEEN THE CORRELATION MODELING POINT THEN WE WANT TO MOVE IT
             ScreenXYCoordinatesOfNugget.X = 0
-            ' Point fields hold Integers, so these graph-unit handle positions are rounded to
-            ' whole units before the distances are taken.
+            ' PointF fields hold Singles, so these graph-unit handle positions keep their
+            ' fractions when the distances are taken.
             ScreenXYCoordinatesOfNugget.Y = aVariographyClass.Nugget
             ScreenXYCoordinatesOfCornerfOfTheCorrelationBox.X = aVariographyClass.CorrelationFirst.MajorRange
             ScreenXYCoordinatesOfCornerfOfTheCorrelationBox.Y = aVariographyClass.CorrelationFirst.Contribution + aVariographyClass.Nugget
@@ -303,6 +303,7 @@ Partial Friend Class frmMap
         End If
 
         TheGreenPen.Dispose()
+        PictureboxGraphicObject.Dispose()
 
     End Sub
 
@@ -381,6 +382,8 @@ Partial Friend Class frmMap
                 DrawingRectangle.Height = gfrmGraphicsViewer.GraphicsPicturebox.Height
                 PictureboxGraphicObject.FillRectangle(lSolidWhiteBrush, DrawingRectangle)
             End If
+            lSolidWhiteBrush.Dispose()
+            PictureboxGraphicObject.Dispose()
             PictureboxGraphicObject = Nothing
 
         Else
@@ -390,6 +393,7 @@ Partial Friend Class frmMap
             PictureboxGraphicObject = gfrmGraphicsViewer.GraphicsPicturebox.CreateGraphics
             PictureboxGraphicObject.Clear(System.Drawing.Color.White)
             PictureboxGraphicObject.DrawImage(mSimpleTwoDViewerBitmapForShifting, 0, 0, TheMap.PictureBox.Width, TheMap.PictureBox.Height)
+            PictureboxGraphicObject.Dispose()
             PictureboxGraphicObject = Nothing
             gclsCanvasEvents.FirstPointInScreenCoordinates = System.Windows.Forms.Control.MousePosition
             ' Both points start at the cursor, so a move with no travel gives a zero offset.
