@@ -351,7 +351,7 @@ ErrorHandler:
 
             If Not (lSecondActionOK) Then
                 MsgBox("Rubbersheeting canceled.")
-                gclsCanvasEvents.TwoPointGeocoding = False
+                gclsCanvasEvents.RotateAndStretchViaPointTranslation = False
                 gclsCanvasEvents.PointTranslationInProcess = False
                 gclsCanvasEvents.TwoPointGeocodeFirstPartFinished = False
                 aclsSADAConstants = Nothing
