@@ -286,7 +286,7 @@ Partial Friend Class frmMap
         If (MouseRow < 1) Or _
             (MouseRow > aclsGridDefinition.NumberOfY) Or _
             (MouseColumn < 1) Or _
-            (MouseColumn > aclsGridDefinition.NumberOfY) Then
+            (MouseColumn > aclsGridDefinition.NumberOfX) Then
             ' not a valid point...use the actual mouse coordinates to derrive
             ' the upperleft corner
             BoundingRectangleOfPaintBrushWindow.X = aMouseLocationInMapCoordinates.X
