@@ -45,7 +45,7 @@ Public Class frmPointQuery
             grdPointInformation.Col = TheCol
             fColor = grdPointInformation.CellForeColor
             ' Blue text marks a cell that opens more detail.
-            If fColor.ToString = System.Drawing.Color.Blue.ToString Then
+            If fColor.ToArgb = System.Drawing.Color.Blue.ToArgb Then
                 ' Each point takes TotalNumberOfImportcolumns + 2 rows, so lID is the row divided
                 ' by that block, rounded up. With a block of 5, row 12 gives 3, row 10 gives 2,
                 ' and rows up to 5 give 1.
