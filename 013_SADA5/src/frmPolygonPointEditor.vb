@@ -35,6 +35,7 @@ Friend Class frmPolygonPointEditor
     Public Sub ShowTheForm(ByRef adX As Double, ByRef adY As Double, ByRef abOk As Boolean)
         abOk = False
 
+        mbOk = False
         Me.txtEasting.Text = "" & CStr(adX)
         Me.txtNorthing.Text = "" & CStr(adY)
 
