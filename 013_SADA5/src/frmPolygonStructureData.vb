@@ -19,7 +19,7 @@ Public Class frmPolygonStructureData
 	'DATE CREATED: SEPTEMBER 17, 1999
 	'DATE LAST MODIFIED: JULY 12, 2001
 	'----------------------------------------------------------------------
-    Private Sub Form_Load()
+    Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         SetHelpContextIDForEveryObjectOnAForm(Me, 0)
     End Sub
 	'-----------------------------------------------------------------
