@@ -204,6 +204,7 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         'release the recordset
+        If Not lrecGeneric Is Nothing Then lrecGeneric.Close()
         lrecGeneric = Nothing
         aMSFLEXGrid.Clear()
 
