@@ -235,6 +235,11 @@ Friend Class frmRoseDegreeResolution
             Exit Sub
         End If
 
+        If Not IsNumeric(cmbHorizontalResolution.Text) Or Not IsNumeric(cmbVerticalResolution.Text) Then
+            MsgBox("Please select a horizontal and vertical resolution.")
+            Exit Sub
+        End If
+
         abOk = True
 
     End Sub
