@@ -59,6 +59,7 @@ Friend Class frmScreeningCalculationOptions
         End With
 
         ' OK and Cancel call Hide, which ends this modal call and leaves the form undisposed.
+        mbCanceled = True
         ShowDialog()
         abCanceled = mbCanceled
 
