@@ -52,6 +52,7 @@ Friend Class frmSetBackGroundData
 
 
 		PopulateBackgroundListBox(asContaminantNames, alNumberOfBackGroundContaminants, alMediaTypeContaminantArray, abContaminantIsIncluded, mlComboBoxToContaminantListArray)
+        mbOk = False
         Me.ShowDialog()
 		' On Cancel, alBackgroundMatch keeps the value the caller passed in.
 		If mbOk Then
