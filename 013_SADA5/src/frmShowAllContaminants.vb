@@ -92,6 +92,7 @@ Friend Class frmShowAllContaminants
 
 
         LoadMediaComboBox(aclsAnalysisType, aclsMediaData, alSuggestedStartingMediaType)
+        mbOK = False
         ' Returns once one of the handlers hides the form.
         Me.ShowDialog(gfrmTheMainForm)
         abOk = mbOK
