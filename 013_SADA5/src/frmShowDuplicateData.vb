@@ -51,6 +51,7 @@ Friend Class frmShowDuplicateData
             Next lCounter
             rsDuplicates.MoveNext()
         Loop
+        rsDuplicates.Close()
 
         ' ValueOption 0 means maximum, 1 average, 2 minimum; any other value leaves this sentence
         ' out.
