@@ -62,6 +62,7 @@ Friend Class frmShowPooledDataPointInformation
         If mclsDataQueryTools.DuplicatesData.DuplicateID(lDataIndexID) > 0 Then
             frmNewDuplicateForm = New frmShowDuplicateData
             frmNewDuplicateForm.ShowDuplicateData(mclsDataQueryTools, iRowSelected, mlChemicalId(lDataIndexID), mclsSADAConstants)
+            frmNewDuplicateForm.Dispose()
         End If
 
     End Sub
