@@ -22,6 +22,8 @@ Public Class frmSingleProgress
 
         If abDisableCancel = True Then
             cmdCancel.Visible = False
+        Else
+            cmdCancel.Visible = True
         End If
 
         lblSubtask.Text = asSubTaskCaption
