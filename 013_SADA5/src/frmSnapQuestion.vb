@@ -16,6 +16,7 @@ Public Class frmSnapQuestion
     Public Sub ShowTheForm(ByRef alSnapOption As Integer, ByRef abOk As Boolean, ByRef aclsSADAConstants As clsSADAConstants)
         abOk = False
 
+        mbUserCanceled = True
         Me.ShowDialog()
 
         abOk = Not mbUserCanceled
@@ -39,6 +40,7 @@ Public Class frmSnapQuestion
 
         ' Hide ends ShowDialog without disposing the form, so the radio buttons can still be read
         ' afterwards.
+        mbUserCanceled = False
         Me.Hide()
 
     End Sub
