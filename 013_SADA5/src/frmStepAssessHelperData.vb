@@ -175,15 +175,15 @@ Public Class frmStepAssessHelperData
     End Sub
 
     Private Sub frmStepAssessHelperData_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        ' The guard skips the call while gclsStepForms is not yet set.
-        If gclsStepForms IsNot Nothing Then
+        ' The guard skips the call while gclsStepForms is not yet set or InitializeComponent runs.
+        If gclsStepForms IsNot Nothing AndAlso Not SuppressAllFormsResizeEvent Then
             Call gclsStepForms.SetStepFormWindowSizeAndLocationForAllStepWindows(Me.Left, Me.Top, Me.Width, Me.Height)
         End If
 
     End Sub
 
     Private Sub ThisFormJustGotMovede(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
-        If gclsStepForms IsNot Nothing Then
+        If gclsStepForms IsNot Nothing AndAlso Not SuppressAllFormsResizeEvent Then
             Call gclsStepForms.SetStepFormWindowSizeAndLocationForAllStepWindows(Me.Left, Me.Top, Me.Width, Me.Height)
         End If
     End Sub
