@@ -81,7 +81,7 @@ Partial Public Class frmStepCorrelationModeling
 
       .lblVariographyType.Enabled = (.cmbCutoff.Enabled) And lbVariablesAreAvailable
 
-      .TypeOfVariogramFrame.Enabled = (lbCanvasEventInProgress) _
+      .TypeOfVariogramFrame.Enabled = (lbCanvasEventInProgress) And (abSADAFileHasHardData) _
           And (lbVariablesAreAvailable)
 
       ' Direction can be picked only while the first entry of cmbPreviousSemivariography is
