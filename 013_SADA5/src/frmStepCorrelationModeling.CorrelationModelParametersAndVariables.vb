@@ -537,9 +537,10 @@ Partial Public Class frmStepCorrelationModeling
         If lbBoundaryFileExists Then
             ImportVariographyLagResults(lsTempExportFileName, aclsVariographyCutoff, aclsSADAConstants, lclsErrorReport)
             If lclsErrorReport.ErrorID <> lclsErrorReport.ErrorConstants.NoErrors Then
+                Kill(lsTempExportFileName)
                 Exit Sub
             End If
-            ' The temporary file is deleted only after a clean import.
+            ' The temporary file is deleted whether or not the import is clean.
             Kill(lsTempExportFileName)
         Else
             Exit Sub
@@ -560,6 +561,7 @@ Partial Public Class frmStepCorrelationModeling
         If lbBoundaryFileExists Then
             ImportRoseResults(lsTempExportFileName, adRoseValues, aclsSADAConstants, lclsErrorReport)
             If lclsErrorReport.ErrorID <> lclsErrorReport.ErrorConstants.NoErrors Then
+                Kill(lsTempExportFileName)
                 Exit Sub
             End If
             Kill(lsTempExportFileName)
