@@ -212,12 +212,12 @@ Public Class frmStepDataEntry
             ' Entry 0 is the default range and cannot be removed. After a removal the selection
             ' moves to the same position, clamped to the end. For example, with 3 entries,
             ' removing index 2 selects index 1.
-            If liSelectedIndex <> 0 Then
+            If liSelectedIndex > 0 Then
                 cmbRecentDates.Items.RemoveAt(liSelectedIndex)
                 cmbRecentDates.SelectedIndex = Min(cmbRecentDates.Items.Count - 1, liSelectedIndex)
                 ' Keeps the saved recent-range array the same as the combo box after a delete.
                 Call UpdateRecentQueryDateArray(gsRecentDataQueries)
-            Else
+            ElseIf liSelectedIndex = 0 Then
                 MsgBox("You cannot delete the default date range.")
             End If
 
