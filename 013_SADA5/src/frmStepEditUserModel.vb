@@ -133,8 +133,8 @@ Partial Public Class frmStepEditUserModel
                 For llIndex = 1 To aclsStandardUserGridModel.GeobayesianModel.AlphaBetaData.NumberOfValues
                     ' ldFirstAttribute refers to the same array as adFirstAttribute, so this
                     ' rounding also changes the caller's stored values, not just the captions. For
-                    ' example, 0.456 formats as ".46" and is stored back as 0.46.
-                    ldFirstAttribute(llIndex) = CDbl(Format(ldFirstAttribute(llIndex), "#.##"))
+                    ' example, 0.456 formats as "0.46" and is stored back as 0.46.
+                    ldFirstAttribute(llIndex) = CDbl(Format(ldFirstAttribute(llIndex), "0.##"))
                 Next
                 SetRadioCaptions(arbtnRadioButtons, ldFirstAttribute, ldSecondAttribute)
                 SetValueOptionsAndLabelsVisibility(aclsStandardUserGridModel.GeobayesianModel)
@@ -152,6 +152,7 @@ Partial Public Class frmStepEditUserModel
             ' Setting Checked raises CheckedChanged, not Click, so the rbtn*_Click handlers that
             ' set CurrentAttributeIndex do not run here.
             rbtnOne.Checked = True
+            CurrentAttributeIndex = 1
         End With
     End Sub
 
