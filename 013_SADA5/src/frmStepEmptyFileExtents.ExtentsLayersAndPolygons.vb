@@ -453,7 +453,7 @@ Partial Public Class frmStepEmptyFileExtents
 
 					' Index 0 is skipped because it is the entry selected when the layer has no
 					' polygon level. The loop stops at the first match.
-					If cmbPolygonLevels.Items(lIndex) Is aclsCurrentLayerDesign.Layers.CurrentLayer.PolygonLevel.Name Then
+					If CStr(cmbPolygonLevels.Items(lIndex)) = aclsCurrentLayerDesign.Layers.CurrentLayer.PolygonLevel.Name Then
 
 						' The selection is changed only when the shown text differs, so no
 						' selection change is raised when the combo already matches.
