@@ -36,8 +36,7 @@ Public Class frmStepExecute
 
     Private Sub cmdViewLarger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdViewLarger.Click
 
-        ' View Larger checks that the log exists and says so if it does not. Refresh below makes
-        ' no such check.
+        ' View Larger checks that the log exists and says so if it does not.
         If System.IO.File.Exists(gcolResultDocuments.TemporaryLogFile) = True Then
             Dim p_frmViewLogLarger As New frmViewLogLarger
             p_frmViewLogLarger.ShowTheForm(gcolResultDocuments.TemporaryLogFile, gfrmTheMainForm)
@@ -48,9 +47,12 @@ Public Class frmStepExecute
     End Sub
 
     Private Sub cmdRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRefresh.Click
-        ' Any error from loading the log, such as a missing file, is dropped without a message.
-        On Error Resume Next
-        ReportViewer.Load(gcolResultDocuments.TemporaryLogFile)
+        ' Any error from loading the log, such as a missing file, is reported to the user.
+        Try
+            ReportViewer.Load(gcolResultDocuments.TemporaryLogFile)
+        Catch ex As Exception
+            MsgBox("The log could not be loaded: " & ex.Message)
+        End Try
 
     End Sub
     Private Sub cmdRefreshGraphics_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRefreshGraphics.Click
