@@ -120,7 +120,7 @@ Public Class frmStepFormat
                 .optVerticalAxis.Top = sngCurrentTop
                 sngCurrentTop = sngCurrentTop + .optVerticalAxis.Height + sngControlSpacer
             End If
-            .optLegend.Visible = alPictureContent <> 43 Or alPictureContent <> 44
+            .optLegend.Visible = alPictureContent <> 43 And alPictureContent <> 44
             If .optLegend.Visible = True Then
                 .optLegend.Top = sngCurrentTop
             End If
