@@ -61,13 +61,13 @@ Partial Public Class frmStepGridSpecs
     End Sub
     Private Sub ThisFormJustGotResized(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' The check leaves the other step windows alone while gclsStepForms is not set.
-        If Not gclsStepForms Is Nothing AndAlso Not gclsStepForms Is Nothing Then
+        If Not gclsStepForms Is Nothing AndAlso Not SuppressAllFormsResizeEvent Then
             ' Send this window's current left, top, width, height to the other step windows.
             gclsStepForms.SetStepFormWindowSizeAndLocationForAllStepWindows(Me.Left, Me.Top, Me.Width, Me.Height)
         End If
     End Sub
     Private Sub ThisFormJustGotMovede(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
-        If Not gclsStepForms Is Nothing AndAlso Not gclsStepForms Is Nothing Then
+        If Not gclsStepForms Is Nothing AndAlso Not SuppressAllFormsResizeEvent Then
             ' Send this window's current left, top, width, height to the other step windows.
             gclsStepForms.SetStepFormWindowSizeAndLocationForAllStepWindows(Me.Left, Me.Top, Me.Width, Me.Height)
         End If
