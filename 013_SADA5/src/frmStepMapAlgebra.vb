@@ -237,8 +237,9 @@ Public Class frmStepMapAlgebra
         Else
             'there are no stored model data runs to be called the sencond map
             ReDim mlChemicalIDs(0)
-            ' With no stored models, both arrays are left with one slot each rather than Nothing.
-            ReDim mlTwoMapAlgebraFunctionIDs(0)
+            ' With no stored models, the chemical ID array keeps one unused slot and the two-map IDs
+            ' are Nothing, so callers skip the two-map lookups.
+            mlTwoMapAlgebraFunctionIDs = Nothing
             '
             Call SetControlsEnabledProperty()
             '
