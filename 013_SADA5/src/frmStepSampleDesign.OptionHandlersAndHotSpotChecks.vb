@@ -449,7 +449,7 @@ Partial Public Class frmStepSampleDesign
 		If rbtnAxisLength.Checked Then
 			If Not txtbxHotSpotAxisLength.Text = "" Then
 				If IsNumeric((txtbxHotSpotAxisLength.Text)) Then
-					If (CDbl(txtbxHotSpotAxisLength.Text) < 0) Then
+					If (CDbl(txtbxHotSpotAxisLength.Text) <= 0) Then
 						MsgBox("The Hot Spot Axis Length must be greater than 0." & vbCr)
 						abProceed = False
 						
