@@ -163,7 +163,7 @@ Partial Public Class frmStepSampleDesign
 
         If chkNewSampleSeparation.Checked = True Then
             ' A blank distance is caught before CDbl, which cannot convert an empty string.
-            If txtNewSampleSeparationDistance.Text = "" Then
+            If txtNewSampleSeparationDistance.Text = "" OrElse IsNumeric(txtNewSampleSeparationDistance.Text) = False Then
                 MsgBox("When choosing to separate your new samples by a minimum distance, you must provide a valid minimum separation distance value .")
                 abOk = False
                 Exit Sub
@@ -243,9 +243,9 @@ Partial Public Class frmStepSampleDesign
                 MsgBox("The random seed for random sample designs must be a positive integer greater than zero.(Step: Set Design Parameters).")
                 abOk = False
             Else
-                ' CInt is safe here because the value has already passed the numeric and integer
-                ' checks.
-                If CInt(txtRandomSeedForAllDesigns.Text) <= 0 Then
+                ' CDbl is used so that values outside the Integer range are rejected here instead
+                ' of overflowing, since the seed is later stored with CInt.
+                If CDbl(txtRandomSeedForAllDesigns.Text) <= 0 OrElse CDbl(txtRandomSeedForAllDesigns.Text) > Integer.MaxValue Then
                     MsgBox("The random seed for random sample designs must be a positive integer greater than zero.(Step: Set Design Parameters).")
                     abOk = False
 
@@ -573,6 +573,9 @@ Partial Public Class frmStepSampleDesign
             ' The design is stored first. The arrays and count are then rebuilt from the same
             ' collection, so the count always equals UserDefinedSamples.Count.
             Call UpdateUserDefinedSampleDesign(gclsDataQueryTools.SADAFile, gclsNewSampleDesignParameters.CurrentUserDefinedSampleDesignName, gclsNewSampleDesignParameters.UserDefinedSamples, aclsErrorReport)
+            If aclsErrorReport.ErrorID <> 0 Then
+                MsgBox("An error has occured (" & aclsErrorReport.ErrorDescription & ") in storing the sample locations of the design.")
+            End If
             gclsNewSampleDesignParameters.UserDefinedSamples.ReturnAllNewSamplesAsArrays(gclsNewSampleDesignParameters.NewSampleEasting, gclsNewSampleDesignParameters.NewSampleNorthing, gclsNewSampleDesignParameters.NewSampleDepth, gclsNewSampleDesignParameters.CoreID)
             gclsNewSampleDesignParameters.NumberOfSuccessfulNewSamples = gclsNewSampleDesignParameters.UserDefinedSamples.Count
             gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()
