@@ -75,8 +75,8 @@ Public Class frmStepSearchNeighborhood
         Next
         ' The columns split the grid width 60/40, so the width must be set before this call for
         ' the split to fit.
-        MultipleModelGrid.set_ColWidth(0, 0.6 * MultipleModelGrid.Width)
-        MultipleModelGrid.set_ColWidth(1, 0.4 * MultipleModelGrid.Width)
+        MultipleModelGrid.set_ColWidth(0, Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsX(0.6 * MultipleModelGrid.Width))
+        MultipleModelGrid.set_ColWidth(1, Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsX(0.4 * MultipleModelGrid.Width))
     End Sub
 
     ''' <summary>
@@ -148,17 +148,18 @@ Public Class frmStepSearchNeighborhood
             End If
         End If
 
-        ' An empty radius is allowed and is stored as missing. Only text that IsNumeric rejects
-        ' stops the check here.
+        ' An empty radius is allowed and is stored as missing. Text that IsNumeric rejects, or a
+        ' horizontal radius not greater than zero, stops the check here. The vertical radius may be
+        ' 0, the default for data without depth.
         If txtSearchNeighborhoodMajorRadius.Text <> "" Then
-            If Not (IsNumeric(txtSearchNeighborhoodMajorRadius.Text)) Then
+            If Not (IsNumeric(txtSearchNeighborhoodMajorRadius.Text)) OrElse CDbl(txtSearchNeighborhoodMajorRadius.Text) <= 0 Then
                 MsgBox("You must enter values greater than zero for each search radius.")
                 abOk = False
                 Exit Sub
             End If
         End If
         If txtSearchNeighborhoodMinorRadius.Text <> "" Then
-            If Not (IsNumeric(txtSearchNeighborhoodMinorRadius.Text)) Then
+            If Not (IsNumeric(txtSearchNeighborhoodMinorRadius.Text)) OrElse CDbl(txtSearchNeighborhoodMinorRadius.Text) <= 0 Then
                 MsgBox("You must enter values greater than zero for each search radius.")
                 abOk = False
                 Exit Sub
@@ -227,8 +228,8 @@ Public Class frmStepSearchNeighborhood
             ' single-model frame caption.
             If abPooledData Then
                 SearchDesignFrame.Text = "Registered Contaminants"
-                Call FillTheMultipleModelGrid()
                 MultipleModelGrid.Width = 0.95 * SearchDesignFrame.Width
+                Call FillTheMultipleModelGrid()
                 MultipleModelGrid.Visible = True
             Else
                 SearchDesignFrame.Text = "Geospatial Model Parameters"
