@@ -23,6 +23,8 @@ Public Class frmStepSetGISLayers
     Private Sub ThisFormJustGotResized(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
         Dim alLeft As Integer, alTop As Integer, alWidth As Integer, alHeight As Integer
 
+        If SuppressAllFormsResizeEvent Then Exit Sub
+
         If Not gclsStepForms Is Nothing Then
             With gclsStepForms
                 alLeft = Me.Left
@@ -43,6 +45,8 @@ Public Class frmStepSetGISLayers
 
     Private Sub ThisFormJustGotMovede(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.LocationChanged
         Dim alLeft As Integer, alTop As Integer, alWidth As Integer, alHeight As Integer
+
+        If SuppressAllFormsResizeEvent Then Exit Sub
 
         If Not gclsStepForms Is Nothing Then
             With gclsStepForms
@@ -143,7 +147,7 @@ Public Class frmStepSetGISLayers
         ' abOk reports failure.
         Call BrowseDialogBox(aclsSADAConstants.OpenDialogueBox, "", lsGISFileName, lsFilterString, lbCancel, aclsSADAConstants) ' OK to use constant here
 
-        ' From here on errors are skipped rather than handled. lbok is the only failure signal
+        ' Until the layer file is copied, errors are skipped rather than handled. lbok is the only failure signal
         ' from adding the layer.
         On Error Resume Next
 
@@ -179,6 +183,8 @@ Public Class frmStepSetGISLayers
         ' The old temporary file is deleted first under Resume Next, so a missing file does not
         ' stop the copy.
         Call Kill(acolGISInternals.Item(liGISLayerIndex).MyTemporaryFileName)
+        On Error GoTo ERROR_HANDLER
+        lbok = False
         Call FileCopy(acolGISInternals.Item(liGISLayerIndex).FileName, acolGISInternals.Item(liGISLayerIndex).MyTemporaryFileName)
 
         With aclsDataQueryTools
@@ -194,6 +200,8 @@ EXIT_THIS_SUBROUTINE:
 
 ERROR_HANDLER:
         Err.Clear()
+        ' A layer whose file could not be copied or stored is taken out of the collection again.
+        If lbok = False And liGISLayerIndex > 0 Then Call acolGISInternals.Remove(liGISLayerIndex)
         abOk = lbok
         Cursor.Current = System.Windows.Forms.Cursors.Default
 
