@@ -286,13 +286,13 @@ Public Class frmStepSimulationChoice
         bMatchMade = False
         iMax = glComboIndexToSimulationMethodArray.GetUpperBound(0)
         For iII = 1 To iMax
-            If glComboIndexToInterpolationMethodArray(iII) = aclsGeospatialParameters.ChosenSimulationScheme Then
-                cmbStoredModels.SelectedIndex = iII - 1
+            If glComboIndexToSimulationMethodArray(iII) = aclsGeospatialParameters.ChosenSimulationScheme Then
+                acmbInterpolations.SelectedIndex = iII - 1
                 bMatchMade = True
                 Exit For
             End If
         Next iII
-        If bMatchMade = False Then cmbStoredModels.SelectedIndex = 0
+        If bMatchMade = False Then acmbInterpolations.SelectedIndex = 0
 
     End Sub
 
@@ -562,6 +562,7 @@ Public Class frmStepSimulationChoice
             Call MsgBox("You current choice (" & msLabels(aclsGeospatialParameters.ChosenSimulationScheme) & ") cannot be used with this analysis. Switching to the first valid modeling scheme (" & msLabels(alComboIndexToSimulationMethodArray(1)) & "). You may wish to switch to another valid model. Look under the step choose interpolation method (this step not visible for variance mapping as OK is the only valid interpolant).")
             'Shift to first element of the list.
             acmbSimulations.SelectedIndex = 0
+            aclsSelectionState.GUISelectedSimulationChoice = alComboIndexToSimulationMethodArray(1)
         End If
 
     End Sub
