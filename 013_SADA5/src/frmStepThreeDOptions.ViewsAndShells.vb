@@ -416,7 +416,7 @@ errHandler:
 
     Private Sub getViewFileFromDialogBox(ByRef showOpenNotSave As Boolean, ByRef retFileName As String, ByRef retUserCanceled As Boolean)
         Dim bUserCanceled As Boolean
-        retFileName = strGetFileNameUseCommonDialog(CommonDialog1, "*.s3d", _
+        retFileName = strGetFileNameUseCommonDialog(CommonDialog1, "s3d", _
                                                     "See3D View files | *.s3d", "Choose filename for view", _
                                                     bUserCanceled, showOpenNotSave, "", CurrentViewDirectory)
         retUserCanceled = bUserCanceled
@@ -431,7 +431,7 @@ errHandler:
         On Error GoTo errHandler
         If cview3d.currentSaveViewMode = ThreeD.SaveViewMode.Filebased Then
             Dim bUserCanceledGetSaveFileName As Boolean
-            sFileName = strGetFileNameUseCommonDialog(CommonDialog1, "*.s3d", "See3D View files | *.s3d", _
+            sFileName = strGetFileNameUseCommonDialog(CommonDialog1, "s3d", "See3D View files | *.s3d", _
                         "Choose filename for view", bUserCanceledGetSaveFileName, , , CurrentViewDirectory)
             ' On cancel nothing is saved and the list is not refreshed.
             If bUserCanceledGetSaveFileName <> True Then
@@ -457,6 +457,7 @@ errHandler:
                 frmViewDialog.ShowDialog()
                 If frmViewDialog.saveIt = False Then
                     'User Canceled...
+                    frmViewDialog.Dispose()
                     Exit Sub
                 ElseIf frmViewDialog.saveIt = True And Len(Trim(frmViewDialog.viewName)) <= 0 Then
                     MsgBox("The view name cannot be blank")
@@ -476,6 +477,7 @@ errHandler:
                     End If
                 End If
             End While
+            frmViewDialog.Dispose()
 
             If bCanSaveOverwrite Then
                 sDialogResult = cview3d.getSee3D.getViewPropertiesInString(sComment)
