@@ -81,6 +81,8 @@ Partial Public Class frmStepThreeDOptions
             'because they always try to change the view of the view (and a lot of code builds upon itself of course!)
             mvarCView3DofView = Value.CView3DforViewofView
             mvarCView3DCurrentlyViewing = Value
+            mvarbViewingViewofView = False
+            cmdViewofView.Text = "Modify View of View"
 
             ' After this setter, controls always show the main view, whatever view was selected
             ' before.
@@ -473,7 +475,9 @@ E_views_CurrentDirectory:
             ' Each filter entry pairs a description with a pattern list, separated by "|".
             .Filter = "Pictures (*.bmp;*.ico; *.gif, *.wmf)|*.bmp;*.ico;*.gif; *.wmf"
 
+            .FileName = ""
             .ShowOpen()
+            If .FileName = "" Then Exit Sub
             mvarclsImageTexture.sFilename = .FileName
             mvarclsImageTexture.sPath = "" 'Included with .sFilename since we used ShowOpen
             ' The bitmap is rebuilt only after sFilename and sPath have both been set.
