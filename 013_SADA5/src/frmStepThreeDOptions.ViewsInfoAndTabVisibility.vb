@@ -146,6 +146,8 @@ Partial Public Class frmStepThreeDOptions
 
         End If
 
+        oneRecSet.Close()
+
     End Function
 
     '---------------------------------------------------------------------------
