@@ -73,7 +73,7 @@ Partial Public Class frmStepThreeDOptions
             ' The text box shows the same tooltip as its label.
             ToolTip1.SetToolTip(txtControl(Index_MinView), ToolTip1.GetToolTip(lblControl(Index_MinView)))
 
-            ToolTip1.SetToolTip(lblControl(Index_MaxView), "Set the maximum value to view" & ToolTipSuffix)
+            ToolTip1.SetToolTip(lblControl(Index_MaxView), "Set the maximum value to view " & ToolTipSuffix)
             Dim value2ToolTip As TextBox = txtControl(Index_MaxView)
             ToolTip1.SetToolTip(txtControl(Index_MaxView), ToolTip1.GetToolTip(lblControl(Index_MaxView)))
             ' Tab moves from the minimum box to the maximum box.
@@ -481,7 +481,7 @@ Partial Public Class frmStepThreeDOptions
                 cmbPointSize.SelectedIndex = pselected - 1
             End If
         End If
-        Me.cmb_SingleIsosurface_NumberLevelsForBoundary.Refresh()
+        Me.cmbPointSize.Refresh()
     End Sub
 #End Region
 
