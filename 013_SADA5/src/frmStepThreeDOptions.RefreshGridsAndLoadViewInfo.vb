@@ -44,6 +44,7 @@ Partial Public Class frmStepThreeDOptions
 			listPointGroups.Items.Add("No Data Points")
 			listPointGroups.Enabled = False
 		Else
+			listPointGroups.Enabled = True
 			Dim i As Integer
 			ReDim grpnames(0)
 			cview3d.getSee3D.getPointGroups.getGroupNames(grpnames)
@@ -63,6 +64,7 @@ Partial Public Class frmStepThreeDOptions
 			list2DValueGrids.Items.Add("No Value Grids Defined")
 			list2DValueGrids.Enabled = False
 		Else
+			list2DValueGrids.Enabled = True
 			Dim i As Integer
 			ReDim gridnames(0)
 			cview3d.getSee3D.getCValueGrid2Ds.getGridNames(gridnames)
@@ -80,6 +82,7 @@ Partial Public Class frmStepThreeDOptions
 			listElevationGrids.Items.Add("No Elevation Grids Defined")
 			listElevationGrids.Enabled = False
 		Else
+			listElevationGrids.Enabled = True
 			Dim i As Integer
 			ReDim gridnames(0)
 			cview3d.getSee3D.getCElevationGrids.getGridNames(gridnames)
@@ -283,6 +286,9 @@ Partial Public Class frmStepThreeDOptions
 		' The grid and box props come from the form's cview3d field. The texture counts and the
 		' single-isosurface shell options come from the parameter.
 		theSee3D = Me.cview3d.getSee3D
+		If theSee3D Is Nothing Then
+			Exit Sub
+		End If
 		Dim props As ThreeD.boxCutProps
 		props = theSee3D.getCThreeDGrid.getBoxProps
 		
