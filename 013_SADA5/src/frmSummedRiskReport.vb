@@ -36,7 +36,7 @@ Friend Class frmSummedRiskReport
 			.col = 2
 			.Text = "All zero blocks (risk may not be available)"
 			For i = 0 To 2
-                .ColWidth(i) = (0.3 * Grid1.Width)
+                .ColWidth(i) = Microsoft.VisualBasic.Compatibility.VB6.PixelsToTwipsX(0.3 * Grid1.Width)
 			Next i
             For lRowCounter = 1 To UBound(mvarSummedRiskResultsArray, 1)
                 For lColCounter = 1 To 3
