@@ -17,6 +17,7 @@ Friend Class frmTargetRisk
 	''' </summary>
 	Public Sub ShowTheForm(ByRef aclsRiskParameters As clsRiskParameters, ByRef abOk As Boolean)
         abOk = False
+		mbOK = False
 		txtTargetHealthIndex.Text = CStr(aclsRiskParameters.TargetIndex)
 		txtTargetRisk.Text = CStr(aclsRiskParameters.TargetRisk)
 		Me.ShowDialog()
