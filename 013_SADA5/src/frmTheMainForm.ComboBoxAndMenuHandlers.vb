@@ -339,10 +339,9 @@ Partial Friend Class frmTheMainForm
         For lCtr = 1 To aclsAnalysisTypes.Number
             If aclsAnalysisTypes.Setup(lCtr) Then
                 liItemCtr = liItemCtr + 1
-                ' The combo index counts only analyses whose Setup flag is true, so position and
-                ' analysis number differ. For example, with Setup(1) False and Setup(2), Setup(3)
-                ' True, combo index 1 selects analysis 3.
-                If liItemCtr - 1 = alSelectedItem Then
+                ' The combo lists only the analyses that FillInTheAnalysisTypeComboBox found
+                ' possible, so the entry is matched by its listed name, not by counting positions.
+                If alSelectedItem >= 0 AndAlso alSelectedItem < cmbAnalysisType.Items.Count AndAlso CStr(cmbAnalysisType.Items(alSelectedItem)) = aclsAnalysisTypes.Name(lCtr) Then
                     aclsAnalysisTypes.SelectedAnalysis = lCtr
                     Exit For
                 End If
