@@ -82,7 +82,7 @@ namespace BeeGrid10
 			// list or a connection point still being set up.
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				// If no helper matches, the loop ends and nothing changes.
 				for (int index=0; index<count; index++)
 				{
@@ -149,7 +149,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -198,7 +198,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -247,7 +247,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -296,7 +296,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -345,7 +345,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -394,7 +394,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -443,7 +443,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -492,7 +492,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -541,7 +541,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -590,7 +590,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -639,7 +639,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -688,7 +688,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -737,7 +737,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -786,7 +786,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -835,7 +835,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -884,7 +884,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -933,7 +933,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -982,7 +982,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1031,7 +1031,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1080,7 +1080,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1129,7 +1129,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1178,7 +1178,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1227,7 +1227,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1276,7 +1276,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1325,7 +1325,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1374,7 +1374,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1423,7 +1423,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1472,7 +1472,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1521,7 +1521,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1570,7 +1570,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1619,7 +1619,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1668,7 +1668,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1717,7 +1717,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1766,7 +1766,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1814,7 +1814,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1863,7 +1863,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1911,7 +1911,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -1959,7 +1959,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2008,7 +2008,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2056,7 +2056,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2105,7 +2105,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2154,7 +2154,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2203,7 +2203,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2252,7 +2252,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2301,7 +2301,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2350,7 +2350,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2399,7 +2399,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2447,7 +2447,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2495,7 +2495,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2544,7 +2544,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2593,7 +2593,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2641,7 +2641,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2690,7 +2690,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2739,7 +2739,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2788,7 +2788,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2837,7 +2837,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2886,7 +2886,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2935,7 +2935,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -2983,7 +2983,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3032,7 +3032,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3081,7 +3081,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3129,7 +3129,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3177,7 +3177,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3225,7 +3225,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3273,7 +3273,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
@@ -3321,7 +3321,7 @@ namespace BeeGrid10
 		{
 			lock (this)
 			{
-				int count = m_aEventSinkHelpers.Count;
+				int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 				for (int index=0; index<count; index++)
 				{
 					DIsgGridEvents_SinkHelper helper = (DIsgGridEvents_SinkHelper) m_aEventSinkHelpers[index];
