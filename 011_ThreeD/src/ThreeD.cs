@@ -82,7 +82,7 @@ namespace ThreeD {
             try {
                 // The count is taken before removal. A value of 1 means the list is empty once the
                 // match is removed.
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CView3D_SinkHelper tmpSinkHelper = ((__CView3D_SinkHelper)(m_aEventSinkHelpers[index]));
                     // Each helper carries a delegate for only one event, so the null check skips
@@ -136,7 +136,7 @@ namespace ThreeD {
         public void remove_NewMinimumViewValue(__CView3D_NewMinimumViewValueEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CView3D_SinkHelper tmpSinkHelper = ((__CView3D_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_NewMinimumViewValueDelegate != null) 
@@ -181,7 +181,7 @@ namespace ThreeD {
         public void remove_CView3DChanged(__CView3D_CView3DChangedEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CView3D_SinkHelper tmpSinkHelper = ((__CView3D_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_CView3DChangedDelegate != null) 
@@ -226,7 +226,7 @@ namespace ThreeD {
         public void remove_SetViewtoDefault(__CView3D_SetViewtoDefaultEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CView3D_SinkHelper tmpSinkHelper = ((__CView3D_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_SetViewtoDefaultDelegate != null) 
@@ -314,7 +314,7 @@ namespace ThreeD {
         public void remove_ValuesChanged(__CRotation_ValuesChangedEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CRotation_SinkHelper tmpSinkHelper = ((__CRotation_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_ValuesChangedDelegate != null) 
@@ -393,7 +393,7 @@ namespace ThreeD {
         public void remove_ValuesModified(__CValueandDiff_ValuesModifiedEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CValueandDiff_SinkHelper tmpSinkHelper = ((__CValueandDiff_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_ValuesModifiedDelegate != null) 
@@ -471,7 +471,7 @@ namespace ThreeD {
         public void remove_ValuesChanged(__CScaling_ValuesChangedEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CScaling_SinkHelper tmpSinkHelper = ((__CScaling_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_ValuesChangedDelegate != null) 
@@ -550,7 +550,7 @@ namespace ThreeD {
         public void remove_NewDXFFile(__clsGISStructurePrint_NewDXFFileEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __clsGISStructurePrint_SinkHelper tmpSinkHelper = ((__clsGISStructurePrint_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_NewDXFFileDelegate != null) 
@@ -629,7 +629,7 @@ namespace ThreeD {
         public void remove_ValuesChanged(__CClippingPlaneInfo_ValuesChangedEventHandler value) {
             System.Threading.Monitor.Enter(this);
             try {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; (index < tmpCount); index = (index + 1)) {
                     __CClippingPlaneInfo_SinkHelper tmpSinkHelper = ((__CClippingPlaneInfo_SinkHelper)(m_aEventSinkHelpers[index]));
                     if (((tmpSinkHelper.m_ValuesChangedDelegate != null) 
