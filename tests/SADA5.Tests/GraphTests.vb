@@ -115,4 +115,25 @@ Public Class GraphTests
             Next
         Next
     End Sub
+
+    <Fact>
+    Public Sub YAxisLabelsTurnedEitherWayByTheSameAngleTakeTheSameRoom()
+        ' The histogram's y tick labels turned by 45 and by -45 degrees have the same footprint, so
+        ' they stand as far left of the y ticks either way.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "turned.sda", New String() {"Name,Easting,Northing,Value", "Lead,10,10,0", "Lead,20,10,1", "Lead,30,10,1.5", "Lead,10,20,2", "Lead,20,20,2.5", "Lead,30,20,2.9", "Lead,10,30,9", "Lead,20,30,9", "Lead,30,30,9"}, "Lead")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Dim ldRoom(1) As Double
+        For i As Integer = 0 To 1
+            lMain.ShowHistogramMenu_Click(Nothing, EventArgs.Empty)
+            SADA5.modGlobalVariables.gcolAxisFormats.Item(CStr(SADA5.modGlobalVariables.glPictureContent)).YAxisLabelRotation = If(i = 0, 45.0, -45.0)
+            lMain.ShowHistogramMenu_Click(Nothing, EventArgs.Empty)
+            lMain.ShowHistogramMenu_Click(Nothing, EventArgs.Empty)
+            With SADA5.modGlobalVariables.TheGraph
+                ldRoom(i) = .YAxisTickStartHorizontalPosition - .YAxisLabelsHorizontalPosition
+            End With
+            lMain.ShowHistogramMenu_Click(Nothing, EventArgs.Empty)
+        Next
+        Assert.Equal(ldRoom(0), ldRoom(1), 6)
+    End Sub
 End Class
