@@ -37,4 +37,40 @@ Public Class ExportTests
         Assert.Single(lsBooks)
         Assert.Equal(New String() {"Easting,Value", "10.5,3", "11,4"}, File.ReadAllLines(lsBooks(0)))
     End Sub
+
+    <Fact>
+    Public Sub TheInformationWindowListsOneRowPerIncludedEstimatedBlock()
+        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5info-" & Guid.NewGuid().ToString("N"))
+        Dim lsFile As String = ImportedWorkspace(lsFolder, "soil.sda", New String() {"Name,Easting,Northing,Value,Media", "Lead,5,5,10,SO", "Lead,25,5,20,SO", "Lead,5,25,30,SO"})
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        ' An estimated map (picture 8) of 3 x 1 blocks in one layer: blocks 1 and 3 estimated, block 2 left out.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 3 : .NumberOfY = 1 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 10 : .YSize = 10
+        End With
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1
+        lParameters.Layers.AddExistingLayer(lLayer)
+        With SADA5.modGlobalVariables.gcolGeospatialParameters
+            Try
+                .Remove("1")
+            Catch
+            End Try
+            .Add("1", lParameters)
+        End With
+        Dim lResult As SADA5.clsResultDocumentation = SADA5.modGlobalVariables.gcolResultDocuments.Item("8")
+        lResult.MapResult.IncludeBlock = New Boolean() {False, True, False, True}
+        lResult.MapResult.FinalMapValues = New Double() {0, 12, 0, 18}
+        SADA5.modGlobalVariables.ChemicalID = 1
+        SADA5.modGlobalVariables.glPictureContent = 8
+        Using lInfo As New SADA5.frmInfoGrid
+            Dim lbOk As Boolean
+            lInfo.InformationRetrieval(lbOk)
+            Assert.True(lbOk)
+            Assert.Equal(2, lInfo.Grid.DataRowCount)
+            Assert.Equal("12", CStr(lInfo.Grid.Array.Value(0, 6)))
+            Assert.Equal("18", CStr(lInfo.Grid.Array.Value(1, 6)))
+        End Using
+    End Sub
 End Class
