@@ -15,7 +15,7 @@ Partial Public Class frmStepEmptyFileExtents
         If aclsCanvasEvents.CanvasEventInProgress Then Exit Function
         If IsBasedOnAStoredSimulationResult(aclsSelectionState, aclsSelectionState.GUISelectedSampleChoice) Then Exit Function
         If IsBasedOnASimpleStoredModelResult(aclsSelectionState, aclsSelectionState.GUISelectedSampleChoice) Then Exit Function
-        If aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview And aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign And aclsMARSSIMSampleDesign.MARSSIMDesignWasLocked Then Exit Function
+        If aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview And aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign AndAlso Not (aclsMARSSIMSampleDesign Is Nothing) AndAlso aclsMARSSIMSampleDesign.MARSSIMDesignWasLocked Then Exit Function
         If aclsSelectionState.interview = clsInterviewTypes.MARSSIMAnalysisInterview Then Exit Function
         Select Case alDataSubType
             Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian, clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
