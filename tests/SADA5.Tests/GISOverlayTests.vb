@@ -62,4 +62,29 @@ Public Class GISOverlayTests
         Assert.Equal(600.0, lLayer.OrthoQuadData.Dimension.X, 1)
         Assert.Equal(600.0, lLayer.OrthoQuadData.Dimension.Y, 1)
     End Sub
+
+    <Fact>
+    Public Sub APhotoTallerThanTheSiteHasTheExtentItIsDrawnIn()
+        ' A 20 x 40 photo over an 800 x 800 site is drawn 800 wide and 1600 high, down from the
+        ' site's top (northing 900): its extent runs from northing -700 up to 900.
+        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5photo-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(lsFolder)
+        Dim lsPhoto As String = Path.Combine(lsFolder, "tall.bmp")
+        Using lPhoto As New Bitmap(20, 40)
+            lPhoto.Save(lsPhoto, Imaging.ImageFormat.Bmp)
+        End Using
+        ' The program's start readies the stand-ins of its controls, as the layers use them.
+        Dim lMain As New SADA5.frmTheMainForm
+        Dim lSite As New SADA5.clsDataSpatialExtent
+        lSite.EastingMinimum = 100
+        lSite.EastingMaximum = 900
+        lSite.NorthingMinimum = 100
+        lSite.NorthingMaximum = 900
+        Dim lLayers As New SADA5.colGISInternals
+        Dim lbOk As Boolean
+        lLayers.AddGISLayerBySpecifyingFileName(lSite, lsPhoto, 1, lbOk)
+        Assert.True(lbOk)
+        Assert.Equal(-700.0, lLayers.Item("1").MinimumExtent.Y, 6)
+        Assert.Equal(900.0, lLayers.Item("1").MaximumExtent.Y, 6)
+    End Sub
 End Class
