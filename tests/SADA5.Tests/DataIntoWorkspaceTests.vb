@@ -104,4 +104,41 @@ Public Class DataIntoWorkspaceTests
         Assert.True(lbMarkedInItsOwnCell, "the bad value was not marked in its own cell")
         Assert.Equal(New String() {"999", "20", "30"}, SelectedValues("Lead"))
     End Sub
+
+    <Fact>
+    Public Sub ABadValueInTheLastColumnOfTheEditorIsRefused()
+        Dim lMain As SADA5.frmTheMainForm = LeadWorkspace()
+        ' The last column's first cell becomes "xyz" and OK is pressed: the check refuses it and marks
+        ' that cell; then it gets its old text back and OK writes the table back.
+        Dim liStage As Integer
+        Dim lsOldText As String = ""
+        Dim lbMarked As Boolean
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        If Not lForm.Visible Then Continue For
+                                        If lForm.GetType().Name.Contains("MessageBox") And liStage = 1 Then
+                                            lForm.Close()
+                                            liStage = 2
+                                        ElseIf TypeOf lForm Is SADA5.frmDataEditor And (liStage = 0 Or liStage = 2) Then
+                                            Dim lEditor As SADA5.frmDataEditor = CType(lForm, SADA5.frmDataEditor)
+                                            Dim liColumn As Integer = lEditor.Grid.DataColCount - 1
+                                            If liStage = 0 Then lsOldText = CStr(lEditor.Grid.Array.Value(0, liColumn))
+                                            If liStage = 2 Then lbMarked = CStr(lEditor.Grid.CellAt(1, liColumn).Tag) <> ""
+                                            lEditor.Grid.Array.Value(0, liColumn) = If(liStage = 0, "xyz", lsOldText)
+                                            liStage += 1
+                                            lEditor.BeginInvoke(New MethodInvoker(AddressOf lEditor.Command1.PerformClick))
+                                        End If
+                                    Next
+                                End Sub
+        lTimer.Start()
+        Try
+            lMain.mnuEditData_Click(Nothing, EventArgs.Empty)
+        Finally
+            lTimer.Stop()
+        End Try
+        Assert.Equal(3, liStage)
+        Assert.True(lbMarked, "the bad value in the last column was not marked")
+        Assert.Equal(New String() {"10", "20", "30"}, SelectedValues("Lead"))
+    End Sub
 End Class
