@@ -58,4 +58,18 @@ Public Class SampleDesignTests
             Assert.True(.NewSampleNorthing.Skip(1).Distinct().Count() = 5, "two samples share a place")
         End With
     End Sub
+
+    <Theory>
+    <InlineData(11)>
+    <InlineData(12)>
+    Public Sub TheHotSpotDesignReportListsTheGridsYLength(ByVal alDesign As Integer)
+        ' A hot spot search on a given 20 by 10 grid: the report lists the grid's own Y length.
+        Dim lParameters As New SADA5.clsSampleDesignParameters
+        lParameters.NewSampleDesignID = alDesign
+        lParameters.TwoDimensionalEllipgridParameters.XLength = 20
+        lParameters.TwoDimensionalEllipgridParameters.YLength = 10
+        Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
+        lDocumentation.AddSamplingDesignParameters(lParameters)
+        Assert.Contains("<td>Y Length</td>" & ChrW(13) & "<td>10</td>", lDocumentation.SampleDesign)
+    End Sub
 End Class
