@@ -1352,24 +1352,13 @@ L0:
     End If
     ThePicture.StatusBar.Refresh()
 
-
-    lWhiteBrush.Dispose()
-    lBlackPen.Dispose()
-    lMightFailBrush.Dispose()
-    lBlackPenAroundNumbers.Dispose()
-    lBackPen.Dispose()
-    lFailBrush.Dispose()
-    lIsOverburdenBrush.Dispose()
-    lBlackBrush.Dispose()
-    lMightNotFailBrush.Dispose()
-
-    lclsSADAConstants = Nothing
-    Exit Sub
+    GoTo DisposeTheDrawingTools
 
 ' On error the rest of the drawing, the legend and the status update are skipped without a
 ' message, and the canvas is put back to absolute scaling.
 L0:
     ThePicture.SetGraphicsCanvasScalingForAbsoluteDrawing()
+DisposeTheDrawingTools:
     lWhiteBrush.Dispose()
     lBlackPen.Dispose()
     lMightFailBrush.Dispose()

@@ -11,7 +11,6 @@ Friend Class frmAutoDocumentationNewReport
     Private msNewReportDirectory As String
     Private msNewReportName As String
     Private msReportNames() As String
-	Private msRawName As String
     Private mcolHTMLReports As colHTMLReports
 	
     ''' <summary>
@@ -131,7 +130,6 @@ Friend Class frmAutoDocumentationNewReport
             If CDbl(llExtensionStart) = 0 Then
                 llExtensionStart = CStr(Len(lsReportName) + 1)
                 lsReportName = lsReportName & ".html"
-                msRawName = lsReportName
             End If
 
             ' The folder is named after the part before the first dot; "Sales.html" under

@@ -84,7 +84,6 @@ Public Class frmAuxiliaryGraphics
 
     Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         Dim psFileName As String, lsMessage As String
-        Dim PrintDoc As New PrinterSettings
         Dim llImageToSave As System.Drawing.Bitmap
         Dim llImageToSave2 As System.Drawing.Bitmap
         Dim llAppendedImage As System.Drawing.Bitmap

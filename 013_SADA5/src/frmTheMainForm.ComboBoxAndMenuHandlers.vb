@@ -330,15 +330,11 @@ Partial Friend Class frmTheMainForm
     Public Sub SetTheAnalysisTypeFromTheComboBox(ByRef aclsAnalysisTypes As clsAnalysisTypes, ByRef alSelectedItem As Integer)
 
         Dim lCtr As Integer, lNewItemNumber As Integer
-        Dim liItemCtr As Integer
-
-        liItemCtr = 0
 
         ' Analysis numbers are 1-based. If no entry matches, for example with index -1,
         ' SelectedAnalysis keeps its previous value.
         For lCtr = 1 To aclsAnalysisTypes.Number
             If aclsAnalysisTypes.Setup(lCtr) Then
-                liItemCtr = liItemCtr + 1
                 ' The combo lists only the analyses that FillInTheAnalysisTypeComboBox found
                 ' possible, so the entry is matched by its listed name, not by counting positions.
                 If alSelectedItem >= 0 AndAlso alSelectedItem < cmbAnalysisType.Items.Count AndAlso CStr(cmbAnalysisType.Items(alSelectedItem)) = aclsAnalysisTypes.Name(lCtr) Then
