@@ -70,8 +70,7 @@ Partial Friend Class frmTheMainForm
             DetermineChemicalIdsAvailableForUseInCurrentAnalysis(gclsDataQueryTools, glAnalysisIndexes, gbContaminantIsRegisteredForCurrentAnalysis, IncludedChemicalIDs)
 
             Err.Clear()
-            ' Resume Next stays in effect for the rest of this handler, so errors raised by the
-            ' later calls are skipped as well.
+            ' Resume Next covers only the UBound check below and is switched off right after it.
             On Error Resume Next
             ' If IncludedChemicalIDs was never dimensioned, UBound raises an error and the handler
             ' exits with nothing screened and the report not reloaded. Slot 0 is unused, so UBound
@@ -80,6 +79,7 @@ Partial Friend Class frmTheMainForm
             If Err.Number > 0 Then
                 Exit Sub
             End If
+            On Error GoTo 0
 
             ' Both arrays get slots 0 to NumberOfContaminants, and only 1 onward is filled, to
             ' match the 1-based ID list.
@@ -119,9 +119,9 @@ Partial Friend Class frmTheMainForm
                 ' then reloads it afterwards.
                 gfrmHTMLReport.PrepareCurrentlyLoadedReportForOutsideControl(gcolHTMLReports)
 
-                ' ContaminantNamesForDll is passed in both name positions, because the pooled path
-                ' has one name list for both the representative values and the measurements.
-                BenchmarkScreeningOutput.ShowBenchmarkScreens(gclsDataQueryTools.MediaData.MediaId, ContaminantNamesForDll, RepresentativeConcentrations, lLevel, ContaminantNamesForDll, Measurements2, DetectedFlags, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
+                ' ContaminantNames carries the names for the representative values, while
+                ' ContaminantNamesForDll carries the names built with the sample arrays.
+                BenchmarkScreeningOutput.ShowBenchmarkScreens(gclsDataQueryTools.MediaData.MediaId, ContaminantNames, RepresentativeConcentrations, lLevel, ContaminantNamesForDll, Measurements2, DetectedFlags, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
 
                 gfrmHTMLReport.UpdateTheReportAfterAnExternalSourceHasModified(gcolHTMLReports)
 
