@@ -266,6 +266,7 @@ Partial Friend Class frmTheMainForm
                         End If
                     Next
                 End If
+                lTheEcologicalIndexDynaset.Close()
                 lbIncludeFlag = Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsAnalysisTypes.SelectedAnalysis = 5)
                 ' After the rematch, the chosen contaminant is included only if it is now
                 ' registered and is also allowed to be included.
@@ -305,7 +306,7 @@ Partial Friend Class frmTheMainForm
             ' The risk library's human health tables read the targets from the workspace.
             Call SaveEnvironmentSettingsTable(gclsDataQueryTools.SADAFile, gclsPictureProperties, gclsDataQueryTools.IncludeContaminantIfRegisteredForCurrentAnalysis, gclsRiskParameters.TargetRisk, gclsRiskParameters.TargetIndex)
             ' This And can only clear the flag, never set it.
-            Me.mbEnableTheAddToReportButton = Me.mbEnableTheAddToReportButton And AChangeInRiskWouldAffectAutoDocumentation(glPictureContent, gbAnalysisBasedDecisionFramework, gclsAnalysisTypes.SelectedAnalysis)
+            Me.mbEnableTheAddToReportButton = Me.mbEnableTheAddToReportButton And (Not AChangeInRiskWouldAffectAutoDocumentation(glPictureContent, gbAnalysisBasedDecisionFramework, gclsAnalysisTypes.SelectedAnalysis))
         End If
 
     End Sub
