@@ -135,6 +135,7 @@ Partial Friend Class frmTheMainForm
             If Err.Number > 0 Then
                 Exit Sub
             End If
+            On Error GoTo 0
 
             ' These arrays are used from index 1, so slot 0 stays unused and the size equals
             ' UBound of ValidIndexes. For example, if ValidIndexes has UBound 3, this gives slots
@@ -165,7 +166,7 @@ Partial Friend Class frmTheMainForm
                 ' Prepare and Update must bracket the screening call, so the report picks up what
                 ' the external screening wrote.
                 gfrmHTMLReport.PrepareCurrentlyLoadedReportForOutsideControl(gcolHTMLReports)
-                Call EcoBenchmarkScreening.ShowBenchmarkValues(gclsDataQueryTools.MediaData.MediaId, PooledObservedData, aTestValues, SamplingLocation, PooledObservedData, SurroundingConcentrations, MultipleContaminantIndexes, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
+                Call EcoBenchmarkScreening.ShowBenchmarkValues(gclsDataQueryTools.MediaData.MediaId, ObservedData, aTestValues, SamplingLocation, PooledObservedData, SurroundingConcentrations, MultipleContaminantIndexes, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
                 gfrmHTMLReport.UpdateTheReportAfterAnExternalSourceHasModified(gcolHTMLReports)
             End If
 
@@ -180,6 +181,8 @@ Partial Friend Class frmTheMainForm
                 If glPictureContent = 8 Then
                     Call DetermineRepresentativeConcentrationBasedOnContouredResults(gcolResultDocuments.Item(glPictureContent).MapResult.FinalMapValues, gcolResultDocuments.Item(glPictureContent).MapResult.IncludeBlock, TEMP_VALUE, 6)
                     aTestValues(1) = TEMP_VALUE
+                    Call BuildDataArrayForOneContaminantForTomsDll(gcolInformationSets.PrimaryInformationSet.StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Depth, gcolInformationSets.PrimaryInformationSet.StandardSampledData.SampledValue, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Include, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Detected, gclsDataQueryTools.ContaminantNames(ChemicalID), SingleObservedData, SamplingLocation, mdKrigedValues, SampleEastings, SampleNorthings, dblNewValues, SingleContaminantIndexes, lbSuccess)
+                    If Not lbSuccess Then Exit Sub
                 Else
                     Call LoadLocalDataArray(gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Depth, gcolInformationSets.PrimaryInformationSet.StandardSampledData.SampledValue, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Detected, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Include, mvarEastings, mvarNorthings, mvarDepths, dblNewValues, NumberOfDataPoints, IfContaminantsAreLogTransformed, NUMBER_OF_DATA_GROUPS)
                     Call CalculateStatistics(ChemicalID, gclsDataQueryTools.NumberOfContaminants, TheseValues, mvarEastings, mvarNorthings, mvarDepths, dblNewValues, IfContaminantsAreLogTransformed, gbThreeDimensional, gclsDataQueryTools.LogTransformed(ChemicalID))
@@ -194,6 +197,7 @@ Partial Friend Class frmTheMainForm
                 ' A UBound of 0 means only the unused slot 0 exists, so there are no values to
                 ' screen.
                 If UBound(dblNewValues) = 0 Then Exit Sub
+                On Error GoTo 0
 
                 ' Slot 1 of the name array pairs with slot 1 of aTestValues.
                 ObservedData(1) = gclsDataQueryTools.ContaminantNames(ChemicalID)
