@@ -163,7 +163,7 @@ Partial Friend Class frmTheMainForm
             .ValidateNames = True
 
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                Call lbmpImageToPrint.Save(lsfdSaveFileDialog.FileName)
+                Call lbmpImageToPrint.Save(lsfdSaveFileDialog.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
             End If
 
         End With
@@ -373,7 +373,7 @@ Partial Friend Class frmTheMainForm
         Dim lMatrix As New System.Drawing.Drawing2D.Matrix(ldScale, 0, 0, ldScale, 0, adPrinterHeight)
         ' Matrix.Translate prepends by default, so this shift is in unscaled bitmap units and is
         ' applied before the scale and the printer-height offset set in the constructor.
-        lMatrix.Translate(0, aBitmapHeight)
+        lMatrix.Translate(0, -aBitmapHeight)
 
         With aGraphics
             .ResetTransform()
