@@ -123,7 +123,11 @@ Partial Friend Class frmTheMainForm
             ' below, so later edits reach the new file only through another save.
             FileCopy(gsIterimSadaFileName, sss)
 
-            TheSADAFileName = sss
+            If VB.Err.Number = 0 Then
+                TheSADAFileName = sss
+            Else
+                VB.MsgBox(VB.Err.Description, VB.MsgBoxStyle.Exclamation)
+            End If
 
             gclsDataQueryTools.SADAFile = WorkingSpace.OpenDatabase(gsIterimSadaFileName)
 
