@@ -43,8 +43,8 @@ Partial Friend Class frmTheMainForm
                 Select Case glTypeOfPictureInHistogram
                     Case 52 'smoothed
                         ' From here to the end of ShowStatistics, a runtime error moves on to the
-                        ' next statement instead of stopping. That includes errors raised inside
-                        ' CalculateStatisticsNew.
+                        ' next statement. An error in the mask or inside CalculateStatisticsNew is
+                        ' then reported and ends the routine.
                         On Error Resume Next
                         'UPGRADE_WARNING: Upper bound of array bMask was changed from (,) to (UBound() + 1). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EA93815-B989-4ECE-A80A-C0384FB6C5D2"'
                         ReDim bMask(UBound(gcolResultDocuments(glTypeOfPictureInHistogram).MapResult.PointValues))
@@ -54,8 +54,16 @@ Partial Friend Class frmTheMainForm
                         For nRow = 1 To UBound(gcolResultDocuments(glTypeOfPictureInHistogram).MapResult.PointValues)
                             bMask(nRow) = True
                         Next nRow
+                        If Err.Number <> 0 Then
+                            MsgBox("Statistics could not be calculated: " & Err.Description)
+                            Exit Sub
+                        End If
                         'all of the values in the smoothed environment are estimated, as all points are considered
                         CalculateStatisticsNew(gclsSmoothedDataSet.StandardSampledData.Easting, gclsSmoothedDataSet.StandardSampledData.Northing, gclsSmoothedDataSet.StandardSampledData.Depth, gcolResultDocuments(glTypeOfPictureInHistogram).MapResult.PointValues, gclsSmoothedDataSet.StandardSampledData.Include, bMask, gclsDataQueryTools.ContaminantNames(ChemicalID), gcolHTMLReports)
+                        If Err.Number <> 0 Then
+                            MsgBox("Statistics could not be calculated: " & Err.Description)
+                            Exit Sub
+                        End If
                     Case Else
                         ' Unsampled results pass the Detected flags as the mask. The smoothed and
                         ' gridded branches pass an all-True mask instead.
