@@ -208,7 +208,7 @@ Partial Friend Class frmTheMainForm
                 And (Not gclsCanvasEvents.CanvasEventInProgress _
                 Or (gclsCanvasEvents.CanvasEventInProgress _
                 And gclsCanvasEvents.VerticalProfileSelectionIsOngoing)) _
-                    And (ContainsDataValues(glPictureContent, gbSADAFileHasHardData, gclsNewSampleDesignParameters.NewSampleDesignID, gcolInformationSets.PrimaryInformationSet().ChemicalID) _
+                    And (Not gcolInformationSets.PrimaryInformationSet() Is Nothing AndAlso ContainsDataValues(glPictureContent, gbSADAFileHasHardData, gclsNewSampleDesignParameters.NewSampleDesignID, gcolInformationSets.PrimaryInformationSet().ChemicalID) _
                     Or ContainsEstimatedValues(glPictureContent, gclsDataQueryTools.MediaData.MediaId, gclsNewSampleDesignParameters.NewSampleDesignID)) 'Show Single Profile
 
 
@@ -462,7 +462,7 @@ Partial Friend Class frmTheMainForm
 
             .mnuPairedStatistics.Enabled = CanvasEventNow And
                 Not gbANullPictureIsPresent And
-                gcolInformationSets.PrimaryInformationSet().DataType = 0 And
+                (Not gcolInformationSets.PrimaryInformationSet() Is Nothing AndAlso gcolInformationSets.PrimaryInformationSet().DataType = 0) And
                 UserHasSelectedAMedia
 
             .mnuSignTest.Enabled = CanvasEventNow And
