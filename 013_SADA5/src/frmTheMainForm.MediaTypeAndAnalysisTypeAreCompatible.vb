@@ -46,6 +46,7 @@ Partial Friend Class frmTheMainForm
 		If Err.Number > 0 Then
 			Exit Sub
 		End If
+		On Error GoTo 0
 		
 		SQLWhereStatement = ""
 		' Element 0 is skipped, so the indexes must start at 1. For indexes (_, 3, 7) this builds
@@ -59,7 +60,7 @@ Partial Friend Class frmTheMainForm
 		
 		
 		' If the array holds only element 0, the WHERE clause stays empty, the statement fails,
-		' and the error is passed over silently.
+		' and the error is raised to the caller.
 		SQL = "Select * INTO [" & asNameOfResultingTable & "] FROM [" & asNameOfRecordSetToQuery & "] WHERE " & SQLWhereStatement
 		adbDataBase.Execute(SQL)
 	End Sub
