@@ -227,6 +227,7 @@ Partial Friend Class frmTheMainForm
                             ' exit.
                             If aclsErrorReport.ErrorID <> 0 Then
                                 noticeBegin.Hide()
+                                noticeBegin.Dispose()
                                 noticeBegin = Nothing
                                 GoTo lbl_ErrorHandler
                             End If
@@ -806,6 +807,8 @@ Partial Friend Class frmTheMainForm
                     aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
 
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
+
+                    If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
                     glPictureContent = 42
                     gbReDrawTrueThreeD = True
 
@@ -834,6 +837,11 @@ Partial Friend Class frmTheMainForm
 
                     Call DevelopElevationMap(gclsDataQueryTools, gcolInformationSets.PrimaryInformationSet.ElevationModel, gcolLayerDesigns, iDrawGrid, aclsErrorReport, ChemicalID, noticeBegin, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
 
+                    If aclsErrorReport.ErrorID <> 0 Then
+                        glPictureContent = alPreviousPictureContent
+                        GoTo lbl_ErrorHandler
+                    End If
+
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                       gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
@@ -852,7 +860,10 @@ Partial Friend Class frmTheMainForm
                         aclsErrorReport.ErrorDescription = "No vertical profiles available."
                     End If
 
-                    If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
+                    If aclsErrorReport.ErrorID <> 0 Then
+                        glPictureContent = alPreviousPictureContent
+                        GoTo lbl_ErrorHandler
+                    End If
                     glPictureContent = 53
                     gbReDrawTrueThreeD = False
 
@@ -867,7 +878,10 @@ Partial Friend Class frmTheMainForm
                     gbReDrawTrueThreeD = True
                     Call DevelopAnalyteAndCoAnalytePlot(ChemicalID, gcolLayerDesigns.CurrentLayerDesign.Layers, gdAnalyteAndCoAnalyteData, gclsDataQueryTools, gcolGeospatialParameters(CStr(ChemicalID)), aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gclsStoredModelResults, noticeBegin, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
 
-                    If aclsErrorReport.ErrorID > 0 Then GoTo lbl_ErrorHandler
+                    If aclsErrorReport.ErrorID > 0 Then
+                        glPictureContent = alPreviousPictureContent
+                        GoTo lbl_ErrorHandler
+                    End If
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, _
@@ -959,8 +973,8 @@ lbl_ExitForNoParameterNoError:
 #Region " exit due to mapping error "
 ' The error exit leaves ErrorID and ErrorDescription as the failing routine set them, and shows
 ' them in the placeholder picture. Most branches assign glPictureContent only after their error
-' test, so for them the previous picture stays current. This path writes no log entry, does not
-' refresh the result documentation form and does not dispose the progress form.
+' test, so for them the previous picture stays current. This path writes no log entry and does not
+' refresh the result documentation form.
 lbl_ErrorHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         gfrmTheMainForm.SetupANullPicture(gbANullPictureIsPresent, _
@@ -968,8 +982,9 @@ lbl_ErrorHandler:
                       " ErrorLocation = " & aclsErrorReport.ErrorLocation)
         Call gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()
         ' The rose diagram branch sets noticeBegin to Nothing before jumping here, so the progress
-        ' form is hidden only when a reference is still held.
+        ' form is hidden and disposed only when a reference is still held.
         If Not (noticeBegin Is Nothing) Then noticeBegin.HideTheForm()
+        If Not (noticeBegin Is Nothing) Then noticeBegin.Dispose()
         Exit Sub
 #End Region ' exit due to mapping error
 
