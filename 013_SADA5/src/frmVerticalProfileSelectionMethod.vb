@@ -23,7 +23,7 @@ Public Class frmVerticalProfileSelectionMethod
             Me.optByXY.Checked = True
         Else
             Me.optByID.Enabled = True
-            Me.optByID.Enabled = True
+            Me.cmbFields.Enabled = True
 
             'Set default of selected item
             Me.optByID.Checked = aclsCoreHoleInformation.IdCoreByMetaData
