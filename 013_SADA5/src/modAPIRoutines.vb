@@ -201,16 +201,16 @@ Module modAPIRoutines
         i = GetClientRect(hwnd, myRect)
         Dim WindowRect As RECT
         i = GetWindowRect(hwnd, WindowRect)
-        ' Left and Top are the screen position of the client origin, while Right and Bottom
-        ' come from the window rectangle minus half the non-client excess, so the excess is
+        ' Left and Top are the screen position of the client origin, while Right
+        ' comes from the window rectangle minus half the non-client excess, so the excess is
         ' treated as split evenly between both sides. Example: a window from 100 to 420 with a
         ' client width of 300 has 20 pixels of excess, so Right = 420 - 10 = 410. The "/"
         ' yields a Double that is rounded to nearest on assignment, with halves going to the
         ' even number, so an excess of 21 gives 10.
         lpRect.Right = WindowRect.Right - (WindowRect.Right - WindowRect.Left_Renamed - (myRect.Right - myRect.Left_Renamed)) / 2
-        ' This applies the same half-excess rule vertically. Any difference between the
-        ' caption height and the bottom border is split evenly as well.
-        lpRect.Bottom = WindowRect.Bottom - (WindowRect.Bottom - WindowRect.Top - (myRect.Bottom - myRect.Top)) / 2
+        ' Bottom is the client origin plus the client height, since the caption makes the
+        ' vertical non-client excess uneven.
+        lpRect.Bottom = lpRect.Top + (myRect.Bottom - myRect.Top)
     End Sub
     Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
     Declare Function ClientToScreen Lib "user32" (ByVal hwnd As Integer, ByRef lpPoint As POINTAPI) As Integer
