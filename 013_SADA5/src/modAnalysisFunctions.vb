@@ -34,6 +34,8 @@ Module modAnalysisFunctions
 errhandler:
         ' Every failure while opening or reading ends here with abOk still False.
         MsgBox("An error occured " & Err.Description & " while setting up the MARSSIM analysis. Please check your MARSSIM database location and format. If you think the database may have been corrupted you can download a fresh version from the SADA website.")
+        If Not rs Is Nothing Then rs.Close()
+        If Not q Is Nothing Then q.Close()
     End Sub
 
 
