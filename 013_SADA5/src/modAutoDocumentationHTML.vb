@@ -253,8 +253,18 @@ ErrorHandler:
 		
 		asFileName = aclsHTMLReport.WorkingReportName
 		
+		On Error GoTo ErrorHandler
+		
 		Call AddLineOfText(asFileName, "Local Index of Spatial Association :", , , True, True)
 		Call AddLineOfText(asFileName, "(LISA) Search Radius = " & gcolGeospatialParameters.Item(CStr(ChemicalID)).LISASearchRadius, , True, , , , True)
+		
+		LISAParameters = True
+		Exit Function
+		
+ErrorHandler: 
+		Call MsgBox("Error while documenting the LISA Parameters. Error: " & Err.Description)
+		LISAParameters = False
+		Exit Function
 		
 	End Function
 	
@@ -414,6 +424,8 @@ ErrorHandler:
 		Dim lclsHTMLReport As clsHTMLReport
 		
 		abOk = False
+		
+		On Error GoTo ErrorHandler
 		
 		For	Each lclsHTMLReport In acolHTMLReports
 			' Reports are saved in collection order. If one raises an error, the remaining reports
@@ -762,6 +774,8 @@ ErrorHandler:
 		lsMessage(1) = gclsSiteBoundaries.NorthingMinimum
 		lsMessage(2) = gclsSiteBoundaries.NorthingMaximum
 		Call HTMLTableAddRow(asFileName, lsMessage, 3)
+		
+		SiteBoundaries = True
 		
 		Call HTMLTableClose(asFileName)
 		
@@ -1731,6 +1745,8 @@ ErrorHandler:
 		
 		Call HTMLTableAddRow(asFileName, lsMessage, liColNumber)
 		
+		Call HTMLTableClose(asFileName)
+		
 		HistogramValues = True
 		Exit Function
 		
@@ -1924,6 +1940,8 @@ ErrorHandler:
 		Else
 			Call AddLineOfText(asFileName, "The framework is based on a benchmark value.", , True)
 		End If
+		
+		Call HTMLTableClose(asFileName)
 		
 		EcoFramework = True
 		Exit Function
