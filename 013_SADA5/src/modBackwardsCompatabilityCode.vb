@@ -18,11 +18,11 @@ Module modBackwardsCompatabilityCode
         ldTd = Nothing
 
         lrs = adbSADAFile.OpenRecordset("Layer Names")
-        ' MoveFirst raises on an empty table, and CInt raises on a Null NumberOfLocks.
-        lrs.MoveFirst()
+        ' MoveFirst runs only when the table has rows, and a Null NumberOfLocks counts as no locks.
+        If lrs.RecordCount > 0 Then lrs.MoveFirst()
         While Not lrs.EOF
             lrs.Edit()
-            If CInt(lrs.Fields("NumberOfLocks").Value) = 0 Then
+            If IsDBNull(lrs.Fields("NumberOfLocks").Value) OrElse CInt(lrs.Fields("NumberOfLocks").Value) = 0 Then
                 ' -1 is the stored True value. Only rows with no locks become Editable, while
                 ' every row becomes Partially Editable.
                 lrs.Fields("Editable").Value = -1
@@ -73,13 +73,16 @@ Module modBackwardsCompatabilityCode
         ldTd = Nothing
 
         lrs = aWorkingBase.OpenRecordset("Engineering Annotations II")
-        ' The RecordCount check keeps MoveFirst from running on an empty table. Only the first
-        ' record is set here, and the other rows keep the field empty.
+        ' The RecordCount check keeps MoveFirst from running on an empty table. Every record is
+        ' set here.
         If lrs.RecordCount > 0 Then
             lrs.MoveFirst()
-            lrs.Edit()
-            lrs.Fields("Annotation Option").Value = 0
-            lrs.Update()
+            Do While Not lrs.EOF
+                lrs.Edit()
+                lrs.Fields("Annotation Option").Value = 0
+                lrs.Update()
+                lrs.MoveNext()
+            Loop
         End If
         lrs.Close()
     End Sub
@@ -166,8 +169,8 @@ Module modBackwardsCompatabilityCode
         Dim lrs As DAO.Recordset
         ldTd = aWorkingBase.TableDefs("Data Summary")
 
-        ' With no error handling, a rerun raises at the first Append. An empty table also raises
-        ' at MoveFirst.
+        ' With no error handling, a rerun raises at the first Append. An empty table skips the
+        ' loop.
         lFld = ldTd.CreateField("WarnUserAboutDepth", DAO.DataTypeEnum.dbBoolean)
         ldTd.Fields.Append(lFld)
 
@@ -176,7 +179,7 @@ Module modBackwardsCompatabilityCode
         ldTd = Nothing
 
         lrs = aWorkingBase.OpenRecordset("Data Summary", DAO.RecordsetTypeEnum.dbOpenDynaset)
-        lrs.MoveFirst()
+        If lrs.RecordCount > 0 Then lrs.MoveFirst()
         Do While Not lrs.EOF
             lrs.Edit()
             ' Both warnings are switched on for every existing contaminant.
@@ -206,8 +209,10 @@ Module modBackwardsCompatabilityCode
         Do While Not lrs.EOF
             lrs.Edit()
             lrs.Fields("Deleted").Value = False
+            lrs.Update()
             lrs.MoveNext()
         Loop
+        lrs.Close()
     End Sub
     Public Sub UpgradeGeosptialTableToIncludeUncertaintyRangeParameters(ByRef aWorkingBase As DAO.Database, ByRef aclsSADAConstants As clsSADAConstants)
         'in April 2008, we realized that the uncertainty band calculations based on range-based percentiles instead of fixed sigma values
@@ -260,6 +265,7 @@ Module modBackwardsCompatabilityCode
         Exit Sub
 L0:
         ldTd = Nothing
+        If lrs IsNot Nothing Then lrs.Close()
     End Sub
     Public Sub UpgradeGeospatialTableToIncludeOverburdenUnitCost(ByRef aWorkingBase As DAO.Database, ByRef aclsSADAConstants As clsSADAConstants)
         'in the context of block turning functionality by presence or absence of contaminant, SADA will need to specify
@@ -287,8 +293,8 @@ L0:
         lrs.MoveFirst()
         Do While Not lrs.EOF
             lrs.Edit()
-            ' Existing rows get MissingParameterValue, not 0.
-            lrs.Fields("OverBurdenCostPerBlock").Value = aclsSADAConstants.MissingParameterValue
+            ' Existing rows get 0.
+            lrs.Fields("OverBurdenCostPerBlock").Value = 0
             lrs.Update()
             lrs.MoveNext()
         Loop
@@ -296,6 +302,7 @@ L0:
         Exit Sub
 L0:
         ldTd = Nothing
+        If lrs IsNot Nothing Then lrs.Close()
     End Sub
     Public Sub UpgradeDataSummaryTableForPooledDataInformation(ByRef aWorkingBase As DAO.Database, ByRef aclsSADAConstants As clsSADAConstants)
         ' we need to ensure that pooled datasets have all the data summary info we expect them to have. (changed from selected datasets)
