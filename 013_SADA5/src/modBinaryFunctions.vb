@@ -15,9 +15,10 @@ Module modBinaryFunctions
         Dim bits As Byte
         Dim ItemsMsg As Integer
         Dim BlbMSG As Integer
-        FileGet(lFile, bits)
+        ReDim fBits(size - 1)
+        FileGet(lFile, fBits)
         MsgBox(bits.ToString)
-        aTable.Fields("Binary Data Files").AppendChunk(bits)
+        aTable.Fields("Binary Data Files").AppendChunk(fBits)
         aTable.Fields("TableIndexer").Value = alTableIndexer
         FileClose(lFile)
         ' The record started by AddNew is saved only here, so every field write must come before
