@@ -234,7 +234,7 @@ ErrHand:
 			sfilename = Left(sfilename, Position - 1)
 		End If
 		
-		PathWithFileNameWithExtensionStrippedOff = lsPath & "\" & sfilename
+		PathWithFileNameWithExtensionStrippedOff = lsPath & sfilename
 		
 	End Function
 	''' <summary>
