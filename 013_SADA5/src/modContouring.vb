@@ -69,8 +69,10 @@ Module modContouring
                 iremove = True
             Case 1  ' error opening files
                 iremove = False
+                GoTo cleanup
             Case 2  '  error writing output
                 iremove = False
+                GoTo cleanup
             Case 3  ' Some of the original data were missing
                 iremove = True
             Case 4  ' All of the original data was missing
@@ -104,6 +106,7 @@ cleanup:
 
         'Set the return boolean to false
         abOk = False
+        If iUnit <> 0 Then FileClose(iUnit)
 
         Exit Sub
 
@@ -218,7 +221,7 @@ cleanup:
             aiTotalNumberOfBlocks = aclsGeospatialParameters.GridDefinition.NumberOfX * aclsGeospatialParameters.GridDefinition.NumberOfY * aclsGeospatialParameters.Layers.Count
 
             'Write the Sequential Gaussian Simulation Parameters file for sgsim
-            Call DetermineMinimumAndMaximumArrayValues(adConditioningDataDepths, adMinimumConditioningValue, adMaximumConditioningValue)
+            Call DetermineMinimumAndMaximumArrayValues(adConditioningDataValues, adMinimumConditioningValue, adMaximumConditioningValue)
             Call WriteSequentialGaussianParametersToFile(abThreeDimensional, aclsGeospatialParameters, aclsOrdinaryVariographyCutoff, aclsErrorReport, adMinimumConditioningValue, adMaximumConditioningValue)
 
             'Get the parameters if necessary
@@ -247,6 +250,7 @@ cleanup:
             Call FindMinMaxValuesInASimulationFile("sgsim.out", aclsGeospatialParameters.GridDefinition.NumberOfGridNodes(aclsGeospatialParameters.Layers.Count), aclsGeospatialParameters.NumberOfRequestedGeostatisticalSimulations, adMinimumSimulatedValue, adMaximumSimulatedValue, abGoodGeostatisticalSimulation)
             'Report an error if encountered
             If abGoodGeostatisticalSimulation = False Then
+                Err.Number = vbObjectError + 513
                 GoTo ModuleError
             End If
 
@@ -405,6 +409,7 @@ ErrorHandler:
         asTemporaryString(3) = CStr(Err.Number)
         asTemporaryString(4) = ") occured while reading the simulation results file. Graphics picture will not be drawn."
 
+        If alUnitNumber <> 0 Then FileClose(alUnitNumber)
         MsgBox(asTemporaryString(0) & asTemporaryString(1) & asTemporaryString(2) & asTemporaryString(3) & asTemporaryString(4))
 
         abOK = False
@@ -457,6 +462,7 @@ ErrorHandler:
 
 ErrorHandler:
 
+        If alUnitNumber <> 0 Then FileClose(alUnitNumber)
         abOK = False
 
         Exit Sub
@@ -625,6 +631,7 @@ ErrorHandler:
         End With
 
 ErrorHandler:
+        If alUnitNumber <> 0 Then FileClose(alUnitNumber)
         'Update the error object
         With aclsErrorReport
             .ErrorDescription = Err.Description
@@ -767,7 +774,7 @@ ErrorHandler:
             FileOpen(1, "temp.dat", OpenMode.Output)
 
             'If the error is that the file already exists ignore it
-            If Err.Number > 0 And Err.Number <> 55 Then Exit Sub
+            If Err.Number > 0 And Err.Number <> 55 Then GoTo ErrorHandler
             FileClose(1)
 
             On Error GoTo ErrorHandler
