@@ -12,8 +12,8 @@ Module modCostFunctions
 	Private Declare Sub normal Lib "normdll.dll" (ByRef Standard As Double, ByRef Result As Double)
 	
 	''' <summary>
-	''' The sum runs from alBeginningArrayIndex through UBound, and UBound is also the divisor. With
-	''' an upper bound of 0 the Double division raises no error and yields NaN or Infinity.
+	''' The sum runs from alBeginningArrayIndex through UBound, and the number of entries summed is
+	''' the divisor. With a count of 0 the Double division raises no error and yields NaN.
 	''' </summary>
 	Function AverageOfArraySubset(ByRef adArray() As Double, ByRef alBeginningArrayIndex As Integer) As Double
 		Dim average, sum As Double
@@ -25,7 +25,7 @@ Module modCostFunctions
 			sum = sum + adArray(LoopIndex)
 		Next LoopIndex
 		
-		average = sum / numberOfSamples
+		average = sum / (numberOfSamples - alBeginningArrayIndex + 1)
 		AverageOfArraySubset = average
 		
 	End Function
@@ -390,11 +390,11 @@ ErrorHandler:
 
             ' Lowering the minimum puts the smallest estimate strictly above the first threshold.
             ' Example: 20 becomes 19.8, and a zero minimum becomes -1E-10. A negative minimum
-            ' moves up instead: -10 becomes -9.9.
+            ' moves down as well: -10 becomes -10.1.
             If minCost = 0 Then
                 minCost = -0.0000000001
             Else
-                minCost = minCost - (0.01 * minCost)
+                minCost = minCost - (0.01 * Abs(minCost))
             End If
 
             ' Example: minimum 19.8, maximum 120 and resolution 11 give a step of 10.02 and a last
