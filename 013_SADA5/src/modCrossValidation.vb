@@ -99,8 +99,8 @@ Module modCrossValidation
                 .Layers.AddExistingLayer(clsLayer)
             End With
 
-            ' Sized for N-1 points because exactly one contouring point is left out. This holds
-            ' only when the sample's X, Y and Z occur among the contouring points.
+            ' Each sample resizes these to the points it keeps: N-1 when the sample's X, Y and Z
+            ' occur among the contouring points, N otherwise.
             ReDim dXSampleLocationToGrid(lNumberOfContouredDataPoints - 1)
             ReDim dYSampleLocationToGrid(lNumberOfContouredDataPoints - 1)
             ReDim dZSampleLocationToGrid(lNumberOfContouredDataPoints - 1)
@@ -117,6 +117,10 @@ Module modCrossValidation
                 If abSampleToCrossValidateIsIncluded(lCounter1) Then
                     lCounter = 0
                     bIsDuplicating = False
+                    ReDim dXSampleLocationToGrid(lNumberOfContouredDataPoints)
+                    ReDim dYSampleLocationToGrid(lNumberOfContouredDataPoints)
+                    ReDim dZSampleLocationToGrid(lNumberOfContouredDataPoints)
+                    ReDim dDataValuesToGrid(lNumberOfContouredDataPoints)
                     ' Only the first point whose X, Y and Z exactly equal the sample's is dropped.
                     ' Once bIsDuplicating is set, later points at the same location are kept as
                     ' data.
@@ -139,6 +143,10 @@ Module modCrossValidation
                             End If
                         End If
                     Next lCounter2
+                    ReDim Preserve dXSampleLocationToGrid(lCounter)
+                    ReDim Preserve dYSampleLocationToGrid(lCounter)
+                    ReDim Preserve dZSampleLocationToGrid(lCounter)
+                    ReDim Preserve dDataValuesToGrid(lCounter)
 
                     ' The window's half-width is the largest distance from the sample to any edge
                     ' of the original grid. Example: for a grid with X 0 to 100 and Y 0 to 50, a
@@ -212,7 +220,7 @@ Module modCrossValidation
 
                 End If
             Next lCounter1
-            frmProgressWindow.Hide()
+            frmProgressWindow.UnloadTheForm()
             frmProgressWindow = Nothing
 
 
