@@ -117,6 +117,7 @@ Module modDBUtilities
                 On Error GoTo 0
             Loop
         End With
+        rs.Close()
         DeleteAllRecordsfromTableWithaGivenFieldNull = lngNumRecsDeleted
     End Function
     ''' <summary>
