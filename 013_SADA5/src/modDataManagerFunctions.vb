@@ -163,10 +163,10 @@ ErrorHandler:
           lrecTempRecordset.Fields("Index").Value = alStartingIndexForNewContaminants + llContaminantCounter - 1
           lrecTempRecordset.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
         Next llContaminantCounter
+        lrecTempRecordset.Close()
       End If
     Next llAnalysisTypeCounter
 
-    lrecTempRecordset.Close()
   End Sub
 
   ''' <summary>
@@ -188,10 +188,9 @@ ErrorHandler:
         lrecTempRecordset.Fields("Officially Assigned").Value = True
         lrecTempRecordset.Fields("Index").Value = alChemicalID
         Call lrecTempRecordset.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
+        lrecTempRecordset.Close()
       End If
     Next llAnalysisTypeCounter
-
-    lrecTempRecordset.Close()
 
   End Sub
 
@@ -248,6 +247,7 @@ ErrorHandler:
       lrecExistingContaminantsCurrentlyIncludedTable.Fields("TableIndexer").Value = alOldNumberOfContaminants + 13 + llContaminantCounter
       Call lrecExistingContaminantsCurrentlyIncludedTable.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
     Next llContaminantCounter
+    lrecExistingContaminantsCurrentlyIncludedTable.Close()
 
     For llContaminantCounter = 1 To alNumberOfNewContaminants
       lsTableToOpen = "Select * from [Contaminants Currently Included] where ChemicalID = " & alOldNumberOfContaminants + llContaminantCounter
@@ -830,6 +830,7 @@ ErrorHandler:
       Call lrecTempRecordSet.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
     Next llNewRowCounter
 
+    lrecTempRecordSet.Close()
     lrecTempRecordSet = Nothing
   End Sub
   ''' <summary>
@@ -907,6 +908,7 @@ ErrorHandler:
       asPooledInformationArray(llRowCounter, FieldLocationGivenFieldName(lrecTempRecordSet, "TableIndexer")) = CStr(CInt(asPooledInformationArray(llRowCounter, FieldLocationGivenFieldName(lrecTempRecordSet, "TableIndexer"))) + alNumberOfNewContaminants)
     Next llRowCounter
 
+    lrecTempRecordSet.Close()
     lrecTempRecordSet = Nothing
 
   End Sub
@@ -966,6 +968,10 @@ ErrorHandler:
 
     ctdTableDef.Indexes.Append(lIndex2)
 
+    If Err.Number <> 0 Then
+      abOk = False
+      Exit Sub
+    End If
     abOk = True
   End Sub
   ''' <summary>
@@ -996,6 +1002,7 @@ ErrorHandler:
       Next llColumnCounter
       Call lrecTempRecordSet.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
     Next llRowCounter
+    lrecTempRecordSet.Close()
 
   End Sub
   ''' <summary>
@@ -1081,6 +1088,7 @@ ErrorHandler:
         alOldNumberOfContaminants = llNumberOfContaminantAtLevelZero
         llNumberOfContaminantsBeforeNewContaminants = llNumberOfContaminantAtLevelZero + 1
       End If
+      lrecTempRecordSet.Close()
 
       Call ConstructLegendKeysTable(adbSADAFile, asLegendKeys)
       Call ConstructLegendTable(adbSADAFile, acolLegends)
@@ -1150,7 +1158,7 @@ ErrorHandler:
         ' This flag must be set before StoreSimulationResultsInBasicParametersTable receives
         ' BasicParameters.
         lclsSimulationResult.BasicParameters.IsATemporaryResult = False
-        Call lclsSimulationResult.BasicParameters.ModelResultDatabaseSupport.StoreSimulationResultsInBasicParametersTable(adbDatabase, lclsSimulationResult.BasicParameters, aclsErrorReport)
+        Call lclsSimulationResult.BasicParameters.ModelResultDatabaseSupport.StoreSimulationResultsInBasicParametersTable(adbDatabase, lclsSimulationResult.BasicParameters, aclsErrorReportNewCopy)
         If aclsErrorReportNewCopy.ErrorID = 0 Then
           Call aclsStoredModelResults.SimulationResults.Add(lclsSimulationResult)
         Else
@@ -1491,7 +1499,7 @@ ErrorHandler:
 
   ''' <summary>
   ''' Reads a raster text file by position. The whole file is split into non-empty tokens stored
-  ''' from index 1. Header values come from tokens 2, 4, 6, 8 and 10, and data from token 14 onward
+  ''' from index 1. Header values come from tokens 2, 4, 6, 8 and 10, and data from token 13 onward
   ''' go to adModelResults from index 1. Header keywords are never checked.
   ''' </summary>
   Public Sub ReadAStandardASCIIRasterSetAndReturnGridDefinitionAndResults(ByRef asFileName As String, ByRef aclsGridDefinition As clsGridDefinition, ByRef adModelResults() As Double)
@@ -1513,6 +1521,7 @@ ErrorHandler:
     ' Only carriage returns, line feeds and spaces separate tokens. A tab stays inside a token and
     ' makes CDbl fail.
     lsteString = lsTextReader.ReadToEnd
+    lsTextReader.Close()
     '//Take away all end of line markers!
     lsteString = System.Text.RegularExpressions.Regex.Replace(lsteString, Chr(13), " ")
     lsteString = System.Text.RegularExpressions.Regex.Replace(lsteString, Chr(10), " ")
@@ -1556,8 +1565,8 @@ ErrorHandler:
     ' Holds NumberOfX times NumberOfY values at 1-based indices; for example, 3 by 2 cells uses
     ' indices 1 to 6. More data tokens than that would overrun the array.
     ReDim adModelResults(aclsGridDefinition.NumberOfX * aclsGridDefinition.NumberOfY)
-    For llParameterCounter = 14 To lasParameters.GetUpperBound(0)
-      adModelResults(llParameterCounter - 13) = CDbl(lasParameters(llParameterCounter))
+    For llParameterCounter = 13 To lasParameters.GetUpperBound(0)
+      adModelResults(llParameterCounter - 12) = CDbl(lasParameters(llParameterCounter))
     Next llParameterCounter
   End Sub
 End Module
