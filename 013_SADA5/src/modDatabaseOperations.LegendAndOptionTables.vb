@@ -21,10 +21,12 @@ Partial Module modDatabaseOperations
 
 		' Delete raises an error when the table is absent, as in a new database, and Resume Next
 		' lets the rebuild continue. Because every later error is skipped too, abOk becomes True
-		' whenever the end is reached.
+		' only when no error is recorded by the end.
 		On Error Resume Next
 
 		aWorkingBase.TableDefs.Delete("User Defined Samples")
+
+		Err.Clear()
 
 		tDefinition = aWorkingBase.CreateTableDef("User Defined Samples")
 
@@ -47,7 +49,9 @@ Partial Module modDatabaseOperations
 
 		tRecordset.Close()
 
-		abOk = True
+		If Err.Number = 0 Then
+			abOk = True
+		End If
 
 
 	End Sub
