@@ -34,6 +34,8 @@ Partial Module modDatabaseOperations
         On Error Resume Next
 
         aDatabase.TableDefs.Delete("Environment Settings")
+        Err.Clear()
+        On Error GoTo 0
 
         Dim lTableDef As DAO.TableDef = aDatabase.CreateTableDef("Environment Settings")
         Dim lField As DAO.Field
@@ -345,6 +347,7 @@ Partial Module modDatabaseOperations
         Exit Sub
 L0:
         ' abOk stays False here, so the caller decides whether to stop.
+        If Not lRecordSet Is Nothing Then lRecordSet.Close()
         MsgBox("Error (" & Err.Description & ") creating Analysis Information. Terminating . . .")
         Exit Sub
     End Sub
@@ -420,6 +423,7 @@ L0:
         Exit Sub
 L0:
         ' abOk stays False after the message, so the caller can see that the table was not built.
+        If Not lRecordSet Is Nothing Then lRecordSet.Close()
         MsgBox("Error (" & Err.Description & ") creating Analysis Information. Terminating . . .")
         Exit Sub
 
