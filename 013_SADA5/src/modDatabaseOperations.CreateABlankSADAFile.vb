@@ -210,7 +210,7 @@ Partial Module modDatabaseOperations
 		
 		dEastingMaximum = clsdataSpatial1.EastingMaximum
 		
-		dNorthingMinimum = clsdataSpatial1.VerticalMinimum
+		dNorthingMinimum = clsdataSpatial1.NorthingMinimum
 		
 		dNorthingMaximum = clsdataSpatial1.NorthingMaximum
 		
