@@ -110,6 +110,7 @@ Partial Module modDatabaseOperations
 LoadImportColumnNames_Error: 
 		' Any DAO or file error lands here, and the caller sees abOk = False.
 		abOk = False
+		If alFileType = 3 Then FileClose(1)
 		MsgBox("An error has occured while accessing the source file (" & Err.Description & ").")
 		
 	End Sub
@@ -278,6 +279,7 @@ LoadImportColumnNames_Error:
                 Erase abDetected
                 Erase adZ
                 Erase asLabel
+                DRecordsets.Close()
                 Exit Sub
             End If
 
@@ -367,6 +369,8 @@ LoadImportColumnNames_Error:
                 DRecordsets.MoveNext()
 
             Next lIndex
+
+            DRecordsets.Close()
 
         Else
             'we have a regular chemical being scanned
@@ -572,6 +576,8 @@ LoadImportColumnNames_Error:
 
         SQLString = sTempString & " From [Selected Data] " & sWhereClause & " ORDER BY " & sMetaField
         DRecordsets = aclsDataQueryTools.SADAFile.OpenRecordset(SQLString)
+
+        If DRecordsets Is Nothing Then Exit Sub
 
         If DRecordsets.RecordCount > 0 Then
 
