@@ -164,6 +164,7 @@ Partial Module modDatabaseOperations
 				End If
 				rsData.MoveNext()
 			Next i
+			rsData.Close()
 			
 		Else
 			sSQL = "Select * from [Selected Data] " & sWHERE & " Order by [Selected Data].TableIndexer"
@@ -293,7 +294,7 @@ Partial Module modDatabaseOperations
 					' The form is refreshed on every fifth duplicate ID to keep the number of
 					' repaints down.
 					If (i - lTempNumberOfData) Mod 5 = 0 Then
-						afrmLocalProgress.UpdateTheForm("Resolving duplicate values...", i - lLocalDupsNumberOfData, asMessage)
+						afrmLocalProgress.UpdateTheForm("Resolving duplicate values...", i - lTempNumberOfData, asMessage)
 					End If
 					
 					' DoEvents runs only when cancel is allowed, so the progress form can register
@@ -337,6 +338,7 @@ Partial Module modDatabaseOperations
 				dLOCAL_V = Nothing
 				abDetected = Nothing
 				dLOCAL_Z = Nothing
+				asLabel = Nothing
 			End If
 		End If
 		
