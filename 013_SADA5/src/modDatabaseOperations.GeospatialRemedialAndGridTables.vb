@@ -439,6 +439,7 @@ Partial Module modDatabaseOperations
 		lRecordset.Fields("Value").Value = -999
 		lRecordset.Fields("TableIndexer").Value = 6
 		lRecordset.Update(DAO.UpdateTypeEnum.dbUpdateRegular)
+		lRecordset.Close()
 		
 		If Not aCreationProgressBar Is Nothing Then
 			aCreationProgressBar.Value = 100
@@ -502,6 +503,7 @@ Partial Module modDatabaseOperations
 		lRecordset.Edit()
 		lRecordset.Fields("Value").Value = aclsGridDefinition.NumberOfY
 		lRecordset.Update(DAO.UpdateTypeEnum.dbUpdateRegular)
+		lRecordset.Close()
 		
 		' abOk is only ever set True here. A failed Seek makes Edit raise an error before this
 		' line, which leaves abOk at whatever the caller passed in.
