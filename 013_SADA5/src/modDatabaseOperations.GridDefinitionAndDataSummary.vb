@@ -23,6 +23,7 @@ Partial Module modDatabaseOperations
 			'The table can't be found, so ...
 			'Call the construct table module using the numeric type index...
 			Call ConstructGridDefinitionTable(aWorkingBase, asGridTableName, abOk, Nothing, Nothing)
+			Err.Clear()
 			' The first open failed, so the recordset is opened again once the table exists.
 			GridDefRecordSet = aWorkingBase.OpenRecordset(asGridTableName)
 		End If
@@ -54,7 +55,8 @@ Partial Module modDatabaseOperations
 		aclsGridDefinition.NumberOfY = GridDefRecordSet.Fields("Value").Value
 		
 		'Set the ok flag that everything read in correctly..
-		abOk = True
+		abOk = (Err.Number = 0)
+		GridDefRecordSet.Close()
 	End Sub
 	
 	Sub SaveDataSummary(ByRef aclsDataQueryTools As clsDataQueryTools, ByRef aclsSADAConstants As clsSADAConstants)
@@ -92,13 +94,16 @@ Partial Module modDatabaseOperations
 			DataSummaryRecordset.Fields("Deleted").Value = aclsDataQueryTools.ContaminantIsDeleted(i)
 			DataSummaryRecordset.Update()
 		Next i
+		DataSummaryRecordset.Close()
 		Exit Sub
 ErrHandler: 
-		' Only 3251 is reported; End then stops the whole program, and other errors just leave
-		' this routine.
+		' Only 3251 is reported; End then stops the whole program, and other errors are passed
+		' on to the caller.
 		If Err.Number = 3251 Then
 			MsgBox("SADA will shut down soon. SADA may have a locked SADA database or is connected to a database to which you have read-only access. It is suggested that you rename the working directory from which SADA launches and launch SADA again.")
 			End
 		End If
+		If Not DataSummaryRecordset Is Nothing Then DataSummaryRecordset.Close()
+		Err.Raise(Err.Number, Err.Source, Err.Description)
 	End Sub
 End Module
