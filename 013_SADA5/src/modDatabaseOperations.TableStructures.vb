@@ -470,6 +470,8 @@ Partial Module modDatabaseOperations
             Next lNewNameRecord
         Next lOldNameRecord
 
+        abOk = True
+
 
     End Sub
 
