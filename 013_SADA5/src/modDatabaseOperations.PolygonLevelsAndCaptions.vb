@@ -11,6 +11,7 @@ Partial Module modDatabaseOperations
         lrsMiscellaneous.Edit()
         lrsMiscellaneous.Fields("Value").Value = alNumberOfContaminants
         lrsMiscellaneous.Update()
+        lrsMiscellaneous.Close()
     End Sub
 
     Public Sub SavePolygonLevels(ByRef adbSADAFile As Database, ByRef acolPolygonLevels As colPolygonLevels)
