@@ -198,6 +198,7 @@ Partial Module modDatabaseOperations
                 lDataRecordSet.MoveNext()
             End While
         End If
+        lDataRecordSet.Close()
 
         'Read in the additional data elements stored in supplemental table
         lDataRecordSet = adbSADAFile.OpenRecordset("Variography Table Supplemental", DAO.RecordsetTypeEnum.dbOpenDynaset)
@@ -361,7 +362,8 @@ L0:
     ByRef acolContToCat As colContinuousToCategory, ByRef abOk As Boolean)
 
         'error control
-        On Error Resume Next
+        abOk = False
+        On Error GoTo L0
 
         'Instantiate the set
         acolContToCat = New colContinuousToCategory
@@ -413,6 +415,10 @@ L0:
         End If
         lDataRecordSet.Close()
 
+        abOk = True
+        Exit Sub
+L0:
+        abOk = False
     End Sub
 #End Region
 
@@ -425,9 +431,10 @@ L0:
     ByRef acolContToCat As colContinuousToCategory, ByRef abOk As Boolean)
 
         'error control
-        On Error Resume Next
+        On Error GoTo L0
 
         Call modDatabaseOperations.ConstructCategoryConversionChartTable(adbSADAFile, abOk)
+        If Not abOk Then Exit Sub
 
         Dim lColumn As Integer                            'counting variable
         Dim lTempCategory As clsContinuousToCategory      'temporary continuous to category
@@ -452,8 +459,8 @@ L0:
             lRecordSet.Fields("EverythingElseCategory").Value = lTempCategory.EverythingElse
             lRecordSet.Fields("NumberOfRanges").Value = lTempCategory.NumberOfValues
             ' Columns exist only up to MaximumNumberOfConversionRanges. A chart holding more
-            ' ranges than that fails on the extra columns, and with errors ignored those ranges
-            ' are silently dropped.
+            ' ranges than that fails on the extra columns, and the write stops with abOk set
+            ' to False.
             For lColumn = 1 To lTempCategory.NumberOfValues
                 lRecordSet.Fields("Minimum " & CStr(lColumn)).Value = lTempCategory.ContinuousMinimum(lColumn)
                 lRecordSet.Fields("Maximum " & CStr(lColumn)).Value = lTempCategory.ContinuousMaximum(lColumn)
@@ -464,6 +471,9 @@ L0:
         Next lTempCategory
 
         lRecordSet.Close()
+        Exit Sub
+L0:
+        abOk = False
     End Sub
 
     'Modified: 8/6/01 to remove the 255 character string limitation
@@ -473,6 +483,7 @@ L0:
 
         Dim lConstants As New clsContinuousToCategory
         Dim lColumn As Integer
+        abOk = False
         On Error Resume Next
         Dim lCategoryTable As DAO.TableDef
         Dim lField As DAO.Field
@@ -480,6 +491,9 @@ L0:
 
 
         adbSADAFile.TableDefs.Delete("Category Conversion Charts")
+
+        Call Err.Clear()
+        On Error GoTo L0
 
         lCategoryTable = adbSADAFile.CreateTableDef("Category Conversion Charts")
 
@@ -516,6 +530,11 @@ L0:
         lCategoryTable.Indexes.Append(lIndex)
 
         adbSADAFile.TableDefs.Append(lCategoryTable)
+
+        abOk = True
+        Exit Sub
+L0:
+        abOk = False
 
     End Sub
 #End Region
