@@ -26,6 +26,7 @@ Partial Module modDatabaseOperations
 		
 		' Seek works only on a table-type recordset with an index set, so the index has to be
 		' chosen before the loop.
+		Err.Clear()
 		rstRoseTable.Index = "Key"
 		
 		For Each clsRoseParams In acolRoseParameters
@@ -48,6 +49,8 @@ Partial Module modDatabaseOperations
 			rstRoseTable.Fields("Minimum Calculated Semivariogram Value").Value = clsRoseParams.MinimumCalculatedSemivariogramValue
 			rstRoseTable.Update(1, False)
 		Next clsRoseParams
+		
+		If Err.Number <> 0 Then abOk = False
 		
 		rstRoseTable.Close()
 	End Sub
@@ -323,8 +326,8 @@ Partial Module modDatabaseOperations
 			
 			rstGeospatialParameterTable = aWorkingBase.OpenRecordset("Geospatial Parameters")
 			
-			' MoveFirst is called with no handler, so a table with no rows raises an error here.
-			rstGeospatialParameterTable.MoveFirst()
+			' MoveFirst is called only when the table has rows, so an empty table skips the fill.
+			If Not rstGeospatialParameterTable.EOF Then rstGeospatialParameterTable.MoveFirst()
 			
 			Do While Not rstGeospatialParameterTable.EOF
 				
@@ -369,7 +372,7 @@ Partial Module modDatabaseOperations
 			
 			rstGeospatialParameterTable = aWorkingBase.OpenRecordset("Geospatial Parameters")
 			
-			rstGeospatialParameterTable.MoveFirst()
+			If Not rstGeospatialParameterTable.EOF Then rstGeospatialParameterTable.MoveFirst()
 			
 			Do While Not rstGeospatialParameterTable.EOF
 				
