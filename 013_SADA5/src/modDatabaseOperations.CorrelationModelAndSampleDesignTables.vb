@@ -124,12 +124,15 @@ Partial Module modDatabaseOperations
 		
 		' Load up all parameters needed to generate simulated data
 		'----------------------------------------------------------------------------------------------------------------------
-		LoadExternalScenarioParameters(adbScenario, adbSADAFile)
+		Try
+			LoadExternalScenarioParameters(adbScenario, adbSADAFile)
 		
 		
-		' The scenario database is closed after its parameters are copied into adbSADAFile, and it
-		' is not used again in this routine.
-		adbScenario.Close()
+		Finally
+			' The scenario database is closed once the load ends, whether or not it succeeds, and it
+			' is not used again in this routine.
+			adbScenario.Close()
+		End Try
 		
 	End Sub
 	
