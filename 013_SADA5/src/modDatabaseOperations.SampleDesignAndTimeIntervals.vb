@@ -96,11 +96,12 @@ Partial Module modDatabaseOperations
       Dim rsTimeIntervals As DAO.Recordset  ' Create local workspace for processing table
       Dim tdfTimeIntervals As DAO.TableDef  ' create spot to put the new results table
 
-      ' Deleting fails when the table does not exist yet, so the error is cleared. Resume Next
-      ' stays in effect for the rest of this sub.
+      ' Deleting fails when the table does not exist yet, so the error is cleared. Normal error
+      ' handling is restored after the delete.
       On Error Resume Next
       aWorkingBase.TableDefs.Delete("Time Intervals")
       Err.Clear()
+      On Error GoTo 0
 
       abOk = False
 
@@ -243,6 +244,7 @@ Partial Module modDatabaseOperations
          asMaximumDate = MaximumDate(DateValue(sTempDate), CType(DateValue(asMaximumDate), Date))
          rsTable.MoveNext()
       End While
+      rsTable.Close()
    End Sub  ' calculate minimum and maximum dates for all data
    ''' <summary>
    ''' Entries 2, 3 and 4 of alPrimaryColumns are the 1-based columns for easting, northing and
@@ -297,6 +299,8 @@ Partial Module modDatabaseOperations
       ' Refresh makes the collection show the removal before the table is created again under the
       ' same name.
       aWorkingBase.TableDefs.Refresh()
+      Err.Clear()
+      On Error GoTo 0
 
       System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
