@@ -366,6 +366,8 @@ Partial Module modDatabaseOperations
 				' and partly filled pointer counts.
 				If lfrmSingleProgress.ProcessWasCanceled Then
 					abOk = False
+					lfrmSingleProgress.Hide()
+					lfrmSingleProgress.Dispose()
 					lrsTheResults.Close()
 					Exit Sub
 				End If
