@@ -21,13 +21,13 @@ Partial Module modDatabaseOperations
         Dim aRecordset As DAO.Recordset
 
         abOk = False
-        ' Every error from here on is skipped and execution goes on with the next statement, so
-        ' deleting a table that does not exist yet does not stop the rebuild. The ErrorHandler
-        ' label is never jumped to.
+        ' An error from deleting a table that does not exist yet is skipped, so it does not stop
+        ' the rebuild; any later error jumps to ErrorHandler with abOk still False.
         On Error Resume Next
 
         'Remove any existing information table
         aWorkingBase.TableDefs.Delete(asTableName)
+        On Error GoTo ErrorHandler
 
         'Create new table with fields
         aTableDef = aWorkingBase.CreateTableDef(asTableName)
@@ -466,8 +466,8 @@ ErrorHandler:
         Dim aRecordset As DAO.Recordset
 
         abOk = False
-        ' As above, errors are skipped, so deleting a Background Matches table that is not there
-        ' yet does not stop the rebuild.
+        ' As above, errors are skipped while the table definition is started, so deleting a
+        ' Background Matches table that is not there yet does not stop the rebuild.
         On Error Resume Next
 
         'Remove  existing   summary
@@ -483,6 +483,7 @@ ErrorHandler:
         aField = aTableDef.CreateField("Background Match", DAO.DataTypeEnum.dbLong)
         aField.AllowZeroLength = True
         aTableDef.Fields.Append(aField)
+        On Error GoTo ErrorHandler
 
         'Now build index to aid in search
         aField = aTableDef.CreateField("TableIndexer", DAO.DataTypeEnum.dbLong)
