@@ -17,12 +17,13 @@ Partial Module modDatabaseOperations
 		
 		abOk = False
 		
-		' Delete fails when the table does not yet exist, and this lets the rebuild carry on. It
-		' also means a failure in any later step is skipped rather than raised, so abOk is reached
-		' as True.
+		' Delete fails when the table does not yet exist, and this lets the rebuild carry on. Error
+		' handling is restored right after the delete, so a failure in any later step is raised
+		' with abOk still False.
 		On Error Resume Next
 		
 		aWorkingBase.TableDefs.Delete("Two Dimensional Elipgrid Parameters")
+		On Error GoTo 0
 		' Refresh so the collection no longer lists the dropped table before a new one with the
 		' same name is created.
 		aWorkingBase.TableDefs.Refresh()
