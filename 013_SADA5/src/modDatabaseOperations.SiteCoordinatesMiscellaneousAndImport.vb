@@ -50,6 +50,7 @@ Partial Module modDatabaseOperations
         lSiteCoordinatesTable.Edit()
         lSiteCoordinatesTable.Fields.Item("Value").Value = adNorthingMaximum
         lSiteCoordinatesTable.Update(Type:=DAO.UpdateTypeEnum.dbUpdateRegular, Force:=False)
+        lSiteCoordinatesTable.Close()
 
         ' This is reached only after all four rows are updated. A failure part way leaves the
         ' earlier rows already changed.
@@ -567,14 +568,16 @@ Partial Module modDatabaseOperations
                         ' Rows added before the cancel stay in the new table.
                         If lDummySplash.ProcessWasCanceled Then
                             lCurrent.Close()
-                            FileClose(1)
+                            FileClose(lFilePointer)
                             abOk = False
+                            lDummySplash.Hide()
+                            lDummySplash.Dispose()
                             Exit Sub
                         End If
                     End If
 
                 Else
-                    lDummyLine = LineInput(1)
+                    lDummyLine = LineInput(lFilePointer)
                 End If
 
                 lCount = lCount + 1
@@ -606,24 +609,32 @@ Err_ImportExternalInformationIntoARecordset:
         ' header name used as a field name.
         If Err.Number = 3125 Then
             MsgBox("Error number 3125:  One of the field names (can't identify from here) is invalid.  Field names must be less than 40 characters, must begin with a letter, and may not include punctuation or spaces.")
-            FileClose(1)
+            On Error Resume Next
+            lCurrent.Close()
+            lDataFile.Close()
+            FileClose(lFilePointer)
             Exit Sub
         End If
 
         If Err.Number = 62 Then
             MsgBox("There has been an input past end of file error. " & "This usually means that in one of the rows in your data set, there " & "where either too few or too many columns.  For example, you had 7 header " & "columns at the start but in one of the rows you had only six columns instead of 7.  " & "This problem needs to be fixed outside of SADA.")
-            FileClose(1)
+            On Error Resume Next
+            lCurrent.Close()
+            lDataFile.Close()
+            FileClose(lFilePointer)
             Exit Sub
         End If
 
 
         ' lCurrent may be Nothing, or the file may not be open, for example on the Access path;
         ' this keeps those errors from re-entering the handler.
+        Dim lErrorDescription As String = Err.Description
         On Error Resume Next
         lCurrent.Close()
+        lDataFile.Close()
         FileClose(lFilePointer)
 
-        MsgBox("An error (" & Err.Description & ") has occured in importing the data.")
+        MsgBox("An error (" & lErrorDescription & ") has occured in importing the data.")
         Exit Sub
 
     End Sub
