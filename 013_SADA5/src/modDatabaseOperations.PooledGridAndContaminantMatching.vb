@@ -9,6 +9,7 @@ Partial Module modDatabaseOperations
 	''' checked for NoMatch. Keys 4 to 7 fall back to defaults when absent.
 	''' </summary>
 	Public Sub ReadEnvironmentSettingsTable(ByRef adbSADAFile As DAO.Database, ByRef aclsPictureProperties As clsPictureProperties, ByRef abIncludeContaminantIfRegisteredForCurrentAnalysis As Boolean, ByRef aclsRiskParameters As clsRiskParameters)
+		On Error Resume Next
 		
 		Dim rs As DAO.Recordset
 		
@@ -27,6 +28,7 @@ Partial Module modDatabaseOperations
 		
 		rs.Index = "TableIndexer"
 		
+		On Error GoTo 0
 		rs.Seek("=", 1)
 		aclsPictureProperties.DataPlotCircleRadius = CDbl(rs.Fields("Value").Value)
 		
@@ -227,7 +229,7 @@ Partial Module modDatabaseOperations
 			aGrid.Columns(iColumnIndex).Caption = rsSADAData.Fields(iColumnIndex - 1).Name
 		Next iColumnIndex
 		
-		aGrid.DataRowCount = 1
+		aGrid.DataRowCount = 0
 		
 		rsSADAData.Close()
 		
@@ -342,6 +344,7 @@ Partial Module modDatabaseOperations
                                     ' Produces the pooled value in dblTemp and the log flag in
                                     ' bLog for this duplicate set.
                                     Call CalculateValueToUseForDuplicates(aclsDataQueryTools, rsFinalData, aclsDataQueryTools.DuplicatesData.ValueOption, lNonDetectsOption, sModID, dY, dX, dblTPL, dblTemp, progress_status, bLog, SADAConstants)
+                                    rsFinalData.Close()
 									
 									For lColumnIndex = 1 To aclsDataQueryTools.TotalNumberOfImportcolumns
 										
@@ -370,6 +373,7 @@ Partial Module modDatabaseOperations
 						End If
 					Next lIDIndex
 				End If
+				rsSADAData.Close()
 			End If
 		Next iDxTotalNumberProcessed
 		
@@ -467,7 +471,7 @@ Partial Module modDatabaseOperations
 		Dim iDOldContaminantIndex As Integer
 		
         iNumberOfNewcontaminants = UBound(asNewNames)
-        iNumberOfOldContaminantNames = UBound(asOldNames)
+        If Not asOldNames Is Nothing Then iNumberOfOldContaminantNames = UBound(asOldNames)
 
 		For iDNewContaminantIndex = 1 To iNumberOfNewcontaminants
 
