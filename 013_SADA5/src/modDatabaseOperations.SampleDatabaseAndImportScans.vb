@@ -87,6 +87,13 @@ Partial Module modDatabaseOperations
                 For liRecordCount = 1 To alNumberOfPointers(liCurrentContaminant)
                     'Make sure you are on the right record
                     ldbOriginalData.Seek("=", alContaminantPointers(liCurrentContaminant, liRecordCount))
+                    If ldbOriginalData.NoMatch Then
+                        ldbSelectedData.Close()
+                        ldbOriginalData.Close()
+                        frmSingleProgress.Hide()
+                        frmSingleProgress.Dispose()
+                        Exit Sub
+                    End If
                     liCurrentRow = liCurrentRow + 1
                     'Add the data to the new table
                     ldbSelectedData.AddNew()
@@ -106,6 +113,13 @@ Partial Module modDatabaseOperations
                             ldbSelectedData.Fields(asColumnNames(liCurrentColumn)).Value = Convert.ToDateTime(CStr(ldbOriginalData.Fields(asColumnNames(liCurrentColumn)).Value))
                         Else
                             ldbSelectedData.Fields(asColumnNames(liCurrentColumn)).Value = ldbOriginalData.Fields(asColumnNames(liCurrentColumn)).Value
+                        End If
+                        If Err.Number <> 0 Then
+                            ldbSelectedData.Close()
+                            ldbOriginalData.Close()
+                            frmSingleProgress.Hide()
+                            frmSingleProgress.Dispose()
+                            Exit Sub
                         End If
                         'Cycle through and determine the basic mins and maxs.
                         If liCurrentColumn = alPrimaryDataColumn(2) Then
@@ -324,6 +338,8 @@ Partial Module modDatabaseOperations
         lrsParameters = adbSADAFile.OpenRecordset("Chemical Parameters")
         lrsParameters.Index = "TableIndexer"
 
+        lrsToxicologicalProfiles.Close()
+        ldbChemicalDatabase.Close()
         ldbChemicalDatabase = WorkingSpace.OpenDatabase(asChemicalDatabaseName)
         ' This is opened again without dbOpenDynaset because Seek needs a table-type recordset
         ' with an Index set. The dynaset above only supplied the field layout.
@@ -363,6 +379,8 @@ Partial Module modDatabaseOperations
         Next
 
         lrsParameters.Close()
+        lrsToxicologicalProfiles.Close()
+        ldbChemicalDatabase.Close()
 
         aCreationProgressBar.ControlDefault = 100
         alblCreationLabel.Text = "Populating parameter base 100%"
@@ -453,10 +471,15 @@ Partial Module modDatabaseOperations
 
         'Read the associations from the table
         Err.Clear()
+        abOk = True
         ' The row count comes from UBound of alContaminantMatchIndices. The other three arrays
         ' must be at least that long, and the table must hold rows 1 up to that bound.
         For liRecordNumber = 1 To UBound(alContaminantMatchIndices)
             lrsAnalysisIndexes.Seek("=", liRecordNumber)
+            If lrsAnalysisIndexes.NoMatch Then
+                abOk = False
+                Exit For
+            End If
             abOfficiallyMatched(liRecordNumber) = CBool(lrsAnalysisIndexes.Fields("Officially Assigned").Value)
             asContaminantNames(liRecordNumber) = CStr(lrsAnalysisIndexes.Fields("Assigned Contaminant Names").Value)
             alContaminantMatchIndices(liRecordNumber) = CInt(lrsAnalysisIndexes.Fields("Index").Value)
@@ -466,6 +489,7 @@ Partial Module modDatabaseOperations
             End If
         Next
 
+        If Err.Number <> 0 Then abOk = False
         lrsAnalysisIndexes.Close()
     End Sub
 
