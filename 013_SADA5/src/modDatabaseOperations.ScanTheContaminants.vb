@@ -209,6 +209,8 @@ Partial Module modDatabaseOperations
                             abOk = False
                             ' After a cancel, the entries added so far stay in the arrays without
                             ' pooled entries. abOk False tells the caller the list is incomplete.
+                            frmProgress.Hide()
+                            frmProgress.Dispose()
                             Exit Sub
                         End If
 
@@ -298,6 +300,8 @@ Partial Module modDatabaseOperations
                             oOpenedRecordSet.Close()
                             System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
                             abOk = False
+                            frmProgress.Hide()
+                            frmProgress.Dispose()
                             Exit Sub
                         End If
                     End If
@@ -513,6 +517,8 @@ Partial Module modDatabaseOperations
                 End If
                 oSourceRecordSet.MoveNext()
             Next lRecordLooper
+            oSourceRecordSet.Close()
+            oTargetRecordSet.Close()
         End If
     End Sub
 End Module
