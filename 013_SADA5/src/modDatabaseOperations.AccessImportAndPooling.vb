@@ -121,7 +121,7 @@ Partial Module modDatabaseOperations
                     ' Make sure to preserve the primary key throughout this process.
                     lValueFieldCounter = -1
                     For lFieldCounter = 0 To SourceRecordset.Fields.Count - 1
-                        If SourceRecordset.Fields.Item(lFieldCounter).Name <> "TableIndexer" Then
+                        If SourceRecordset.Fields.Item(lFieldCounter).Name <> "TableIndexer" And SourceRecordset.Fields.Item(lFieldCounter).Name <> "sadaCasNumbers" Then
                             lValueFieldCounter = lValueFieldCounter + 1
                             ' Null source values are skipped, leaving the target field empty.
                             If Not IsDBNull(SourceRecordset.Fields.Item(lFieldCounter).Value) Then TargetRecordset.Fields(lValueFieldCounter).Value = SourceRecordset.Fields.Item(lFieldCounter).Value
@@ -140,6 +140,8 @@ Partial Module modDatabaseOperations
                 lRecordCounter = lRecordCounter + 1
                 SourceRecordset.MoveNext()
             Loop
+            TargetRecordset.Close()
+            SourceRecordset.Close()
             frmProgress.UpdateTheForm("Importing from database (Finished).", RecordCount, "")
             frmProgress.Hide()
             frmProgress.Dispose()
@@ -164,6 +166,7 @@ Partial Module modDatabaseOperations
             Exit Function
         Else
             TableAlreadyExistsInDatabase = True
+            If Not Recordset Is Nothing Then Recordset.Close()
         End If
     End Function
     ''' <summary>
@@ -306,6 +309,7 @@ Partial Module modDatabaseOperations
                     End If
                     RecordSet1.MoveNext()
                 Next lCounter
+                RecordSet1.Close()
 
                 ' Written after every pooled contaminant. lDataCount is a running total, so the
                 ' last write holds the distinct count for the whole media.
@@ -362,6 +366,7 @@ Partial Module modDatabaseOperations
             aCreationLabel.Refresh()
 
         Next lChemicalCounter
+        Recordset2.Close()
 
         ' End updating the Data Summary table
         abOk = True
@@ -398,6 +403,7 @@ Partial Module modDatabaseOperations
 
             Next lChemicalCounter
         End With
+        Recordset2.Close()
 
         ' End updating the Data Summary table
         abOk = True
