@@ -97,6 +97,7 @@ Partial Module modDatabaseOperations
 		
 		
 		adbSADAFile.TableDefs.Delete("Recent Date Queries")
+		Err.Clear()
 		
 		
 		ltdfTableDefinition = adbSADAFile.CreateTableDef("Recent Date Queries")
@@ -125,12 +126,14 @@ Partial Module modDatabaseOperations
 		
 		' An array with no bounds makes UBound fail, and the count then falls back to 0, leaving
 		' the table empty.
+		abOk = (Err.Number = 0)
 		Err.Clear()
 		On Error Resume Next
 		lnUBound = UBound(asRecentDateQueries)
 		
 		If (Err.Number > 0) Then
 			lnUBound = 0
+			Err.Clear()
 		End If
 		
 		' Rows are numbered 1 to n with no gaps, because ReadRecentDateQueryTable seeks each
@@ -147,6 +150,7 @@ Partial Module modDatabaseOperations
 		Next i
 		
 		lrsRecordSet.Close()
+		If (Err.Number <> 0) Then abOk = False
 		
 	End Sub
 	
@@ -268,10 +272,13 @@ Partial Module modDatabaseOperations
 		lsConstants = New clsSADAConstants
 		
 		lnCounter = 0
+		Err.Clear()
+		On Error Resume Next
 		lrsRecordSet = adbSADAFile.OpenRecordset("Legend Keys")
 		lrsRecordSet.Index = "TableIndexer"
 		
 		If (Err.Number = 0) Then ' The table exists and we can import the values
+			On Error GoTo 0
 			lnMaxI = asLegendKey.GetUpperBound(0)
 			lnMaxII = asLegendKey.GetUpperBound(1)
 			' Records are read row by row from TableIndexer 1. Key (i, ii) is record (i - 1) *
