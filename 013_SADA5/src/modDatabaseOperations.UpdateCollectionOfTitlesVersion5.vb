@@ -21,6 +21,7 @@ Partial Module modDatabaseOperations
         ' passed over. Err.Clear drops that error so it does not carry into later checks of Err.
         adbSADAFile.TableDefs.Delete("Title Formats")
         Err.Clear()
+        On Error GoTo 0
         tdfTemp = adbSADAFile.CreateTableDef("Title Formats")
         'start with the picture keys
         fldTemp = tdfTemp.CreateField("Description", dao.DataTypeEnum.dbText)
