@@ -9,8 +9,8 @@ Partial Module modDatabaseOperations
     Public Sub ConstructVersionTable(ByRef adbSADAFile As Database, ByRef asApplicationVersion As String)
 
 
-        ' Errors are ignored throughout, so deleting a Version table that does not exist yet does
-        ' not stop the rebuild.
+        ' Errors are ignored while the old table is deleted, so deleting a Version table that does
+        ' not exist yet does not stop the rebuild.
         On Error Resume Next
 
         Dim ltdfDefinition As TableDef
@@ -23,6 +23,8 @@ Partial Module modDatabaseOperations
         ' 1.
         adbSADAFile.TableDefs.Delete("Version")
         adbSADAFile.TableDefs.Refresh()
+        Err.Clear()
+        On Error GoTo 0
 
         'Create the version table definition
         ltdfDefinition = adbSADAFile.CreateTableDef("Version")
@@ -109,11 +111,11 @@ Partial Module modDatabaseOperations
 
         lrsRead = adbSADAFile.OpenRecordset("SADA File Type")
 
-        ' On this path the ByRef flag keeps the value passed in, while the new table is written
-        ' with True.
+        ' On this path the ByRef flag is set to True, and the new table is written with True.
         If Err.Number > 0 Then
             'The file type table does not exist.  This was probably the first version that incorporated this information.  Construct the table and assume that it exists.
-            ConstructSADAFileTypeTable(adbSADAFile, True)
+            abSADAFileHasHardData = True
+            ConstructSADAFileTypeTable(adbSADAFile, abSADAFileHasHardData)
         Else
 
             lrsRead.Index = "TableIndexer"
@@ -239,6 +241,7 @@ Partial Module modDatabaseOperations
 
             lrsRecordDesings.Fields.Item(1).Value = llIndex
             lrsRecordDesings.Update()
+            lrsRecordDesings.Close()
         Else
             lrsRecordDesings.Close()
 
@@ -408,6 +411,7 @@ ErrHandler:
 
         aclsErrorReport.ErrorDescription = Err.Description
         aclsErrorReport.ErrorID = Err.Number
+        If Not lrsUserSample Is Nothing Then lrsUserSample.Close()
 
     End Sub
     Public Sub AddNewUserDefinedSampleDesign(ByRef adbSADAFile As Database, ByRef asDesignName As String, ByRef aclsErrorReport As clsErrorReport)
@@ -492,7 +496,7 @@ ErrHandler:
         ' The names are 1-based in table order, with slot 0 left empty.
         ReDim asDesignNames(llCount)
 
-        lrsUserSample.MoveFirst()
+        If llCount > 0 Then lrsUserSample.MoveFirst()
 
         llIndex = 0
 
