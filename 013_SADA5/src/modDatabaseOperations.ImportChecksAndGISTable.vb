@@ -253,7 +253,7 @@ Partial Module modDatabaseOperations
 			For i = 1 To llData - 1
 				
 				
-				If asHeaderName(llData) = asHeaderName(i) Then
+				If UCase(asHeaderName(llData)) = UCase(asHeaderName(i)) Then
 					
 					MsgBox("Field names must be unique.  Columns " & llData & " and " & i & " both have the name " & asHeaderName(llData))
 					
@@ -311,6 +311,7 @@ Partial Module modDatabaseOperations
 						lRequirements = acolDataRequirements.Item(CStr(llColumn))
 						With lRequirements
                             .ValuePassesRequirements(lrecTemp.Fields(alPrimaryDataColumn(llColumn) - 1).Value, lsMessage)
+							abOk = (lsMessage = "")
 						End With
 						
 					Else
@@ -320,6 +321,7 @@ Partial Module modDatabaseOperations
 					End If
 					
 					If Not abOk = True Then
+						lrecTemp.Close()
 						Exit Sub
 					End If
 					
@@ -330,6 +332,8 @@ Partial Module modDatabaseOperations
 			lrecTemp.MoveNext()
 			
 		End While
+		
+		lrecTemp.Close()
 		
 		abOk = True
 		
