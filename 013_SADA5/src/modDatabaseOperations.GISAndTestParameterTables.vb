@@ -21,6 +21,7 @@ Partial Module modDatabaseOperations
         Dim sExtension As String
         Dim sFileName As String
         wrkSource = aWorkingBase.OpenRecordset("GIS Table")
+        Try
         ' Setting the index makes the table-type recordset walk its rows in TableIndexer order, so
         ' layers come back in the order they were stored.
         wrkSource.Index = "TableIndexer"
@@ -90,7 +91,9 @@ Partial Module modDatabaseOperations
                 wrkSource.MoveNext()
             Loop
         End If
-        wrkSource.Close()
+        Finally
+            wrkSource.Close()
+        End Try
 
         If blResetGisIndexes = True Then
             lGISInternalIndex = 1
@@ -112,6 +115,7 @@ Partial Module modDatabaseOperations
         If System.IO.File.Exists(asFileName) Then
             iFile = FreeFile()
             FileOpen(iFile, asFileName, OpenMode.Input)
+            Try
             ' The file begins with a date item and a title item; both are read past and discarded.
             Input(iFile, gdate)
             Input(iFile, sTitle)
@@ -128,7 +132,9 @@ Partial Module modDatabaseOperations
                 Input(iFile, adDepth(lIndex))
                 Input(iFile, adGammaCountsPerSecond(lIndex))
             Loop
-            FileClose(iFile)
+            Finally
+                FileClose(iFile)
+            End Try
         Else
             ' For a missing file the arrays come back unchanged.
             MsgBox("File doesn't exist.")
@@ -139,10 +145,10 @@ Partial Module modDatabaseOperations
                 ByRef aclsWilcoxonRankSumParameters As clsWilcoxonRankSumParameters, ByRef abOk As Boolean)
 
         ' Dropping the old table first lets the table be rebuilt from scratch; the error raised
-        ' when no such table exists is ignored. This handler stays in effect for the rest of the
-        ' routine.
+        ' when no such table exists is ignored. Any later error leaves abOk False.
         On Error Resume Next
         aWorkingBase.TableDefs.Delete(aclsWilcoxonRankSumParameters.TableName)
+        On Error GoTo ConstructFailed
 
         ' abOk is cleared only after the delete and set True only once all four rows are written.
         abOk = False
@@ -218,6 +224,9 @@ Partial Module modDatabaseOperations
         rsReadTo.Close()
 
         abOk = True
+        Exit Sub
+ConstructFailed:
+        abOk = False
 
     End Sub
 
@@ -228,6 +237,7 @@ Partial Module modDatabaseOperations
         ' This builds the same four-row layout as the Wilcoxon table, under the sign test's own
         ' table name.
         aWorkingBase.TableDefs.Delete(aclsSignTestParameters.TableName)
+        On Error GoTo ConstructFailed
 
         abOk = False
 
@@ -295,6 +305,9 @@ Partial Module modDatabaseOperations
         rsReadTo.Close()
 
         abOk = True
+        Exit Sub
+ConstructFailed:
+        abOk = False
 
     End Sub
 
@@ -305,6 +318,7 @@ Partial Module modDatabaseOperations
         ' This builds the same four-row layout as the Wilcoxon table, under the quantile test's
         ' own table name.
         aWorkingBase.TableDefs.Delete(aclsQuantileTestParameters.TableName)
+        On Error GoTo ConstructFailed
 
         abOk = False
 
@@ -372,6 +386,9 @@ Partial Module modDatabaseOperations
         rsReadTo.Close()
 
         abOk = True
+        Exit Sub
+ConstructFailed:
+        abOk = False
 
     End Sub
 
