@@ -214,6 +214,7 @@ Partial Module modDatabaseOperations
 		Exit Sub
 UpdateError: 
 		MsgBox("Error Updating the HTML Reports List. Error: " & Err.Description)
+		If Not larsRecordset Is Nothing Then larsRecordset.Close()
 	End Sub
 	Public Sub ReadHTMLReportTable(ByRef adbSADAFile As DAO.Database, ByRef acolHTMLReports As colHTMLReports)
 		' Purpose: Read the contents of the HTML Reports Table
@@ -373,9 +374,9 @@ ReadError:
 		Dim alFinalContaminantIds() As Integer
 		'
 		lsTempSelectedData = "Temporary Selected Data"
-		' From here on, every error is passed over silently. This is what lets the delete of a
-		' temporary table that does not exist yet go through, but any later failure is skipped the
-		' same way.
+		abOk = False
+		' Until the temporary table has been deleted, every error is passed over silently. This is
+		' what lets the delete of a temporary table that does not exist yet go through.
 		On Error Resume Next
 		'This routine will perform the reverse of the OpenFileToSeeIfWeAlreadyHaveContaminantColumn routine.  it will
 		'take the newly added data from the other file and construct a sql string to append the data
@@ -400,6 +401,8 @@ ReadError:
 		Next liIndex
 		'
 		adbSADAFile.TableDefs.Delete(lsTempSelectedData)
+		Err.Clear()
+		On Error GoTo AppendError
 		
 		' The temporary table is rebuilt with the merged column list before anything is copied.
 		' The existing selected data goes in first, and the imported rows are appended after it.
@@ -425,7 +428,7 @@ ReadError:
 				alFinalContaminantIds(liIndex) = alContaminantMatchingIDs(liIndex)
 			End If
 		Next liIndex
-		alFinalNumberOfContaminantsAfterImport = alNumberOfExistingContaminantsNotCountingPooledData + liNumberOfNewContaminants
+		alFinalNumberOfContaminantsAfterImport = alNumberOfExistingContaminantsNotCountingPooledData + liNumberOfNewContaminantsNotInAlreadyExistingList
 		'
 		larsOriginalData = adbSADAFile.OpenRecordset("Original Data")
 		larsOriginalData.Index = "TableIndexer"
@@ -453,6 +456,12 @@ ReadError:
 		Next liIndex
 		larsNewData.Close()
 		larsOriginalData.Close()
+		abOk = True
+		Exit Sub
+AppendError: 
+		abOk = False
+		If Not larsNewData Is Nothing Then larsNewData.Close()
+		If Not larsOriginalData Is Nothing Then larsOriginalData.Close()
 		
 	End Sub
 	
@@ -695,16 +704,14 @@ ReadError:
 		Dim ldLayerRange As Double
 		'
 		acolLayers = New colLayer
-		' The range is widened by 10 percent and split by N - 1, so the layers reach past the
-		' maximum. For example, with Z from 0 to 100 and 5 layers, each layer is 27.5 thick and
-		' the last one spans 110 to 137.5.
+		' The range is widened by 10 percent and split into N layers. For example, with Z from 0
+		' to 100 and 5 layers, each layer is 22 thick and the last one spans 88 to 110.
 		ldRange = System.Math.Abs(adZMaximum - adZMinimum) * 1.1
 		'This is to pad the bottom by one tenth of the range
 		If alNumberOfLayers > 1 Then
-			' With one layer there is no N - 1 divisor, so that single layer spans the whole
-			' padded range. With zero or fewer layers, the loop below adds nothing and the
-			' collection is empty.
-			ldLayerRange = ldRange / (alNumberOfLayers - 1)
+			' With one layer, that single layer spans the whole padded range. With zero or
+			' fewer layers, the loop below adds nothing and the collection is empty.
+			ldLayerRange = ldRange / alNumberOfLayers
 		Else
 			ldLayerRange = ldRange
 		End If
