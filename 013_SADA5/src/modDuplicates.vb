@@ -66,9 +66,9 @@ Module modDuplicates
 					End If
 					bDuplicateHasBeenFound = False
 					sCriteria = "TableIndexer = " & CStr(vSampleRecordIDArray(i))
-					' From here to the end of the procedure, any runtime error is skipped and the
-					' next statement runs.
-					On Error Resume Next
+					' From here to the end of the procedure, any runtime error is raised to the
+					' caller and abOk stays False.
+					On Error GoTo 0
 					arsSamples.FindFirst(sCriteria)
 					' Only untagged records start a search. A match earlier in the order would
 					' already have tagged this record, so searching forward from it is enough.
@@ -245,7 +245,7 @@ Module modDuplicates
 			End If
 			
 			If lRecordCount > lProgressThreshhold Then
-				frmProgress.Hide()
+				frmProgress.Close()
 			End If
 			
 			abOk = True
@@ -302,6 +302,7 @@ Module modDuplicates
 				System.Windows.Forms.Application.DoEvents()
 				If frmProgress.ProcessWasCanceled Then
 					' A cancel leaves abOk False.
+					frmProgress.UnloadTheForm()
 					Exit Sub
 				End If
 			End If
@@ -313,6 +314,7 @@ Module modDuplicates
 			lRet = VB.MsgBox("Your data set has duplicate values (same x,y,z location for a given contaminant). For samples taken at the same location over time, this is normal. Also many environmental data sets will have normally have duplicate values. But if this is not what you expected, you should cancel now. Would you like to continue?", MsgBoxStyle.YesNo)
 			If lRet = MsgBoxResult.No Then
 				abOk = False
+				frmProgress.UnloadTheForm()
 				Exit Sub
 			End If
 		End If
@@ -374,7 +376,7 @@ Module modDuplicates
 		rs = adbSADAFile.OpenRecordset(sSql)
 		lCount = SureWayOfGettingRecordCountButTheRecordPointerIsPlacedAtTheFirstRecord(rs)
 		ReDim alDuplicateIDs(lCount)
-		rs.MoveFirst()
+		If lCount > 0 Then rs.MoveFirst()
 		Do While Not rs.EOF
 			i = i + 1
 			alDuplicateIDs(i) = rs.Fields.Item("DuplicateID").Value
@@ -410,8 +412,12 @@ Module modDuplicates
 			adResolvedEasting = arsDataUsedInFinalResolution.Fields.Item(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(2))).Value
 			adResolvedNorthing = arsDataUsedInFinalResolution.Fields.Item(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(3))).Value
 			adResolvedDepth = arsDataUsedInFinalResolution.Fields.Item(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(4))).Value
-			If sLabelFieldName <> "" Then
-				asResolvedLabel = arsDataUsedInFinalResolution.Fields.Item(sLabelFieldName).Value
+			If sLabelFieldName <> "" AndAlso Not IsDBNull(arsDataUsedInFinalResolution.Fields.Item(sLabelFieldName).Value) Then
+				If Len(arsDataUsedInFinalResolution.Fields.Item(sLabelFieldName).Value) < 100 Then
+					asResolvedLabel = arsDataUsedInFinalResolution.Fields.Item(sLabelFieldName).Value
+				Else
+					asResolvedLabel = "(Too long to plot)"
+				End If
 			Else
 				asResolvedLabel = ""
 			End If
@@ -527,9 +533,15 @@ Module modDuplicates
 				sWhereClause = "SELECT Max([Selected Data].[" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "]) AS MaxOfDate FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID)
 				rs = aclsDataQueryTools.SADAFile.OpenRecordset(sWhereClause)
 				rs.MoveFirst()
-				sLastDate = rs.Fields.Item("MaxOfDate").Value
+				If IsDBNull(rs.Fields.Item("MaxOfDate").Value) Then
+					alFinalResolutionOption = 0
+				Else
+					sLastDate = rs.Fields.Item("MaxOfDate").Value
+				End If
 				rs.Close()
-				sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & CStr(sLastDate) & "#"
+				If alFinalResolutionOption = 3 Then
+					sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & CStr(sLastDate) & "#"
+				End If
 			End If
 			
 			' This recordset only counts detected members; the result set itself is opened at the
