@@ -13,7 +13,8 @@ Partial Module modEcoRisk
     End Function
 
     ''' <summary>
-    ''' Fills asSDLValues with one slot per column in the table schema. Each row's second column
+    ''' Fills asSDLValues with one slot per column in the table schema, and never fewer than the
+    ''' eleven category slots. Each row's second column
     ''' goes into the next slot, starting at the slot chosen by the first row's label.
     ''' </summary>
     Sub PopulateSDLValuesFromAccessTable(ByRef asSDLValues() As String, ByVal apcnConnectionToAccessTable As OleDbConnection, ByVal asTableName As String)
@@ -29,9 +30,9 @@ Partial Module modEcoRisk
         userTableColumns = apcnConnectionToAccessTable.GetSchema("Columns", New String() _
             {Nothing, Nothing, asTableName})
         lColumnCount = userTableColumns.Rows.Count - 1
-        ' The upper bound is the column count minus one, so the array holds exactly one slot per
-        ' schema column, indexed from 0.
-        ReDim asSDLValues(lColumnCount)
+        ' The upper bound is the column count minus one, but at least 10, so the array holds one
+        ' slot per schema column and always the eleven category slots, indexed from 0.
+        ReDim asSDLValues(Math.Max(lColumnCount, 10))
         For i As Integer = 0 To lColumnCount
             lCurrentColumnWidth = userTableColumns.Rows(i).Item(15)
             If lCurrentColumnWidth > lColumnWidth Then lColumnWidth = lCurrentColumnWidth
