@@ -411,6 +411,7 @@ GetErrorTextFromResource_Err:
 
         On Error GoTo RaiseError_Err
         sErrorText = GetErrorTextFromResource(ErrorNumber)
+        On Error GoTo 0
         ' vbObjectError is -2147221504, so ErrorNumber 1000 is raised as -2147220504.
         Err.Raise(vbObjectError + ErrorNumber, Source, sErrorText)
         Exit Sub
