@@ -316,8 +316,8 @@ PROC_EXIT:
                     If adX(lData) = adClosestEasting Then
                         If adY(lData) = adClosestNorthing Then
                             lCoreHoleNumber = lCoreHoleNumber + 1
-                            ' The caller's arrays are reused. They are only enlarged when the
-                            ' count passes their current upper bound and are never shrunk here.
+                            ' The caller's arrays are reused. They are enlarged when the count
+                            ' passes their current upper bound and trimmed to the count before sorting.
                             If lCoreHoleNumber > lPreviousNumberOfCoreHoles Then
                                 ReDim Preserve adVerticalDepths(lCoreHoleNumber)
                                 ReDim Preserve adVerticalValues(lCoreHoleNumber)
@@ -341,6 +341,11 @@ PROC_EXIT:
             Next lData
 
             If abFoundAProfile = True Then
+                ReDim Preserve adVerticalDepths(lCoreHoleNumber)
+                ReDim Preserve adVerticalValues(lCoreHoleNumber)
+                ReDim Preserve adCoreHoleX(lCoreHoleNumber)
+                ReDim Preserve adCoreHoleY(lCoreHoleNumber)
+                ReDim Preserve abCoreValueIncluded(lCoreHoleNumber)
                 Call SortArraysByFirstArray(adVerticalDepths, _
                                             adVerticalValues, _
                                             adCoreHoleX, _
@@ -1090,6 +1095,7 @@ PROC_EXIT:
 
 ' Entries not yet reached keep the 0 from the ReDim, which is the zero the message refers to.
 DB_ERR:
+        If rstDataset IsNot Nothing Then rstDataset.Close()
         MsgBox("An error (" & Err.Description & ") has occured.  Returning a zero for decision value.", vbOKOnly)
         abOK = False
 
@@ -1144,11 +1150,14 @@ DB_ERR:
             End If
         Next llColumnIndex
 
+        rstDataset.Close()
+
         abOK = True
 
         Exit Sub
 
 DB_ERR:
+        If rstDataset IsNot Nothing Then rstDataset.Close()
         MsgBox("An error (" & Err.Description & ") has occured.  Returning a zero for decision value.", vbOKOnly)
         abOK = False
 
@@ -1212,10 +1221,13 @@ DB_ERR:
             alblCreationLabel.Text = "Scanning data 100%"
             alblCreationLabel.Refresh()
         End If
+        FileClose(1)
+        Exit Sub
 
-' Normal completion falls through to here too, so the file is closed on both paths. A file with
+' The file is closed on both paths, and an error clears abOk. A file with
 ' only one line never enters the loop and leaves abOk False.
 PROC_ERR:
+        abOk = False
         FileClose(1)
 
     End Sub
@@ -1284,6 +1296,7 @@ PROC_ERR:
         Dim amtMediaTypes As New clsMediaTypes
         Dim lLastRealContaminant As Integer
 
+        abOk = False
         lLastRealContaminant = UBound(asContaminantNames)
         ' ReDim without Preserve clears the caller's names, so the incoming array supplies only
         ' its size.
@@ -1321,6 +1334,7 @@ PROC_ERR:
         Next lContaminant
 
         rstSADADataFile.Close()
+        abOk = True
 
     End Sub
 
