@@ -37,7 +37,6 @@ Partial Module modGeneralModeling
         Const sPROCEDURE_NAME$ = "CalculateAdaptiveFillSampleLocations"
 
         Dim sOriginalErrorLocation As String
-        Dim z As Integer
         Dim NNodes As Integer
         Dim NMaxNodes As Integer
         Dim i As Integer
@@ -161,7 +160,6 @@ Partial Module modGeneralModeling
             For nSampleCounter = 1 To alNumberofNewSamples
 
                 'Identify the qualifying, unselected grid node that is farthest (in 3D space) away from existing samples.
-                z = 0
                 ' Starts below any real distance so the first included candidate node always
                 ' becomes the current best.
                 DH2 = -1.0E+20
@@ -182,7 +180,7 @@ Partial Module modGeneralModeling
                         "Adaptive fill")
 
                     ' Layers with Interpolate False are skipped whole, so none of their nodes can
-                    ' be chosen and none of them advance z.
+                    ' be chosen.
                     If aclsGeospatialParameters.Layers(CStr(iLayerIndex)).Interpolate = True Then
 
                         dVerticalInterpolationPoint = aclsGeospatialParameters.Layers(CStr(iLayerIndex)).VerticalInterpolationPoint
@@ -197,16 +195,13 @@ Partial Module modGeneralModeling
 
                             For iX = 1 To nNumberOfColumns
 
-                                z = z + 1
+                                ' Flat node index over every layer, counting layer, then row,
+                                ' then column. For example, with 10 columns and 5 rows, layer
+                                ' 2, row 3, column 4 gives 1*50 + 2*10 + 4 = 74. It indexes
+                                ' bPossibleNewSample and bAreaIsIncluded alike.
+                                nQ = (iLayerIndex - 1) * nNumberOfColumns * nNumberOfRows + (iY - 1) * nNumberOfColumns + iX
 
-                                If bPossibleNewSample(z) Then
-                                    ' Flat node index over every layer, counting layer, then row,
-                                    ' then column. For example, with 10 columns and 5 rows, layer
-                                    ' 2, row 3, column 4 gives 1*50 + 2*10 + 4 = 74. It indexes
-                                    ' bAreaIsIncluded, while z indexes bPossibleNewSample and
-                                    ' advances only inside layers with Interpolate set.
-                                    nQ = (iLayerIndex - 1) * nNumberOfColumns * nNumberOfRows + (iY - 1) * nNumberOfColumns + iX
-
+                                If bPossibleNewSample(nQ) Then
                                     If bAreaIsIncluded(nQ) Then
                                         'adXx stores the all of the locations of the grid nodes so effectively here
                                         'we are building an array of points where at each point, qs is the qualifying distance
@@ -263,13 +258,11 @@ Partial Module modGeneralModeling
                                         If (DH2 < dh) Then
                                             DH2 = dh
                                             NNodes = 1 : ReDim anNodes(NNodes)
-                                            anNodes(1) = z
-                                        End If
-
-                                        If DH2 = dh Then
+                                            anNodes(1) = nQ
+                                        ElseIf DH2 = dh Then
                                             NNodes = NNodes + 1
                                             ReDim Preserve anNodes(NNodes)
-                                            anNodes(NNodes) = z
+                                            anNodes(NNodes) = nQ
 
                                         End If
 
