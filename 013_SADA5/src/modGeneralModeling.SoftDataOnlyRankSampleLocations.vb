@@ -134,7 +134,7 @@ Partial Module modGeneralModeling
 		ReDim adTheVerticalInterpolationPoints(alNumberofLayers)
 		
 		For lLayer = 1 To alNumberofLayers
-			adTheVerticalInterpolationPoints(lLayer) = acolLayers(CStr(lLayer)).VerticalInterpolationPoint
+			adTheVerticalInterpolationPoints(lLayer) = aclsGeospatialParameters.Layers(CStr(lLayer)).VerticalInterpolationPoint
 		Next lLayer
 		
 		
@@ -144,8 +144,12 @@ Partial Module modGeneralModeling
 		' x 20 rows x 3 layers gives indexes 1 to 600.
 		ReDim abIncludeBlock(alNumberOfColumns * alNumberOfRows * alNumberofLayers)
 			
-		DetermineBlockInclusion(aclsGeospatialParameters.GridDefinition, abIncludeBlock, acolLayers, aclsErrorReport, False)
+		DetermineBlockInclusion(aclsGeospatialParameters.GridDefinition, abIncludeBlock, aclsGeospatialParameters.Layers, aclsErrorReport, False)
 		If aclsErrorReport.ErrorID <> 0 Then
+			If Not afrmTheProgress Is Nothing Then
+				afrmTheProgress.UnloadTheForm()
+				afrmTheProgress = Nothing
+			End If
 			Exit Sub
 		End If
 					
@@ -188,6 +192,7 @@ Partial Module modGeneralModeling
 				' Starting far below any real estimate lets the first valid node set the maximum.
 				dThreshold = -1.0E+20
 				lCounter1 = 0
+				lNumberOfTiedNodes = 0
 				' Column varies fastest, then row, then layer. That matches the linear index used
 				' by the other arrays: index = (layer-1)*rows*cols + (row-1)*cols + col. With 4
 				' columns and 3 rows, layer 2, row 1, column 2 gives 14.
@@ -219,6 +224,10 @@ Partial Module modGeneralModeling
 					Next lRow
 				Next lLayer
 								
+				
+				If lNumberOfTiedNodes = 0 Then
+					Exit For
+				End If
 				
 				' Adding lSampleCounter to the seed gives each pick its own seed, while a repeated
 				' run with the same seed repeats the picks. The soft data placed so far is passed
@@ -525,6 +534,11 @@ ErrorHandler:
 						MsgBox("There is no area of concern given the current decision criteria." & " No sampling would be required in this case.")
 						aclsErrorReport.ErrorID = aclsErrorReport.ErrorConstants.GeneralError
 						aclsErrorReport.ErrorDescription = "No sampling required."
+						If Not afrmTheProgress Is Nothing Then
+							afrmTheProgress.UnloadTheForm()
+							afrmTheProgress = Nothing
+						End If
+						Exit Sub
 					End If
 					
 		If lNumberOfUnknowns > 0 Then
