@@ -296,6 +296,8 @@ Partial Module modGeneralModeling
             ' same-layer neighbours a 2, and those become the seeds of pass 2.
             While aclsSampleDesignParameters.NumberOfSuccessfulNewSamples < aclsSampleDesignParameters.NumberOfNewSamples
 
+                lNewSampleCounter = aclsSampleDesignParameters.NumberOfSuccessfulNewSamples + 1
+
                 'Show the progress form
                 frmProgressZ.UpdateTheForm("Working on Sample " & lNewSampleCounter & " of " & _
                     aclsSampleDesignParameters.NumberOfNewSamples, lNewSampleCounter - 1, "Please wait...", _
@@ -439,6 +441,8 @@ Partial Module modGeneralModeling
                 '-------------------------------------------------------------------------------------------------------------------
                 While lNumberOfCondensedNodes > 0 And _
                   aclsSampleDesignParameters.NumberOfSuccessfulNewSamples < aclsSampleDesignParameters.NumberOfNewSamples
+
+                    lNewSampleCounter = aclsSampleDesignParameters.NumberOfSuccessfulNewSamples + 1
 
                     If lNumberOfCondensedNodes > 1 Then
 
@@ -598,8 +602,20 @@ Partial Module modGeneralModeling
                     End If
                 Next ll
 
+                ' The next pass can only reach further nodes if this pass marked a new ring.
+                If bSamplesAvailable Then
+                    bSamplesAvailable = False
+                    For ll = 1 To lTotalNumberOfGridNodes
+                        If aiLayerAtFirstSampleNodeViolatingSampleSpacingCriterion(ll) = _
+                            lWhileConditionEstablishmentCounter + 1 Then
+                            bSamplesAvailable = True
+                            Exit For
+                        End If
+                    Next ll
+                End If
 
-                ' Gives up only when no node qualifies and the target count is still unmet. The
+
+                ' Gives up when no node qualifies or the rings can grow no further, and the target count is still unmet. The
                 ' message reports how many locations were found before stopping.
                 If (bSamplesAvailable = False) And _
                    (aclsSampleDesignParameters.NumberOfSuccessfulNewSamples <> aclsSampleDesignParameters.NumberOfNewSamples) Then
