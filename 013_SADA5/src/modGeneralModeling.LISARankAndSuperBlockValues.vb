@@ -201,6 +201,7 @@ Public Sub CalculateLISARankSampleLocations(ByRef aclsResultDocumentation As cls
             Else
                 Call MsgBox("Found " & (lSample - 1) & " new samples. Could not locate any more samples.")
                 aclsGeospatialParameters.LISAModelChoice = lOriginalLISAModelChoice
+                aclsErrorReport.ErrorLocation = sOriginalErrorLocation
 
                 If Not frmProgress Is Nothing Then frmProgress.UnloadTheForm()
                 Exit Sub
@@ -259,6 +260,7 @@ Public Sub CalculateLISARankSampleLocations(ByRef aclsResultDocumentation As cls
                 ' the final pass. On the final pass the loop simply ends.
                 Call MsgBox("Given the conditions of the new sampling scheme, " & "there are no more qualifying grid points available to use as new sample locations. " & "There have been " & alNumberofSuccessfulNewSamples & " sample location(s) identified.")
                 aclsGeospatialParameters.LISAModelChoice = lOriginalLISAModelChoice
+                aclsErrorReport.ErrorLocation = sOriginalErrorLocation
 
                 If Not frmProgress Is Nothing Then frmProgress.UnloadTheForm()
                 Exit Sub
@@ -268,6 +270,7 @@ Public Sub CalculateLISARankSampleLocations(ByRef aclsResultDocumentation As cls
     Else
         Call MsgBox("Given the conditions of the new sampling scheme, " & "there are no qualifying grid points available to use as new sample locations.")
         aclsGeospatialParameters.LISAModelChoice = lOriginalLISAModelChoice
+        aclsErrorReport.ErrorLocation = sOriginalErrorLocation
 
         If Not frmProgress Is Nothing Then frmProgress.UnloadTheForm()
         Exit Sub
@@ -465,6 +468,7 @@ Public Sub CalculateInverseDistanceValues(ByRef abThreeDimensional As Boolean, B
     GoTo Exit_Procedure
 
 ErrorHandler:
+    Call FileClose(1)
     aclsErrorReport.ErrorDescription = Err.Description
     aclsErrorReport.ErrorID = Err.Number
 Exit_Procedure:
