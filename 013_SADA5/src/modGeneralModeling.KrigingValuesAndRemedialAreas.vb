@@ -194,6 +194,7 @@ ErrorHandler:
 ErrorHandler:
         aclsErrorReport.ErrorDescription = Err.Description
         aclsErrorReport.ErrorID = Err.Number
+        FileClose(1)
     End Sub
 
 
@@ -534,12 +535,6 @@ ErrorHandler:
                 aclsMapResults.AlternateFinalMapValues(iLoop) = 0
             End If
         Next iLoop
-
-        FileOpen(1, "c:\colorsfor100x100.csv", OpenMode.Output)
-        For iLoop = 1 To aclsMapResults.FinalMapValues.GetUpperBound(0)
-            PrintLine(1, aclsMapResults.AlternateFinalMapValues(iLoop))
-        Next iLoop
-        FileClose(1)
 
     End Sub
     Public Sub DetermineOverBurdenAndContaminantedVolumes(ByRef aclsRemedialDesign As clsRemedialDesign, ByRef adEstimates() As Double, ByRef abIncludeBlock() As Boolean, ByRef aclsSADAContants As clsSADAConstants)
