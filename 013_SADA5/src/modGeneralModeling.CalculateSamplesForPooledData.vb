@@ -243,11 +243,13 @@ Partial Module modGeneralModeling
                 ReDim Preserve adSimulatedX(alNumberOfSimulatedSamples + alNumberOfNewLocations)
                 ReDim Preserve adSimulatedY(alNumberOfSimulatedSamples + alNumberOfNewLocations)
                 ReDim Preserve adSimulatedZ(alNumberOfSimulatedSamples + alNumberOfNewLocations)
+                ReDim Preserve adSimulatedValues(alNumberOfSimulatedSamples + alNumberOfNewLocations)
 
                 For i = 1 To alNumberOfNewLocations
                     adSimulatedX(alNumberOfSimulatedSamples + i) = adNewSampleX(i)
                     adSimulatedY(alNumberOfSimulatedSamples + i) = adNewSampleY(i)
                     adSimulatedZ(alNumberOfSimulatedSamples + i) = adNewSampleZ(i)
+                    adSimulatedValues(alNumberOfSimulatedSamples + i) = adNewSampleValues(i)
 
                     adNewX(alTotalNumberOfNewLocations + i) = adNewSampleX(i)
                     adNewY(alTotalNumberOfNewLocations + i) = adNewSampleY(i)
@@ -337,6 +339,7 @@ Partial Module modGeneralModeling
                         If Not (afrmSampleProgress Is Nothing) Then
                             afrmSampleProgress.UnloadTheForm()
                         End If
+                        aclsErrorReport.ErrorLocation = sPreviousErrorLocation
                         Exit Sub
                     End If
                 End If
