@@ -268,6 +268,7 @@ Partial Module modGeneralModeling
                         If Not afrmProgress1 Is Nothing Then
                             afrmProgress1.UnloadTheForm()
                         End If
+                        aclsErrorReport.ErrorLocation = strLocationHolder
                         Exit Sub
 
                     End If
