@@ -131,7 +131,7 @@ Partial Module modGeneralModeling
         abOk = True
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - msROUTINE_NAME.Length - 1)
 
         Exit Sub
 ' The error path is not shortened here, so the report still points at this routine.
@@ -206,7 +206,7 @@ ErrorHandler:
         End If
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
 
         Exit Sub
 ErrorHandler:
@@ -265,7 +265,7 @@ ErrorHandler:
         Call aclsMARSSIMSampleDesign.RetrieveSampleDesign(alNumberofNewSamples, adNewX, adNewY, adNewZ, lRandomSampleIsValid)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
 
         Exit Sub
 ErrorHandler:
@@ -340,7 +340,7 @@ ErrorHandler:
         Call aclsResultDocumentation.AddSummaryOutcome(aclsRemedialDesign.NumberOfPOintsExceedingScreen & " points exceeded a ratio of one.", True)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
 
         Exit Sub
 ErrorHandler:
@@ -402,7 +402,7 @@ ErrorHandler:
         Call aclsResultDocumentation.AddSummaryOutcome(aclsRemedialDesign.NumberOfPOintsExceedingScreen & " points exceeded the decision criteria.", True)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
 
         Exit Sub
 ErrorHandler:
