@@ -549,6 +549,7 @@ Partial Module modGeneralModeling
             MsgBox("Error calculating statistics. No data available.")
             Exit Sub
         End If
+        On Error GoTo 0
         Dim oStatistics As FSERAv5.Statistics
         oStatistics = New FSERAv5.StatisticsClass
 
