@@ -81,8 +81,8 @@ Partial Module modGeneralModeling
 
         Dim sRoutineName As String
 
-        sRoutineName = aclsErrorReport.ErrorLocation & "\" & "DevelopSumOfFractionsMap"
-        aclsErrorReport.ErrorLocation = sRoutineName
+        sRoutineName = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = sRoutineName & "\" & "DevelopSumOfFractionsMap"
 
         aclsResultDocumentation.Clear()
 
