@@ -120,6 +120,7 @@ Partial Module modGeneralModeling
                 End If
             End If
             acsnResultAdded.PopulateModelResultWithBasicParameters(aclsDataQueryTools.SADAFile, 5, aclsGeospatialParameters.GridDefinition, "TemporarySimulation", acolLayerDesigns, alChemicalID, aclsErrorReport)
+            If aclsErrorReport.ErrorID <> 0 Then GoTo ErrorHandler
             afrmAdvancedProgress.SetFourthBarInformation(True, "Managing simulations....", 0, 5, 2)
             System.Windows.Forms.Application.DoEvents()
             If afrmAdvancedProgress.UserCanceled Then GoTo UserCanceled
@@ -141,6 +142,7 @@ Partial Module modGeneralModeling
             ' Only the first simulation fills FinalMapValues. The other realizations stay with the
             ' stored result.
             Call acsnResultAdded.RetrieveASimulationResult(aclsDataQueryTools.SADAFile, 1, aclsResultDocumentation.MapResult.FinalMapValues, aclsErrorReport)
+            If aclsErrorReport.ErrorID <> 0 Then GoTo ErrorHandler
             afrmAdvancedProgress.SetFourthBarInformation(True, "Managing simulations....", 0, 5, 5)
             System.Windows.Forms.Application.DoEvents()
             If afrmAdvancedProgress.UserCanceled Then GoTo UserCanceled
@@ -157,6 +159,7 @@ Partial Module modGeneralModeling
             afrmAdvancedProgress.SetFourthBarInformation(True, "Recalling first simulation result", 0, 2, 1)
 
             aclsStoredModelResults.SimulationResults.Item(aclsGeospatialParameters.StoredSimulationResultName).RetrieveASimulationResult(aclsDataQueryTools.SADAFile, 1, aclsResultDocumentation.MapResult.FinalMapValues, aclsErrorReport)
+            If aclsErrorReport.ErrorID <> 0 Then GoTo ErrorHandler
             aclsStoredModelResults.SimulationResults.SetCurrentSimulationResults(aclsGeospatialParameters.StoredSimulationResultName)
 
             afrmAdvancedProgress.SetFourthBarInformation(True, "Recalling first simulation result", 0, 2, 2)
