@@ -89,6 +89,7 @@ Partial Module modGeneralModeling
                                             ldRNDXCoords, ldRNDYCoords, lldRNDXCoords, lldRNDYCoords, _
                                             ldRNDXCoords, maData.Easting, maData.Northing, maData.Depth, _
                                             maData.Include, aclsResultDocumentation.MapResult.PointValues, aclsErrorReport, alChemicalId, afrmProgress)
+        If aclsErrorReport.ErrorID <> 0 Then Exit Sub
 
         aclsCrossValidationInformation.CalculateErrorSummaries(aclsResultDocumentation.MapResult.PointValues)
         aclsResultDocumentation.AddCrossValidationToSummary(aclsCrossValidationInformation)
@@ -235,6 +236,8 @@ ErrorHandler:
 
                 Call PerformAnyNecessaryTransformsOnTheData(alCutoffCounter, aclsVariographyCutoff.Cutoff, ldIncludedPrimaryValues, _
                                             ldExtraValue, mclsSADAConstants, aclsErrorReport)
+
+                If aclsErrorReport.ThereAreErrors Then Exit Sub
 
                 ' WHEN PRIMARY AND SECONDARY ARE THE SAME VARIABLE, THE PRIMARY SET IS PASSED AS
                 ' BOTH HALVES. THE LAST FLAG BEFORE THE ERROR REPORT IS FALSE HERE AND TRUE FOR
@@ -463,8 +466,13 @@ ErrorHandler:
             If ReadVarioFitOUT(aclsCutoff, adMissingVal, aclsSADAConstants) Then Exit Sub
         End If
 ErrorHandler:
-        aclsErrorReport.ErrorDescription = Err.Description
-        aclsErrorReport.ErrorID = Err.Number
+        If Err.Number <> 0 Then
+            aclsErrorReport.ErrorDescription = Err.Description
+            aclsErrorReport.ErrorID = Err.Number
+        Else
+            aclsErrorReport.ErrorDescription = "The variogram autofit could not be completed."
+            aclsErrorReport.ErrorID = aclsErrorReport.ErrorConstants.GeneralError
+        End If
         MsgBox(aclsErrorReport.ErrorDescription)
         FileClose(1)
     End Sub
