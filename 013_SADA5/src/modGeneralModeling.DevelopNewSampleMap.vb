@@ -720,8 +720,8 @@ Partial Module modGeneralModeling
         SetEstimatedValuesArray(aclsResultDocumentation.MapResult.FinalMapValues, alDataType, alDataSubType, aclsNewSampleDesignParameters.NewSampleDesignID, aclsInformationSet.UserDefinedModel, aclsInformationSet.SimpleSpatialModelResult, aclsSADAConstants)
 
 
-        ' The same extended location is stored again at the end of a successful run.
-        aclsErrorReport.ErrorLocation = asCurrentWorkingDirectory
+        ' The caller's original location is restored at the end of a successful run.
+        aclsErrorReport.ErrorLocation = VB.Left(asCurrentWorkingDirectory, Len(asCurrentWorkingDirectory) - Len("\DevelopNewSampleMap"))
 
         Exit Sub
 
