@@ -39,8 +39,8 @@ Partial Module modGeneralModeling
         On Error GoTo ErrorHandler
         ' Each routine appends its name to the error location so the handler reports the full call
         ' path.
-        localName = aclsErrorReport.ErrorLocation & "\" & "DevelopProbabilityMap"
-        aclsErrorReport.ErrorLocation = localName
+        localName = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = localName & "\" & "DevelopProbabilityMap"
         theSandAData = aclsInformationSet.StandardSampledData
         l = 9
         aclsResultDocumentation.Clear()
@@ -120,10 +120,10 @@ Partial Module modGeneralModeling
                                 Else
                                     ' With zero variance the estimate is compared directly with
                                     ' the decision goal. If the estimate equals the goal exactly,
-                                    ' neither branch runs and Prob keeps the value from the
-                                    ' previous cell.
+                                    ' it does not exceed the goal and Prob is 0, as for the
+                                    ' sample points below.
                                     If NormalResult(l) > theDecision Then Prob = 1
-                                    If NormalResult(l) < theDecision Then Prob = 0
+                                    If NormalResult(l) <= theDecision Then Prob = 0
                                 End If
                             End If
                             If abLogTransformed Then
@@ -138,7 +138,7 @@ Partial Module modGeneralModeling
                                     Prob = 1 - NormalProbability
                                 Else
                                     If NormalResult(l) > theDecision Then Prob = 1
-                                    If NormalResult(l) < theDecision Then Prob = 0
+                                    If NormalResult(l) <= theDecision Then Prob = 0
                                 End If
                             End If
                         End If
@@ -150,7 +150,7 @@ Partial Module modGeneralModeling
                                 Prob = 1 - NormalProbability
                             Else
                                 If NormalResult(l) > theDecision Then Prob = 1
-                                If NormalResult(l) < theDecision Then Prob = 0
+                                If NormalResult(l) <= theDecision Then Prob = 0
                             End If
                         End If
                         ' Under scheme 4 the interpolated value is stored as the probability
@@ -205,8 +205,8 @@ ErrorHandler:
         Dim l As Integer
         Dim localName As String
         On Error GoTo ErrorHandler
-        localName = aclsErrorReport.ErrorLocation & "\" & "DevelopAUserDefinedModelPlot"
-        aclsErrorReport.ErrorLocation = localName
+        localName = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = localName & "\" & "DevelopAUserDefinedModelPlot"
         theSandAData = aclsInformationSet.StandardSampledData
         l = 8
 
@@ -286,8 +286,8 @@ ErrorHandler:
         Dim l As Integer
         Dim localName As String
         On Error GoTo ErrorHandler
-        localName = aclsErrorReport.ErrorLocation & "\" & "DevelopAImportedModel"
-        aclsErrorReport.ErrorLocation = localName
+        localName = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = localName & "\" & "DevelopAImportedModel"
         l = 8
 
         aStatusBar.Panels(0).Text = "Calculating . . ."
