@@ -269,6 +269,10 @@ DevelopAnalyteAndCoAnalyteData_ErrorHandler:
         aclsGeospatialParameters.BivariateAssessment.SpearmanCoefficientForCoAnalyteUnderAssessment = clsSADAConstants.MissingParameterValue
         aclsGeospatialParameters.BivariateAssessment.PearsonR = clsSADAConstants.MissingParameterValue
         aclsGeospatialParameters.BivariateAssessment.KendallTau = clsSADAConstants.MissingParameterValue
+        If clsErrorReport.ErrorID = 0 Then
+            clsErrorReport.ErrorID = Err.Number
+            clsErrorReport.ErrorDescription = Err.Description
+        End If
 
 
         ' The caller's report is replaced by a clone of the local one, so the caller sees the
@@ -340,9 +344,9 @@ DevelopAnalyteAndCoAnalyteData_ErrorHandler:
         'Set the name of this function so that we can track what called an error.
         Dim sLocalErrorLocation As String
         ' Appends this routine to the error location so a report shows the call path. On success
-        ' the same path is written back before exit.
-        sLocalErrorLocation = aclsErrorReport.ErrorLocation & "\DevelopTotalPointRiskMap"
-        aclsErrorReport.ErrorLocation = sLocalErrorLocation
+        ' the caller's location is written back before exit.
+        sLocalErrorLocation = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = sLocalErrorLocation & "\DevelopTotalPointRiskMap"
 
         ' Stays False on every early exit; only the end of the normal path sets it to True.
         abOk = False
@@ -509,7 +513,10 @@ DevelopTotalPointRiskMap_ErrorHandler:
         Exit Sub
 
 MergeXYZLocationsWithGriddedDataSetNodeLocations_ErrorHandler:
-
+        If clsErrorReport.ErrorID = 0 Then
+            clsErrorReport.ErrorID = Err.Number
+            clsErrorReport.ErrorDescription = Err.Description
+        End If
 
         ' The local report is cloned back into the caller's report before the message is shown.
         aclsErrorReport = clsErrorReport.Clone()
