@@ -18,8 +18,8 @@ Partial Module modGeneralModeling
 
         ' The procedure name is appended to the error location trail. It is restored only on
         ' success; the benchmark failure branch clears it instead.
-        sErrorString = aclsErrorReport.ErrorLocation & "\" & csThisProcedure
-        aclsErrorReport.ErrorLocation = sErrorString
+        sErrorString = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = sErrorString & "\" & csThisProcedure
         ' Failure is reported up front, so any path that leaves before the success assignment
         ' returns abOk False.
         abOk = False
