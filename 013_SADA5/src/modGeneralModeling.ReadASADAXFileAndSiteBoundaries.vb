@@ -291,6 +291,9 @@ Partial Module modGeneralModeling
 ErrHand:
         MsgBox("Autotransfer Error: An error (" & Err.Description & ") occured during data transfer.")
         abOk = False
+        If lnFileNumber <> 0 Then
+            FileClose(lnFileNumber)
+        End If
     End Sub
     ''' <summary>
     ''' Hard snap makes the boundary exactly the information set's extent. Soft snap only ever
@@ -423,9 +426,7 @@ ErrHand:
             If aclsUserDefinedSiteBoundaries.EastingMinimum = 0 Then
                 aclsUserDefinedSiteBoundaries.EastingMinimum = -1
                 aclsUserDefinedSiteBoundaries.EastingMaximum = 1
-            End If
-
-            If aclsUserDefinedSiteBoundaries.EastingMinimum < 0 Then
+            ElseIf aclsUserDefinedSiteBoundaries.EastingMinimum < 0 Then
                 ' For a negative value m this gives 1.5m to m/2, a window centered on m: -100
                 ' becomes -150 to -50.
                 aclsUserDefinedSiteBoundaries.EastingMinimum = aclsUserDefinedSiteBoundaries.EastingMinimum + aclsUserDefinedSiteBoundaries.EastingMinimum / 2
@@ -445,9 +446,7 @@ ErrHand:
             If aclsUserDefinedSiteBoundaries.NorthingMinimum = 0 Then
                 aclsUserDefinedSiteBoundaries.NorthingMinimum = -1
                 aclsUserDefinedSiteBoundaries.NorthingMaximum = 1
-            End If
-
-            If aclsUserDefinedSiteBoundaries.NorthingMinimum < 0 Then
+            ElseIf aclsUserDefinedSiteBoundaries.NorthingMinimum < 0 Then
                 ' Same rule as the easting: -100 becomes -150 to -50.
                 aclsUserDefinedSiteBoundaries.NorthingMinimum = aclsUserDefinedSiteBoundaries.NorthingMinimum + aclsUserDefinedSiteBoundaries.NorthingMinimum / 2
                 aclsUserDefinedSiteBoundaries.NorthingMaximum = aclsUserDefinedSiteBoundaries.NorthingMaximum - (aclsUserDefinedSiteBoundaries.NorthingMaximum / 2)
