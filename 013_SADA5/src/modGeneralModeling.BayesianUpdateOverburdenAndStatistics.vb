@@ -15,9 +15,8 @@ Partial Module modGeneralModeling
         '
         Dim lnOKLayer, lnOKRow, lnOKCol, lnSpatialIndex As Integer
         Dim lclsSADAConstants As New clsSADAConstants
-        ' From here errors are skipped: a failing statement leaves its target unchanged and the
-        ' routine continues.
-        On Error Resume Next
+        ' From here errors are not trapped: a failing statement raises the error to the caller.
+        On Error GoTo 0
         Dim lnProb, lnAlpha, lnBeta As Double
         Dim SkHatv As Double
         Dim lnArrayIndex As Integer
