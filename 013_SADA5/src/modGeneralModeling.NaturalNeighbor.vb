@@ -272,7 +272,7 @@ Partial Module modGeneralModeling
 		'CHECK FOR UNESTIMATED GRIDDED VALUES
 		'UPDATE THE MESSAGING AND PROGRESS DISPLAY
 		afrmProgressForm_UsesBar2And3.SetThirdBarInformation(True, "Checking for unestimated values...", 0, 2, 1, False, False, False, False)
-		CheckForUnestimatedValues(adWeights, abIncludedBlocks, abReportUnestimatedValues, lbOK, alNumberOfUnestimatedValues)
+		CheckForUnestimatedValues(adNaturalNeighborEstimates, abIncludedBlocks, abReportUnestimatedValues, lbOK, alNumberOfUnestimatedValues)
 		If Not aobjStatusBar Is Nothing Then
 			afrmProgressForm_UsesBar2And3.SetThirdBarInformation(True, "Finished.", 0, 2, 2, False, False, False, False)
 			aobjStatusBar.Panels(0).Text = "Calculations finished."
@@ -297,7 +297,7 @@ L2:
 		' Full X blocks plus the X remainder for each full row of superblocks, then the Y
 		' remainder row across full X blocks, plus one corner block when both remainders are
 		' nonzero.
-		CalculateTotalNumberOfSuperBlocks = alNumberOfYSuperblocks * (alNumberOfXSuperblocks + alNumberOfPartialXBlocks) + alNumberOfPartialYBlocks * alNumberOfXSuperblocks
+		CalculateTotalNumberOfSuperBlocks = alNumberOfYSuperblocks * (alNumberOfXSuperblocks + IIf(alNumberOfPartialXBlocks > 0, 1, 0)) + IIf(alNumberOfPartialYBlocks > 0, 1, 0) * alNumberOfXSuperblocks
 		If alNumberOfPartialXBlocks > 0 And alNumberOfPartialYBlocks > 0 Then
 			CalculateTotalNumberOfSuperBlocks = CalculateTotalNumberOfSuperBlocks + 1
 		End If
@@ -407,13 +407,16 @@ L2:
 L0:
 		aclsErrorReport.ErrorDescription = VB.Err.Description
 		aclsErrorReport.ErrorID = VB.Err.Number
+		FileSystem.FileClose(1)
 		Exit Sub
 L1:
 		' Error 62 is input past end of file. The file is closed and the sub ends without setting
 		' ErrorID, so cells not yet read keep -1.0E+20.
-		If VB.Err.Number = 62 Then
-			FileSystem.FileClose(1)
+		If VB.Err.Number <> 62 Then
+			aclsErrorReport.ErrorDescription = VB.Err.Description
+			aclsErrorReport.ErrorID = VB.Err.Number
 		End If
+		FileSystem.FileClose(1)
 	End Sub
 	Public Sub CalculateNaturalNeighborValueAtASpecificSetOfPoints(ByRef adConditioningDataValues() As Double, ByRef adConditioningDataEastings() As Double, ByRef adConditioningDataNorthings() As Double, ByRef adConditioningDataDepths() As Double, ByRef abThreeDimensional As Boolean, ByRef aclsSiteBoundaries As clsDataSpatialExtent, ByRef adX() As Double, ByRef adY() As Double, ByRef adInterpolatedResults() As Double, ByRef abOk As Boolean, ByRef aclsErrorReport As clsErrorReport, ByRef aclsSADAConstants As clsSADAConstants)
 		'This subroutine creates the values for the interpolated grid.
@@ -484,11 +487,10 @@ L1:
 L0:
 		aclsErrorReport.ErrorDescription = VB.Err.Description
 		aclsErrorReport.ErrorID = VB.Err.Number
+		FileSystem.FileClose(1)
 		Exit Sub
 L1:
-		If VB.Err.Number = 62 Then
-			FileSystem.FileClose(1)
-		End If
+		FileSystem.FileClose(1)
 		aclsErrorReport.ErrorDescription = VB.Err.Description
 		aclsErrorReport.ErrorID = VB.Err.Number
 	End Sub
