@@ -83,6 +83,8 @@ ErrorHandler:
         aclsErrorReport.ErrorDescription = Err.Description
         aclsErrorReport.ErrorID = Err.Number
 
+        FileClose(1)
+
     End Sub
     Public Sub RetrieveDecisionCriteria(ByRef adbSADAFile As DAO.Database, ByRef aclsRiskParameters As clsRiskParameters, ByRef alChemicalID As Integer, ByRef alNumberOfMediaContaminants As Integer, ByRef alMediaTypeContaminantArray(,) As Integer, ByRef aclsMediaData As clsMediaData, ByRef aclsRemedialDesign As clsRemedialDesign, ByRef alNumberOfContaminants As Integer, ByRef abContaminantIsIncluded() As Boolean, ByRef abContaminantIsRegisteredForCurrentAnalysis() As Boolean, ByRef alAnalysisIndexes() As Integer, ByRef asContaminantNames() As String, ByRef aclsAnalysisTypes As clsAnalysisTypes, ByRef aclsEcologicalRiskParameters As clsEcologicalRiskParameters, ByRef aclsErrorReport As clsErrorReport, ByRef aclsMARSSIMClass As clsMARSSIMSampleDesign, ByRef abReportGoalInMessageBox As Boolean, ByRef acolLayers As colLayer, ByRef aclsResultDocumentation As clsResultDocumentation)
 
