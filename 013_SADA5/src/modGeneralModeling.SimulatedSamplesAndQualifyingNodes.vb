@@ -157,10 +157,24 @@ Partial Module modGeneralModeling
                     End If
 
                     ' Scheme 5 skips estimation and takes the stored map value as it is, sentinels
-                    ' included. The array is cut back to one entry.
+                    ' included. A core takes the value of each included layer; a single point cuts
+                    ' the array back to one entry.
                     If aclsGeospatialParameters.ChosenInterpolationScheme = 5 Then
-                        ReDim dVerticalPortionOfEstimateOfAverage(1)
-                        dVerticalPortionOfEstimateOfAverage(1) = adLastSimulatedMap(lCurrentZLocationNodeIndex)
+                        If abCoreSample Then
+                            lBlockIndexer = 0
+                            For lCounter = 1 To aclsGeospatialParameters.Layers.Count
+                                If aclsGeospatialParameters.Layers.Item(lCounter).Interpolate Then
+                                    lLayerBlock = ((lCounter - 1) * aclsGeospatialParameters.GridDefinition.NumberOfX * aclsGeospatialParameters.GridDefinition.NumberOfY + ((alWinningYLocation - 1) * aclsGeospatialParameters.GridDefinition.NumberOfX) + alWinningXLocation)
+                                    If abIncludeBlock(lLayerBlock) Then
+                                        lBlockIndexer = lBlockIndexer + 1
+                                        dVerticalPortionOfEstimateOfAverage(lBlockIndexer) = adLastSimulatedMap(lLayerBlock)
+                                    End If
+                                End If
+                            Next lCounter
+                        Else
+                            ReDim dVerticalPortionOfEstimateOfAverage(1)
+                            dVerticalPortionOfEstimateOfAverage(1) = adLastSimulatedMap(lCurrentZLocationNodeIndex)
+                        End If
                     Else
                         ProduceRawContourMap(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, colLocalLayers, adCurrentSampleData, adCurrentSampleX, adCurrentSampleY, adCurrentSampleZ, acolVariographySets, abLogTransformed, abThreeDimensional, 1, 1, abSetupDataFile, dVerticalPortionOfEstimateOfAverage, dVerticalPortionOfEstimateOfInverseVariance, False, 0, 0, dEstimate, dTemporaryResults, bCoreSampleCurrentlyBeingSimulated, False, aclsErrorReport, alChemicalID, afrmProgressForm, False, Nothing, 0)
                         ' Returning here leaves alNumberOfSuccessfulCoreSamples and the new-sample
@@ -451,6 +465,10 @@ Partial Module modGeneralModeling
 
 ErrHandler:
         alErrorID = Err.Number
+        On Error GoTo -1
+        On Error Resume Next
+        If Not tblResults Is Nothing Then tblResults.Close()
+        Err.Clear()
         Exit Sub
 
     End Sub
@@ -589,8 +607,8 @@ ErrHandler:
                 For j = 1 To lNumJ
                     For i = 1 To lNumI
                         lCurrentNumberOfQualifyingSampleNodes = lCurrentNumberOfQualifyingSampleNodes + 1
+                        If abNonConditionalQualification Or abQualifiedSample(lCurrentNumberOfQualifyingSampleNodes) Then alNumberOfQualifyingSampleNodes = alNumberOfQualifyingSampleNodes - 1
                         abQualifiedSample(lCurrentNumberOfQualifyingSampleNodes) = False
-                        alNumberOfQualifyingSampleNodes = alNumberOfQualifyingSampleNodes - 1
                     Next i
                 Next j
             End If
@@ -667,11 +685,13 @@ ErrHandler:
                                 If dXUpLeft = adNewX(lChksum) And dYUpLeft = adNewY(lChksum) Then
                                     abQualifiedSample(iZIndex) = False
                                     alCurrentNumberOfQualifyingSampleNodes = alCurrentNumberOfQualifyingSampleNodes - 1
+                                    Exit For
                                 Else
                                     If abMinimumSeparationDistanceCriteria Then
                                         If ((dXUpLeft - adNewX(lChksum)) ^ 2 + (dYUpLeft - adNewY(lChksum)) ^ 2) ^ 0.5 < adMinimumSeparationDistance Then
                                             abQualifiedSample(iZIndex) = False
                                             alCurrentNumberOfQualifyingSampleNodes = alCurrentNumberOfQualifyingSampleNodes - 1
+                                            Exit For
                                         End If
                                     End If
                                 End If
