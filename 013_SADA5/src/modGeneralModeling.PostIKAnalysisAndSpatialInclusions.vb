@@ -234,6 +234,10 @@ ExitError:
 
         ' This also catches runtime errors. The caller's report object is replaced by a clone of
         ' the local report before the message is shown.
+        If Err.Number <> 0 Then
+            lclsErrorReport.ErrorDescription = Err.Description
+            lclsErrorReport.ErrorID = Err.Number
+        End If
         aclsErrorReport = lclsErrorReport.Clone
         aclsErrorReport.DisplayErrorMessage()
         Exit Sub
@@ -569,6 +573,9 @@ ErrorHandler:
 
         'Apply Inclusion Rules:
         Call DetermineDataInclusion(adPooledX, adPooledY, adPooledZ, abIncludePooledPoint, acolLayers, aclsDataQueryTools.MediaData.MediaId, lclsErrorReport, False)
+        If lclsErrorReport.ErrorID <> 0 Then
+            GoTo CleanUpAndExit
+        End If
         ' This must run after DetermineDataInclusion, which overwrites abIncludePooledPoint. A
         ' point that matched no sample with a risk for any contaminant is excluded even when it
         ' lies inside the layers.
