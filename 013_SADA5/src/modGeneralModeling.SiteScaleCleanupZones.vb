@@ -323,7 +323,7 @@ Partial Module modGeneralModeling
                 For liRowLoop = 1 To aclsGeospatialParameters.GridDefinition.NumberOfY
                     For liColumnLoop = 1 To aclsGeospatialParameters.GridDefinition.NumberOfX
                         liSingleArrayBlockLocationID = aclsGeospatialParameters.GridDefinition.BlockLocationInSingleArrayGivenRowAndColumnID(alLayersToIncludeInDesign(liLayerCount), liRowLoop, liColumnLoop)
-                        If abIncludeKrig(liSingleArrayBlockLocationID) And adKrigEstimate(liSingleArrayBlockLocationID) <> -1.0E+20 Then
+                        If acolLayers(CStr(alLayersToIncludeInDesign(liLayerCount))).Interpolate And abIncludeKrig(liSingleArrayBlockLocationID) And adKrigEstimate(liSingleArrayBlockLocationID) <> -1.0E+20 Then
                             liBlockCount = liBlockCount + 1
                             ldSortedInterpolationArray(liBlockCount) = adKrigEstimate(liSingleArrayBlockLocationID)
                             ldSortedPostRemediationArray(liBlockCount) = adPostRemediationBlockValues(liSingleArrayBlockLocationID)
@@ -395,6 +395,7 @@ Partial Module modGeneralModeling
                         End If
                         Exit Sub
                     End If
+                    ldLowestDecisionGoal = ldTempDecisionGoal
                 End If
 
                 ' With goal 10, lower 2 and upper 3: an average of 7 gives 3, 9 gives 4, 12 gives
@@ -561,10 +562,10 @@ Partial Module modGeneralModeling
                 ' here restores the volume-weighted average.
                 adSiteScaleAverages(liInListLoop) = adSiteScaleAverages(liInListLoop) * aclsGridDefinition.XSize * aclsGridDefinition.YSize
                 If liInListLoop < liBlockCount + 1 Then
-                    ' When the average falls below adPostRemediationBlockValues at the same index,
-                    ' it is raised to that value and the volume does not grow for this step.
-                    If adSiteScaleAverages(liInListLoop) < adPostRemediationBlockValues(liInListLoop) Then
-                        adSiteScaleAverages(liInListLoop) = adPostRemediationBlockValues(liInListLoop)
+                    ' When the average falls below the post-remediation value at the same sorted
+                    ' position, it is raised to that value and the volume does not grow for this step.
+                    If adSiteScaleAverages(liInListLoop) < ldPostRemediationTempArray(liInListLoop) Then
+                        adSiteScaleAverages(liInListLoop) = ldPostRemediationTempArray(liInListLoop)
                         If liInListLoop = 1 Then
                             adSiteScaleVolumes(liInListLoop) = 0
                         Else
@@ -574,7 +575,7 @@ Partial Module modGeneralModeling
                         If liInListLoop = 1 Then
                             adSiteScaleVolumes(liInListLoop) = 0
                         Else
-                            adSiteScaleVolumes(liInListLoop) = adSiteScaleVolumes(liInListLoop - 1) + ldBlockVolumeTempArray(liInListLoop) * aclsGridDefinition.XSize * aclsGridDefinition.YSize
+                            adSiteScaleVolumes(liInListLoop) = adSiteScaleVolumes(liInListLoop - 1) + ldBlockVolumeTempArray(liInListLoop - 1) * aclsGridDefinition.XSize * aclsGridDefinition.YSize
                         End If
                     End If
                 Else
@@ -720,6 +721,7 @@ ErrorHandler:
                 DirectoryName = VB.CurDir & DirectoryName
 
             End If
+            lsFilename = DirectoryName & lsFilename
         End If
 
         Call Err.Clear()
