@@ -92,7 +92,7 @@ Partial Module modGeneralModeling
 		' Opening for Output empties any earlier contents. Error 55 (file already open) is
 		' tolerated; any other failure leaves the routine.
 		FileOpen(1, SADADirectoryLocation() & "\temp.dat", OpenMode.Output)
-		If Err.Number <> 0 And Err.Number <> 55 Then Exit Sub
+		If Err.Number <> 0 And Err.Number <> 55 Then GoTo ErrHnd
 		FileClose(1)
 		On Error GoTo ErrHnd
 		
