@@ -255,9 +255,11 @@ Partial Module modGeneralModeling
                     Call CalculateInverseDistanceValues(abThreeDimensional, llNumberOfBlocks, llCurrentNodeYValue, dblXLoc, dblYLoc, aclsGeospatialParameters, llNumberOfSuperBlocksInYDirection + 1, llNumberOfSuperBlocksInXDirection + 1, llSuperBlockSize, aclsGeospatialParameters.GridDefinition.NumberOfX, aclsGeospatialParameters.GridDefinition.NumberOfY, adInverseDistanceEstimates, aclsErrorReport)
 
                     System.Windows.Forms.Application.DoEvents()
-                    ' Only cancel is tested here. A nonzero ErrorID from the corner call ends the
-                    ' run at the next superblock check or at the check after the layer loop.
+                    ' Cancel is tested before ErrorID, as for the other superblocks.
                     If afrmProgressForm_UsesBar2and3.UserCanceled = True Then GoTo ERROR_Canceled
+                    If aclsErrorReport.ErrorID <> 0 Then
+                        Exit Sub
+                    End If
                 End If
 
                 lsTimeMessage = "Estimated Time Remaining: "
