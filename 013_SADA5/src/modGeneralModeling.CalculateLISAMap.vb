@@ -145,6 +145,7 @@ Partial Module modGeneralModeling
                 If frmProgressTemp.ProcessWasCanceled Then
                     frmProgressTemp.UnloadTheForm()
                     aclsErrorReport.ErrorID = -1
+                    Exit Sub
                 End If
 
                 ' Set the Interpolated Layer ID
@@ -312,6 +313,16 @@ Partial Module modGeneralModeling
                         aclsErrorReport.ErrorID = -1
                     End If
 
+                    If aclsErrorReport.ErrorID <> 0 Then
+
+                        If Not frmProgressTemp Is Nothing Then
+                            frmProgressTemp.UnloadTheForm()
+                        End If
+
+                        Exit Sub
+
+                    End If
+
                 End If
 
                 sTimeRemaining = "Estimated Time Remaining: " & TimeEstimator(dtStartTime, Now, lTotalNumberOfCells * lMaximumNumberOfPoints + lZIndex, lMaximumNumberOfPoints * lNumberOfInterpolatedLayers)
@@ -339,8 +350,7 @@ Partial Module modGeneralModeling
         ' bar.
         frmProgressTemp.UpdateTheForm(sPreviousTask, lOriginalProgress, "Layer " & aclsGeospatialParameters.Layers.Count & " of " & aclsGeospatialParameters.Layers.Count, lCounter - 1, "Percent Complete 100%", 100, sTimeRemaining)
 
-        ' The corner block sets ErrorID on cancel or error but has no exit of its own. After the
-        ' last layer, this check is what stops the unestimated-value pass.
+        ' A nonzero ErrorID here stops the unestimated-value pass.
         If aclsErrorReport.ErrorID <> 0 Then
 
             If Not frmProgressTemp Is Nothing Then
