@@ -258,13 +258,18 @@ Partial Module modGeneralModeling
                     'UPGRADE_WARNING: Couldn't resolve default property of object aclsGeospatialParameters. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                     CalculateLISAProductValues(adConditioningDataEastings, adConditioningDataNorthings, adConditioningDataDepths, adConditioningDataValues, iXBlockSize, iYBlockSize, dXBlockBegin, dYBlockBegin, aclsGeospatialParameters.GridDefinition.XSize, aclsGeospatialParameters.GridDefinition.YSize, aclsGeospatialParameters.LISAModelChoice, aclsGeospatialParameters.LISASearchRadius, aclsGeospatialParameters.Layers, iCurrentYBlock, iCurrentXBlock, lBlockSize, aclsGeospatialParameters.GridDefinition.NumberOfX, aclsGeospatialParameters.GridDefinition.NumberOfY, abIncludedBlocks, adContourValues, adLISAProductEstimates, aclsErrorReport, abOk)
 
-                    ' No ErrorID check follows the corner block. A cancel or error raised here is
-                    ' only seen after the next block of the following layer, or after the layer
-                    ' loop ends.
+                    ' An ErrorID check follows the corner block, as after every other block.
                     System.Windows.Forms.Application.DoEvents()
                     If frmProgress.ProcessWasCanceled = True Then
                         frmProgress.UnloadTheForm()
                         aclsErrorReport.ErrorID = -1
+                    End If
+
+                    If aclsErrorReport.ErrorID <> 0 Then
+                        If frmProgress IsNot Nothing Then
+                            frmProgress.UnloadTheForm()
+                        End If
+                        Exit Sub
                     End If
 
                 End If
