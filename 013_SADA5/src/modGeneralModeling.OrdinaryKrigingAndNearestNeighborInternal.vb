@@ -521,5 +521,6 @@ ErrorHandl:
         aclsErrorReport.ErrorID = Err.Number
         aclsErrorReport.ErrorLocation = aclsErrorReport.ErrorLocation & "\" & "Settingup"
         aclsErrorReport.ErrorDescription = "An error (" & Err.Description & ") occured while modeling."
+        FileClose(1)
     End Sub
 End Module
