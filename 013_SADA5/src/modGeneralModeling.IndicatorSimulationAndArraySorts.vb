@@ -256,7 +256,7 @@ UserCanceledProcedure:
             End If
         Else
             'Find the larger of the two values
-            If ldMinimumDistance > ldCandidateDistance Then
+            If ldCandidateDistance > ldMinimumDistance Then
                 alWinningYNodeLocation = alSecondYLocation
                 alWinningXNodeLocation = alSecondXLocation
                 alWinningZNodeLocation = alSecondZLocation
