@@ -327,6 +327,9 @@ ProcError:
         On Error Resume Next
         lTotLayers = UBound(adFirstArrayToSort)
         If Err.Number > 0 Then
+            If abShowProgressForm Then
+                frmSingleProgress_ResProgressWindow.UnloadTheForm()
+            End If
             abOk = False
             Exit Sub
         End If
@@ -415,6 +418,9 @@ ProcError:
 
 ProcError:
         abOk = False
+        If abShowProgressForm Then
+            frmSingleProgress_ResProgressWindow.UnloadTheForm()
+        End If
 
     End Sub
 
@@ -441,6 +447,7 @@ ProcError:
         On Error Resume Next
         lTotLayers = UBound(adFirstArrayToSort)
         If Err.Number > 0 Then
+            frmSingleProgress_ResProgressWindow.UnloadTheForm()
             abOk = False
             Exit Sub
         End If
@@ -517,6 +524,7 @@ ProcError:
         Exit Sub
 ProcError:
         abOk = False
+        frmSingleProgress_ResProgressWindow.UnloadTheForm()
 
     End Sub
 
@@ -709,7 +717,7 @@ ProcError:
             funcLinearInterpolationSolveForX = adFirstX
         ElseIf adSecondY = adFirstY Then
             ' Equal Y values are caught here so that a zero slope never reaches 1.0 / dSlope.
-            funcLinearInterpolationSolveForX = (adSecondY + adFirstY) / 2.0#
+            funcLinearInterpolationSolveForX = (adSecondX + adFirstX) / 2.0#
         Else
             dSlope = (adSecondY - adFirstY) / (adSecondX - adFirstX)
             ' Algebraically this is adSecondX + (adTheY - adSecondY) / dSlope.
@@ -762,6 +770,7 @@ ProcError:
                                                     ByRef aclsErrorReport As clsErrorReport)
 
         Dim sErrorLocation As String
+        Dim bFileOpened As Boolean
 
         'create the file in the SADA local storage area
             'open the file
@@ -775,6 +784,7 @@ ProcError:
             ' File number 1 must not already be open, or FileOpen raises and ends in ProcError.
             ' Output mode replaces any existing id.par.
             FileOpen(1, SADADirectoryLocation() & "\id.par", OpenMode.Output)
+            bFileOpened = True
 
             ' Lines carry no labels, so their order is the file layout and must be kept. File
             ' names are written inside single quotes.
@@ -825,6 +835,9 @@ ProcError:
         ' ErrorID.
         aclsErrorReport.ErrorDescription = Err.Description
         aclsErrorReport.ErrorID = Err.Number
+        If bFileOpened Then
+            FileClose(1)
+        End If
         Exit Sub
     End Sub
 
@@ -861,16 +874,19 @@ ProcError:
         ' as given, without a half-block shift.
         FileOpen(1, SADADirectoryLocation() & "\nn.dat", OpenMode.Output)
 
-        ' x origin, y origin, z origin
-        PrintLine(1, adXBegin, adYBegin, dZBegin)
+        Try
+            ' x origin, y origin, z origin
+            PrintLine(1, adXBegin, adYBegin, dZBegin)
 
-        ' x block size, y block size, z block size
-        PrintLine(1, aclsGeospatialParameters.GridDefinition.XSize, aclsGeospatialParameters.GridDefinition.YSize, dZThickness)
+            ' x block size, y block size, z block size
+            PrintLine(1, aclsGeospatialParameters.GridDefinition.XSize, aclsGeospatialParameters.GridDefinition.YSize, dZThickness)
 
-        ' x nodes, y nodes, z nodes (2D = 1)
-        PrintLine(1, alNumberOfX, alNumberOfY, 1)
-        PrintLine(1, alNumberOfData)
-        FileClose(1)
+            ' x nodes, y nodes, z nodes (2D = 1)
+            PrintLine(1, alNumberOfX, alNumberOfY, 1)
+            PrintLine(1, alNumberOfData)
+        Finally
+            FileClose(1)
+        End Try
 
     End Sub
 
