@@ -100,6 +100,7 @@ Partial Module modGeneralModeling
 ErrorHandler: 
 		aclsErrorReport.ErrorDescription = Err.Description
 		aclsErrorReport.ErrorID = Err.Number
+		FileClose(1)
 	End Sub
 	
 	Public Sub WriteIndicatorKrigingParametersToFile(ByRef abThreeDimensional As Boolean, ByRef aclsGeospatialParameters As clsGeospatialParameters, ByRef aclsVariographySet As clsVariographySet, ByRef adCDF() As Double, ByRef alCurrentNumX As Integer, ByRef alCurrentNumY As Integer, ByRef adCurrentXBegin As Double, ByRef adCurrentYBegin As Double, ByRef asOutputFile As String, ByRef aclsErrorReport As clsErrorReport)
@@ -185,5 +186,6 @@ ErrorHandler:
 ErrorHandler: 
 		aclsErrorReport.ErrorDescription = Err.Description
 		aclsErrorReport.ErrorID = Err.Number
+		FileClose(1)
 	End Sub
 End Module
