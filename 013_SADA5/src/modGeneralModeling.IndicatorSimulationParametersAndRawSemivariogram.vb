@@ -225,6 +225,7 @@ Label_0:
         ' them.
         aclsErrorReport.ErrorDescription = Err.Description
         aclsErrorReport.ErrorID = Err.Number
+        FileClose(1)
         lclsSADAConstants = Nothing
     End Sub
 
