@@ -367,6 +367,7 @@ ByRef acolLayers As colLayer, ByRef aclsGeospatialParameters As clsGeospatialPar
 
         'Call the LISA calculation...
         CalculateLISAProductMap(adTheZArray, adTheYArray, adTheXArray, adTheDataArray, aclsGeospatialParameters, abIncludeBlock, adTheEstimatedValues, adLISAProduct, False, abOk, aclsErrorReport, Nothing, 0, Nothing)
+        If aclsErrorReport.ErrorID <> 0 Or Not abOk Then Exit Sub
 
         'Developt the array of point values...
 
@@ -578,7 +579,7 @@ DataError:
 
         alModuloDifference = (alIndex) Mod (lNumberNodesPerSheet)
 
-        dResultsDouble1 = (alIndex - alModuloDifference) / lNumberNodesPerSheet
+        dResultsDouble1 = Ceiling(alIndex / lNumberNodesPerSheet)
         dResultsDouble2 = 1
         alZNode = Max(dResultsDouble1, dResultsDouble2)
 
@@ -587,7 +588,7 @@ DataError:
             alMaxLayer = (alModuloDifference) Mod (lNumberNodesPerRowOrColumn)
 
             'Determine the row value
-            dResultsDouble1 = (alModuloDifference - alMaxLayer) / lNumberNodesPerRowOrColumn
+            dResultsDouble1 = Ceiling(alModuloDifference / lNumberNodesPerRowOrColumn)
             dResultsDouble2 = 1
             alYNode = Max(dResultsDouble1, dResultsDouble2)
 
