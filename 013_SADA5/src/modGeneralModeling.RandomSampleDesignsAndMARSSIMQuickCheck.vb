@@ -134,7 +134,7 @@ Partial Module modGeneralModeling
 
         'DETERMINE WHETHER OR NOT A SAMPLING NODE FALLS IN THE MAJOR AREA OF CONCERN
         ' IF IT DOES, PROVISIONALLY DESIGNATE IT NODE FOR USE.
-        Do While (bCandidateMeetsAllConstraints = False And lNumberOfTries <= alNumberOfTries)
+        Do While (bCandidateMeetsAllConstraints = False And lNumberOfTries < alNumberOfTries)
 
             lNumberOfTries = lNumberOfTries + 1
             ' -999 means no seed. Any other value is passed to Rnd as its argument for the X draw,
@@ -427,8 +427,12 @@ Partial Module modGeneralModeling
         'Assesses which nodes are available for sampling using initial available nodes.
         'When all available spots get sampled, quit trying
         bSuccessfullyGenerated = False
-        ' Ends when alNumberOfSamplesToTryAndDraw samples are drawn, or on an error from
-        ' IdentifyNewlyDisqualifiedNodes. Draws that hit unusable cells are simply repeated.
+        If CountDrawableNodes(bAvailable, adContourValues) = 0 Then
+            Exit Sub
+        End If
+        ' Ends when alNumberOfSamplesToTryAndDraw samples are drawn, when no drawable node
+        ' remains, or on an error from IdentifyNewlyDisqualifiedNodes. Draws that hit unusable
+        ' cells are simply repeated.
         Do While lSamplesDrawn < alNumberOfSamplesToTryAndDraw Or bSuccessfullyGenerated = True
 
             lXReposition = GetRandomInt(1, aclsGeospatialParameters.GridDefinition.NumberOfX)
@@ -478,6 +482,9 @@ Partial Module modGeneralModeling
                 If aclsErrorReport.ErrorID <> 0 Then
                     Exit Do
                 End If
+                If CountDrawableNodes(bAvailable, adContourValues) = 0 Then
+                    Exit Do
+                End If
 
                 If alNumberOfSamplesToTryAndDraw = 0 Then
                     bSuccessfullyGenerated = True
@@ -485,6 +492,19 @@ Partial Module modGeneralModeling
             End If
         Loop
     End Sub
+
+    ' Counts the nodes that are still available and have an estimate.
+    Private Function CountDrawableNodes(ByRef abAvailable() As Boolean, ByRef adContourValues() As Double) As Integer
+        Dim lNode As Integer
+        Dim lCount As Integer
+        lCount = 0
+        For lNode = 1 To Min(UBound(abAvailable), UBound(adContourValues))
+            If abAvailable(lNode) And adContourValues(lNode) <> -1.0E+20 Then
+                lCount = lCount + 1
+            End If
+        Next
+        Return lCount
+    End Function
 
     ' THIS PROCEDURE GENERATES A RANDOM SAMPLE DESIGN ACROSS THE ENTIRE FACILITY.
     ' IT IS INTENDED TO BE RUN MULTIPLE TIMES IN AN ANALYSIS, WITH ALL OF THE COORDINATE
@@ -621,8 +641,9 @@ Partial Module modGeneralModeling
                                           dNewXdouble, dNewYdouble, dNewZLayer, lNumberOfSamplesNeeded,
                                           aclsCurrentHTMLReport, pclsErrorReportLocal, False)
 
-        ' On normal completion the caller's report is left as it was and nothing is displayed,
-        ' whatever CalculateMARSSIMSampleDesign recorded in the local report.
+        ' On normal completion the caller's report is left as it was and nothing is displayed.
+        ' Errors recorded by CalculateMARSSIMSampleDesign are copied and shown through L1.
+        If pclsErrorReportLocal.ThereAreErrors Then GoTo L1
         Exit Sub
 L0:
         'unexplained error encountered 
@@ -672,7 +693,7 @@ L1:
         Call CalculateMARSSIMSampleDesign(aclsDataQueryTools.SADAFile, aclsDataSpatialExtent, aclsMARSSIMSampleDesign,
                                           acolLayers, dMidXArray, dMidYArray, dMidZArray, lNumberOfDesignSamples, acolHTMLReports.CurrentHTMLReport, pclsErrorReportLocal, False)
         ' The data choice and the elevated-area test run only when the design produced no errors.
-        ' Otherwise the sub reaches Exit Sub without copying or showing those errors.
+        ' Otherwise those errors are copied and shown through L1.
         If pclsErrorReportLocal.NoErrors Then
 
             pfrmMARSSIMQuickDataChoice = New frmMARSSIMQuickDataChoice
@@ -688,6 +709,8 @@ L1:
                 pclsErrorReportLocal.ErrorDescription = "General Error"
                 GoTo L1
             End If
+        Else
+            GoTo L1
         End If
 
         Exit Sub
