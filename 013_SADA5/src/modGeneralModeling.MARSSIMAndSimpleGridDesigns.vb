@@ -419,6 +419,7 @@ ErrorHandler:
                 If bOk = False Then
                     aclsErrorReport.ErrorID = -1
                     aclsErrorReport.ErrorDescription = "Error with calculating number of samples."
+                    afrmSingleProgressSimpleGrid.UnloadTheForm()
                     Exit Sub
                 End If
 
@@ -770,6 +771,7 @@ ErrorHandler:
                 If bOk = False Then
                     aclsErrorReport.ErrorID = -1
                     aclsErrorReport.ErrorDescription = "Error with calculating number of samples."
+                    afrmSingleProgressSimpleGrid.UnloadTheForm()
                     Exit Sub
                 End If
 
