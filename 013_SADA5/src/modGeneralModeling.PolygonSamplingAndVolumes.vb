@@ -633,7 +633,7 @@ ErrorHandler:
 	''' <summary>
 	''' Sums site, excluded and included volumes for each layer and over all layers.
 	''' </summary>
-	Public Sub GenerateAreaAndVolumeEstimatesForAllPolygonsAndLayers(ByRef acolLayers As colLayer, ByRef adIncludedPolygonVolumeByLayer() As Double, ByRef adExcludedPolygonVolumeByLayer() As Double, ByRef adTotalPolygonVolumeByLayer() As Double, ByRef adTotalVolumeExcluded As Double, ByRef adTotalSiteVolume As Double, ByRef adTotalVolumeIncluded As Double, ByRef abAreaAndVolumeBothExist As Boolean, ByRef abAnswerIsArea As Boolean, ByVal abAnswerIsVolume As Boolean, ByRef adNumericalAccuracy As Double)
+	Public Sub GenerateAreaAndVolumeEstimatesForAllPolygonsAndLayers(ByRef acolLayers As colLayer, ByRef adIncludedPolygonVolumeByLayer() As Double, ByRef adExcludedPolygonVolumeByLayer() As Double, ByRef adTotalPolygonVolumeByLayer() As Double, ByRef adTotalVolumeExcluded As Double, ByRef adTotalSiteVolume As Double, ByRef adTotalVolumeIncluded As Double, ByRef abAreaAndVolumeBothExist As Boolean, ByRef abAnswerIsArea As Boolean, ByRef abAnswerIsVolume As Boolean, ByRef adNumericalAccuracy As Double)
 		
 		Dim lLayer As Integer
 		Dim bHasArea As Boolean
@@ -695,10 +695,10 @@ ErrorHandler:
 			If aclsLayer.Interpolate = True Then
 				If aclsLayer.PolygonLevel Is Nothing = False Then
 					aclsLayer.PolygonLevel.CollectionOfPolygonsAtThisLevel.PolygonAreaTotals(adIncludedPolygonArea, adExcludedPolygonArea, adTotalPolygonArea, adNumericalAccuracy)
-					adIncludedPolygonVolumeByLayer(lLayer) = adIncludedPolygonVolumeByLayer(lLayer) + adIncludedPolygonArea * aclsLayer.ZThickness
-					adExcludedPolygonVolumeByLayer(lLayer) = adExcludedPolygonVolumeByLayer(lLayer) + adExcludedPolygonArea * aclsLayer.ZThickness
-					adTotalPolygonVolumeByLayer(lLayer) = adTotalPolygonVolumeByLayer(lLayer) + adTotalPolygonArea * aclsLayer.ZThickness
-					adTotalVolumeExcluded = adTotalVolumeExcluded + adExcludedPolygonArea * aclsLayer.ZThickness
+					adIncludedPolygonVolumeByLayer(lLayer) = adIncludedPolygonVolumeByLayer(lLayer) + adIncludedPolygonArea * adThickness
+					adExcludedPolygonVolumeByLayer(lLayer) = adExcludedPolygonVolumeByLayer(lLayer) + adExcludedPolygonArea * adThickness
+					adTotalPolygonVolumeByLayer(lLayer) = adTotalPolygonVolumeByLayer(lLayer) + adTotalPolygonArea * adThickness
+					adTotalVolumeExcluded = adTotalVolumeExcluded + adExcludedPolygonArea * adThickness
 				End If
 			Else
 
