@@ -87,6 +87,7 @@ Partial Module modGeneralModeling
                 Exit Sub
             End If
 
+            xyz = acolGeospatialParameters(alChemicalID).GridDefinition.NumberOfX * acolGeospatialParameters(alChemicalID).GridDefinition.NumberOfY * acolGeospatialParameters(alChemicalID).Layers.Count
             ReDim adPostActionConcentration(xyz)
 
             For alIndex = 1 To xyz
@@ -375,8 +376,8 @@ ERH_DevelopSoftRemedialMap:
         aclsResultDocumentation.AddGridInformation(aclsGridDefinition)
         ' One flag per block across all layers, so DetermineBlockInclusion can mark each block
         ' before the range is measured.
-        ReDim aiIsUsed(aclsGridDefinition.NumberOfX * aclsGridDefinition.NumberOfY * acolLayers.NumberOfLayers)
-        DetermineBlockInclusion(aclsGridDefinition, aiIsUsed, acolLayers, aclsErrorReport, False)
+        ReDim aiIsUsed(aclsGridDefinition.NumberOfX * aclsGridDefinition.NumberOfY * acolGridLayers.NumberOfLayers)
+        DetermineBlockInclusion(aclsGridDefinition, aiIsUsed, acolGridLayers, aclsErrorReport, False)
 
         If aclsErrorReport.ErrorID <> 0 Then
             Exit Sub
