@@ -379,14 +379,15 @@ Partial Module modGeneralModeling
                     Else
                         llLocation2 = CInt(lDeltaNorthing / aclsElipGrid.XLength)
                     End If
-                    ' Exiting here sets no error ID, and adNewX, adNewY and adNewZ have already
-                    ' been cleared. For example, 101 by 100 locations is 10100, which is over the
-                    ' limit.
+                    ' Exiting here sets the error ID to -1, and adNewX, adNewY and adNewZ have
+                    ' already been cleared. For example, 101 by 100 locations is 10100, which is
+                    ' over the limit.
                     If llLocation1 * llLocation2 > 10000 Then
                         Dim lsTemp As String
                         lsTemp = "Your parameters require " & CStr(llLocation1 * llLocation2) & " sample points. This is too many for SADA to draw."
                         MsgBox(lsTemp)
                         lbBOK = False
+                        aclsErrorReport.ErrorID = -1
                         Exit Sub
                     End If
                     'this is just a sample density so I do not need to show
@@ -459,13 +460,14 @@ Partial Module modGeneralModeling
                 End If
             Next 'lclsHomogeneousPoly
         Next 'lclsPolyLevel
-        ' This stays in force for the rest of the routine, including the simulation loop, so a
-        ' failing statement there is skipped rather than raised. When no polygon kept any point,
+        ' This covers only the count below. Normal error handling resumes before the simulation
+        ' loop, so a failing statement there is raised. When no polygon kept any point,
         ' lNewEasting is still Nothing, UBound raises, and the count keeps the value it was passed
         ' in with.
         On Error Resume Next
         alNumberofSuccessfulNewSamples = UBound(lNewEasting)
         If alNumberofSuccessfulNewSamples = 0 Then Exit Sub
+        On Error GoTo 0
         For llLoopCounter = 1 To alNumberofSuccessfulNewSamples
             SimulateASampleOffAGrid(acolLayers, lNewEasting(llLoopCounter), lNewNorthing(llLoopCounter), lNewAltitude(llLoopCounter), lbOK, llNumberOfNewSampleLocations, adNewX, adNewY, adNewZ, laSimulatedEasting, laSimulatedNorthing, laSimulatedAltitude, aclsErrorReport, lsglobal, Nothing)
             ' llNumberOfNewSampleLocations, set by the call above, is how many entries are copied
