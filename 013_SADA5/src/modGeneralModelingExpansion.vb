@@ -211,7 +211,7 @@ Module modGeneralModelingExpansion
 
         lclsSADAConstants = Nothing
 
-        abOk = Not abOk
+        abOk = True
 
         Exit Sub
 ' Only runtime errors raised after the handler is armed reach here, and the request is refused
@@ -626,6 +626,7 @@ AskAgain:
         Exit Sub
 ErrorHandler:
         ' The caller's report is replaced by a copy of the local report.
+        lclsDataAnalysisLocalErrorReport.SetMyErrorProperties(Err)
         aclsErrorReport = lclsDataAnalysisLocalErrorReport.Clone()
         aclsErrorReport.DisplayErrorMessage()
     End Sub
@@ -1215,7 +1216,7 @@ ReportError:
                 GoTo ErrorHandler
             End If
 
-            llCounter = 14
+            llCounter = 13
             If aclsGeospatialParameters.SearchRadiusAlongMinorAxis >= 1.0E+14 Then
                 abCanProceed = False
             End If
