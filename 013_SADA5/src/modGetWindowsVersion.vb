@@ -59,9 +59,10 @@ Module modGetWindowsVersion
 			End Select
 			' Major 4 and minor 0 give "4.0".
 			WIN.VersionNo = CStr(vi.dwVerMajor) & "." & CStr(vi.dwVerMinor)
-			WIN.BuildNo = CStr(vi.dwBuildNumber And &HFFFFFFFF)
-			' If no null character is found, WIN.ServicePack keeps the value it had before.
+			WIN.BuildNo = CStr(vi.dwBuildNumber And &HFFFF)
+			' The text ends at the first null character, or at the end of the string if none is found.
 			nPos = InStr(vi.szCSDVersion, vbNullChar)
+			If nPos = 0 Then nPos = Len(vi.szCSDVersion) + 1
 			If nPos <> 0 Then
 				WIN.ServicePack = Left(vi.szCSDVersion, nPos - 1)
 			End If
