@@ -345,7 +345,6 @@ Module modGlobalVariables
         gcolInformationSets = Nothing
         gclsElevationGridSpecs = Nothing
         Dim gclsSADAConstants As New clsSADAConstants
-        gclsDataQueryTools = Nothing
         gclsPhotoToolProperties = Nothing
         gcolGISInternals = Nothing
         ' From here to the end of the routine On Error Resume Next is in effect. Any statement
@@ -595,6 +594,7 @@ Module modGlobalVariables
         gdRepresentativeConcentration = Nothing
         gsChemicalDatabaseName = ""
         gsScenarioDatabaseName = ""
+        gclsDataQueryTools = Nothing
         gclsSADAConstants = Nothing
 
     End Sub
@@ -884,6 +884,7 @@ Module modGlobalVariables
 
         ' Slot numbers are fixed keys, not display order. Slots 17 to 19 hold the back-transformed
         ' statistics, 21 and 22 the counts, and slot 20 is not named here.
+        ReDim StatisticalNames(22)
         StatisticalNames(1) = "Mean"
         StatisticalNames(2) = "Variance"
         StatisticalNames(3) = "UCL95"
