@@ -176,8 +176,9 @@ Module modGlobalizedRoutines
         WorkingSpace = DAODBEngine_definst.Workspaces.Item(0)
         gclsDataQueryTools.SADAFile = WorkingSpace.OpenDatabase(gsIterimSadaFileName)
 
-        ' Resume Next stays in force from here until after the interface is set up: a failing
-        ' upgrade step or read goes on to the next statement instead of reaching OpenError.
+        ' Resume Next is in force for the version read and again from the table read until after
+        ' the interface is set up: a failing read goes on to the next statement instead of
+        ' reaching OpenError, while a failing upgrade step reaches OpenError.
         On Error Resume Next
         Err.Clear()
         lsSQL = "Select * from [Version] order by [TableIndexer]"
@@ -195,6 +196,7 @@ Module modGlobalizedRoutines
             WorkingTable.Close()
             Call DetermineVersionNumber(gsSADAFileVersion, liFileNameNumber, liVersionNumber, liBuildNumber)
         End If
+        On Error GoTo OpenError
 
 		' Only files whose first version number is 5 are opened; both other branches reboot and
 		' leave no project loaded.
@@ -258,6 +260,7 @@ Module modGlobalizedRoutines
                 Call UpgradeLayerDesignTableToIncludeEditable_PartialEditable(gclsDataQueryTools.SADAFile)
             End If
 		End If
+        On Error Resume Next
 		
         gfrmStepsWindow.LoadProgressBar.Visible = False
 		gfrmTheMainForm.StatusBar1.Panels.Item(0).Text = "Loading . . . Updating."
@@ -712,15 +715,19 @@ HandleErrors:
     End Sub
     ''' <summary>
     ''' Grows every per-contaminant array to the new NumberOfContaminants + 13 and keeps the
-    ''' contents, so the media entries stay at their old indexes. Example: going from 20 to 21
+    ''' contents, moving the media entries up to the last 13 indexes. Example: going from 20 to 21
     ''' contaminants grows each array from 33 to 34; index 21, which held the entry for media 1, now
-    ''' belongs to the new contaminant, and the media entries belong at 22 to 34.
+    ''' belongs to the new contaminant, and the media entries move to 22 to 34.
     ''' </summary>
     Public Sub RedimPreserveGlobalArraySizes(ByRef aclsSADAConstants As clsSADAConstants)
 
         Dim lclsMediaTypes As clsMediaTypes
 
+        Dim llOldCount As Integer
+        Dim llIndex As Integer
+
         lclsMediaTypes = aclsSADAConstants.MediaTypes
+        llOldCount = UBound(gclsDataQueryTools.ContaminantNames) - 13
 
         ReDim Preserve gclsDataQueryTools.ContaminantNames(gclsDataQueryTools.NumberOfContaminants + 13)
         ReDim Preserve gbContaminantIsRegisteredForCurrentAnalysis(gclsDataQueryTools.NumberOfContaminants + 13)
@@ -756,6 +763,27 @@ HandleErrors:
 
         ReDim Preserve gclsRemedialDesign.UpperRemedialValue(gclsDataQueryTools.NumberOfContaminants + 13)
         ReDim Preserve gclsRemedialDesign.LowerRemedialValue(gclsDataQueryTools.NumberOfContaminants + 13)
+
+        ' The media entries are moved to the last 13 indexes, highest first.
+        For llIndex = 13 To 1 Step -1
+            gclsDataQueryTools.ContaminantNames(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.ContaminantNames(llOldCount + llIndex)
+            gbContaminantIsRegisteredForCurrentAnalysis(gclsDataQueryTools.NumberOfContaminants + llIndex) = gbContaminantIsRegisteredForCurrentAnalysis(llOldCount + llIndex)
+            gclsDataQueryTools.LogTransformed(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.LogTransformed(llOldCount + llIndex)
+            glAnalysisIndexes(gclsDataQueryTools.NumberOfContaminants + llIndex) = glAnalysisIndexes(llOldCount + llIndex)
+            gclsDataQueryTools.MediaType(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.MediaType(llOldCount + llIndex)
+            gclsRemedialDesign.CostingInformation.CostPerContaminatedUnit(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsRemedialDesign.CostingInformation.CostPerContaminatedUnit(llOldCount + llIndex)
+            gclsRemedialDesign.CostingInformation.CostPerOverBurdenUnit(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsRemedialDesign.CostingInformation.CostPerOverBurdenUnit(llOldCount + llIndex)
+            gdEcologicalDoseCriteria(gclsDataQueryTools.NumberOfContaminants + llIndex) = gdEcologicalDoseCriteria(llOldCount + llIndex)
+            gclsDataQueryTools.ContaminantIsDeleted(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.ContaminantIsDeleted(llOldCount + llIndex)
+            gclsDataQueryTools.ContaminantIsIncluded(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.ContaminantIsIncluded(llOldCount + llIndex)
+            gclsDataQueryTools.ContaminantMayBeIncluded(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.ContaminantMayBeIncluded(llOldCount + llIndex)
+            gclsDataQueryTools.DataTypes(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.DataTypes(llOldCount + llIndex)
+            gclsDataQueryTools.DataSubTypes(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.DataSubTypes(llOldCount + llIndex)
+            gclsDataQueryTools.WarnUserAboutDepths(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.WarnUserAboutDepths(llOldCount + llIndex)
+            gclsDataQueryTools.WarnUserAboutExtent(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsDataQueryTools.WarnUserAboutExtent(llOldCount + llIndex)
+            gclsRemedialDesign.UpperRemedialValue(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsRemedialDesign.UpperRemedialValue(llOldCount + llIndex)
+            gclsRemedialDesign.LowerRemedialValue(gclsDataQueryTools.NumberOfContaminants + llIndex) = gclsRemedialDesign.LowerRemedialValue(llOldCount + llIndex)
+        Next llIndex
 
         lclsMediaTypes = Nothing
     End Sub
@@ -984,6 +1012,10 @@ HandleErrors:
         Err.Clear()
 
         FileCopy(lsTempTableName, lsTempFileName)
+        If Err.Number > 0 Then
+            WorkingSpace = DAODBEngine_definst.Workspaces.Item(0)
+            GoTo handleerror
+        End If
         ' CompactDatabase does not write over an existing file, so the interim file is deleted
         ' before the temporary copy is compacted back to its path.
         Kill(lsTempTableName)
@@ -1234,7 +1266,7 @@ handleerror:
         End If
 
         ' From here any error jumps to EngineeringAnnotationsError: the tables after the failing
-        ' one are not written, and the error ends here without reaching the caller.
+        ' one are not written, and the error is raised again to the caller after the message.
         On Error GoTo EngineeringAnnotationsError
         gclsEngineeringAnnotations.ConstructEngineeringAnnotations(adbSADAFile)
         gclsEngineeringAnnotations.UpdateEngineeringAnnotationsII(adbSADAFile)
@@ -1399,6 +1431,7 @@ EngineeringAnnotationsError:
 
 
         End If
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     ''' <summary>
