@@ -206,11 +206,11 @@ Partial Friend Module modGraphicFunctionsLibrary
 
 			' Point values are scanned even for content 10, where the estimates were left out.
 			For i_Renamed = 1 To lHard
-				If aobjThePicture.DataPlotMinimum > adThePointValues(i_Renamed) Then
+				If adThePointValues(i_Renamed) <> -1.0E+20 And aobjThePicture.DataPlotMinimum > adThePointValues(i_Renamed) Then
 					'UPGRADE_WARNING: Couldn't resolve default property of object aobjThePicture.DataPlotMinimum. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 					aobjThePicture.DataPlotMinimum = adThePointValues(i_Renamed)
 				End If
-				If aobjThePicture.DataPlotMaximum < adThePointValues(i_Renamed) Then
+				If adThePointValues(i_Renamed) <> -1.0E+20 And aobjThePicture.DataPlotMaximum < adThePointValues(i_Renamed) Then
 					'UPGRADE_WARNING: Couldn't resolve default property of object aobjThePicture.DataPlotMaximum. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 					aobjThePicture.DataPlotMaximum = adThePointValues(i_Renamed)
 				End If
@@ -455,7 +455,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 
 			'====== Determine the Y axis labels position (labels will be beside y-axis tick marks)
 			Dim dLabelMeasurement As Double = Math.Abs(.VerticalPlotMaximum - .VerticalPlotMinimum)
-			UserFontFamily = New System.Drawing.FontFamily(.TitleInformation.YTitleFont.FontFamily.Name)
+			UserFontFamily = New System.Drawing.FontFamily(.AxisFormat.YAxisFont.FontFamily.Name)
 			fontstyle = .AxisFormat.YAxisFont.Style
 			UserFont = New System.Drawing.Font(UserFontFamily, .YAxisFontSizeScaled, fontstyle)
 			Dim i As Integer
@@ -485,6 +485,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 			UserFont = Nothing
 
 			'====== Determine Y axis title horizontal position
+			UserFontFamily.Dispose()
 			UserFontFamily = New System.Drawing.FontFamily(.TitleInformation.YTitleFont.FontFamily.Name)
 			fontstyle = .TitleInformation.YTitleFont.Style
 
@@ -508,6 +509,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 			'====== Determine the X plot axis tick mark labels size
 			dXAxisLabelHeight = Math.Abs(.HorizontalPlotMaximum - .HorizontalPlotMinimum)
 
+			UserFontFamily.Dispose()
 			UserFontFamily = New System.Drawing.FontFamily(.AxisFormat.XAxisFont.FontFamily.Name)
 
 			fontstyle = .AxisFormat.XAxisFont.Style
@@ -528,6 +530,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 			UserFont = Nothing
 
 			' Determine X axis title vertical position
+			UserFontFamily.Dispose()
 			UserFontFamily = New System.Drawing.FontFamily(.TitleInformation.XTitleFont.FontFamily.Name)
 			fontstyle = .TitleInformation.XTitleFont.Style
 			UserFont = New System.Drawing.Font(UserFontFamily, .XTitleFontSizeScaled, fontstyle)
@@ -545,6 +548,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 
 			'====== Determine title vertical position
 			Dim MaintitleSizeUnderNoRot, MaxValueTickLabelSize As System.Drawing.SizeF
+			UserFontFamily.Dispose()
 			UserFontFamily = New System.Drawing.FontFamily(.TitleInformation.MainTitleFont.FontFamily.Name)
 			fontstyle = .TitleInformation.MainTitleFont.Style
 			UserFont = New System.Drawing.Font(UserFontFamily, .MainTitleFontSizeScaled, fontstyle)
@@ -555,6 +559,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 			UserFont.Dispose()
 			UserFont = Nothing
 
+			UserFontFamily.Dispose()
 			UserFontFamily = New System.Drawing.FontFamily(.TitleInformation.MainTitleFont.FontFamily.Name)
 			fontstyle = .TitleInformation.MainTitleFont.Style
 
@@ -672,6 +677,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 		aclsMapStructure.Bottom = adPictureScaleTop + adPictureScaleHeight
 
 		aclsMapStructure.SetGraphicsCanvasScalingForAbsoluteDrawing()
+		GraphicsCanvas.Dispose()
 
 	End Sub
 
