@@ -237,6 +237,7 @@ Module modGraphicFunctionsLibrary
         ' This reads the window's device context, so the copy holds what is currently drawn on
         ' screen. The control should be visible and uncovered when this is called.
         lhSrcImageDC = GetDC(aRichTextBoxControl.Handle)
+        Try
 
 
         ' A control with zero width or height makes the Bitmap constructor throw.
@@ -250,9 +251,11 @@ Module modGraphicFunctionsLibrary
         BitBlt(lhDestImageDC, 0, 0, ReturnARichTextBoxContentsAsBitmap.Width, ReturnARichTextBoxContentsAsBitmap.Height, lhSrcImageDC, 0, 0, &HCC0020)
         ' Both device contexts must be handed back. ReleaseHdc has to come before Dispose or any
         ' further GDI+ drawing on the bitmap.
-        ReleaseDC(aRichTextBoxControl.Handle, lhSrcImageDC)
         Graphic1.ReleaseHdc(lhDestImageDC)
         Graphic1.Dispose()
+        Finally
+            ReleaseDC(aRichTextBoxControl.Handle, lhSrcImageDC)
+        End Try
 
     End Function
 
@@ -264,6 +267,7 @@ Module modGraphicFunctionsLibrary
         ' The same screen-capture rules apply here as for the rich text box: the label must be on
         ' screen and uncovered.
         lhSrcImageDC = GetDC(aLabel.Handle)
+        Try
 
 
         ReturnLabelContentsAsBitmap = New Bitmap(aLabel.Width(), aLabel.Height())
@@ -275,9 +279,11 @@ Module modGraphicFunctionsLibrary
         BitBlt(lhDestImageDC, 0, 0, ReturnLabelContentsAsBitmap.Width, ReturnLabelContentsAsBitmap.Height, lhSrcImageDC, 0, 0, &HCC0020)
         ' The window DC goes back to the label's handle, and the bitmap HDC goes back before its
         ' Graphics is disposed.
-        ReleaseDC(aLabel.Handle, lhSrcImageDC)
         Graphic1.ReleaseHdc(lhDestImageDC)
         Graphic1.Dispose()
+        Finally
+            ReleaseDC(aLabel.Handle, lhSrcImageDC)
+        End Try
 
     End Function
 
