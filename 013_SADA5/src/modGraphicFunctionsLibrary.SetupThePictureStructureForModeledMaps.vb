@@ -235,9 +235,8 @@ Partial Module modGraphicFunctionsLibrary
 
             'set up the title info and legend title info
             If aclsDataQueryTools.MediaData.MediaId = 8 Or aclsDataQueryTools.MediaData.MediaId = 13 Or aclsDataQueryTools.MediaData.MediaId = 12 Then
-                ' On Error Resume Next stays active until this procedure returns. For media 8, 12
-                ' and 13, every later statement in this Sub that raises an error is skipped
-                ' without notice, including the scaling, data and legend setup.
+                ' On Error Resume Next covers only the title setup below for media 8, 12 and 13.
+                ' Error handling is reset once that title setup is done.
                 On Error Resume Next
 
                 'eliminate a problem with setting the title info when there
@@ -284,6 +283,7 @@ Partial Module modGraphicFunctionsLibrary
                     aclsRemedialDesign.SelectedCriteriaFieldName = lsSelectedCriteriaFieldName
                     aclsDataQueryTools.MediaData = lclsMediaData
                 End If
+                On Error GoTo 0
             Else
 
                 '------------------------------------------------
