@@ -270,6 +270,8 @@ Partial Module modGraphicFunctionsLibrary
         ' image is left as it was, and no error is reported.
         If (abmpThree.Width = 0) Or (abmpThree.Height = 0) Then
 
+            abrush.Dispose()
+            apenForAxisDrawing.Dispose()
             Exit Sub
 
         End If
@@ -279,6 +281,8 @@ Partial Module modGraphicFunctionsLibrary
         ' report.
         If (adRatioOfMinorEllipseRadiusToMajorEllipseRadius > 1) Or (adRatioOfMinorEllipseRadiusToMajorEllipseRadius <= 0) Then
 
+            abrush.Dispose()
+            apenForAxisDrawing.Dispose()
             Exit Sub
 
         End If
@@ -315,6 +319,10 @@ Partial Module modGraphicFunctionsLibrary
 
         End If
 
+        agraThree.Dispose()
+        abrush.Dispose()
+        apenForAxisDrawing.Dispose()
+
         ' The new image is assigned only when drawing finished without an error.
         apbxThePicturebox.Image = abmpThree
 
@@ -323,6 +331,9 @@ Partial Module modGraphicFunctionsLibrary
 ERROR_HANDLER:
 
         aclsErrorsToTrap.SetMyErrorProperties(Err)
+        If Not agraThree Is Nothing Then agraThree.Dispose()
+        If Not abrush Is Nothing Then abrush.Dispose()
+        If Not apenForAxisDrawing Is Nothing Then apenForAxisDrawing.Dispose()
         ' The caller's report is ByRef, so it is replaced by a clone of the local report that
         ' holds the trapped error.
         aclsErrorReport = aclsErrorsToTrap.Clone
