@@ -315,6 +315,7 @@ Partial Module modGraphicFunctionsLibrary
         aTheGraph.AxisFormat = acolAxisFormats.Item(aclsResult.Name)
         Call SetTheTitleGraphInformation(CStr(aclsResult.Name), 41, aclsResult.Name, "", aclsMediaData, Nothing, aTheGraph, acolTitleFormats, aclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0, 0, "")
         Call DetermineGraphPlotMinAndPlotMax(aTheGraph, aclsResult.ResultType)
+        Call SetGraphXTickLabels(aTheGraph, abUserNumericalRangeOfX, asPredeterminedXTickLabels)
         Call SetTheGraphScaling(aTheGraph, aclsResult.ResultType)
 
         aTheGraph.PaperStyle = aclsPictureProperties.PaperStyle
