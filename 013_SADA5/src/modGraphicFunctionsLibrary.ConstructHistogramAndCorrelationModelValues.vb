@@ -43,8 +43,8 @@ Partial Module modGraphicFunctionsLibrary
                         ContainsDataValues = abSADAFileHasHardData And alChemicalId > 0
                     Case lclsSamplingDesigns.FinalSamplingDesign, lclsSamplingDesigns.DraftIncrementalSamplingDesign
                         ContainsDataValues = abSADAFileHasHardData And alChemicalId > 0
-                    Case lclsSamplingDesigns.FinalIncrementalSamplingDesign, lclsSamplingDesigns.DraftMediaSamplingDesign And alChemicalId > 0
-                        ContainsDataValues = abSADAFileHasHardData
+                    Case lclsSamplingDesigns.FinalIncrementalSamplingDesign, lclsSamplingDesigns.DraftMediaSamplingDesign
+                        ContainsDataValues = abSADAFileHasHardData And alChemicalId > 0
                     Case lclsSamplingDesigns.Sampling
                         ContainsDataValues = abSADAFileHasHardData
                     ' SimpleDesign leaves the result False.
