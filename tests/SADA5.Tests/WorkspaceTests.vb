@@ -98,4 +98,17 @@ Public Class WorkspaceTests
         Assert.Contains(lsDxf, lNames)
         Assert.Contains(lsShape, lNames)
     End Sub
+
+    <Fact>
+    Public Sub ASaveThatFailsWhileWritingLeavesTheWorkspaceFileAsItWas()
+        Dim lsFile As String = ImportedWorkspace(msFolder, "kept.sda", New String() {"Name,Easting,Northing,Value", "Lead,137,582,339.13", "Lead,782,64,102.77"}, "Lead")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Dim ldWritten As New Date(2001, 1, 1)
+        File.SetLastWriteTime(lsFile, ldWritten)
+        ' The engineering annotations, the first thing the save writes, cannot be written.
+        SADA5.modGlobalVariables.gclsEngineeringAnnotations = Nothing
+        Assert.NotEqual("", CloseMessageBoxes(Sub() SADA5.modGlobalizedRoutines.SaveTheWorkspace()))
+        Assert.Equal(ldWritten, File.GetLastWriteTime(lsFile))
+    End Sub
 End Class
