@@ -59,6 +59,45 @@ Public Class SampleDesignTests
         End With
     End Sub
 
+    <Fact>
+    Public Sub AdaptiveFillPlacesItsSampleInTheOnlyInterpolatedLayer()
+        ' Two layers, the upper one not interpolated: the new sample must lie in the lower one.
+        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
+        Dim lRows As New List(Of String) From {"Name,Easting,Northing,Value,Media"}
+        For Each liX As Integer In New Integer() {10, 26, 42, 58, 74, 90}
+            For Each liY As Integer In New Integer() {10, 30, 50, 70, 90}
+                lRows.Add("Lead," & liX & "," & liY & "," & (10 + liX) & ",SO")
+            Next
+        Next
+        Dim lsFile As String = ImportedWorkspace(lsFolder, "soil.sda", lRows)
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+
+        Dim lLayers As SADA5.colLayer = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
+        lLayers.Create(New Double() {0, 0, 10}, New Double() {0, 10, 20}, New SADA5.clsPolygonLevel(2) {}, New Boolean() {False, False, True}, 1)
+        With SADA5.modGlobalVariables.gcolGeospatialParameters.Item(CStr(SADA5.modGlobalVariables.ChemicalID))
+            .Layers = lLayers
+            .GridDefinition.Xbegin = 10 : .GridDefinition.Ybegin = 10 : .GridDefinition.XSize = 5 : .GridDefinition.YSize = 5
+            .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
+        End With
+        With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
+            .NewSampleDesignID = 5
+            .NumberOfNewSamples = 1
+            .TieBreaker = 4
+            .CoreSample = False
+            .UseMinimumSeparationCriteria = False
+        End With
+        Dim lErrorReport As New SADA5.clsErrorReport
+        With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
+            SADA5.modGeneralModeling.DevelopNewSampleMap(SADA5.modGlobalVariables.gclsStoredModelResults, SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gbSADAFileHasHardData, SADA5.modGlobalVariables.gclsNewSampleDesignParameters, SADA5.modGlobalVariables.gcolGeospatialParameters, SADA5.modGlobalVariables.gclsRiskParameters, SADA5.modGlobalVariables.gcolVariographySets, SADA5.modGlobalVariables.gclsRemedialDesign, SADA5.modGlobalVariables.ChemicalID, SADA5.modGlobalVariables.gclsSiteBoundaries, False, False, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, SADA5.modGlobalVariables.glAnalysisIndexes, lLayers, SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, SADA5.modGlobalVariables.gclsDataQueryTools.LogTransformed,
+                .NumberOfSuccessfulNewSamples, .NewSampleEasting, .NewSampleNorthing, .NewSampleDepth, .CoreID, SADA5.modGlobalVariables.gclsAnalysisTypes, SADA5.modGlobalVariables.gclsEcologicalRiskParameters,
+                lMain.StatusBar1, .CurrentMARSSIMSampleDesign, lErrorReport, SADA5.modGlobalVariables.gcolHTMLReports.CurrentHtmlReport(), New SADA5.frmAdvancedProgress, New SADA5.clsSADAConstants, False, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, SADA5.modGlobalVariables.gcolResultDocuments.Item("13"), SADA5.modGlobalVariables.gclsColorPreferencesForVariousItems)
+            Assert.Equal(0, lErrorReport.ErrorID)
+            Assert.Equal(1, .NumberOfSuccessfulNewSamples)
+            Assert.Equal(lLayers.Item("2").VerticalInterpolationPoint, .NewSampleDepth(1), 6)
+        End With
+    End Sub
+
     <Theory>
     <InlineData(11)>
     <InlineData(12)>
