@@ -136,4 +136,28 @@ Public Class GraphTests
         Next
         Assert.Equal(ldRoom(0), ldRoom(1), 6)
     End Sub
+
+    <Fact>
+    Public Sub TheCoAnalytePlotPairsTheHelpersSamplesWithTheSamplesAtTheSamePlaces()
+        ' Lead and Zinc sampled at the same three places, Zinc = 2 Lead + 1: the co-analyte plot
+        ' (picture 47) merges Zinc's samples onto Lead's, three pairs on a straight line.
+        Dim lsFile As String = ImportedWorkspace(msFolder, "pairs.sda", New String() {"Name,Easting,Northing,Value,Media", "Lead,0,0,1,SO", "Lead,10,0,2,SO", "Lead,0,10,4,SO", "Zinc,0,0,3,SO", "Zinc,10,0,5,SO", "Zinc,0,10,9,SO"})
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Dim lLead As Integer = Array.IndexOf(SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, "Lead")
+        Dim lPrimary As New SADA5.clsInformationSet
+        SADA5.modDatabaseOperations.LoadANewContaminant(SADA5.modGlobalVariables.gclsDataQueryTools, lLead, False, 0, Nothing, New SADA5.clsDataSpatialExtent, SADA5.modGlobalVariables.gclsStoredModelResults, lPrimary)
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        lParameters.CoAnalyteUnderAssessment = Array.IndexOf(SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, "Zinc")
+        lParameters.SpatialToleranceForCovariates = 0.5
+        Dim lPairs(,) As Double = Nothing
+        Dim lErrorReport As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.DevelopAnalyteAndCoAnalytePlot(lLead, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, lPairs, SADA5.modGlobalVariables.gclsDataQueryTools, lParameters, lErrorReport, lPrimary, SADA5.modGlobalVariables.gclsStoredModelResults, New SADA5.frmAdvancedProgress, New SADA5.clsResultDocumentation("", ""))
+        Assert.Equal(0, lErrorReport.ErrorID)
+        For i As Integer = 1 To 3
+            Assert.Equal(2 * lPairs(1, i) + 1, lPairs(2, i))
+        Next
+        Assert.Equal(3, lParameters.BivariateAssessment.NumberOfRealDataPairsForCoAnalyteUnderAssessment)
+        Assert.Equal(1.0, lParameters.BivariateAssessment.PearsonR, 6)
+    End Sub
 End Class
