@@ -233,6 +233,7 @@ Partial Friend Class frmTheMainForm
                 On Error Resume Next
                 NumberOfContaminants = UBound(IncludedChemicalIDs)
                 If Err.Number > 0 Then Exit Sub
+                On Error GoTo 0
 
                 ReDim IncludeChemical(NumberOfContaminants)
                 ReDim ContaminantNames(NumberOfContaminants)
@@ -248,7 +249,7 @@ Partial Friend Class frmTheMainForm
 
                 If NumberOfContaminants > 0 Then
                     gfrmHTMLReport.PrepareCurrentlyLoadedReportForOutsideControl(gcolHTMLReports)
-                    BenchmarkRatiosOutput.ShowBenchmarkRatios(gclsDataQueryTools.MediaData.MediaId, ContaminantNamesForDll, RepresentativeConcentrations, lLevel, ContaminantNamesForDll, Measurements2, DetectedFlags, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
+                    BenchmarkRatiosOutput.ShowBenchmarkRatios(gclsDataQueryTools.MediaData.MediaId, ContaminantNames, RepresentativeConcentrations, lLevel, ContaminantNamesForDll, Measurements2, DetectedFlags, gclsDataQueryTools.SADAFile, gcolHTMLReports.CurrentReportDirectory, gcolHTMLReports.CurrentWorkingReportName)
                     gfrmHTMLReport.UpdateTheReportAfterAnExternalSourceHasModified(gcolHTMLReports)
                 End If
 
