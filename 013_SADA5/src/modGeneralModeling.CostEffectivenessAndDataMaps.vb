@@ -51,10 +51,10 @@ Partial Module modGeneralModeling
         On Error GoTo ErrorHandler
 
         '# Alter the error location
-        lsErrorLocation = aclsErrorReport.ErrorLocation & "\" & msROUTINE_NAME
+        lsErrorLocation = aclsErrorReport.ErrorLocation
         ' Appends this routine to the error path, so a failure reads as
         ' Caller\DevelopCostEffectivenessMap.
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation & "\" & msROUTINE_NAME
 
         '# Variable dimension is used to trap and report sucessful use.
         lOldErrorHandler = 12
@@ -131,7 +131,7 @@ Partial Module modGeneralModeling
         abOk = True
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - msROUTINE_NAME.Length - 1)
+        aclsErrorReport.ErrorLocation = lsErrorLocation
 
         Exit Sub
 ' The error path is not shortened here, so the report still points at this routine.
@@ -163,8 +163,8 @@ ErrorHandler:
         lNumberOfDataPoints = UBound(lSampleData.Easting)
 
         Const lsPROCEDURE As String = "DevelopDataPlotMap"
-        lsErrorLocation = aclsErrorReport.ErrorLocation & "\" & lsPROCEDURE
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        lsErrorLocation = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation & "\" & lsPROCEDURE
 
         '# Clear the result documentation
         aclsResultDocumentation.Clear()
@@ -206,7 +206,7 @@ ErrorHandler:
         End If
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
+        aclsErrorReport.ErrorLocation = lsErrorLocation
 
         Exit Sub
 ErrorHandler:
@@ -237,8 +237,8 @@ ErrorHandler:
 
         '# Alter the error location
         Const lsPROCEDURE As String = "DevelopDataMARSSIMComboMap"
-        lsErrorLocation = aclsErrorReport.ErrorLocation & "\" & lsPROCEDURE
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        lsErrorLocation = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation & "\" & lsPROCEDURE
 
         '# Clear the result documentation
         aclsResultDocumentation.Clear()
@@ -265,7 +265,7 @@ ErrorHandler:
         Call aclsMARSSIMSampleDesign.RetrieveSampleDesign(alNumberofNewSamples, adNewX, adNewY, adNewZ, lRandomSampleIsValid)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
+        aclsErrorReport.ErrorLocation = lsErrorLocation
 
         Exit Sub
 ErrorHandler:
@@ -293,8 +293,8 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Const lsPROCEDURE As String = "DevelopDataRatioMap"
-        lsErrorLocation = aclsErrorReport.ErrorLocation & "\" & lsPROCEDURE
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        lsErrorLocation = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation & "\" & lsPROCEDURE
 
         '# Clear the result documentation
         aclsResultDocumentation.Clear()
@@ -340,7 +340,7 @@ ErrorHandler:
         Call aclsResultDocumentation.AddSummaryOutcome(aclsRemedialDesign.NumberOfPOintsExceedingScreen & " points exceeded a ratio of one.", True)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
+        aclsErrorReport.ErrorLocation = lsErrorLocation
 
         Exit Sub
 ErrorHandler:
@@ -367,8 +367,8 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Const lsPROCEDURE As String = "DevelopDataScreenMap"
-        lsErrorLocation = aclsErrorReport.ErrorLocation & "\" & lsPROCEDURE
-        aclsErrorReport.ErrorLocation = lsErrorLocation
+        lsErrorLocation = aclsErrorReport.ErrorLocation
+        aclsErrorReport.ErrorLocation = lsErrorLocation & "\" & lsPROCEDURE
 
         '# Clear the result documentation
         aclsResultDocumentation.Clear()
@@ -402,7 +402,7 @@ ErrorHandler:
         Call aclsResultDocumentation.AddSummaryOutcome(aclsRemedialDesign.NumberOfPOintsExceedingScreen & " points exceeded the decision criteria.", True)
 
         '# Revert the error handler
-        aclsErrorReport.ErrorLocation = lsErrorLocation.Substring(0, lsErrorLocation.Length - lsPROCEDURE.Length - 1)
+        aclsErrorReport.ErrorLocation = lsErrorLocation
 
         Exit Sub
 ErrorHandler:

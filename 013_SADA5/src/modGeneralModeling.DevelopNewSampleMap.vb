@@ -101,9 +101,9 @@ Partial Module modGeneralModeling
 
         ' The routine name is appended to the error location so errors raised by the design
         ' routines report under this path.
-        asCurrentWorkingDirectory = aclsErrorReport.ErrorLocation & "\DevelopNewSampleMap"
+        asCurrentWorkingDirectory = aclsErrorReport.ErrorLocation
 
-        aclsErrorReport.ErrorLocation = asCurrentWorkingDirectory
+        aclsErrorReport.ErrorLocation = asCurrentWorkingDirectory & "\DevelopNewSampleMap"
 
         aclsSampleDesigns = aclsSADAConstants.SamplingDesigns
 
@@ -721,7 +721,7 @@ Partial Module modGeneralModeling
 
 
         ' The caller's original location is restored at the end of a successful run.
-        aclsErrorReport.ErrorLocation = VB.Left(asCurrentWorkingDirectory, Len(asCurrentWorkingDirectory) - Len("\DevelopNewSampleMap"))
+        aclsErrorReport.ErrorLocation = asCurrentWorkingDirectory
 
         Exit Sub
 
