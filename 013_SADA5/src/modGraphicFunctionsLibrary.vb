@@ -81,7 +81,7 @@ Module modGraphicFunctionsLibrary
             .See3D1.Left = 0
             'modified the offset to 2% 4/16/03
             lsng2DPictureToAnnotationFrameOffset = 0.02 * .pbxTwoDViewer.Width    'used to be llFramToPictureOffSetVertical, I was beign silly here
-            lsng2DPictureToAnnotationFrameOffset = 0.02 * .pbxTwoDViewer.Height    'used to be llFramToPictureOffSetVertical, I was beign silly here
+            lsng2DPictureToAnnotationFrameOffsetVertical = 0.02 * .pbxTwoDViewer.Height    'used to be llFramToPictureOffSetVertical, I was beign silly here
 
             ' The graphics box first takes the viewer's size from before layout, and is sized
             ' again from the viewer's client rectangle once layout is done.
@@ -156,7 +156,7 @@ Module modGraphicFunctionsLibrary
                             ' the bottom annotation and memo.
                             afrmMap.pbxLowerRightCorner.Top = afrmMap.pbxAnnotationRightLower.Top + afrmMap.pbxAnnotationRightLower.Height
                             afrmMap.pbxLowerRightCorner.Left = afrmMap.pbxAnnotationRightLower.Left
-                            afrmMap.pbxLowerRightCorner.Height = afrmMap.pbxAnnotationBottom.Height + afrmMap.pbxMemo.Height
+                            afrmMap.pbxLowerRightCorner.Height = afrmMap.pbxAnnotationBottom.Height + If(aclsEngineeringAnnotations.Memo.Show, afrmMap.pbxMemo.Height, 0)
                             afrmMap.pbxLowerRightCorner.Width = afrmMap.pbxAnnotationRightLower.Width
                             afrmMap.pbxLowerRightCorner.SizeMode = aclsEngineeringAnnotations.LogoImageFitOption
                             'used to hardcode stretch image for both real and fake b/c the logo image properties were not set
@@ -190,7 +190,7 @@ Module modGraphicFunctionsLibrary
 
                             afrmMap.pbxLowerRightCorner.Top = afrmMap.pbxAnnotationRightLower.Top + afrmMap.pbxAnnotationRightLower.Height
                             afrmMap.pbxLowerRightCorner.Left = afrmMap.pbxAnnotationRightLower.Left
-                            afrmMap.pbxLowerRightCorner.Height = afrmMap.pbxAnnotationBottom.Height + afrmMap.pbxMemo.Height
+                            afrmMap.pbxLowerRightCorner.Height = afrmMap.pbxAnnotationBottom.Height + If(aclsEngineeringAnnotations.Memo.Show, afrmMap.pbxMemo.Height, 0)
                             afrmMap.pbxLowerRightCorner.Width = afrmMap.pbxAnnotationRightLower.Width
                             afrmMap.pbxLowerRightCorner.SizeMode = aclsEngineeringAnnotations.LogoImageFitOption
                             'used to hardcode stretch image for both real and fake b/c the logo image properties were not set
@@ -272,8 +272,8 @@ Module modGraphicFunctionsLibrary
             .GraphicsPicturebox.Width = .pbxTwoDViewer.ClientRectangle.Width
             .GraphicsPicturebox.Height = .pbxTwoDViewer.ClientRectangle.Height
             ' The simulation view panel is placed against the right edge of the viewer, inset by
-            ' the offset, which was taken as 2% of the viewer height before layout. For example a
-            ' height of 500 gives a 10 pixel inset.
+            ' the offset, which was taken as 2% of the viewer width before layout, and down from
+            ' the top by 2% of the viewer height. For example a width of 500 gives a 10 pixel inset.
             .pnlSimulationViews.Left = .pbxTwoDViewer.Width - .pnlSimulationViews.Width - lsng2DPictureToAnnotationFrameOffset
             .pnlSimulationViews.Top = lsng2DPictureToAnnotationFrameOffsetVertical
             .See3D1.Width = .pbxTwoDViewer.Width
