@@ -128,6 +128,7 @@ Module modHTMLOutput
 		If alSize <> 0 Then TextFormatting = TextFormatting & " <font size = " & """" & CStr(alSize) & """" & ">"
 		If alColor > 0 Then TextFormatting = TextFormatting & "<font color = " & CStr(alColor) & ">"
 		TextFormatting = TextFormatting & " " & asLineOfText
+		If alColor > 0 Then TextFormatting = TextFormatting & " </font>"
 		If alSize <> 0 Then TextFormatting = TextFormatting & " </font>"
 		If abItalic = True Then TextFormatting = TextFormatting & " </i>"
 		If abBold = True Then TextFormatting = TextFormatting & " </b>"
@@ -145,7 +146,7 @@ Module modHTMLOutput
 	
 	Public Sub AddPicBoxToHTML(ByRef apbxPicBox As System.Windows.Forms.PictureBox, ByRef aclsHTMLReport As clsHTMLReport)
 		Dim lsHTMLOutputFile As String
-		'strTitle is an empty string because it is unused.
+		'strTitle receives the conversion error message, blank if there is no error.
 		Dim strTitle, lsPictureFileName As String
 		On Error GoTo L0
 		
@@ -154,6 +155,10 @@ Module modHTMLOutput
 		'Save the Picbox's image to a .jpg file
 		lsPictureFileName = aclsHTMLReport.ReportDirectory & "SADAPic" & CStr(aclsHTMLReport.NumberOfJPG) & ".jpg"
 		Call savePictureBoxToJPG_UsesClipboard(apbxPicBox, lsPictureFileName, strTitle, False)
+		If strTitle <> "" Then
+			MsgBox("Error during the import of a picbox to an HTML file.  Err: " & strTitle)
+			Exit Sub
+		End If
 		
 		'Put a reference to that jpg file into the html file
 		Call AddLineOfText(lsHTMLOutputFile, "<img src = ""SADAPic" & CStr(aclsHTMLReport.NumberOfJPG) & ".jpg""" & ">", , , True)
@@ -264,8 +269,8 @@ L0:
 
 			'Fill in the columns
 			For lHTMLCounter3 = 1 To lHTMLCounter_Renamed
-				' Rows 2 to RowCount read grid rows 1 to RowCount-1, so grid row 0 is never
-				' written.
+				' Rows 2 to RowCount read grid rows 1 to RowCount-1; grid row 0 is the heading row,
+				' written above from the column captions.
 				If aBeeGrid.CellAt(lHTMLCounter2 - 1, lHTMLCounter3 - 1).Text <> "" Then
 					PrintLine(1, "     <td>" & aBeeGrid.CellAt(lHTMLCounter2 - 1, lHTMLCounter3 - 1).Text & "</td>")
 				Else
