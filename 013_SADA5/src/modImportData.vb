@@ -21,8 +21,8 @@ Module modImportData
     Private Declare Function Demimport Lib "demdll.dll" (ByVal TempOutFile As String, ByVal outShapeFile As String, ByVal ShowProgress As Integer) As Integer
 
     ''' <summary>
-    ''' Writes the DEM converted into SADA's grid format to asTemporarySADAFormatFile. The DLL's
-    ''' result code is kept in lSuccess and is not acted on here.
+    ''' Writes the DEM converted into SADA's grid format to asTemporarySADAFormatFile. A result
+    ''' code of 0 (failure) raises an error.
     ''' </summary>
     Public Sub ConvertDEMToSADAFormat(ByRef asInputDEMFileWithFullPath As String, ByRef asTemporarySADAFormatFile As String, ByRef abShowDialogue As Boolean)
         ' Description: Converts your Digital Elevation Model to a file format that SADA can read.
@@ -31,6 +31,7 @@ Module modImportData
         GotoApplicationDirectory()
         Dim lSuccess As Integer
         lSuccess = Demimport(asInputDEMFileWithFullPath, (asTemporarySADAFormatFile), abShowDialogue)
+        If lSuccess = 0 Then Err.Raise(vbObjectError + 1, "ConvertDEMToSADAFormat", "The DEM file could not be converted.")
     End Sub
 
     ''' <summary>
@@ -44,6 +45,7 @@ Module modImportData
         GotoApplicationDirectory()
         Dim lSuccess As Integer
         lSuccess = GridConvert(alFileType, asInputGridFileWithFullPath, (asTemporarySADAFormatFile))
+        If lSuccess = 0 Then Err.Raise(vbObjectError + 1, "ConvertESRIASCIIOrFloatGridsToSADAFormat", "The grid file could not be converted.")
     End Sub
 
     ''' <summary>
@@ -194,14 +196,13 @@ ErrorHandlerEnd:
         End If
 
         'Determine the extension of the file based upon last four characters
-        sExtension = VB.Right(sSpecifiedFileName, 4)
+        sExtension = LCase(VB.Right(sSpecifiedFileName, 4))
         ' -1 means no conversion: .csv files and any unrecognised extension go straight to
         ' CaptureExternalModelAndStoreItInternally.
         lFileType = -1 'Set to a illogical value
 
-        ' The comparison is case-sensitive because the module leaves Option Compare at its
-        ' Binary default. "GRID.TXT" yields ".TXT", matches nothing, keeps lFileType at -1 and
-        ' is read without conversion. ".flt" is handed to the converter as type 1, the same as
+        ' The extension is lowercased first, so "GRID.TXT" yields ".txt" and is converted as
+        ' type 0. ".flt" is handed to the converter as type 1, the same as
         ' ".hdr".
         If sExtension = ".hdr" Or sExtension = ".flt" Then lFileType = 1
 
@@ -639,7 +640,7 @@ ErrorHandlerEnd:
                 bSamplingIsRequired = True
                 Call frmSamplingRate.ShowTheForm(lNumberOfLines, lSamplingRate, bSamplingIsRequired, sMsg)
                 If bSamplingIsRequired Then
-                    Exit Sub
+                    GoTo ErrorHandler
                 End If
             Else
                 ' A rate of 1 keeps every line.
@@ -1417,6 +1418,7 @@ ErrorHandler:
                 bSamplingIsRequired = True
                 Call frmSamplingRate.ShowTheForm(lNumberOfLines, lSamplingRate, bSamplingIsRequired, sMsg)
                 If bSamplingIsRequired Then
+                    abOk = False
                     Exit Sub
                 End If
             Else
@@ -1550,6 +1552,7 @@ ErrorHandler:
             Call CheckDataValuesInATableAboutToBeImported_ErrorFlagFieldInPlace(clsDataQueryTools, "Original Data", bErrorsExist, lNumberOfErrors, _
                             clsSADAConstants.DataManagementConstants, sDataImportErrorMessages, bOk)
             If Not bOk Then
+                abOk = False
                 Exit Sub
             End If
 
@@ -1557,6 +1560,7 @@ ErrorHandler:
                 Call DealWithErrorsInTheImportDataSet(clsDataQueryTools, clsSADAConstants, bOk)
                 If Not bOk Then
                     MsgBox("Errors have not been corrected. Exiting import process.")
+                    abOk = False
                     Exit Sub
                 End If
             Else
@@ -1658,6 +1662,10 @@ ErrorHandler:
                                                    lOldPrimaryDataColumns, lMatchedContaminants, aclsDataQueryTools.ContaminantIsIncluded, _
                                                    lNonDeletedContaminantPositions, spidered, lNumberOfOldContaminants, lNewNumberOfContaminants, _
                                                    sNewColumnNames, bOk)
+                If Not bOk Then
+                    abOk = False
+                    Exit Sub
+                End If
             End If
 
             ' Rebuild the Selected Data table from the merged data.
@@ -2260,10 +2268,12 @@ ErrorHandler:
             FileClose(lFileHandle)
             Exit Sub
 ErrorHandlerClose:
+            clsErrorReport.SetMyErrorProperties(Err())
             FileClose(lFileHandle)
         End If
 
 ErrorHandler:
+        If clsErrorReport.ErrorID = clsErrorReport.ErrorConstants.NoErrors Then clsErrorReport.SetMyErrorProperties(Err())
         aclsErrorReport = clsErrorReport.Clone()
         aclsErrorReport.DisplayErrorMessage()
     End Sub
