@@ -56,9 +56,8 @@ Module modLogger
         '      the line contains the message, preceded by the current date/time
 
         Dim stringToSave As String
-        ' In this format mm is minutes, so the stamp holds year, minutes, hours and seconds, and
-        ' no month or day.
-        stringToSave = Format(Now, "yyyy_mm:hh:ss") & vbTab & msg
+        ' The stamp holds year, month, day, 24-hour hours, minutes and seconds.
+        stringToSave = Format(Now, "yyyy_MM_dd HH:mm:ss") & vbTab & msg
         AppendtoFile(strFileNameWithPath, stringToSave, False, "", False, logIfError)
 
     End Sub
