@@ -224,7 +224,7 @@ Module modMiscellaneousCode
         On Error Resume Next
 
         ChDir(asDirectoryPath)
-        abOk = (Err.Number > 0)
+        abOk = (Err.Number = 0)
 
         ChDir(lsCurrentDirectory)
 
@@ -1022,7 +1022,7 @@ Module modMiscellaneousCode
                     Next llCounter
 
                     If Not (lbFoundMedia) Then
-                        If llIndex > 0 Then
+                        If llIndex >= 0 Then
                             If abAllowNone Then
                                 acmbMediaComboBox.SelectedIndex = 1
                             Else
@@ -1937,6 +1937,9 @@ ErrorHandler:
 ErrorHandler:
 
         MsgBox("An error occured exporting to excel." & Err.Description)
+        On Error GoTo -1
+        On Error Resume Next
+        If Not (lApp Is Nothing) Then lApp.Visible = True
         Exit Sub
         Resume
     End Sub
@@ -2249,10 +2252,10 @@ ErrorHandler:
                 ldFracDiff = ((adZMaximum - 0) / ldZSize) - VB.Int((adZMaximum - 0) / ldZSize)
                 ' Int is applied to the depth range before dividing, so a fractional maximum is
                 ' truncated here, while the fraction test above uses the untruncated range.
-                funcNumberofZLayers = CInt(VB.Int(adZMaximum - 0) / ldZSize)
+                funcNumberofZLayers = CInt(VB.Int(VB.Int(adZMaximum - 0) / ldZSize))
             Else
                 ldFracDiff = ((adZMaximum - adZMinimum) / ldZSize) - VB.Int((adZMaximum - adZMinimum) / ldZSize)
-                funcNumberofZLayers = CInt(VB.Int(adZMaximum - adZMinimum) / ldZSize)
+                funcNumberofZLayers = CInt(VB.Int(VB.Int(adZMaximum - adZMinimum) / ldZSize))
             End If
             If ldFracDiff > 0 Then funcNumberofZLayers = funcNumberofZLayers + 1
         Else
