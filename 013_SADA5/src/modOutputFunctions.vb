@@ -225,14 +225,13 @@ Module modOutputFunctions
         lvReturnValue = Idw2DInEvOut(asIDWFilePath & "\" & asIDWFileName, asOutputName, asOutputPath)
         GotoApplicationDirectory()
         If lvReturnValue > 0 Then
-            ' The source .idw file is deleted in both branches. Under Resume Next, a failed delete
-            ' is passed over.
+            ' The source .idw file is deleted only after a successful conversion. Under Resume
+            ' Next, a failed delete is passed over.
             Kill(asIDWFilePath & "\" & asIDWFileName)
 
             MsgBox("The New File Has been Created in " & asOutputPath & "\" & asOutputName)
         Else
-            Kill(asIDWFilePath & "\" & asIDWFileName)
-            MsgBox("The New File Has been Created in " & asOutputPath & "\" & asOutputName)
+            MsgBox("An Error occured while converting the IDW file.")
         End If
     End Sub
 
@@ -241,14 +240,13 @@ Module modOutputFunctions
         On Error Resume Next
         ChDir((asOutputPath))
         lvReturnValue = Idw3DInEvOut(asIDWFilePath & "\" & asIDWFileName, asOutputName, asOutputPath)
+        GotoApplicationDirectory()
         If lvReturnValue > 0 Then
-            GotoApplicationDirectory()
             Kill(asIDWFilePath & "\" & asIDWFileName)
 
             MsgBox("The New File Has been Created in " & asOutputPath & "\" & asOutputName)
         Else
-            Kill(asIDWFilePath & "\" & asIDWFileName)
-            MsgBox("The New File Has been Created in " & asOutputPath & "\" & asOutputName)
+            MsgBox("An Error occured while converting the IDW file.")
         End If
     End Sub
 
@@ -345,7 +343,7 @@ Module modOutputFunctions
             Exit Sub
         End If
 
-        PrintLine(1, "Easting, Northing, Depth, Value, Exceeds " & gclsRemedialDesign.DecisionGoalDescription)
+        PrintLine(1, "Easting, Northing, Depth, Value")
 
 
         lrCount = 0
@@ -881,12 +879,12 @@ ErrorGoTo:
         Dim liNumCores As Integer
 
         liFileNumber = FreeFile()
+        On Error Resume Next
         FileOpen(liFileNumber, asFileName, OpenMode.Output)
         If Err.Number > 0 Then
             MsgBox("An error (" & Err.Description & ") occured while opening your output file.  Terminating export.")
             Exit Sub
         End If
-        On Error Resume Next
 
         liNumCores = aclsCoreHoleInformation.NumberOfCores
         ' The coordinate, depth and result arrays are indexed by core and then by result. Every
