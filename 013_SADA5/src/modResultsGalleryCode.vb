@@ -167,6 +167,8 @@ Module modResultsGalleryCode
         aRecordset.Fields("TableIndexer").Value = 6
         aRecordset.Update()
 
+        aRecordset.Close()
+
         Exit Sub
 
 LocalError:
@@ -820,6 +822,8 @@ LocalError:
         ' The grid is marked static only after all six values have been loaded.
         aclsResult.GridDefinition.GridIsStatic = True
 
+        aRecordset.Close()
+
         Exit Sub
 
 LocalError:
@@ -1133,6 +1137,7 @@ LocalError:
 
 LocalError:
 
+        aclsErrorReport.ErrorID = Err.Number
         MsgBox("An error (" + Err.Description + ") occured while reading your result (" + asResultName + "). Process terminated.", MsgBoxStyle.OkOnly, Nothing)
 
     End Sub
