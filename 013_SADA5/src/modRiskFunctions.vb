@@ -143,6 +143,7 @@ Module modRiskFunctions
 			' concentrations already computed remain in the array.
 			If SingleProgressForm.ProcessWasCanceled Then
 				abOk = False
+				SingleProgressForm.UnloadTheForm()
 				Exit Sub
 			End If
 			' Contaminant names are indexed by chemical ID, while abLogTransformed and the results
@@ -151,6 +152,7 @@ Module modRiskFunctions
 			
 			If abErrorHasOccured Then
 				abOk = False
+				SingleProgressForm.UnloadTheForm()
 				Exit Sub
 			End If
 			
@@ -334,7 +336,9 @@ GeneralErrorHandler:
 		'module is set up, we can simply to create a SQL query based upon our argument list.  Using the
 		'SQL query, we open a record in the new human health module, and the module methods access the
 		'data on an as needed basis.  The code below creates the necessary transfer information.
-		ahRiskTableOrRiskModelOrRiskScenarioOnly.TableOfToxicologicalProfiles = aDatabase.OpenRecordset((asLocalSQLQuery))
+		If alNumberOfMatches > 0 Then
+			ahRiskTableOrRiskModelOrRiskScenarioOnly.TableOfToxicologicalProfiles = aDatabase.OpenRecordset((asLocalSQLQuery))
+		End If
 		
 		'...Now we need to save the toxicological parameters, since they are not passed by reference to the module.
 		'We will (just like the old code) deliberately reload these values just before they are used from our memory
@@ -589,6 +593,8 @@ GeneralErrorHandler:
 		' failure signal.
 		MsgBox("An error (" & Err.Description & ") has occured while exporting scenario parameters.  Export will not terminate.")
 		
+		NRIDatabase.Close()
+		
 	End Sub
 	
 	
@@ -716,6 +722,8 @@ GeneralErrorHandler:
 			abIsInOrganic(n) = rec.Fields.Item("ANATYPE").Value = "Inorganics"
 			
 		Next n
+		
+		rec.Close()
 		
 	End Sub
 End Module
