@@ -282,7 +282,8 @@ Error_Renamed:
                                                 ' Only positive IDs abort the run. -1 is used for a
                                                 ' user interruption.
                                                 If aclsErrorReport.ErrorID > 0 Then
-                                                        GoTo ErrorHandler
+                                                        abProceed = False
+                                                        Exit Sub
                                                 End If
 
                                                 'list the lags and lag values
