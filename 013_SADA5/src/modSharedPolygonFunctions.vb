@@ -93,8 +93,14 @@ Module modSharedPolygonFunctions
                         End If
                     Next
                 Next JJ
+                'the layer the user is looking at is cleared as well
+                If Not acolCurrentLayers.CurrentLayer.PolygonLevel Is Nothing Then
+                    If acolCurrentLayers.CurrentLayer.PolygonLevel.Name = asNameOfLevelToDelete Then
+                        acolCurrentLayers.CurrentLayer.PolygonLevel = Nothing
+                    End If
+                End If
                 'now remove it from the collection
-                gcolPolygonLevels.Remove(asNameOfLevelToDelete)
+                acolPolygonLevels.Remove(asNameOfLevelToDelete)
             Else
                 ' On No, no layer or collection is touched.
                 abCanceled = True
