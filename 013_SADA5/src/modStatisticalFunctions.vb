@@ -154,7 +154,12 @@ Module modStatisticalFunctions
         For lKount = 1 To lNumberOfOutcomesOne
             ldMean = ldMean + (ladSortedDataValuesOne(lKount) - ladSortedDataValuesTwo(lKount)) ^ 2
         Next lKount
-        adSpearmanRho = 1 - 6 * ldMean / (lNumberOfOutcomesOne * (lNumberOfOutcomesOne ^ 2 - 1))
+        If lNumberOfOutcomesOne > 1 Then
+            adSpearmanRho = 1 - 6 * ldMean / (lNumberOfOutcomesOne * (lNumberOfOutcomesOne ^ 2 - 1))
+        Else
+            Dim lclsSADAConstants As New clsSADAConstants
+            adSpearmanRho = lclsSADAConstants.MissingParameterValue
+        End If
 
     End Sub
 
@@ -287,6 +292,19 @@ Module modStatisticalFunctions
                     GoTo CleanUpAndLeave
                 End If
 
+                .SetFourthBarInformation(True, "Calculating Kendall-Tau...", 0, 1, 0, False, False, False, False)
+                If alNumberOfRealValues > 1 Then
+                    CalculateKendallTau(ladVariableOne, ladVariableTwo, adKendallTau)
+                Else
+                    adKendallTau = aclsSADAConstants.MissingParameterValue
+                End If
+                System.Windows.Forms.Application.DoEvents()
+                If afrmAdvancedProgressForm_UsesFourthBar.UserCanceled Then
+                    mclsErrorReport.ErrorID = aclsErrorReport.ErrorConstants.UserCanceled
+                    mclsErrorReport.ErrorDescription = "User canceled."
+                    GoTo CleanUpAndLeave
+                End If
+
             Else
                 adSpearmanStatistic = aclsSADAConstants.MissingParameterValue
                 adPearsonR = aclsSADAConstants.MissingParameterValue
@@ -316,12 +334,17 @@ CleanUpAndLeave:
         Dim ldCovariance As Double
         Dim ldStandardDeviationVariableOne As Double
         Dim ldStandardDeviationVariableTwo As Double
+        Dim lclsSADAConstants As New clsSADAConstants
 
         On Error GoTo ErrorHandler
         CalculateCovariance(adDataValuesContaminantOne, adDataValuesContaminantTwo, ldCovariance)
         CalculateStandardDeviation(adDataValuesContaminantOne, ldStandardDeviationVariableOne)
         CalculateStandardDeviation(adDataValuesContaminantTwo, ldStandardDeviationVariableTwo)
-        adPearson_r = ldCovariance / (ldStandardDeviationVariableOne * ldStandardDeviationVariableTwo)
+        If ldCovariance <> lclsSADAConstants.MissingCalculatedValue And ldStandardDeviationVariableOne > 0 And ldStandardDeviationVariableTwo > 0 Then
+            adPearson_r = ldCovariance / (ldStandardDeviationVariableOne * ldStandardDeviationVariableTwo)
+        Else
+            adPearson_r = lclsSADAConstants.MissingParameterValue
+        End If
         Exit Sub
 ErrorHandler:
         Dim aclsSADAConstants As New clsSADAConstants
@@ -948,7 +971,7 @@ ErrorHandler:
         lFirstTempIndex = 1
         lSecondTempIndex = lNumberOfValues
 
-        If adSortedDataSet(1) > adSortedDataSet(2) Then
+        If lNumberOfValues > 1 AndAlso adSortedDataSet(1) > adSortedDataSet(2) Then
             MsgBox("Sort problem", MsgBoxStyle.Information, "SADA")
         End If
         ReDim lTestTempRank(lNumberOfValues)
