@@ -11,4 +11,20 @@ Public Class GriddedModelTests
         Assert.True(SADA5.modGraphicFunctionsLibrary.ContainsDataValues(SADA5.clsPictureTypes.ScreenByConcentration, True, 0, 1))
         Assert.False(SADA5.modGraphicFunctionsLibrary.ContainsDataValues(SADA5.clsPictureTypes.EmptyPlotMap, True, 0, 1))
     End Sub
+
+    <Fact>
+    Public Sub AGridTheConverterRefusesIsNotReadFromAnEarlierConversion()
+        ' The converter's output file still holds an earlier grid; a .txt file that is no grid must fail.
+        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5grid-" & Guid.NewGuid().ToString("N"))
+        Dim lsFile As String = ImportedWorkspace(lsFolder, "site.sda", New String() {"Name,Easting,Northing,Value", "Lead,100,500,10", "Lead,700,60,20"}, "Lead")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        File.WriteAllLines(Path.Combine(SADA5.modMiscellaneousCode.SADADirectoryLocation(), "sdatmpformat.tmp"), New String() {"0,2,1", "0,2,1", "1", "0,0", "-9999", "1", "2", "3", "4"})
+        File.WriteAllText(Path.Combine(lsFolder, "bad.txt"), "no grid")
+        Dim lReport As New SADA5.clsErrorReport
+        With SADA5.modGlobalVariables.gclsDataQueryTools
+            SADA5.modImportData.ReadInExternalModel(.SADAFile, SADA5.modGlobalVariables.gclsStoredModelResults, .NumberOfContaminants + 1, SADA5.modGlobalVariables.gcolLayerDesigns, 1, New SADA5.clsSADAConstants, .ContaminantNames, .ContaminantIsDeleted, "Grid", Path.Combine(lsFolder, "bad.txt"), lReport, 10, True, 1)
+        End With
+        Assert.NotEqual(0, lReport.ErrorID)
+    End Sub
 End Class
