@@ -17,4 +17,16 @@ Public Class ContaminantChoiceTests
             Assert.True(.ContaminantMayBeIncluded(1) And .ContaminantMayBeIncluded(2), "opening the workspace marked its data sets as excluded")
         End With
     End Sub
+
+    <Fact>
+    Public Sub TheOnlyMediaIsPickedWhenTheSavedMediaIsNotAvailable()
+        Dim lMedia As New SADA5.clsMediaData
+        lMedia.MediaIsAvailable(1) = True
+        Dim lState As New SADA5.clsSelectionState
+        lState.MediaType = 2
+        Using lCombo As New ComboBox
+            SADA5.modMiscellaneousCode.FillMediaComboBox(lCombo, lMedia, True, lState)
+            Assert.Equal(1, lCombo.SelectedIndex)
+        End Using
+    End Sub
 End Class
