@@ -50,4 +50,15 @@ Public Class StatisticsTests
         Assert.True(lbProceed, lsOutput)
         Assert.Equal(Math.PI / 4, lElipGrid.Probability, 4)
     End Sub
+
+    <Fact>
+    Public Sub OnePairHasNoSpearmanRhoNorPearsonR()
+        ' Rank and product moment correlations are undefined for a single pair: the missing marker.
+        Dim lOne() As Double = {0, 2}, lTwo() As Double = {0, 5}
+        Dim ldRho As Double, ldR As Double
+        SADA5.modStatisticalFunctions.CalculateSpearmanRho(lOne, lTwo, ldRho)
+        SADA5.modStatisticalFunctions.CalculatePearsonR(lOne, lTwo, ldR)
+        Assert.Equal(CDbl(SADA5.clsSADAConstants.MissingParameterValue), ldRho)
+        Assert.Equal(CDbl(SADA5.clsSADAConstants.MissingParameterValue), ldR)
+    End Sub
 End Class
