@@ -155,10 +155,7 @@ Module modHTMLOutput
 		'Save the Picbox's image to a .jpg file
 		lsPictureFileName = aclsHTMLReport.ReportDirectory & "SADAPic" & CStr(aclsHTMLReport.NumberOfJPG) & ".jpg"
 		Call savePictureBoxToJPG_UsesClipboard(apbxPicBox, lsPictureFileName, strTitle, False)
-		If strTitle <> "" Then
-			MsgBox("Error during the import of a picbox to an HTML file.  Err: " & strTitle)
-			Exit Sub
-		End If
+		If strTitle <> "" Then Err.Raise(vbObjectError + 1, "AddPicBoxToHTML", strTitle)
 		
 		'Put a reference to that jpg file into the html file
 		Call AddLineOfText(lsHTMLOutputFile, "<img src = ""SADAPic" & CStr(aclsHTMLReport.NumberOfJPG) & ".jpg""" & ">", , , True)
