@@ -27,11 +27,11 @@ namespace BeeGrid10
 			System.Runtime.InteropServices.UCOMIConnectionPoint pCP = null;
 			// Guid(byte[]) needs exactly 16 bytes and reads its first three fields little-endian,
 			// so these bytes must stay in this order.
-			System.Guid IID_IDispatch = new System.Guid(new byte[] { 0x15, 0x7a, 0xbd, 0x97, 0xe0, 0x77, 0xd2, 0x11, 0x8e, 0xae, 0x00, 0x80, 0x48, 0xe2, 0x7a, 0x77});
+			System.Guid IID_DIsgGridEvents = new System.Guid(new byte[] { 0x15, 0x7a, 0xbd, 0x97, 0xe0, 0x77, 0xd2, 0x11, 0x8e, 0xae, 0x00, 0x80, 0x48, 0xe2, 0x7a, 0x77});
 
 			// A failing call throws before m_ConnectionPoint is assigned, so the field stays null
 			// and the next add runs Init again.
-			m_ConnectionPointContainer.FindConnectionPoint(ref IID_IDispatch, out pCP);
+			m_ConnectionPointContainer.FindConnectionPoint(ref IID_DIsgGridEvents, out pCP);
 			m_ConnectionPoint = pCP;
 			// A new list each time Init runs. The remove methods null it together with the
 			// connection point.
