@@ -3502,8 +3502,7 @@ namespace AxBeeGrid10 {
             // If the grid fails, the error arrives wrapped in TargetInvocationException. The typed
             // overload surfaces the grid's error directly, so callers that catch errors must allow
             // for both forms.
-            string returnItem = ((string)(methodInfo.Invoke(this.ocx, paramsArray)));
-            return returnItem;
+            return ((string)(methodInfo.Invoke(this.ocx, paramsArray)));
         }
         
         public virtual string ExportHTMLString(int firstRowPos, int rowCount, BeeGrid10.sgExportFlag flags, string hTMLTemplate) {
@@ -3606,8 +3605,7 @@ namespace AxBeeGrid10 {
             System.Reflection.MethodInfo methodInfo = targetType.GetMethod("ExportDataString");
             // The cast to string assumes Invoke returns the grid's string result. A grid error
             // arrives as TargetInvocationException.
-            string returnItem = ((string)(methodInfo.Invoke(this.ocx, paramsArray)));
-            return returnItem;
+            return ((string)(methodInfo.Invoke(this.ocx, paramsArray)));
         }
         
         public virtual string ExportDataString(BeeGrid10.sgDataFormat dataFormat, BeeGrid10.sgExportFlag flags, string cellSeparator, string rowSeparator) {
