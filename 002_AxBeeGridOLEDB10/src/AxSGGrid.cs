@@ -226,16 +226,16 @@ namespace AxBeeGrid10 {
                 }
                 // The grid stores colours as an OLE_COLOR integer, which AxHost converts to a
                 // System.Drawing.Color.
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.BackColor)));
+                return GetColorFromOleColor(this.ocx.BackColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CtlBackColor", ActiveXInvokeKind.PropertySet);
                 }
-                // The AxHost helper converts the Color to OLE_COLOR, and the result is cast to
-                // uint because the interface declares the colour as uint. All colour properties in
-                // this class convert the same way.
-                this.ocx.BackColor = ((uint)(GetOleColorFromColor(value)));
+                // The AxHost helper converts the Color to OLE_COLOR, the uint the interface
+                // declares the colour as. All colour properties in this class convert the same
+                // way.
+                this.ocx.BackColor = GetOleColorFromColor(value);
             }
         }
         
@@ -510,13 +510,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingBackColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.HeadingBackColor)));
+                return GetColorFromOleColor(this.ocx.HeadingBackColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingBackColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.HeadingBackColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.HeadingBackColor = GetOleColorFromColor(value);
             }
         }
         
@@ -528,13 +528,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingForeColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.HeadingForeColor)));
+                return GetColorFromOleColor(this.ocx.HeadingForeColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingForeColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.HeadingForeColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.HeadingForeColor = GetOleColorFromColor(value);
             }
         }
         
@@ -550,7 +550,7 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingFont", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.HeadingFont)));
+                return GetFontFromIFont(this.ocx.HeadingFont);
             }
             set {
                 if ((this.ocx == null)) {
@@ -653,13 +653,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("GridLinesColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.GridLinesColor)));
+                return GetColorFromOleColor(this.ocx.GridLinesColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("GridLinesColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.GridLinesColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.GridLinesColor = GetOleColorFromColor(value);
             }
         }
         
@@ -671,13 +671,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingGridLinesColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.HeadingGridLinesColor)));
+                return GetColorFromOleColor(this.ocx.HeadingGridLinesColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("HeadingGridLinesColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.HeadingGridLinesColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.HeadingGridLinesColor = GetOleColorFromColor(value);
             }
         }
         
@@ -706,13 +706,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ColorEven", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.ColorEven)));
+                return GetColorFromOleColor(this.ocx.ColorEven);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ColorEven", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.ColorEven = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.ColorEven = GetOleColorFromColor(value);
             }
         }
         
@@ -724,13 +724,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ColorOdd", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.ColorOdd)));
+                return GetColorFromOleColor(this.ocx.ColorOdd);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("ColorOdd", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.ColorOdd = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.ColorOdd = GetOleColorFromColor(value);
             }
         }
         
@@ -940,13 +940,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellBackColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CellBackColor)));
+                return GetColorFromOleColor(this.ocx.CellBackColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellBackColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellBackColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.CellBackColor = GetOleColorFromColor(value);
             }
         }
         
@@ -958,13 +958,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellForeColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CellForeColor)));
+                return GetColorFromOleColor(this.ocx.CellForeColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellForeColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellForeColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.CellForeColor = GetOleColorFromColor(value);
             }
         }
         
@@ -980,7 +980,7 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CtlFont", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.Font)));
+                return GetFontFromIFont(this.ocx.Font);
             }
             set {
                 if ((this.ocx == null)) {
@@ -1015,13 +1015,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("FocusRectColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.FocusRectColor)));
+                return GetColorFromOleColor(this.ocx.FocusRectColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("FocusRectColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.FocusRectColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.FocusRectColor = GetOleColorFromColor(value);
             }
         }
         
@@ -1218,13 +1218,13 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellsBorderColor", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Color)(GetColorFromOleColor(this.ocx.CellsBorderColor)));
+                return GetColorFromOleColor(this.ocx.CellsBorderColor);
             }
             set {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("CellsBorderColor", ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellsBorderColor = ((uint)(GetOleColorFromColor(value)));
+                this.ocx.CellsBorderColor = GetOleColorFromColor(value);
             }
         }
         
@@ -1565,7 +1565,7 @@ namespace AxBeeGrid10 {
                 if ((this.ocx == null)) {
                     throw new InvalidActiveXStateException("BkgPicture", ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.BkgPicture)));
+                return GetPictureFromIPicture(this.ocx.BkgPicture);
             }
             set {
                 if ((this.ocx == null)) {
@@ -3832,7 +3832,7 @@ namespace AxBeeGrid10 {
             if ((this.ocx == null)) {
                 throw new InvalidActiveXStateException("get_CellAsPicture", ActiveXInvokeKind.MethodInvoke);
             }
-            return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.get_CellAsPicture(rowKey, colKey))));
+            return GetPictureFromIPicture(this.ocx.get_CellAsPicture(rowKey, colKey));
         }
         
         /// <summary>

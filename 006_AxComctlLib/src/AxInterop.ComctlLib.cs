@@ -241,7 +241,7 @@ namespace AxComctlLib
                 }
                 // The control holds the icon as an IPictureDisp; it is converted to a managed
                 // Image here, and the setter converts the other way.
-                return ((System.Drawing.Image)(GetPictureFromIPicture(this.ocx.MouseIcon)));
+                return GetPictureFromIPicture(this.ocx.MouseIcon);
             }
             set
             {
@@ -496,7 +496,7 @@ namespace AxComctlLib
                 {
                     // The control holds the font as an IFontDisp, so it is converted to a managed
                     // Font on the way out and back to IFontDisp in the setter.
-                    return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.Font)));
+                    return GetFontFromIFont(this.ocx.Font);
                 }
                 return base.Font;
             }
