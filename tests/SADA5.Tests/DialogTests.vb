@@ -44,6 +44,6 @@ Public Class DialogTests
         ' Setup > Ecological Risk: the analysis it sets up is the one the analysis box then shows.
         lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty)
         Assert.Equal("Ecological", lMain.cmbAnalysisType.Text)
-        Assert.Equal(3, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
+        Assert.Equal(SADA5.clsAnalysisTypeConstants.Ecological, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
     End Sub
 End Class

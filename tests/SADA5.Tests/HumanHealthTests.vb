@@ -40,8 +40,8 @@ Public Class HumanHealthTests
     <Fact>
     Public Sub SetupLinksTheContaminantsToTheirProfilesInTheWorkspace()
         SetUpHumanHealth()
-        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(2))
-        Assert.Equal(2, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
+        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(SADA5.clsAnalysisTypeConstants.HumanHealth))
+        Assert.Equal(SADA5.clsAnalysisTypeConstants.HumanHealth, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
         ' The index each contaminant stores is the row of its profile in Chemical Parameters.
         Dim lrs As DAO.Recordset = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile.OpenRecordset("Select [Human Health Indexes].TableIndexer, [Officially Assigned], [Index], CHEMICAL, SFO from [Human Health Indexes] LEFT JOIN [Chemical Parameters] ON [Human Health Indexes].[Index] = [Chemical Parameters].TableIndexer ORDER BY [Human Health Indexes].TableIndexer")
         Dim lsRows As New List(Of String)

@@ -103,11 +103,11 @@ Public Class MARSSIMTests
     Public Sub MARSSIMDataAnalysisSetupMatchesTheLockedDesignToTheChosenContaminant()
         Dim lMain As SADA5.frmTheMainForm = SetUpTheMARSSIMAnalysis(New String() {"Name,Easting,Northing,Value,Media", "Cs137,10,10,3.1,SO", "Cs137,90,10,4.2,SO", "Cs137,50,90,3.7,SO", "Lead,10,10,20,SO", "Lead,90,10,100,SO", "Lead,50,90,60,SO"}, 1, "Lead")
         Dim lLead As Integer = Array.IndexOf(SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, "Lead")
-        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(5), "the MARSSIM analysis was not set up")
+        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(SADA5.clsAnalysisTypeConstants.MARSSIMDataAnalysis), "the MARSSIM analysis was not set up")
         Assert.Equal(lLead, SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Item("MD1").ChemicalID)
         Assert.True(SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis(lLead))
-        Assert.Equal(5, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
-        Assert.Equal(SADA5.modGlobalVariables.gclsAnalysisTypes.Name(5), lMain.cmbAnalysisType.Text)
+        Assert.Equal(SADA5.clsAnalysisTypeConstants.MARSSIMDataAnalysis, SADA5.modGlobalVariables.gclsAnalysisTypes.SelectedAnalysis)
+        Assert.Equal(SADA5.modGlobalVariables.gclsAnalysisTypes.Name(SADA5.clsAnalysisTypeConstants.MARSSIMDataAnalysis), lMain.cmbAnalysisType.Text)
     End Sub
 
     <Fact>

@@ -19,7 +19,7 @@ Public Class RiskTests
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         ' A refusal comes as a message box: it is closed and its text kept, so the test fails, not waits.
         Assert.Equal("", CloseMessageBoxes(Sub() lMain.mnuEcologicalRiskSetup_Click(Nothing, EventArgs.Empty)))
-        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(3))
+        Assert.True(SADA5.modGlobalVariables.gclsAnalysisTypes.Setup(SADA5.clsAnalysisTypeConstants.Ecological))
         Assert.Contains("Ecological", lMain.cmbAnalysisType.Items.Cast(Of String)())
         Dim lrs As DAO.Recordset = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile.OpenRecordset("Select * from [Ecological Indexes] where [Officially Assigned] <> 0")
         lrs.MoveLast()
