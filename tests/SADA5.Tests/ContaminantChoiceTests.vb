@@ -21,9 +21,9 @@ Public Class ContaminantChoiceTests
     <Fact>
     Public Sub TheOnlyMediaIsPickedWhenTheSavedMediaIsNotAvailable()
         Dim lMedia As New SADA5.clsMediaData
-        lMedia.MediaIsAvailable(1) = True
+        lMedia.MediaIsAvailable(SADA5.clsMediaTypes.SurfaceWater) = True
         Dim lState As New SADA5.clsSelectionState
-        lState.MediaType = 2
+        lState.MediaType = SADA5.clsMediaTypes.Soil
         Using lCombo As New ComboBox
             SADA5.modMiscellaneousCode.FillMediaComboBox(lCombo, lMedia, True, lState)
             Assert.Equal(1, lCombo.SelectedIndex)

@@ -144,6 +144,6 @@ Public Class MARSSIMTests
         End With
         lTimer.Stop()
         Assert.Equal(New String() {"Zinc", "(none)"}, lsOffered)
-        Assert.Equal(SADA5.modGlobalVariables.gclsDataQueryTools.MediaTypeContaminantArray(11, 1), SADA5.modGlobalVariables.glBackGroundMatch(SADA5.modGlobalVariables.ChemicalID))
+        Assert.Equal(SADA5.modGlobalVariables.gclsDataQueryTools.MediaTypeContaminantArray(SADA5.clsMediaTypes.BackGroundMedia, 1), SADA5.modGlobalVariables.glBackGroundMatch(SADA5.modGlobalVariables.ChemicalID))
     End Sub
 End Class

@@ -33,7 +33,7 @@ Public Class RiskTests
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
         Dim lsda As DAO.Database = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile
-        Dim lMedia As New SADA5.clsMediaData With {.MediaId = 2}
+        Dim lMedia As New SADA5.clsMediaData With {.MediaId = SADA5.clsMediaTypes.Soil}
         Dim lParameters As New SADA5.clsEcologicalRiskParameters With {.CommonSpeciesName = "Short-tailed shrew"}
         Dim ldDoses() As Double = Nothing
         Dim lbOk As Boolean
@@ -127,7 +127,7 @@ Public Class RiskTests
     <Fact>
     Public Sub TheBenchmarkRatiosAreTheConcentrationsOverTheBenchmark()
         Dim lMain As New SADA5.frmTheMainForm
-        Dim lMedia As New SADA5.clsMediaData With {.MediaId = 2}
+        Dim lMedia As New SADA5.clsMediaData With {.MediaId = SADA5.clsMediaTypes.Soil}
         Dim lParameters As New SADA5.clsEcologicalRiskParameters With {.BenchmarkChoice = "Eco-SSL Avian"}
         Dim lDocumentation As New SADA5.clsResultDocumentation(Path.GetTempPath(), Path.GetTempPath())
         Dim ldRatios() As Double = Nothing
@@ -145,7 +145,7 @@ Public Class RiskTests
     <Fact>
     Public Sub ABenchmarkScreenTakesTheContaminantsBenchmark()
         Dim lMain As New SADA5.frmTheMainForm
-        Dim lMedia As New SADA5.clsMediaData With {.MediaId = 2}
+        Dim lMedia As New SADA5.clsMediaData With {.MediaId = SADA5.clsMediaTypes.Soil}
         Dim lParameters As New SADA5.clsEcologicalRiskParameters With {.BenchmarkChoice = "Region 5 ESL"}
         Dim lsName As String = ""
         Dim ldValue As Double
