@@ -49,7 +49,7 @@ Public Class MARSSIMTests
         ' Grid area 8100 / 15 = 540 has the area factor 1.507 (between 400 = 1.6 and 1000 = 1.2), so
         ' the scan MDC 12 is above DCGLemc 7.53: area factor 12 / 5 = 2.4 is the area 228.6 (between
         ' 100 = 3 and 400 = 1.6), n(EA) = 8100 / 228.6, rounded up 36, and L = sqrt(8100 / (0.866 x 36)).
-        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Classification = 0, .StatisticalTest = 1, .GridType = 2}
+        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Classification = SADA5.clsSampleDesigns.MARSSIMClassI, .StatisticalTest = 1, .GridType = SADA5.clsSampleDesigns.SimpleGridStyleTriangular}
         Dim lsReport As String = MakeTheDesign(lDesign, "1=40; 10=10; 100=3; 400=1.6; 1000=1.2; 8100=1")
         Assert.Equal(15, lDesign.OriginalNumberOfSamples)
         Assert.False(lDesign.InstrumentSensitivityPassed)
@@ -68,7 +68,7 @@ Public Class MARSSIMTests
         ' Class 2, WRS test, square grid; delta / sigma = 2: N = 1.2 (3.29)^2 / (3 (Phi(2 / sqrt 2) -
         ' 0.5)^2) = 1.2 x 20.32, of which half, rounded up, 13, in the survey unit (MARSSIM Table
         ' 5.3); no elevated measurement comparison, and L = sqrt(8100 / 13) = 24.9615.
-        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Classification = 1, .StatisticalTest = 2, .GridType = 1}
+        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Classification = SADA5.clsSampleDesigns.MARSSIMClassII, .StatisticalTest = 2, .GridType = SADA5.clsSampleDesigns.SimpleGridStyleSquare}
         Dim lsReport As String = MakeTheDesign(lDesign, "")
         Assert.Equal(13, lDesign.OriginalNumberOfSamples)
         Assert.Equal(13, lDesign.NumberOfSamples)
@@ -84,7 +84,7 @@ Public Class MARSSIMTests
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
         ' A locked Class II design (DCGLw 60), as naming a MARSSIM design leaves it.
-        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .Classification = 1, .DCGL = 60, .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
+        Dim lDesign As New SADA5.clsMARSSIMSampleDesign With {.Name = "MD1", .Classification = SADA5.clsSampleDesigns.MARSSIMClassII, .DCGL = 60, .StatisticalTest = alTest, .SADAFile = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile, .LayerDesign = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign}
         lDesign.LockTheDesign()
         SADA5.modGlobalVariables.gclsNewSampleDesignParameters.MARSSIMSampleDesigns.Add(lDesign)
         CloseMessageBoxes(Sub() lMain.mnuMARSSIMDataAnalysis_Click(Nothing, EventArgs.Empty),

@@ -25,9 +25,9 @@ Public Class SampleDesignTests
             .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
         End With
         With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
-            .NewSampleDesignID = 3
+            .NewSampleDesignID = SADA5.clsSampleDesigns.AOCBoundaryDesign
             .NumberOfNewSamples = 5
-            .TieBreaker = 4
+            .TieBreaker = SADA5.clsSampleDesigns.BreakTieWithAdaptiveFill
         End With
         ' The decision goal is asked for; 60 is typed and OK pressed once the dialog is up.
         Dim lTimer As New Timer With {.Interval = 200}
@@ -81,9 +81,9 @@ Public Class SampleDesignTests
             .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
         End With
         With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
-            .NewSampleDesignID = 5
+            .NewSampleDesignID = SADA5.clsSampleDesigns.AdaptiveFill
             .NumberOfNewSamples = 1
-            .TieBreaker = 4
+            .TieBreaker = SADA5.clsSampleDesigns.BreakTieWithAdaptiveFill
             .CoreSample = False
             .UseMinimumSeparationCriteria = False
         End With
@@ -99,8 +99,8 @@ Public Class SampleDesignTests
     End Sub
 
     <Theory>
-    <InlineData(11)>
-    <InlineData(12)>
+    <InlineData(SADA5.clsSampleDesigns.HotSpotSearchWithUnknownHotSpot)>
+    <InlineData(SADA5.clsSampleDesigns.HotSpotSearchCalculateProbability)>
     Public Sub TheHotSpotDesignReportListsTheGridsYLength(ByVal alDesign As Integer)
         ' A hot spot search on a given 20 by 10 grid: the report lists the grid's own Y length.
         Dim lParameters As New SADA5.clsSampleDesignParameters
