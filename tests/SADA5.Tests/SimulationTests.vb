@@ -8,8 +8,8 @@ Option Explicit On
 ''' </summary>
 Public Class SimulationTests
     <Theory>
-    <InlineData(7)>
-    <InlineData(8)>
+    <InlineData(SADA5.clsGeospatialConstants.GaussianSimulation)>
+    <InlineData(SADA5.clsGeospatialConstants.IndicatorSimulation)>
     Public Sub RealizationsHonourTheDataAndTheirMean(ByVal alScheme As Integer)
         Dim ldX() As Double = {0, 15, 75, 45, 85, 25, 55, 95, 5, 100}
         Dim ldY() As Double = {0, 15, 25, 45, 85, 75, 65, 5, 95, 100}
@@ -29,12 +29,12 @@ Public Class SimulationTests
         ' The normal score model (Gaussian) and the indicator models (indicator simulation).
         With lSet(SADA5.clsGeospatialConstants.NormalScoreTransformDataPosition)
             .Nugget = 0.1
-            .CorrelationFirst.StructureID = 1 : .CorrelationFirst.MajorRange = 60 : .CorrelationFirst.Contribution = 0.9
+            .CorrelationFirst.StructureID = SADA5.clsGeospatialConstants.SphericalModel : .CorrelationFirst.MajorRange = 60 : .CorrelationFirst.Contribution = 0.9
         End With
         For Each ldCutoff As Double In New Double() {4.5, 7.5}
             Dim lCutoff As New SADA5.clsVariographyCutoff
             lCutoff.Cutoff = ldCutoff : lCutoff.Nugget = 0
-            lCutoff.CorrelationFirst.StructureID = 1 : lCutoff.CorrelationFirst.MajorRange = 60 : lCutoff.CorrelationFirst.Contribution = 1
+            lCutoff.CorrelationFirst.StructureID = SADA5.clsGeospatialConstants.SphericalModel : lCutoff.CorrelationFirst.MajorRange = 60 : lCutoff.CorrelationFirst.Contribution = 1
             lSet.AddIndicatorCutoff(lCutoff)
         Next
         Dim lErrorReport As New SADA5.clsErrorReport

@@ -29,7 +29,7 @@ Public Class VariographyTests
         Dim lCutoffs() As Double = {5, 57.17, 63.39, 67.05}
         For lIndex As Integer = 0 To 3
             Dim lCutoff As New SADA5.clsVariographyCutoff
-            lCutoff.ReSetClass(-999, 2)
+            lCutoff.ReSetClass(-999, SADA5.clsGeospatialConstants.SemiVariogramTransformIndicator)
             lCutoff.Cutoff = lCutoffs(lIndex)
             lCutoff.Nugget = lIndex + 1
             lSet.AddIndicatorCutoff(lCutoff)
