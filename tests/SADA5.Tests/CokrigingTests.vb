@@ -37,7 +37,7 @@ Public Class CokrigingTests
         With lSets.Item(lLead, lLead, "").Item(SADA5.clsGeospatialConstants.MeanZeroUnitVarianceTransformPosition)
             .Nugget = 0
             .CorrelationFirst.StructureID = SADA5.clsGeospatialConstants.SphericalModel : .CorrelationFirst.MajorRange = 20 : .CorrelationFirst.MinorRange = 20 : .CorrelationFirst.Contribution = 1 : .CorrelationFirst.HorizontalAngle = 0
-            .CorrelationSecond.StructureID = -999
+            .CorrelationSecond.StructureID = SADA5.clsSADAConstants.MissingParameterValue
         End With
 
         ' The included Lead data, index 0 unused, as the map routine hands them on.

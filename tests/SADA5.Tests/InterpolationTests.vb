@@ -31,7 +31,7 @@ Public Class InterpolationTests
         With lModel.CorrelationFirst
             .StructureID = SADA5.clsGeospatialConstants.SphericalModel : .MajorRange = 20 : .MinorRange = 20 : .Contribution = 5 : .HorizontalAngle = 0
         End With
-        lModel.CorrelationSecond.StructureID = -999
+        lModel.CorrelationSecond.StructureID = SADA5.clsSADAConstants.MissingParameterValue
         Dim lErrorReport As New SADA5.clsErrorReport
         SADA5.modMiscellaneousCode.GotoApplicationDirectory()
         SADA5.modGeneralModeling.SetupTheTemporaryDataFile(lValues, lEastings, lNorthings, lDepths, False, False, lParameters.ChosenInterpolationScheme, lErrorReport)

@@ -15,7 +15,7 @@ Public Class VariographyTests
             lCutoff.Major.LagValues(lIndex) = 2 + 5 * (1 - Math.Exp(-(10 * lIndex) / 30.0))
         Next
         Dim lErrorReport As New SADA5.clsErrorReport
-        SADA5.modGeneralModeling.CalculateVariogramAutoFit_Brad(lCutoff, lErrorReport, -999, New SADA5.clsSADAConstants, New Boolean() {False, True, True, True})
+        SADA5.modGeneralModeling.CalculateVariogramAutoFit_Brad(lCutoff, lErrorReport, SADA5.clsSADAConstants.MissingParameterValue, New SADA5.clsSADAConstants, New Boolean() {False, True, True, True})
         Assert.Equal(2.0, lCutoff.CorrelationFirst.StructureID)
         Assert.InRange(lCutoff.CorrelationFirst.MajorRange, 25.0, 40.0)
         Assert.Equal(lCutoff.CorrelationFirst.MajorRange, lCutoff.CorrelationFirst.MinorRange)
@@ -29,7 +29,7 @@ Public Class VariographyTests
         Dim lCutoffs() As Double = {5, 57.17, 63.39, 67.05}
         For lIndex As Integer = 0 To 3
             Dim lCutoff As New SADA5.clsVariographyCutoff
-            lCutoff.ReSetClass(-999, SADA5.clsGeospatialConstants.SemiVariogramTransformIndicator)
+            lCutoff.ReSetClass(SADA5.clsSADAConstants.MissingParameterValue, SADA5.clsGeospatialConstants.SemiVariogramTransformIndicator)
             lCutoff.Cutoff = lCutoffs(lIndex)
             lCutoff.Nugget = lIndex + 1
             lSet.AddIndicatorCutoff(lCutoff)
