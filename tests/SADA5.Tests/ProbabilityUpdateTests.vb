@@ -18,9 +18,9 @@ Public Class ProbabilityUpdateTests
             .NumberOfX = 10 : .NumberOfY = 10 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 10 : .YSize = 10
         End With
         Dim lPrior As New SADA5.clsInformationSet
-        lPrior.DataType = 1 : lPrior.DataSubtype = 2
+        lPrior.DataType = SADA5.clsDataTypes.GriddedData : lPrior.DataSubtype = SADA5.clsDataSubTypes.StandardProbability
         lPrior.UserDefinedModel = New SADA5.clsStandardUserGridModel
-        lPrior.UserDefinedModel.ConstructADefaultInformationSet(2, "Prior", lGrid, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign, True, 2, False)
+        lPrior.UserDefinedModel.ConstructADefaultInformationSet(SADA5.clsDataSubTypes.StandardProbability, "Prior", lGrid, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign, True, 2, False)
         ' Lead (1) is the helper, with the indicator cutoff 60 and no correlation model.
         Dim lParameters As New SADA5.clsGeospatialParameters
         lParameters.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.MarkovBayes
