@@ -63,7 +63,7 @@ Public Class ExportTests
         lResult.MapResult.IncludeBlock = New Boolean() {False, True, False, True}
         lResult.MapResult.FinalMapValues = New Double() {0, 12, 0, 18}
         SADA5.modGlobalVariables.ChemicalID = 1
-        SADA5.modGlobalVariables.glPictureContent = 8
+        SADA5.modGlobalVariables.glPictureContent = SADA5.clsPictureTypes.EstimationMap
         Using lInfo As New SADA5.frmInfoGrid
             Dim lbOk As Boolean
             lInfo.InformationRetrieval(lbOk)

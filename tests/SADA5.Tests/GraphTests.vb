@@ -54,7 +54,7 @@ Public Class GraphTests
         Dim lsFile As String = ImportedWorkspace(msFolder, "bores.sda", New String() {"Name,Easting,Northing,Depth,Value", "Lead,0,0,0,1", "Lead,0,0,3,2", "Lead,100,100,0,3", "Lead,100,100,3,4"}, "Lead")
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-        lMain.InitiateMajorMappingFunctions(1, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        lMain.InitiateMajorMappingFunctions(SADA5.clsPictureTypes.DataPlot, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
         Dim lBox As PictureBox = SADA5.modGlobalVariables.gfrmGraphicsViewer.GraphicsPicturebox
         Dim lScreen As Point = lBox.PointToScreen(New Point(lBox.Width \ 2, lBox.Height \ 2))
         Dim lBefore, lAfter As PointF
@@ -68,7 +68,7 @@ Public Class GraphTests
                                     Next
                                 End Sub
         lTimer.Start()
-        lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        lMain.InitiateMajorMappingFunctions(SADA5.clsPictureTypes.MultipleVerticalProfilePlot, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
         lTimer.Stop()
         SADA5.modGlobalVariables.TheMap.ConvertScreenXYCoordinatesToMapCoordinates(lScreen, lAfter)
         Assert.Equal(lBefore, lAfter)
@@ -83,9 +83,9 @@ Public Class GraphTests
         Dim lsFile As String = ImportedWorkspace(msFolder, "print.sda", New String() {"Name,Easting,Northing,Depth,Value", "Lead,0,0,0,1", "Lead,0,0,3,2", "Lead,100,100,0,3", "Lead,100,100,3,4"}, "Lead")
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-        lMain.InitiateMajorMappingFunctions(1, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
+        lMain.InitiateMajorMappingFunctions(SADA5.clsPictureTypes.DataPlot, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent)
         Dim lProfiles As SADA5.frmAuxiliaryGraphics = Nothing
-        CloseMessageBoxes(Sub() lMain.InitiateMajorMappingFunctions(53, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent),
+        CloseMessageBoxes(Sub() lMain.InitiateMajorMappingFunctions(SADA5.clsPictureTypes.MultipleVerticalProfilePlot, Nothing, SADA5.modGlobalVariables.gcolResultDocuments.TemporaryLogFile, SADA5.modGlobalVariables.glPreviousPictureContent),
                           Function(lForm)
                               If Not TypeOf lForm Is SADA5.frmAuxiliaryGraphics Then Return False
                               lProfiles = CType(lForm, SADA5.frmAuxiliaryGraphics)
