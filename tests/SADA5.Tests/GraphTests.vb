@@ -8,8 +8,8 @@ Public Class GraphTests
     Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5graph-" & Guid.NewGuid().ToString("N"))
 
     ''' <summary>Whether a pixel within one of the graph point (x, y) is dark in the drawn picture.</summary>
-    Private Shared Function DarkAt(ByVal aGraph As SADA5.clsGraphStructure, ByVal ad As Double, ByVal ay As Double) As Boolean
-        Dim lPoint() As PointF = {New PointF(CSng(ad), CSng(ay))}
+    Private Shared Function DarkAt(ByVal aGraph As SADA5.clsGraphStructure, ByVal ax As Double, ByVal ay As Double) As Boolean
+        Dim lPoint() As PointF = {New PointF(CSng(ax), CSng(ay))}
         aGraph.MatrixUsedToFlipAndScaleGraphicsCanvas.TransformPoints(lPoint)
         For lX As Integer = CInt(lPoint(0).X) - 1 To CInt(lPoint(0).X) + 1
             For lY As Integer = CInt(lPoint(0).Y) - 1 To CInt(lPoint(0).Y) + 1
