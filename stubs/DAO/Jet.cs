@@ -56,13 +56,13 @@ namespace DAO
         {
             switch (type)
             {
-                case 1: case 2: return 1;
-                case 3: return 2;
-                case 4: case 6: return 4;
-                case 5: case 7: case 8: case 16: case 21: case 22: case 23: return 8;
-                case 10: return 255;
-                case 15: return 16;
-                case 19: case 20: return 17;
+                case (int)DataTypeEnum.dbBoolean: case (int)DataTypeEnum.dbByte: return 1;
+                case (int)DataTypeEnum.dbInteger: return 2;
+                case (int)DataTypeEnum.dbLong: case (int)DataTypeEnum.dbSingle: return 4;
+                case (int)DataTypeEnum.dbCurrency: case (int)DataTypeEnum.dbDouble: case (int)DataTypeEnum.dbDate: case (int)DataTypeEnum.dbBigInt: case (int)DataTypeEnum.dbFloat: case (int)DataTypeEnum.dbTime: case (int)DataTypeEnum.dbTimeStamp: return 8;
+                case (int)DataTypeEnum.dbText: return 255;
+                case (int)DataTypeEnum.dbGUID: return 16;
+                case (int)DataTypeEnum.dbNumeric: case (int)DataTypeEnum.dbDecimal: return 17;
                 default: return 0;
             }
         }
@@ -73,14 +73,14 @@ namespace DAO
         {
             switch (type)
             {
-                case 1: case 2: case 3: case 4: case 16: return "INT";
-                case 5: case 6: case 7: case 19: case 20: case 21: return "REAL";
-                case 9: case 11: case 17: return "BLOB";
+                case (int)DataTypeEnum.dbBoolean: case (int)DataTypeEnum.dbByte: case (int)DataTypeEnum.dbInteger: case (int)DataTypeEnum.dbLong: case (int)DataTypeEnum.dbBigInt: return "INT";
+                case (int)DataTypeEnum.dbCurrency: case (int)DataTypeEnum.dbSingle: case (int)DataTypeEnum.dbDouble: case (int)DataTypeEnum.dbNumeric: case (int)DataTypeEnum.dbDecimal: case (int)DataTypeEnum.dbFloat: return "REAL";
+                case (int)DataTypeEnum.dbBinary: case (int)DataTypeEnum.dbLongBinary: case (int)DataTypeEnum.dbVarBinary: return "BLOB";
                 default: return "TEXT";
             }
         }
 
-        internal static bool IsText(int type) { return type == 10 || type == 12 || type == 18 || type == 15; }
+        internal static bool IsText(int type) { return type == (int)DataTypeEnum.dbText || type == (int)DataTypeEnum.dbMemo || type == (int)DataTypeEnum.dbChar || type == (int)DataTypeEnum.dbGUID; }
 
         // The column declaration carries the DAO field's definition: e.g. "dbText ZEROLENGTH TEXT(50)".
         internal static string ColumnSql(Field f)
@@ -90,7 +90,7 @@ namespace DAO
             if (f.allowZeroLength) sb.Append(" ZEROLENGTH");
             if (f.required) sb.Append(" REQUIRED");
             sb.Append(' ').Append(Affinity(f.type));
-            if (f.type == 10 || f.type == 18 || f.type == 9) sb.Append('(').Append(f.size > 0 ? f.size : 255).Append(')');
+            if (f.type == (int)DataTypeEnum.dbText || f.type == (int)DataTypeEnum.dbChar || f.type == (int)DataTypeEnum.dbBinary) sb.Append('(').Append(f.size > 0 ? f.size : 255).Append(')');
             if (IsText(f.type)) sb.Append(" COLLATE NOCASE");
             if (f.defaultValue != null) sb.Append(" DEFAULT ").Append(DefaultSql(f.defaultValue.ToString()));
             return sb.ToString();
@@ -115,14 +115,14 @@ namespace DAO
                 return;
             }
             string u = decl.ToUpperInvariant();
-            if (u.Contains("INT")) f.type = 4;
-            else if (u.Contains("CHAR") || u.Contains("CLOB") || u.Contains("TEXT")) f.type = 10;
-            else if (u.Contains("BLOB")) f.type = 11;
-            else if (u.Contains("REAL") || u.Contains("FLOA") || u.Contains("DOUB") || u.Contains("NUM")) f.type = 7;
-            else if (u.Contains("DATE") || u.Contains("TIME")) f.type = 8;
+            if (u.Contains("INT")) f.type = (int)DataTypeEnum.dbLong;
+            else if (u.Contains("CHAR") || u.Contains("CLOB") || u.Contains("TEXT")) f.type = (int)DataTypeEnum.dbText;
+            else if (u.Contains("BLOB")) f.type = (int)DataTypeEnum.dbLongBinary;
+            else if (u.Contains("REAL") || u.Contains("FLOA") || u.Contains("DOUB") || u.Contains("NUM")) f.type = (int)DataTypeEnum.dbDouble;
+            else if (u.Contains("DATE") || u.Contains("TIME")) f.type = (int)DataTypeEnum.dbDate;
             else f.type = 0;
-            f.size = f.type == 10 ? 255 : DefaultSize(f.type);
-            f.allowZeroLength = f.type == 10;
+            f.size = f.type == (int)DataTypeEnum.dbText ? 255 : DefaultSize(f.type);
+            f.allowZeroLength = f.type == (int)DataTypeEnum.dbText;
         }
 
         // DAO's DefaultValue text ("0", "\"abc\"", "Yes") as an SQLite DEFAULT term, and back.
@@ -185,19 +185,19 @@ namespace DAO
                         if (raw is long && (long)raw >= int.MinValue && (long)raw <= int.MaxValue) return (int)(long)raw;
                         if (raw is string && IsoDate.IsMatch((string)raw)) return DateTime.ParseExact((string)raw, DateFormat, CultureInfo.InvariantCulture);
                         return raw;
-                    case 1: return System.Convert.ToDouble(raw, CultureInfo.InvariantCulture) != 0;
-                    case 2: return System.Convert.ToByte(raw, CultureInfo.InvariantCulture);
-                    case 3: return System.Convert.ToInt16(raw, CultureInfo.InvariantCulture);
-                    case 4: return System.Convert.ToInt32(raw, CultureInfo.InvariantCulture);
-                    case 5: case 19: case 20: return System.Convert.ToDecimal(raw, CultureInfo.InvariantCulture);
-                    case 6: return System.Convert.ToSingle(raw, CultureInfo.InvariantCulture);
-                    case 7: case 21: return System.Convert.ToDouble(raw, CultureInfo.InvariantCulture);
-                    case 16: return System.Convert.ToInt64(raw, CultureInfo.InvariantCulture);
-                    case 8: case 22: case 23:
+                    case (int)DataTypeEnum.dbBoolean: return System.Convert.ToDouble(raw, CultureInfo.InvariantCulture) != 0;
+                    case (int)DataTypeEnum.dbByte: return System.Convert.ToByte(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbInteger: return System.Convert.ToInt16(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbLong: return System.Convert.ToInt32(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbCurrency: case (int)DataTypeEnum.dbNumeric: case (int)DataTypeEnum.dbDecimal: return System.Convert.ToDecimal(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbSingle: return System.Convert.ToSingle(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbDouble: case (int)DataTypeEnum.dbFloat: return System.Convert.ToDouble(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbBigInt: return System.Convert.ToInt64(raw, CultureInfo.InvariantCulture);
+                    case (int)DataTypeEnum.dbDate: case (int)DataTypeEnum.dbTime: case (int)DataTypeEnum.dbTimeStamp:
                         if (raw is string) { DateTime d; if (TryParseDate((string)raw, false, out d)) return d; return raw; }
                         if (raw is double || raw is long) return DateTime.FromOADate(System.Convert.ToDouble(raw));
                         return raw;
-                    case 9: case 11: case 17:
+                    case (int)DataTypeEnum.dbBinary: case (int)DataTypeEnum.dbLongBinary: case (int)DataTypeEnum.dbVarBinary:
                         return raw is string ? Encoding.UTF8.GetBytes((string)raw) : raw;
                     default:
                         if (raw is byte[]) return Encoding.UTF8.GetString((byte[])raw);
@@ -219,22 +219,22 @@ namespace DAO
             {
                 switch (type)
                 {
-                    case 1:
+                    case (int)DataTypeEnum.dbBoolean:
                         if (v is bool) return v;
                         if (v is string) { string s = ((string)v).Trim().ToLowerInvariant(); if (s == "true" || s == "yes" || s == "on") return true; if (s == "false" || s == "no" || s == "off") return false; }
                         return System.Convert.ToDouble(v, CultureInfo.CurrentCulture) != 0;
-                    case 2: return System.Convert.ToByte(Num(v));
-                    case 3: return System.Convert.ToInt16(Num(v));
-                    case 4: return System.Convert.ToInt32(Num(v));
-                    case 16: return System.Convert.ToInt64(Num(v));
-                    case 5: case 19: case 20: return System.Convert.ToDecimal(Num(v));
-                    case 6: return System.Convert.ToSingle(Num(v));
-                    case 7: case 21: return Num(v);
-                    case 8: case 22: case 23:
+                    case (int)DataTypeEnum.dbByte: return System.Convert.ToByte(Num(v));
+                    case (int)DataTypeEnum.dbInteger: return System.Convert.ToInt16(Num(v));
+                    case (int)DataTypeEnum.dbLong: return System.Convert.ToInt32(Num(v));
+                    case (int)DataTypeEnum.dbBigInt: return System.Convert.ToInt64(Num(v));
+                    case (int)DataTypeEnum.dbCurrency: case (int)DataTypeEnum.dbNumeric: case (int)DataTypeEnum.dbDecimal: return System.Convert.ToDecimal(Num(v));
+                    case (int)DataTypeEnum.dbSingle: return System.Convert.ToSingle(Num(v));
+                    case (int)DataTypeEnum.dbDouble: case (int)DataTypeEnum.dbFloat: return Num(v);
+                    case (int)DataTypeEnum.dbDate: case (int)DataTypeEnum.dbTime: case (int)DataTypeEnum.dbTimeStamp:
                         if (v is DateTime) return v;
                         if (v is string) { DateTime d; if (TryParseDate((string)v, false, out d)) return d; throw new FormatException(); }
                         return DateTime.FromOADate(Num(v));
-                    case 9: case 11: case 17:
+                    case (int)DataTypeEnum.dbBinary: case (int)DataTypeEnum.dbLongBinary: case (int)DataTypeEnum.dbVarBinary:
                         if (v is byte[]) return v;
                         if (v is string) return Encoding.Unicode.GetBytes((string)v);
                         throw new InvalidCastException();
@@ -244,7 +244,7 @@ namespace DAO
                         else if (v is bool) t = (bool)v ? "True" : "False";
                         else if (v is byte[]) t = Encoding.Unicode.GetString((byte[])v);
                         else t = System.Convert.ToString(v, CultureInfo.CurrentCulture);
-                        if ((type == 10 || type == 18) && f.size > 0 && t.Length > f.size && !quiet)
+                        if ((type == (int)DataTypeEnum.dbText || type == (int)DataTypeEnum.dbChar) && f.size > 0 && t.Length > f.size && !quiet)
                             throw Error(3163, "The field is too small to accept the amount of data you attempted to add.");
                         return t;
                 }

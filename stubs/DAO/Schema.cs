@@ -357,7 +357,7 @@ namespace DAO
         {
             var f = new Field { name = Jet.IsMissing(name) ? "" : name.ToString() };
             if (!Jet.IsMissing(type)) { f.type = Convert.ToInt32(type); f.size = Jet.DefaultSize(f.type); }
-            if (!Jet.IsMissing(size) && (f.type == 10 || f.type == 18 || f.type == 9)) f.size = Convert.ToInt32(size);
+            if (!Jet.IsMissing(size) && (f.type == (int)DataTypeEnum.dbText || f.type == (int)DataTypeEnum.dbChar || f.type == (int)DataTypeEnum.dbBinary)) f.size = Convert.ToInt32(size);
             return f;
         }
 
