@@ -409,7 +409,7 @@ namespace DAO
             edit = 1;
         }
 
-        public void Update(int Type = 1, bool Force = false)
+        public void Update(int Type = (int)UpdateTypeEnum.dbUpdateRegular, bool Force = false)
         {
             Check();
             if (edit == 0) throw Jet.Error(3020, "Update or CancelUpdate without AddNew or Edit.");
