@@ -113,8 +113,8 @@ namespace DAO
             get
             {
                 var p = new Properties(userProperties);
-                p.Add("Name", 10, () => Name, v => Name = v.ToString());
-                p.Add("RecordCount", 4, () => bound ? Convert.ToInt32(db.Scalar("SELECT count(*) FROM " + Jet.Q(name))) : 0, null);
+                p.Add("Name", (short)DataTypeEnum.dbText, () => Name, v => Name = v.ToString());
+                p.Add("RecordCount", (short)DataTypeEnum.dbLong, () => bound ? Convert.ToInt32(db.Scalar("SELECT count(*) FROM " + Jet.Q(name))) : 0, null);
                 return p;
             }
         }
@@ -459,14 +459,14 @@ namespace DAO
             get
             {
                 var p = new Properties(userProperties);
-                if (recordset != null) p.Add("Value", 12, () => Value, v => Value = v);
-                p.Add("Name", 10, () => Name, v => Name = v.ToString());
-                p.Add("Type", 3, () => Type, v => Type = Convert.ToInt16(v));
-                p.Add("Size", 4, () => Size, v => Size = Convert.ToInt32(v));
-                p.Add("Attributes", 4, () => Attributes, v => Attributes = Convert.ToInt32(v));
-                p.Add("DefaultValue", 10, () => DefaultValue, v => DefaultValue = v);
-                p.Add("Required", 1, () => Required, v => Required = Convert.ToBoolean(v));
-                p.Add("AllowZeroLength", 1, () => AllowZeroLength, v => AllowZeroLength = Convert.ToBoolean(v));
+                if (recordset != null) p.Add("Value", (short)DataTypeEnum.dbMemo, () => Value, v => Value = v);
+                p.Add("Name", (short)DataTypeEnum.dbText, () => Name, v => Name = v.ToString());
+                p.Add("Type", (short)DataTypeEnum.dbInteger, () => Type, v => Type = Convert.ToInt16(v));
+                p.Add("Size", (short)DataTypeEnum.dbLong, () => Size, v => Size = Convert.ToInt32(v));
+                p.Add("Attributes", (short)DataTypeEnum.dbLong, () => Attributes, v => Attributes = Convert.ToInt32(v));
+                p.Add("DefaultValue", (short)DataTypeEnum.dbText, () => DefaultValue, v => DefaultValue = v);
+                p.Add("Required", (short)DataTypeEnum.dbBoolean, () => Required, v => Required = Convert.ToBoolean(v));
+                p.Add("AllowZeroLength", (short)DataTypeEnum.dbBoolean, () => AllowZeroLength, v => AllowZeroLength = Convert.ToBoolean(v));
                 return p;
             }
         }
@@ -597,11 +597,11 @@ namespace DAO
             get
             {
                 var p = new Properties(userProperties);
-                p.Add("Name", 10, () => Name, v => Name = v.ToString());
-                p.Add("Primary", 1, () => Primary, v => Primary = Convert.ToBoolean(v));
-                p.Add("Unique", 1, () => Unique, v => Unique = Convert.ToBoolean(v));
-                p.Add("IgnoreNulls", 1, () => IgnoreNulls, v => IgnoreNulls = Convert.ToBoolean(v));
-                p.Add("Foreign", 1, () => Foreign, null);
+                p.Add("Name", (short)DataTypeEnum.dbText, () => Name, v => Name = v.ToString());
+                p.Add("Primary", (short)DataTypeEnum.dbBoolean, () => Primary, v => Primary = Convert.ToBoolean(v));
+                p.Add("Unique", (short)DataTypeEnum.dbBoolean, () => Unique, v => Unique = Convert.ToBoolean(v));
+                p.Add("IgnoreNulls", (short)DataTypeEnum.dbBoolean, () => IgnoreNulls, v => IgnoreNulls = Convert.ToBoolean(v));
+                p.Add("Foreign", (short)DataTypeEnum.dbBoolean, () => Foreign, null);
                 return p;
             }
         }
