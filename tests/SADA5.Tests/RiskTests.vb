@@ -32,13 +32,13 @@ Public Class RiskTests
         Dim lsFile As String = Path.Combine(Path.GetTempPath(), "sada5dose-" & Guid.NewGuid().ToString("N") & ".sda")
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
-        Dim lsda As DAO.Database = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile
+        Dim ldb As DAO.Database = SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile
         Dim lMedia As New SADA5.clsMediaData With {.MediaId = SADA5.clsMediaTypes.Soil}
         Dim lParameters As New SADA5.clsEcologicalRiskParameters With {.CommonSpeciesName = "Short-tailed shrew"}
         Dim ldDoses() As Double = Nothing
         Dim lbOk As Boolean
         ' The new workspace has no terrestrial tables: checking the ecological version copies them in.
-        Assert.Equal("Check Ecological Version", CloseMessageBoxes(Sub() SADA5.modEcoRisk.ConvertPointValuesToEcologicalDose(New Double() {0, 100, -1.0E+20}, lsda, lMedia, "Lead", ldDoses, False, lParameters, lbOk)))
+        Assert.Equal("Check Ecological Version", CloseMessageBoxes(Sub() SADA5.modEcoRisk.ConvertPointValuesToEcologicalDose(New Double() {0, 100, -1.0E+20}, ldb, lMedia, "Lead", ldDoses, False, lParameters, lbOk)))
         Assert.True(lbOk)
         ' Earthworms hold 0.804125 x 100^0.807 = 33.0613 mg/kg of lead; the shrew eats 0.003135 kg of
         ' them and 0.00009405 kg of soil a day and weighs 0.015 kg.
@@ -46,7 +46,7 @@ Public Class RiskTests
         Assert.Equal(-1.0E+20, ldDoses(2))
         Assert.Equal("Invertebrates, Soil", lParameters.PathwayNamesSelected)
 
-        Dim lrs As DAO.Recordset = lsda.OpenRecordset("Eco Receptors")
+        Dim lrs As DAO.Recordset = ldb.OpenRecordset("Eco Receptors")
         Do While lrs.Fields("Receptor").Value <> "Short-tailed shrew"
             lrs.MoveNext()
         Loop
@@ -54,7 +54,7 @@ Public Class RiskTests
         lrs.Fields("Body Weight (kg)").Value = 0.03
         lrs.Update()
         lrs.Close()
-        Assert.Equal("", CloseMessageBoxes(Sub() SADA5.modEcoRisk.ConvertPointValuesToEcologicalDose(New Double() {0, 100}, lsda, lMedia, "Lead", ldDoses, False, lParameters, lbOk)))
+        Assert.Equal("", CloseMessageBoxes(Sub() SADA5.modEcoRisk.ConvertPointValuesToEcologicalDose(New Double() {0, 100}, ldb, lMedia, "Lead", ldDoses, False, lParameters, lbOk)))
         Assert.Equal(7.53687 / 2, ldDoses(1), 4)
     End Sub
 
