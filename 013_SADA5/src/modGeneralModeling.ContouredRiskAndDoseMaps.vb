@@ -93,7 +93,7 @@ Partial Module modGeneralModeling
 
         '********************************************************************
         'Section Code
-        If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
             ' Scenario choices are loaded only for the human-health analysis, and before the
             ' pooled check runs on the same include and registration arrays.
             modRiskFunctions.AccessToHumanHealthScenarios(amuHumanHealthScenarioChoices, _
@@ -154,7 +154,7 @@ Partial Module modGeneralModeling
         If aclsErrorReport.ErrorID <> 0 Then Return
 
         'Now produce risk component for this contaminant
-        If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
             ' The target check runs only for IDs within the media query's contaminant count. A
             ' higher alChemicalID skips it and goes on to mapping without a target value.
             If alChemicalID <= aclsDataQueryTools.NumberOfContaminants Then
@@ -273,7 +273,7 @@ Partial Module modGeneralModeling
 
             If aclsErrorReport.ErrorID <> 0 Then Return
 
-            If aclsAnalysisTypes.SelectedAnalysis = 3 Then
+            If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
                 modEcoRisk.ConvertPointValuesToEcologicalRatios(aclsGridSampleData.SampledValue, _
                                                                 aclsDataQueryTools.SADAFile, _
                                                                 aclsDataQueryTools.MediaData, _
@@ -306,7 +306,7 @@ Partial Module modGeneralModeling
 
             'True means that we want to use the stored model coefficients
             'when producing the contoured risk map.
-            If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+            If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
                 ' One new model instance serves both calls, so sample-point risks and grid risks
                 ' come from the same model, with the point values produced first.
                 muHumanHealthModel = New FSERAv5.HumanHealthModel

@@ -68,7 +68,7 @@ Partial Module modGeneralModeling
                                                     aclsErrorReport, mclsSADAConstants)
 
         'Let overridden inclusions override.
-        If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
             If aclsInformationSet.DataSubtype = 6 Or aclsInformationSet.DataSubtype = 4 Then  '# gas station
                 ' Registration is looked up by the information set's ChemicalID, not by
                 ' alChemicalID.
@@ -112,14 +112,14 @@ Partial Module modGeneralModeling
                     lCostIntervals(lIntervalIndex) = aclsRemedialDesign.CostingInformation.CostIntervals(lIntervalIndex)
                 Next
 
-                If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+                If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
                     ' The model receives both the copied intervals and the original CostIntervals
                     ' array.
                     Call MultiplePointRiskModel(lclsHumanHealthModel, aclsDataQueryTools.SADAFile, alChemicalID, alNumberOfContaminants, aclsDataQueryTools.MediaData, alNumberOfMediaContaminants, alMediaTypeContaminantArray, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, _
                                             abContaminantIsIncluded, aclsRiskParameters, True, lCostIntervals, _
                                              aclsRemedialDesign.CostingInformation.CostIntervals)
                 End If
-                If aclsAnalysisTypes.SelectedAnalysis = 3 Then
+                If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
                 End If
 
                 '# Clean up

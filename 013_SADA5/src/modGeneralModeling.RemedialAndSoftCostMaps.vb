@@ -158,7 +158,7 @@ Partial Module modGeneralModeling
 
                 ' For analysis 1 or custom analyses, point values are the raw sampled values at
                 ' indices 1 to lTopWL. Other analyses convert samples to risk, ratio or dose.
-                If aclsAnalysisTypes.SelectedAnalysis = 1 Or aclsAnalysisTypes.CurrentAnalysisIsCustom Then
+                If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General Or aclsAnalysisTypes.CurrentAnalysisIsCustom Then
                     ReDim aclsResultDocumentation.MapResult.PointValues(lTopWL)
                     'NB: The following condition is added to avoid display out of range error.
 
@@ -168,11 +168,11 @@ Partial Module modGeneralModeling
                         Next
                     End If
                 Else
-                    If aclsAnalysisTypes.SelectedAnalysis = 2 Then
+                    If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
                         aclsHumanHealthModel = New HumanHealthModelClass
                         MultiplePointRiskModel(aclsHumanHealthModel, aclsDataQueryTools.SADAFile, alChemicalID, aclsDataQueryTools.NumberOfContaminants, aclsDataQueryTools.MediaData, aclsDataQueryTools.NumberOfMediaContaminants(aclsDataQueryTools.MediaData.MediaId), aclsDataQueryTools.MediaTypeContaminantArray, alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, aclsDataQueryTools.ContaminantIsIncluded, aclsRiskParameters, True, aclsStandardSampleData.SampledValue, aclsResultDocumentation.MapResult.PointValues)
                     End If
-                    If aclsAnalysisTypes.SelectedAnalysis = 3 Then
+                    If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
                         ' Decision basis 1 converts samples to ecological ratios, and basis 2
                         ' converts them and the estimated grid to doses. Any other value leaves
                         ' PointValues as they were.
@@ -264,7 +264,7 @@ ERH_DevelopRemedialMap:
         aclsAnalysisTypes = New clsAnalysisTypes
         aclsMediaData = New clsMediaData
         aclsMediaData.MediaId = 8
-        aclsAnalysisTypes.SelectedAnalysis = 1
+        aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
 
         Dim lChemicalID As Integer
 
