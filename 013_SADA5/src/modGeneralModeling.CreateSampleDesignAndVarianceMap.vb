@@ -690,7 +690,7 @@ ErrHandler:
 
         ' Scheme 6 keeps FinalMapValues as ProduceRawContourMap filled them.
         Select Case aclsGeospatialParameters.ChosenInterpolationScheme
-            Case 6
+            Case clsGeospatialConstants.UseStoredResult
             Case Else
                 ' Every other scheme makes FinalMapValues refer to the same array as
                 ' RawKrigingVariance. The array allocated earlier for FinalMapValues is dropped,

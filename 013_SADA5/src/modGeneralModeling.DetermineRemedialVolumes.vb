@@ -707,7 +707,7 @@ DataError:
                     If adRawEstimate(lCurrentIndex) <> -999 And adRawEstimate(lCurrentIndex) <> -10 ^ 20 Then
                         'Adding the is not missing value bit added on 10.18.2001
                         If adRawVariance(lCurrentIndex) < 10 ^ -6 Then adRawVariance(lCurrentIndex) = 0
-                        If aclsGeospatialParameters.ChosenInterpolationScheme = 3 Or aclsGeospatialParameters.ChosenInterpolationScheme = 9 Then
+                        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging Or aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Cokriging Then
                             ' The percentile value is the estimate plus the standard normal
                             ' quantile times the standard deviation. Example: estimate 10,
                             ' variance 4, percentile 0.95 gives 10 + 1.645 * 2, about 13.29.
@@ -717,7 +717,7 @@ DataError:
                         End If
                         ' For scheme 4 all three outputs equal the raw estimate, with no spread. A
                         ' scheme other than 3, 4 or 9 leaves the node at 0 from the ReDim.
-                        If aclsGeospatialParameters.ChosenInterpolationScheme = 4 Then
+                        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging Then
                             adPercentileMap(lCurrentIndex) = adRawEstimate(lCurrentIndex)
                             adUpperPercentileValues(lCurrentIndex) = adRawEstimate(lCurrentIndex)
                             adLowerPercentileValues(lCurrentIndex) = adRawEstimate(lCurrentIndex)

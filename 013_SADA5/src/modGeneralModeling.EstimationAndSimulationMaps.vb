@@ -57,7 +57,7 @@ Partial Module modGeneralModeling
         lnNumberOfAvailablePoints = UBound(aclsStandardSampledData.Easting)
         ' With scheme 6 no new result object is made. The Else branch further down recalls the
         ' stored result named by StoredSimulationResultName instead.
-        If aclsGeospatialParameters.ChosenSimulationScheme <> 6 Then
+        If aclsGeospatialParameters.ChosenSimulationScheme <> clsGeospatialConstants.UseStoredResult Then
             acsnResultAdded = New clsSimulationResult
             acsnResultAdded.BasicParameters.IsATemporaryResult = True
         End If
@@ -85,7 +85,7 @@ Partial Module modGeneralModeling
         afrmAdvancedProgress.SetFirstBarInformation(True, "Configuring data - finished.", 0, 3, 3)
         ' With scheme 6 the second and third bars are hidden, because no new simulation is being
         ' configured.
-        If aclsGeospatialParameters.ChosenSimulationScheme = 6 Then
+        If aclsGeospatialParameters.ChosenSimulationScheme = clsGeospatialConstants.UseStoredResult Then
             afrmAdvancedProgress.SetSecondBarInformation(False, "", 0, 1, 0)
             afrmAdvancedProgress.SetThirdBarInformation(False, "", 0, 1, 0)
         End If
@@ -109,7 +109,7 @@ Partial Module modGeneralModeling
         afrmAdvancedProgress.SetFourthBarInformation(True, "Managing simulations....", 0, 10, 1)
         System.Windows.Forms.Application.DoEvents()
         If afrmAdvancedProgress.UserCanceled Then GoTo UserCanceled
-        If aclsGeospatialParameters.ChosenSimulationScheme <> 6 Then
+        If aclsGeospatialParameters.ChosenSimulationScheme <> clsGeospatialConstants.UseStoredResult Then
             acsnResultAdded.BasicParameters.IsATemporaryResult = True
             acsnResultAdded.NumberOfSimulations = aclsGeospatialParameters.NumberOfSuccessfulGeostatisticalSimulations
             ' The temporary simulation design is removed before the new result is populated, but
@@ -279,7 +279,7 @@ ErrorHandler:
         ' parameters.
         aclsResultDocumentation.AddGridInformation(aclsPriorKnowledgeInformationSet.GridDefinitionUsedWhenIAmAGriddedResult)
 
-        If aclsPriorKnowledgeGeospatialParameters.ChosenInterpolationScheme = 11 Then
+        If aclsPriorKnowledgeGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
             Call MarkovBayesNew(aclsDataQueryTools, aclsPriorKnowledgeInformationSet, aclsPriorKnowledgeGeospatialParameters, acolVariographySets, aclsResultDocumentation.MapResult.FinalMapValues, aclsResultDocumentation.MapResult.RawKrigingVariance, aclsResultDocumentation.MapResult.IncludeBlock, aclsErrorReport, afrmProgress, Nothing, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.IncludePoint, aclsResultDocumentation)
         End If
     End Sub

@@ -95,7 +95,7 @@ Partial Module modGeneralModeling
         Select Case aclsGeospatialParameters.ChosenInterpolationScheme()
             ' Scheme 6 results are copied unchanged. NormalResult has lNumberOfxyz + 1 elements,
             ' which is the same length as FinalMapValues after the ReDim above.
-            Case 6
+            Case clsGeospatialConstants.UseStoredResult
                 Call Array.Copy(NormalResult, aclsResultDocumentation.MapResult.FinalMapValues, NormalResult.GetLength(0))
             Case Else
                 For l = 1 To lNumberOfxyz
@@ -107,7 +107,7 @@ Partial Module modGeneralModeling
                         ' The decision goal can vary with the depth of the cell's layer, so it is
                         ' looked up for every cell.
                         theDecision = aclsRemedialDesign.TheDecisionGoal(lZ, acolLayers)
-                        If aclsGeospatialParameters.ChosenInterpolationScheme = 3 Then
+                        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
                             If abLogTransformed = False Then
                                 If ValueHolder(l) > 0 Then
                                     ' Exceedance probability is one minus the lower-tail value
@@ -143,7 +143,7 @@ Partial Module modGeneralModeling
                             End If
                         End If
                         ' Scheme 9 uses the same untransformed normal calculation as scheme 3.
-                        If aclsGeospatialParameters.ChosenInterpolationScheme = 9 Then
+                        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Cokriging Then
                             If ValueHolder(l) > 0 Then
                                 NormalZ = (theDecision - NormalResult(l)) / ValueHolder(l) ^ 0.5
                                 Call normal(NormalZ, NormalProbability)
@@ -155,7 +155,7 @@ Partial Module modGeneralModeling
                         End If
                         ' Under scheme 4 the interpolated value is stored as the probability
                         ' itself.
-                        If aclsGeospatialParameters.ChosenInterpolationScheme = 4 Then Prob = NormalResult(l)
+                        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging Then Prob = NormalResult(l)
                         aclsResultDocumentation.MapResult.FinalMapValues(l) = Prob
                     Else
                         aclsResultDocumentation.MapResult.FinalMapValues(l) = -10 ^ 20

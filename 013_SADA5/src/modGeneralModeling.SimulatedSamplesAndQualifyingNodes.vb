@@ -119,7 +119,7 @@ Partial Module modGeneralModeling
             If Not abPooledData Then
                 ' These choices re-estimate the value at the chosen location using a one-cell copy
                 ' of the search settings, instead of reading it from the last simulated map.
-                If alSamplingChoice = 3 Or alSamplingChoice = 22 Or alSamplingChoice = 23 Or (alSamplingChoice = 15 And aclsGeospatialParameters.ChosenInterpolationScheme = 4) Then
+                If alSamplingChoice = 3 Or alSamplingChoice = 22 Or alSamplingChoice = 23 Or (alSamplingChoice = 15 And aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
                     colLocalLayers = New clsGeospatialParameters
                     ' Shifting back by half a cell centres the single cell of the local grid on
                     ' dX(1), dY(1). With Xbegin 100, XSize 10 and column 3, dX is 125, the local

@@ -111,7 +111,7 @@ Partial Module modGeneralModeling
         abAddSuccessful = False
         ' All values are checked before the file is opened, because the natural log needs values
         ' above zero. One bad value leaves temp.dat unchanged and abAddSuccessful False.
-        If aclsGeospatialParameters.ChosenInterpolationScheme = 3 And abLogTransformed = True Then
+        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging And abLogTransformed = True Then
             For i = 1 To alNumberOfSuccessfulCoreSamples
                 If adNewData(i) <= 0 Then
                     MsgBox("At least one estimates being used as simulated sample values is less than or equal to zero. Under the logtransformation you have selected, SADA cannot perform valid logtransform on this data. The sample selection process will have to terminate. Note: Sometimes increasing the nugget value an alleviate this problem.")
@@ -123,7 +123,7 @@ Partial Module modGeneralModeling
         ' elsewhere, or FileOpen raises.
         FileOpen(1, SADADirectoryLocation() & "\temp.dat", OpenMode.Append, OpenAccess.Default, OpenShare.Default)
         For i = 1 To alNumberOfSuccessfulCoreSamples
-            If aclsGeospatialParameters.ChosenInterpolationScheme = 3 And abLogTransformed = True Then
+            If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging And abLogTransformed = True Then
                 ' System.Math.Log is the natural log, so a value of 10 is written as about 2.303.
                 PrintLine(1, adNewX(i), adNewY(i), adNewZ(i), System.Math.Log(adNewData(i)))
             Else

@@ -92,9 +92,9 @@ Module modGeneralModelingExpansion
 
             ' Schemes 3, 4 and 9 with EstimationOption 2 are refused as percentile mapping,
             ' because pooled risk maps need a mean or median estimate per contaminant.
-            If (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = 3) _
-            Or (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = 4) _
-            Or (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = 9) Then
+            If (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging) _
+            Or (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+            Or (acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = clsGeospatialConstants.Cokriging) Then
                 'Percentile mapping
                 If acolGeospatialParameters(CStr(llChemicalId)).EstimationOption = 2 Then
                     Call MsgBox(asContaminantNames(llChemicalId) + " is set up to do percentile mapping. You must choose either mean or median estimation for this contaminant before you can c" & _
@@ -132,7 +132,7 @@ Module modGeneralModelingExpansion
 
             ' Only indicator kriging (scheme 4) gets the global CDF check. Other schemes count as
             ' passed once the parameter check succeeds.
-            If acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = 4 Then 'IK
+            If acolGeospatialParameters(CStr(llChemicalId)).ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging Then 'IK
                 Call LoadANewContaminant(aclsDataQueryTools, llChemicalId, abThreeDimensional, _
                     llNumberOfData, lvarMediaIDType, lclsDataSpatialExtent, lclsStoredModelResults, lclsInformationSet)
                 ' There is one flag per grid node across all layers. ReDim is 0-based, so the
