@@ -128,7 +128,7 @@ Partial Module modGeneralModeling
 
         'Call the chosen function to create a map based on what the user selected as their master map.
         Select Case aclsSampleDesignParameters.NewSampleDesignID
-            Case 3, 15
+            Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleAOCBoundaryDesign
                 DevelopRemedialMap(aclsStoredModelResults, aclsDataQueryTools, aclsAnalysisTypes, asContaminantNames, aclsRiskParameters, aclsEcologicalRiskParameters, _
                                    alChemicalID, aclsRemedialDesign, abThreeDimensional, _
                                    alAnalysisIndexes, abContaminantIsRegisteredForCurrentAnalysis, _
@@ -138,7 +138,7 @@ Partial Module modGeneralModeling
                                    aclsSampleDesignParameters.CurrentMARSSIMSampleDesign, _
                                    aclsErrorReport, afrmProgress, aclsInformationSet, _
                                    aclsResultDocumentation, aclsColorPreferencesForVariousItems)
-            Case 28
+            Case clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
                 DevelopSoftRemedialMap(aclsDataQueryTools, aclsRemedialDesign, aStatusBar, True, _
                                        aclsSampleDesignParameters.CurrentMARSSIMSampleDesign, aclsErrorReport, _
                                        aclsInformationSet, aclsResultDocumentation, aclsColorPreferencesForVariousItems)
@@ -156,7 +156,7 @@ Partial Module modGeneralModeling
 
         ' Design 28 starts with no existing samples, so each array holds only the unused index 0.
         Select Case aclsSampleDesignParameters.NewSampleDesignID
-            Case 28
+            Case clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
                 lNumberOfExistingSampleNodes = 0
 
                 ReDim adblEastingInDataUnits(0 To lNumberOfExistingSampleNodes)
@@ -164,7 +164,7 @@ Partial Module modGeneralModeling
                 ReDim adblDepthInDataUnits(0 To lNumberOfExistingSampleNodes)
                 ReDim adblObservedSampleValue(0 To lNumberOfExistingSampleNodes)
             'Take the sampled data that lies on the map.
-            Case 3, 15
+            Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleAOCBoundaryDesign
 
                 With mclsSADAConstants.GeospatialConstants
 

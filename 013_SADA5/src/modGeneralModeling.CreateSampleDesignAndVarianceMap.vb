@@ -15,7 +15,7 @@ Partial Module modGeneralModeling
         With aclsSADAConstants.SamplingDesigns
             'Based on selected design
             Select Case alNewSampleDesign
-                Case 1, 5, 6, 7, 8, 9, 11, 12, 13, 19, 26, 29, 30
+                Case clsSampleDesigns.StoredSampleDesign, clsSampleDesigns.AdaptiveFill, clsSampleDesigns.JudgementalDesign, clsSampleDesigns.SimpleRandomDesign, clsSampleDesigns.SimpleUnAlignedGrid, clsSampleDesigns.RadialNested, clsSampleDesigns.HotSpotSearchWithUnknownHotSpot, clsSampleDesigns.HotSpotSearchCalculateProbability, clsSampleDesigns.ThreeDimensionalEllipgrid, clsSampleDesigns.SimpleGrid, clsSampleDesigns.MarssimGridSampleDesign, clsSampleDesigns.StandardGridSampleDesign, clsSampleDesigns.StandardUnalignedGridSampleDesign
                     Select Case alDataType
                         Case 0
                             adEstimatedValues = Nothing
@@ -31,14 +31,14 @@ Partial Module modGeneralModeling
                                 Case 11
                             End Select
                     End Select
-                Case 3
-                Case 14
-                Case 15
-                Case 21
-                Case 22
-                Case 23
-                Case 27
-                Case 28
+                Case clsSampleDesigns.AOCBoundaryDesign
+                Case clsSampleDesigns.SimpleEstimateRank
+                Case clsSampleDesigns.SimpleAOCBoundaryDesign
+                Case clsSampleDesigns.RipleysKSampleDesign
+                Case clsSampleDesigns.MoransISampleDesign
+                Case clsSampleDesigns.GearysCSampleDesign
+                Case clsSampleDesigns.EstimateRankSoftDataOnly
+                Case clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
             End Select
         End With
 

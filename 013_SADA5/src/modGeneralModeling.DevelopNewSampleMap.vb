@@ -109,7 +109,7 @@ Partial Module modGeneralModeling
 
         Select Case aclsNewSampleDesignParameters.NewSampleDesignID
 
-            Case 1
+            Case clsSampleDesigns.StoredSampleDesign
 
                 ' If the selected name is not stored, none of the parameters below change and the
                 ' earlier location and counts stay in effect.
@@ -133,7 +133,7 @@ Partial Module modGeneralModeling
 
                 End If
 
-            Case 6
+            Case clsSampleDesigns.JudgementalDesign
 
                 ' "(New)" stands for a design that has not been saved yet, so there is nothing to
                 ' read from the file.
@@ -155,7 +155,7 @@ Partial Module modGeneralModeling
 
                 End If
 
-            Case 29
+            Case clsSampleDesigns.StandardGridSampleDesign
 
                 aclsResultDocumentation.AddGridInformation(aclsNewSampleDesignParameters.ActiveGridDefinitionForSampleDesign)
 
@@ -186,7 +186,7 @@ Partial Module modGeneralModeling
                 aclsResultDocumentation.MapResult.NewSampleResults.VerticalDistanceBetweenGridBasedSamples = aclsNewSampleDesignParameters.ActiveGridDefinitionForSampleDesign.YSize
                 aclsResultDocumentation.MapResult.NewSampleResults.ShowTheGridInTheBackground = False
 
-            Case 30
+            Case clsSampleDesigns.StandardUnalignedGridSampleDesign
 
 
                 aclsResultDocumentation.AddGridInformation(aclsNewSampleDesignParameters.ActiveGridDefinitionForSampleDesign)
@@ -221,7 +221,7 @@ Partial Module modGeneralModeling
                 aclsResultDocumentation.MapResult.NewSampleResults.SubCellConstraintPercentage = aclsNewSampleDesignParameters.UnAlignmentConstraintPercentage
 
 
-            Case 21, 22, 23
+            Case clsSampleDesigns.RipleysKSampleDesign, clsSampleDesigns.MoransISampleDesign, clsSampleDesigns.GearysCSampleDesign
 
                 ' alChemicalID must be a valid key of acolGeospatialParameters and a valid index
                 ' of abLogTransformed for this call.
@@ -261,7 +261,7 @@ Partial Module modGeneralModeling
                     aclsErrorReport,
                     afrmProgress)
 
-            Case 9
+            Case clsSampleDesigns.RadialNested
 
                 CalculateRadiallNestedSampleLocations(aclsDataQueryTools.SADAFile,
                 aclsDataQueryTools.DuplicatesData,
@@ -295,7 +295,7 @@ Partial Module modGeneralModeling
             aclsErrorReport,
             aclsResultDocumentation)
 
-            Case 18
+            Case clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef
 
                 ' The error report is not checked after this call; the check after the Select
                 ' handles it.
@@ -308,7 +308,7 @@ Partial Module modGeneralModeling
                     adNewZ,
                     aclsErrorReport)
 
-            Case 25
+            Case clsSampleDesigns.BayesianEllipgrid
 
                 CalculateBayesianElipgridGridSpecifications(aclsDataExtent,
                     acolGeospatialParameters(alChemicalID).GridDefinition,
@@ -322,7 +322,7 @@ Partial Module modGeneralModeling
                     aclsErrorReport,
                     aclsResultDocumentation)
 
-            Case 12
+            Case clsSampleDesigns.HotSpotSearchCalculateProbability
 
                 CalculateHotSpotSearchCalculateProbabilityDesign(aclsDataExtent,
                     aclsNewSampleDesignParameters.TwoDimensionalEllipgridParameters,
@@ -334,7 +334,7 @@ Partial Module modGeneralModeling
                     aclsErrorReport)
 
 
-            Case 11
+            Case clsSampleDesigns.HotSpotSearchWithUnknownHotSpot
 
                 CalculateHotSpotSearchWithUnknownHotSpot(aclsDataExtent,
                     aclsNewSampleDesignParameters.TwoDimensionalEllipgridParameters,
@@ -345,7 +345,7 @@ Partial Module modGeneralModeling
                     adNewZ,
                     aclsErrorReport)
 
-            Case 14
+            Case clsSampleDesigns.SimpleEstimateRank
 
                 aclsResultDocumentation.AddGridInformation(acolGeospatialParameters(alChemicalID).GridDefinition)
 
@@ -391,7 +391,7 @@ Partial Module modGeneralModeling
                     aclsErrorReport,
                     afrmProgress)
 
-            Case 27
+            Case clsSampleDesigns.EstimateRankSoftDataOnly
 
                 ' The documented grid must come from the same model the design uses, which is
                 ' chosen by abUseStoredModel.
@@ -429,7 +429,7 @@ Partial Module modGeneralModeling
                 afrmProgress,
                 aclsSADAConstants)
 
-            Case 13
+            Case clsSampleDesigns.ThreeDimensionalEllipgrid
 
                 CalculateThreeDimensionalEllipGridSampleDesign(aclsNewSampleDesignParameters.ThreeDimensionalEllipgridParameters,
                     adNewX,
@@ -461,7 +461,7 @@ Partial Module modGeneralModeling
                 ' left in ThreeDimensionalEllipgridParameters.
                 MsgBox("Probability of a hit = " & CStr(aclsNewSampleDesignParameters.ThreeDimensionalEllipgridParameters.ProbabilityOfHitting) & ". Average number of hits = " & CStr(aclsNewSampleDesignParameters.ThreeDimensionalEllipgridParameters.AverageNumberOfHits) & ".")
 
-            Case 7
+            Case clsSampleDesigns.SimpleRandomDesign
 
                 ' This runs before RandomSampleDesign so that any count it sets in
                 ' NumberOfNewSamples is the count the random design places.
@@ -507,7 +507,7 @@ Partial Module modGeneralModeling
                 ' here.
                 aclsNewSampleDesignParameters.NumberOfSuccessfulNewSamples = aclsNewSampleDesignParameters.NumberOfNewSamples
 
-            Case 26
+            Case clsSampleDesigns.MarssimGridSampleDesign
 
                 CalculateMARSSIMSampleDesign(aclsDataQueryTools.SADAFile,
                              aclsDataExtent,
@@ -521,7 +521,7 @@ Partial Module modGeneralModeling
                              aclsErrorReport,
                              True)
 
-            Case 19
+            Case clsSampleDesigns.SimpleGrid
 
                 ' This must precede SimpleGridDesign, which takes NumberOfNewSamples as the number
                 ' of grid points to lay out.
@@ -576,7 +576,7 @@ Partial Module modGeneralModeling
                 ' record the fixed value 3.
                 aclsResultDocumentation.MapResult.NewSampleResults.TypeOfGrid_Triangle_or_Square = aclsNewSampleDesignParameters.SimpleGridStyle
 
-            Case 8
+            Case clsSampleDesigns.SimpleUnAlignedGrid
                 ' This must precede SimpleUnalignedGridDesign, which takes NumberOfNewSamples as
                 ' the number of points to lay out.
                 DetermineNumberOfSamples(aclsDataQueryTools.SADAFile,
@@ -623,7 +623,7 @@ Partial Module modGeneralModeling
                 aclsResultDocumentation.MapResult.NewSampleResults.SubCellConstraintPercentage = aclsNewSampleDesignParameters.UnAlignmentConstraintPercentage
 
 
-            Case 5
+            Case clsSampleDesigns.AdaptiveFill
                 aclsResultDocumentation.AddGridInformation(acolGeospatialParameters(alChemicalID).GridDefinition)
                 CalculateAdaptiveFillSampleLocations(aclsNewSampleDesignParameters.NumberOfNewSamples,
                 abThreeDimensional, acolGeospatialParameters(alChemicalID),
@@ -643,7 +643,7 @@ Partial Module modGeneralModeling
 
                 End If
 
-            Case 28
+            Case clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
                 ' The grid is taken from the stored model result when abUseStoredModel is set,
                 ' otherwise from the user-defined model.
                 If abUseStoredModel Then
@@ -679,7 +679,7 @@ Partial Module modGeneralModeling
 
 
 
-            Case 3, 15
+            Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleAOCBoundaryDesign
                 ' Unlike case 28, these IDs document the selected chemical's geospatial grid
                 ' rather than a model grid.
                 aclsResultDocumentation.AddGridInformation(acolGeospatialParameters(alChemicalID).GridDefinition)

@@ -163,19 +163,19 @@ Public Sub CalculateLISARankSampleLocations(ByRef aclsResultDocumentation As cls
                 ' new samples".
                 Select Case alNewSamplingChoice
 
-                    Case 21
+                    Case clsSampleDesigns.RipleysKSampleDesign
                         aclsGeospatialParameters.LISAModelChoice = 2
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)
 
                         Call clsStatistics.ReturnArrayMinimumValueforRipleyMoranSampleDesigns(adLastSimulatedMap, abQualifyingNodes, lNumberOfTies, alCriterionChoice, aRankException)
-                    Case 22
+                    Case clsSampleDesigns.MoransISampleDesign
                         aclsGeospatialParameters.LISAModelChoice = 1
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)
 
                         Call clsStatistics.ReturnArrayMinimumValueforRipleyMoranSampleDesigns(adLastSimulatedMap, abQualifyingNodes, lNumberOfTies, alCriterionChoice, aRankException)
-                    Case 23
+                    Case clsSampleDesigns.GearysCSampleDesign
                         aclsGeospatialParameters.LISAModelChoice = 3
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)

@@ -343,7 +343,7 @@ MergeSampledDataSetsTogether_ErrorHandler:
             Call CalculateRowColumnAndLayerGivenArrayIndex(lNewSampleChoice, lNumXBlocks, lNumYBlocks, lXLocation, lYLocation, lLayer)
 
             ' A core sample yields one location per layer; all of them are kept.
-            Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, 14, aclsGeospatialParameters, acolVariographySets, bLogTransformed, abThreeDimensional, lXLocation, lYLocation, lLayer, abCore, abIncludeBlock, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, adDataOfIncludeData, True, False, lNumberOfNewLocations, adNewLocationX, adNewLocationY, adNewLocationZ, adNewLocationData, aclsErrorReport, alChemicalID, afrmProgress)
+            Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, clsSampleDesigns.SimpleEstimateRank, aclsGeospatialParameters, acolVariographySets, bLogTransformed, abThreeDimensional, lXLocation, lYLocation, lLayer, abCore, abIncludeBlock, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, adDataOfIncludeData, True, False, lNumberOfNewLocations, adNewLocationX, adNewLocationY, adNewLocationZ, adNewLocationData, aclsErrorReport, alChemicalID, afrmProgress)
             If aclsErrorReport.ErrorID <> 0 Then GoTo CleanUp
 
             alNumberofSuccessfulNewSamples = alNumberofSuccessfulNewSamples + 1

@@ -119,7 +119,7 @@ Partial Module modGeneralModeling
             If Not abPooledData Then
                 ' These choices re-estimate the value at the chosen location using a one-cell copy
                 ' of the search settings, instead of reading it from the last simulated map.
-                If alSamplingChoice = 3 Or alSamplingChoice = 22 Or alSamplingChoice = 23 Or (alSamplingChoice = 15 And aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
+                If alSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Or alSamplingChoice = clsSampleDesigns.MoransISampleDesign Or alSamplingChoice = clsSampleDesigns.GearysCSampleDesign Or (alSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign And aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
                     colLocalLayers = New clsGeospatialParameters
                     ' Shifting back by half a cell centres the single cell of the local grid on
                     ' dX(1), dY(1). With Xbegin 100, XSize 10 and column 3, dX is 125, the local
@@ -184,7 +184,7 @@ Partial Module modGeneralModeling
                 Else
                     ' For choice 21 no value is filled in, so every entry keeps the zero from
                     ' ReDim and every coordinate is kept below with data 0.
-                    If (alSamplingChoice <> 21) Then
+                    If (alSamplingChoice <> clsSampleDesigns.RipleysKSampleDesign) Then
                         If abCoreSample Then
                             lBlockIndexer = 0
                             For lCounter = 1 To aclsGeospatialParameters.Layers.Count

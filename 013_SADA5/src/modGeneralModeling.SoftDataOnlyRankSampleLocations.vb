@@ -251,7 +251,7 @@ Partial Module modGeneralModeling
 							
 				' Simulates a sample at the chosen node. The new soft data points come back in
 				' adNewSampleX/Y/Z (1-based), with their count in lNumSoftDataAtNewLocs.
-				Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, 27, aclsGeospatialParameters, aclsVariogramSets, False, True, alTemporaryXIndex, alTemporaryYIndex, alTemporaryLayerIndex, abCore, abIncludeBlock, adNewEastings, adNewNorthings, adNewWeights, adTheCorrelationParameters, False, False, lNumSoftDataAtNewLocs, adNewSampleX, adNewSampleY, adNewSampleZ, adTheData, aclsErrorReport, alChemicalID, afrmProgress)
+				Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, clsSampleDesigns.EstimateRankSoftDataOnly, aclsGeospatialParameters, aclsVariogramSets, False, True, alTemporaryXIndex, alTemporaryYIndex, alTemporaryLayerIndex, abCore, abIncludeBlock, adNewEastings, adNewNorthings, adNewWeights, adTheCorrelationParameters, False, False, lNumSoftDataAtNewLocs, adNewSampleX, adNewSampleY, adNewSampleZ, adTheData, aclsErrorReport, alChemicalID, afrmProgress)
 										
 				
 				alNumberofSuccessfulNewSamples = alNumberofSuccessfulNewSamples + 1
@@ -607,7 +607,7 @@ ErrorHandler:
 				
 				' The simulated soft data points come back in adNewSampleX/Y/Z with their count in
 				' lNumSoftDataAtNewLocs.
-				Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, 27, aclsGeospatialParameters, aclsVariogramSets, False, True, alTemporaryXIndex, alTemporaryYIndex, alTemporaryLayerIndex, abCore, abIncludeBlock, adNewEastings, adNewNorthings, adNewWeights, adTheCorrelationParameters, False, False, lNumSoftDataAtNewLocs, adNewSampleX, adNewSampleY, adNewSampleZ, adTheTrueValues, aclsErrorReport, alChemicalID, afrmProgress)
+				Call SimulateASampleOnAGrid(aclsResultDocumentation, aclsStoredModelResults, aclsDataQueryTools, adTheEstimates, clsSampleDesigns.EstimateRankSoftDataOnly, aclsGeospatialParameters, aclsVariogramSets, False, True, alTemporaryXIndex, alTemporaryYIndex, alTemporaryLayerIndex, abCore, abIncludeBlock, adNewEastings, adNewNorthings, adNewWeights, adTheCorrelationParameters, False, False, lNumSoftDataAtNewLocs, adNewSampleX, adNewSampleY, adNewSampleZ, adTheTrueValues, aclsErrorReport, alChemicalID, afrmProgress)
 										
 				
 				alNumberofSuccessfulNewSamples = alNumberofSuccessfulNewSamples + 1
