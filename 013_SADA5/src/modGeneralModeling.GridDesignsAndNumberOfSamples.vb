@@ -423,13 +423,13 @@ L0:
         Dim dInitialGoal As Double
         'This is called if we do not already have samples and want to know how many samples we should use
         'V5, set number of samples to take from number of samples entered
-        If alMethodForDeterminingNumberOfSamples = 0 Then
+        If alMethodForDeterminingNumberOfSamples = clsSampleDesigns.UserPicksNumberOfSamples Then
             alNumberofNewSamples = alUserDefinedNumberOfSamples
         End If
 
         ' Methods 1, 2 and 3 first retrieve decision criteria. Method 3 computes no sample size
         ' here, so alNumberofNewSamples keeps its incoming value.
-        If alMethodForDeterminingNumberOfSamples = 3 Or alMethodForDeterminingNumberOfSamples = 1 Or alMethodForDeterminingNumberOfSamples = 2 Then
+        If alMethodForDeterminingNumberOfSamples = clsSampleDesigns.NumberOfSamplesBasedOnQuantileTest Or alMethodForDeterminingNumberOfSamples = clsSampleDesigns.NumberOfSamplesBasedOnSignTest Or alMethodForDeterminingNumberOfSamples = clsSampleDesigns.NumberOfSamplesBasedOnWilcoxonRankSum Then
             acolLayersForDecisionProcessing = New colLayer
             ' Depth-based decisions are switched off only for this retrieval. They are restored
             ' right after, before the error check, so the user setting survives an error reported
@@ -446,7 +446,7 @@ L0:
             'define the statistics
             aclsStatistics = New FSERAv5.Statistics
             ' 1-Sample Wilcoxon Rank Sum-Signed Rank Test
-            If alMethodForDeterminingNumberOfSamples = 2 Then
+            If alMethodForDeterminingNumberOfSamples = clsSampleDesigns.NumberOfSamplesBasedOnWilcoxonRankSum Then
                 dAlpha = aclsNewSampleDesignParameters.WilcoxonRankSumParameters.alpha
                 dBeta = aclsNewSampleDesignParameters.WilcoxonRankSumParameters.beta
                 dSigma = aclsNewSampleDesignParameters.WilcoxonRankSumParameters.StandardDeviation
@@ -486,7 +486,7 @@ L0:
 
             End If
             'Sign Test
-            If alMethodForDeterminingNumberOfSamples = 1 Then
+            If alMethodForDeterminingNumberOfSamples = clsSampleDesigns.NumberOfSamplesBasedOnSignTest Then
                 dAlpha = aclsNewSampleDesignParameters.SignTestParameters.alpha
                 dBeta = aclsNewSampleDesignParameters.SignTestParameters.beta
                 dSigma = aclsNewSampleDesignParameters.SignTestParameters.StandardDeviation
