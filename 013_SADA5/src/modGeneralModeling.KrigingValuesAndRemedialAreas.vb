@@ -77,9 +77,9 @@ Partial Module modGeneralModeling
         ' Only choices 4 and 5 compute anything. Any other value writes zeros for the whole
         ' superblock and leaves abOk unchanged.
         Select Case alLISAModelChoice
-        Case 4
+        Case clsGeospatialConstants.UseMoransIProduct
             lclsLISAProduct.ReturnLISAMoransIProduct3D(adX, adY, adZ, adData, alNumX, alNumY, larRawEstimatedValues, ladBlock2, adXSize, adYSize, adXBegin, adYBegin, ladIncludeBlock2, adLISASearchRadius, larResult, abOk)
-        Case 5
+        Case clsGeospatialConstants.UseGearysCProduct
             lclsLISAProduct.ReturnLISAGearysCProduct3D(adX, adY, adZ, adData, alNumX, alNumY, larRawEstimatedValues, ladBlock2, adXSize, adYSize, adXBegin, adYBegin, ladIncludeBlock2, adLISASearchRadius, larResult, abOk)
         End Select 'alLISAModelChoice
         liCounter = 0

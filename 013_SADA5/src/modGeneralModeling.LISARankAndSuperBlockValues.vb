@@ -164,19 +164,19 @@ Public Sub CalculateLISARankSampleLocations(ByRef aclsResultDocumentation As cls
                 Select Case alNewSamplingChoice
 
                     Case clsSampleDesigns.RipleysKSampleDesign
-                        aclsGeospatialParameters.LISAModelChoice = 2
+                        aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseRipleysK
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)
 
                         Call clsStatistics.ReturnArrayMinimumValueforRipleyMoranSampleDesigns(adLastSimulatedMap, abQualifyingNodes, lNumberOfTies, alCriterionChoice, aRankException)
                     Case clsSampleDesigns.MoransISampleDesign
-                        aclsGeospatialParameters.LISAModelChoice = 1
+                        aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseMoransI
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)
 
                         Call clsStatistics.ReturnArrayMinimumValueforRipleyMoranSampleDesigns(adLastSimulatedMap, abQualifyingNodes, lNumberOfTies, alCriterionChoice, aRankException)
                     Case clsSampleDesigns.GearysCSampleDesign
-                        aclsGeospatialParameters.LISAModelChoice = 3
+                        aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseGearysC
 
                         Call CalculateLISAMap(adDataOfIncludeData, adXOfIncludeData, adYOfIncludeData, adZOfIncludeData, aclsGeospatialParameters, abIncludedBlockValues, adLastSimulatedMap, False, bLISAException, aclsErrorReport, frmProgress, lNumberOfLISAData, Nothing)
 
@@ -551,11 +551,11 @@ Public Sub CalculateLISAValues(ByRef adX() As Double, ByRef adY() As Double, ByR
     ' A model choice other than 1 to 3 runs no statistic. The freshly sized result array is then
     ' all zeros, and those zeros are written back over the window.
     Select Case alLISAModelChoice
-        Case 1
+        Case clsGeospatialConstants.UseMoransI
             ReDim alLayer(1)
             alLayer(1) = acolLayer.LayerBeingInterpolated.VerticalInterpolationPoint
             Call clsStatistics.ReturnLISAMoransI3D(adX, adY, adZ, adData, alNumX, alNumY, alLayer, adXSize, adYSize, adXBegin, adYBegin, alCellNum, adLISASearchRadius, adLISAQValues, abOk)
-        Case 2
+        Case clsGeospatialConstants.UseRipleysK
             ReDim alLayer(acolLayer.NumberOfLayers)
             For lLayer = 1 To acolLayer.NumberOfLayers
                 alLayer(lLayer) = acolLayer.Item(lLayer).VerticalInterpolationPoint
@@ -564,7 +564,7 @@ Public Sub CalculateLISAValues(ByRef adX() As Double, ByRef adY() As Double, ByR
             ' and Geary use only the window flags and the current layer.
             Call clsStatistics.ReturnRipleysK3D(adX, adY, adZ, alNumX, alNumY, alLayer, acolLayer.LayerBeingInterpolatedID, adXSize, adYSize, adXBegin, adYBegin, abFullSetOfIncludeBlocks, adLISASearchRadius, adLISAQValues, abOk)
 
-        Case 3
+        Case clsGeospatialConstants.UseGearysC
             ReDim alLayer(1)
             alLayer(1) = acolLayer.LayerBeingInterpolated.VerticalInterpolationPoint
             Call clsStatistics.ReturnLISAGearysC3D(adX, adY, adZ, adData, alNumX, alNumY, alLayer, adXSize, adYSize, adXBegin, adYBegin, alCellNum, adLISASearchRadius, adLISAQValues, abOk)
