@@ -171,14 +171,14 @@ Partial Module modGeneralModeling
                     Select Case aclsInformationSet.DataType
                         ' DataType 1 contributes no existing samples. For 0 and 2 only samples
                         ' flagged Include are copied, at 1-based positions.
-                        Case 1
+                        Case clsDataTypes.GriddedData
                             lNumberOfExistingSampleNodes = 0
 
                             ReDim adblEastingInDataUnits(0 To lNumberOfExistingSampleNodes)
                             ReDim adblNorthingInDataUnits(0 To lNumberOfExistingSampleNodes)
                             ReDim adblDepthInDataUnits(0 To lNumberOfExistingSampleNodes)
                             ReDim adblObservedSampleValue(0 To lNumberOfExistingSampleNodes)
-                        Case 0, 2
+                        Case clsDataTypes.SampledData, clsDataTypes.PooledSampleData
                             ' The samples' include flags come from the layers: the map above set none.
                             Call ConfigureSpatialInclusionsForAnyInformationSet(aclsInformationSet, acolLayers, aclsErrorReport, mclsSADAConstants)
                             aclsInformationSet.ReturnCoordinatesAsArrays(adblReturnedEastings, adblReturnedNorthings, adblReturnedDepths)

@@ -111,7 +111,7 @@ Partial Module modGeneralModeling
         End If
 
         'If user chooses to use pooled data, then revaluate include/exclude
-        If aclsInformationSet.DataType = 2 Then
+        If aclsInformationSet.DataType = clsDataTypes.PooledSampleData Then
             ' Pooled data sets re-run the contaminant and parameter checks with a count of 17.
             ' They then re-evaluate point inclusion against acolLayers, so the Include flags later
             ' passed to PooledRiskMap reflect those layers.
@@ -184,7 +184,7 @@ Partial Module modGeneralModeling
             End If
         End If
 
-        If aclsInformationSet.DataType = 2 Then
+        If aclsInformationSet.DataType = clsDataTypes.PooledSampleData Then
             ' A new remedial design replaces the one created at declaration, so each pooled run
             ' gets its own instance.
             aclsRemedialDesign = New clsRemedialDesign()
@@ -221,7 +221,7 @@ Partial Module modGeneralModeling
         End If
         ' Only data types 0 and 2 produce map values in this routine. Any other value skips both
         ' branches and still reaches the success path with abOk True.
-        If aclsInformationSet.DataType = 0 Then
+        If aclsInformationSet.DataType = clsDataTypes.SampledData Then
             '  'The code above does not consider the type of map the data are used in
             '                 'production of.  For example, if you are to produce a three-dimensional
             '                 'contour map, then each layer, including included areas between layers,

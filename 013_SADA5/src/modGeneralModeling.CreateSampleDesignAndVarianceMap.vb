@@ -17,9 +17,9 @@ Partial Module modGeneralModeling
             Select Case alNewSampleDesign
                 Case clsSampleDesigns.StoredSampleDesign, clsSampleDesigns.AdaptiveFill, clsSampleDesigns.JudgementalDesign, clsSampleDesigns.SimpleRandomDesign, clsSampleDesigns.SimpleUnAlignedGrid, clsSampleDesigns.RadialNested, clsSampleDesigns.HotSpotSearchWithUnknownHotSpot, clsSampleDesigns.HotSpotSearchCalculateProbability, clsSampleDesigns.ThreeDimensionalEllipgrid, clsSampleDesigns.SimpleGrid, clsSampleDesigns.MarssimGridSampleDesign, clsSampleDesigns.StandardGridSampleDesign, clsSampleDesigns.StandardUnalignedGridSampleDesign
                     Select Case alDataType
-                        Case 0
+                        Case clsDataTypes.SampledData
                             adEstimatedValues = Nothing
-                        Case 1
+                        Case clsDataTypes.GriddedData
                             Select Case alDataSubtype
                                 Case 1, 2, 3, 9
                                     'Extract estimates from standard spatial model grid

@@ -708,7 +708,7 @@ Partial Module modGeneralModeling
 
         ' For data type 0 this replaces whatever PointValues array the grid designs in cases 29
         ' and 30 were handed, using the sampled values and include flags of the standard data.
-        If alDataType = 0 Then
+        If alDataType = clsDataTypes.SampledData Then
 
             aclsResultDocumentation.MapResult.PointValues = clsStandardSampledData.SampledValue
             aclsResultDocumentation.MapResult.IncludePoint = clsStandardSampledData.Include

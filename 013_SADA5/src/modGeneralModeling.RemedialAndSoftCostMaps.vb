@@ -65,7 +65,7 @@ Partial Module modGeneralModeling
         ' Easting is not allocated, lTopWL stays 0.
         lTopWL = UBound(aclsStandardSampleData.Easting, 1)
 
-        If (aclsInformationSet.DataType = 2) Then
+        If (aclsInformationSet.DataType = clsDataTypes.PooledSampleData) Then
             CalculateNumberOfContaminantsAndCheckAllParametersUsedForContaminantsInPooledRiskMap(17, aclsDataQueryTools, aclsRiskParameters, aclsDataQueryTools.ContaminantIsIncluded, abContaminantIsRegisteredForCurrentAnalysis, alAnalysisIndexes, acolGeospatialParameters, asContaminantNames, aclsRemedialDesign, abThreeDimensional, bEcoUnSuccessful, acolLayers, acolVariographySets, alChemicalID)
             ' The flag is False when any contaminant's geospatial or risk model is unusable. The
             ' pooled map needs all of them, so the routine stops.
@@ -117,7 +117,7 @@ Partial Module modGeneralModeling
                 Exit Sub
             End If
 
-            If aclsInformationSet.DataType = 2 Then
+            If aclsInformationSet.DataType = clsDataTypes.PooledSampleData Then
                 PooledRiskMap(aclsResultDocumentation, aclsDataQueryTools, lTotalPoints, alChemicalID, aclsStandardSampleData.Easting, aclsStandardSampleData.Northing, aclsStandardSampleData.Depth, asContaminantNames, abUseOnlySelectedDataForInterpolation, acolGeospatialParameters, acolVariographySets, aclsRiskParameters, aclsDataQueryTools.ContaminantIsIncluded, abContaminantIsRegisteredForCurrentAnalysis, alAnalysisIndexes, aclsResultDocumentation.MapResult.RawEstimatedValues, aclsResultDocumentation.MapResult.IncludeBlock, aclsResultDocumentation.MapResult.PointValues, aclsStandardSampleData.Include, lTopWL, acolLayers, adPostActionConcentration, bEcoUnSuccessful, abLogTransformed, aclsRemedialDesign, aclsErrorReport, afrmProgress, aStatusBar, "")
                 If aclsErrorReport.ErrorID <> 0 Then
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -129,7 +129,7 @@ Partial Module modGeneralModeling
                 aclsResultDocumentation.MapResult.IncludePoint = aclsStandardSampleData.Include
             End If
 
-            If (aclsInformationSet.DataType = 0) Then
+            If (aclsInformationSet.DataType = clsDataTypes.SampledData) Then
 
                 'The following could possibly be mitigated by using more specific indices in the kriging routine called above.
                 aclsResultDocumentation.MapResult.RawKrigingVariance = New Double(xyz) {}

@@ -615,7 +615,7 @@ AskAgain:
 
         lclsInformation.StandardSampledData = aclsSmoothedDataSet
         lclsInformation.DataSubtype = 6
-        lclsInformation.DataType = 0
+        lclsInformation.DataType = clsDataTypes.SampledData
 
         ' Include flags of the smoothed set are recomputed from the layers' spatial inclusions,
         ' because the averaged points are new locations.
