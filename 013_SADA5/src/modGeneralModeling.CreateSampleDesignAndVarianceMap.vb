@@ -21,14 +21,14 @@ Partial Module modGeneralModeling
                             adEstimatedValues = Nothing
                         Case clsDataTypes.GriddedData
                             Select Case alDataSubtype
-                                Case 1, 2, 3, 9
+                                Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian, clsDataSubTypes.HabitatQuality
                                     'Extract estimates from standard spatial model grid
                                     aclsStandardUserGridModel.ReturnAttributeValuesForEachNode(adEstimatedValues)
-                                Case 10
+                                Case clsDataSubTypes.StoredModel
                                     ' Clone gives a separate array, so later edits to the
                                     ' estimates do not change the stored model results.
                                     adEstimatedValues = CType(aclsSimpleModelResults.ModelResults.Clone, Double())
-                                Case 11
+                                Case clsDataSubTypes.Elevation
                             End Select
                     End Select
                 Case clsSampleDesigns.AOCBoundaryDesign

@@ -109,7 +109,7 @@ Partial Module modGeneralModeling
 
         ' Only data subtype 3 carries a geobayesian threshold and indicator chemical. For other
         ' subtypes the form opens with 0 for both, and its answers are not stored.
-        If aclsCurrentUserGridModel.DataSubtype = 3 Then
+        If aclsCurrentUserGridModel.DataSubtype = clsDataSubTypes.Geobayesian Then
             'Window to change the alarm concentration
             adAlarmLimit = aclsCurrentUserGridModel.GeobayesianModel.Threshold
             alIndicatorChemical = aclsCurrentUserGridModel.GeobayesianModel.SupportingChemicalID
@@ -120,7 +120,7 @@ Partial Module modGeneralModeling
         If abCanceled Then
             Exit Sub
         End If
-        If aclsCurrentUserGridModel.DataSubtype = 3 Then
+        If aclsCurrentUserGridModel.DataSubtype = clsDataSubTypes.Geobayesian Then
             aclsCurrentUserGridModel.GeobayesianModel.Threshold = adAlarmLimit
             aclsCurrentUserGridModel.GeobayesianModel.SupportingChemicalID = alIndicatorChemical
         End If

@@ -272,7 +272,7 @@ ERH_DevelopRemedialMap:
         ' From here on errors are skipped rather than routed to the handler. Only ErrorID and the
         ' flag from CalculateRemedialAreas reveal a failed step.
         On Error Resume Next
-        If aclsInformationSet.DataSubtype = 10 Then
+        If aclsInformationSet.DataSubtype = clsDataSubTypes.StoredModel Then
             ' Clone gives a separate array, so edits to the map do not alter the stored model
             ' results.
             aclsResultDocumentation.MapResult.RawEstimatedValues = aclsInformationSet.SimpleSpatialModelResult.ModelResults.Clone
@@ -364,7 +364,7 @@ ERH_DevelopSoftRemedialMap:
         lNumberOfTopInterval = 0
 
 
-        If aclsInformationSet.DataSubtype = 10 Then
+        If aclsInformationSet.DataSubtype = clsDataSubTypes.StoredModel Then
             adResultArray = aclsInformationSet.SimpleSpatialModelResult.ModelResults.Clone
             aclsGridDefinition = aclsInformationSet.SimpleSpatialModelResult.BasicParameters.GridDefinition
             acolGridLayers = aclsInformationSet.SimpleSpatialModelResult.BasicParameters.Layers
