@@ -168,7 +168,7 @@ Partial Module modGeneralModeling
         ' 0 unused. adY and adZ need at least as many entries.
         ReDim abIncludeID(lNumberOfPoints)
         ' Media id 11 includes every point without reading coordinates or layers.
-        If alMediaId = 11 Then
+        If alMediaId = clsMediaTypes.BackGroundMedia Then
             For lindex = 1 To lNumberOfPoints
                 abIncludeID(lindex) = True
             Next lindex
@@ -225,7 +225,7 @@ L0:
         ' error it keeps the extended path.
         aclsErrorReport.ErrorLocation = lsprocedurename & "\DetermineDataInclusion"
         ' Media id 11 includes the point with no geometric test.
-        If alMediaId = 11 Then
+        If alMediaId = clsMediaTypes.BackGroundMedia Then
             abIncludeID = True
         Else
             dyVal = adY

@@ -263,7 +263,7 @@ ERH_DevelopRemedialMap:
         aclsResultDocumentation.Clear()
         aclsAnalysisTypes = New clsAnalysisTypes
         aclsMediaData = New clsMediaData
-        aclsMediaData.MediaId = 8
+        aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel
         aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
 
         Dim lChemicalID As Integer

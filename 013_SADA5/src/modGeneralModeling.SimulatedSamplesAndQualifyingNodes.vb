@@ -82,7 +82,7 @@ Partial Module modGeneralModeling
         ' For media id 8 the stored value is reduced to 0 or 1 with a cut at 0.5, so exactly 0.5
         ' gives 0. Both -1.0E+20 and -999 are read as missing and carried on as -1.0E+20, which is
         ' the only value the final loop skips.
-        If aclsDataQueryTools.MediaData.MediaId = 8 Then
+        If aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel Then
             lBlockIndexer = 0
             If abCoreSample Then
                 For lCounter = 1 To aclsGeospatialParameters.Layers.Count

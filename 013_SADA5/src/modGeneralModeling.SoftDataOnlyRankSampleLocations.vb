@@ -453,12 +453,12 @@ ErrorHandler:
 			aclsGeospatialParameters.GridDefinition = aclsSimpleSpatialModelResults.BasicParameters.GridDefinition
 			aclsGeospatialParameters.Layers = aclsSimpleSpatialModelResults.BasicParameters.Layers
 			adTheEstimates = aclsSimpleSpatialModelResults.ModelResults.Clone
-			aclsMediaData.MediaId = 12
+			aclsMediaData.MediaId = clsMediaTypes.ImportedModel
 		Else
 			aclsGeospatialParameters.GridDefinition = aclsStandardUserDefinedGrid.GridDefinition
 			aclsGeospatialParameters.Layers = acolLayers
 			aclsStandardUserDefinedGrid.ReturnAttributeValuesForEachNode(adTheEstimates)
-			aclsMediaData.MediaId = 8
+			aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel
 		End If
 
 
