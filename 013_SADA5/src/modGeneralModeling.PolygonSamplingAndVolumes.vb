@@ -806,7 +806,7 @@ ErrorHandler:
 		lNumberOfBlocks = (aclsGridDefinition.NumberOfX * aclsGridDefinition.NumberOfY) * acolLayers.NumberOfLayers
 
 		DetermineMinimumAndMaximumArrayValues(adBlockValues, dMinBlockValue, dMaxBlockValue)
-		If aclsRemedialDesign.UncertaintyBandType = 2 Then
+		If aclsRemedialDesign.UncertaintyBandType = clsGeospatialConstants.Remedial_PercentileBands Then
 			Call DetermineMinimumAndMaximumArrayValues(adLowerPercentileValues, dMinLower, dMaxLower)
 			Call DetermineMinimumAndMaximumArrayValues(adUpperPercentileValues, dMinUpper, dMaxUpper)
 		Else

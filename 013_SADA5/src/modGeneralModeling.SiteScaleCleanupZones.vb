@@ -119,7 +119,7 @@ Partial Module modGeneralModeling
         If Not abOk Then Exit Sub
 
         'Create arrays to hold percentile results for both the lower and upper bound
-        If aclsRemedialDesign.UncertaintyBandType = 2 Then
+        If aclsRemedialDesign.UncertaintyBandType = clsGeospatialConstants.Remedial_PercentileBands Then
 
             'Calculate lower percentile cleanup zones
             Call LoopOverSiteScaleCleanupLayers(aclsRemedialDesign, acolLayers, abIncludeKrig, adLowerPercentileResults, ldLowerPercentileClassificationArray, aclsGeospatialParameters, adPostRemediationBlockValues, clsSADAConstants, abOk, alChemicalID, abReportFailureToMeetCriteria, abShowSortingProgressForm)
@@ -201,7 +201,7 @@ Partial Module modGeneralModeling
                     liLayerIDsOfQualifyingLayers(1) = liLayerCount
                     ' Every call writes into the same map, and each call touches only the blocks
                     ' of its own layer.
-                    Call DetermineSiteScaleCleanupZonesForSubsetOfLayers(acolLayers, abIncludeBlock, adInterpolatedValues, adTheRemedialMap, aclsRemedialDesign.TheDecisionGoal(CInt(acolLayers(CStr(liLayerCount)).VerticalInterpolationPoint), aclsGeospatialParameters.GridDefinition, acolLayers, aclsSADAConstatns.MissingCalculatedValue), aclsGeospatialParameters, adPostRemediationBlockValues, abOk, liLayerIDsOfQualifyingLayers, aclsRemedialDesign.UncertaintyBandType = 1, aclsRemedialDesign.LowerRemedialValue(alChemicalID), aclsRemedialDesign.UpperRemedialValue(alChemicalID), abReportFailureToMeetCriteria, abShowSortingProgressForm)
+                    Call DetermineSiteScaleCleanupZonesForSubsetOfLayers(acolLayers, abIncludeBlock, adInterpolatedValues, adTheRemedialMap, aclsRemedialDesign.TheDecisionGoal(CInt(acolLayers(CStr(liLayerCount)).VerticalInterpolationPoint), aclsGeospatialParameters.GridDefinition, acolLayers, aclsSADAConstatns.MissingCalculatedValue), aclsGeospatialParameters, adPostRemediationBlockValues, abOk, liLayerIDsOfQualifyingLayers, aclsRemedialDesign.UncertaintyBandType = clsGeospatialConstants.Remedial_ConcentrationBands, aclsRemedialDesign.LowerRemedialValue(alChemicalID), aclsRemedialDesign.UpperRemedialValue(alChemicalID), abReportFailureToMeetCriteria, abShowSortingProgressForm)
                 End If
             Next
         Else
@@ -211,7 +211,7 @@ Partial Module modGeneralModeling
             Next
             ' All layers are listed here. The counting passes in the callee skip those whose
             ' Interpolate is False.
-            Call DetermineSiteScaleCleanupZonesForSubsetOfLayers(acolLayers, abIncludeBlock, adInterpolatedValues, adTheRemedialMap, aclsRemedialDesign.TheSingleDecisionGoal, aclsGeospatialParameters, adPostRemediationBlockValues, abOk, liLayerIDsOfQualifyingLayers, aclsRemedialDesign.UncertaintyBandType = 1, aclsRemedialDesign.LowerRemedialValue(alChemicalID), aclsRemedialDesign.UpperRemedialValue(alChemicalID), abReportFailureToMeetCriteria, abShowSortingProgressForm)
+            Call DetermineSiteScaleCleanupZonesForSubsetOfLayers(acolLayers, abIncludeBlock, adInterpolatedValues, adTheRemedialMap, aclsRemedialDesign.TheSingleDecisionGoal, aclsGeospatialParameters, adPostRemediationBlockValues, abOk, liLayerIDsOfQualifyingLayers, aclsRemedialDesign.UncertaintyBandType = clsGeospatialConstants.Remedial_ConcentrationBands, aclsRemedialDesign.LowerRemedialValue(alChemicalID), aclsRemedialDesign.UpperRemedialValue(alChemicalID), abReportFailureToMeetCriteria, abShowSortingProgressForm)
         End If
     End Sub
     ''' <summary>
