@@ -119,7 +119,7 @@ Partial Module modGeneralModeling
                     acolLayerDesigns.Remove(aclsSADAConstants.LayerConstants.TemporarySimulationLayername)
                 End If
             End If
-            acsnResultAdded.PopulateModelResultWithBasicParameters(aclsDataQueryTools.SADAFile, 5, aclsGeospatialParameters.GridDefinition, "TemporarySimulation", acolLayerDesigns, alChemicalID, aclsErrorReport)
+            acsnResultAdded.PopulateModelResultWithBasicParameters(aclsDataQueryTools.SADAFile, clsDataSubTypes.GeospatialSimulation, aclsGeospatialParameters.GridDefinition, "TemporarySimulation", acolLayerDesigns, alChemicalID, aclsErrorReport)
             If aclsErrorReport.ErrorID <> 0 Then GoTo ErrorHandler
             afrmAdvancedProgress.SetFourthBarInformation(True, "Managing simulations....", 0, 5, 2)
             System.Windows.Forms.Application.DoEvents()
