@@ -640,8 +640,8 @@ ErrHandler:
         Dim dY0 As Double
         Dim dXSize As Double
         Dim dYSize As Double
-        Dim dXUpLeft As Double
-        Dim dYUpLeft As Double
+        Dim dXNodeCenter As Double
+        Dim dYNodeCenter As Double
         Dim dXLowRight As Double
         Dim dYLowRight As Double
 
@@ -678,17 +678,17 @@ ErrHandler:
                 For i = 1 To lNumI
                     iZIndex = iZIndex + 1
                     If abQualifiedSample(iZIndex) Then 'check existing
-                        dXUpLeft = ((dX0 + (i - 1) * dXSize) + dXSize / 2)
-                        dYUpLeft = ((dY0 + (j - 1) * dYSize) + dYSize / 2)
+                        dXNodeCenter = ((dX0 + (i - 1) * dXSize) + dXSize / 2)
+                        dYNodeCenter = ((dY0 + (j - 1) * dYSize) + dYSize / 2)
                         For lChksum = 1 To lNumberOfNewNodes
                             If aclsGeospatialParameters.Layers.Item(k).PointIsInTheLayer(adNewZ(lChksum)) Then
-                                If dXUpLeft = adNewX(lChksum) And dYUpLeft = adNewY(lChksum) Then
+                                If dXNodeCenter = adNewX(lChksum) And dYNodeCenter = adNewY(lChksum) Then
                                     abQualifiedSample(iZIndex) = False
                                     alCurrentNumberOfQualifyingSampleNodes = alCurrentNumberOfQualifyingSampleNodes - 1
                                     Exit For
                                 Else
                                     If abMinimumSeparationDistanceCriteria Then
-                                        If ((dXUpLeft - adNewX(lChksum)) ^ 2 + (dYUpLeft - adNewY(lChksum)) ^ 2) ^ 0.5 < adMinimumSeparationDistance Then
+                                        If ((dXNodeCenter - adNewX(lChksum)) ^ 2 + (dYNodeCenter - adNewY(lChksum)) ^ 2) ^ 0.5 < adMinimumSeparationDistance Then
                                             abQualifiedSample(iZIndex) = False
                                             alCurrentNumberOfQualifyingSampleNodes = alCurrentNumberOfQualifyingSampleNodes - 1
                                             Exit For
