@@ -42,16 +42,16 @@ Partial Module modGeneralModeling
         Dim colNewLayers As colLayer
         Dim lBlockId As Integer
         Dim iLayerBlockIndexer As Integer
-        Dim dVerticalCoordinate As Double
+        Dim dCoreX As Double
         Dim dTecX As Double
         Dim dTecY As Double
 
         If abCoreSample Then
-            ' dVerticalCoordinate receives the cell-centre X and dTecX the cell-centre Y. Both are
+            ' dCoreX receives the cell-centre X and dTecX the cell-centre Y. Both are
             ' passed in as the horizontal position of the core.
-            dVerticalCoordinate = (aclsGeospatialParameters.GridDefinition.Xbegin + (alWinningXLocation - 1) * aclsGeospatialParameters.GridDefinition.XSize) + (aclsGeospatialParameters.GridDefinition.XSize / 2)
+            dCoreX = (aclsGeospatialParameters.GridDefinition.Xbegin + (alWinningXLocation - 1) * aclsGeospatialParameters.GridDefinition.XSize) + (aclsGeospatialParameters.GridDefinition.XSize / 2)
             dTecX = (aclsGeospatialParameters.GridDefinition.Ybegin + (alWinningYLocation - 1) * aclsGeospatialParameters.GridDefinition.YSize) + (aclsGeospatialParameters.GridDefinition.YSize / 2)
-            CalculateVerticalCoreLocationsGivenHorizontalCoordinatesForASingleCore(dVerticalCoordinate, dTecX, aclsGeospatialParameters.Layers, dX, dY, dZ, lNumZCoordinates)
+            CalculateVerticalCoreLocationsGivenHorizontalCoordinatesForASingleCore(dCoreX, dTecX, aclsGeospatialParameters.Layers, dX, dY, dZ, lNumZCoordinates)
             ' Estimates are filled in layer order, counting only interpolated layers whose block
             ' is included. The loop at the end pairs entry n with core coordinate n.
             ReDim dVerticalPortionOfEstimateOfAverage(lNumZCoordinates)
