@@ -45,7 +45,7 @@ Partial Module modGeneralModeling
         Dim dh As Double
         Dim DH2 As Double
         Dim adXx As Double
-        Dim adZZ As Double
+        Dim adYy As Double
         Dim bAreaIsIncluded() As Boolean
         Dim bPossibleNewSample() As Boolean
         Dim bOKToAddPoint As Boolean
@@ -215,7 +215,7 @@ Partial Module modGeneralModeling
                                         ' This is the node-centre Y coordinate, compared against
                                         ' adY below. For example, Ybegin 100, YSize 10 and iY 3
                                         ' give 100 + 20 + 5 = 125.
-                                        adZZ = dblYBegin + (iY - 1) * dblYStepSize + dblYStepSize / 2.0#
+                                        adYy = dblYBegin + (iY - 1) * dblYStepSize + dblYStepSize / 2.0#
 
                                         ' With no usable data points and no new samples yet, dh
                                         ' stays at 10^20 for every node, so all candidates tie.
@@ -236,8 +236,8 @@ Partial Module modGeneralModeling
                                             If bOKToAddPoint Then
                                                 ' 3D Euclidean distance, using the layer's vertical
                                                 ' interpolation point as the node's elevation.
-                                                If ((adXx - adX(i)) ^ 2 + (adZZ - adY(i)) ^ 2 + (dVerticalInterpolationPoint - adZ(i)) ^ 2) ^ 0.5 < dh Then
-                                                    dh = ((adXx - adX(i)) ^ 2 + (adZZ - adY(i)) ^ 2 + (dVerticalInterpolationPoint - adZ(i)) ^ 2) ^ 0.5
+                                                If ((adXx - adX(i)) ^ 2 + (adYy - adY(i)) ^ 2 + (dVerticalInterpolationPoint - adZ(i)) ^ 2) ^ 0.5 < dh Then
+                                                    dh = ((adXx - adX(i)) ^ 2 + (adYy - adY(i)) ^ 2 + (dVerticalInterpolationPoint - adZ(i)) ^ 2) ^ 0.5
                                                 End If
                                             End If
                                         Next i
@@ -246,8 +246,8 @@ Partial Module modGeneralModeling
                                         ' too, so each pick moves away from earlier picks. A core
                                         ' adds several points here, not one.
                                         For i = 1 To nCoreCount
-                                            If ((adXx - adNewSampleX(i)) ^ 2 + (adZZ - adNewSampleY(i)) ^ 2 + (dVerticalInterpolationPoint - adNewSampleZ(i)) ^ 2) ^ 0.5 < dh Then
-                                                dh = ((adXx - adNewSampleX(i)) ^ 2 + (adZZ - adNewSampleY(i)) ^ 2 + (dVerticalInterpolationPoint - adNewSampleZ(i)) ^ 2) ^ 0.5
+                                            If ((adXx - adNewSampleX(i)) ^ 2 + (adYy - adNewSampleY(i)) ^ 2 + (dVerticalInterpolationPoint - adNewSampleZ(i)) ^ 2) ^ 0.5 < dh Then
+                                                dh = ((adXx - adNewSampleX(i)) ^ 2 + (adYy - adNewSampleY(i)) ^ 2 + (dVerticalInterpolationPoint - adNewSampleZ(i)) ^ 2) ^ 0.5
                                             End If
                                         Next i
 
