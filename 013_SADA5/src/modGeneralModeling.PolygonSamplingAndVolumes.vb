@@ -726,18 +726,18 @@ ErrorHandler:
 		Dim ysmall As Double
 		Dim ExtentXRange As Double
 		Dim ExtentYRange As Double
-		Dim ba As Double
-		Dim ea As Double
+		Dim xlarge As Double
+		Dim ExtentArea As Double
 		Dim aclsSADAConstants As New clsSADAConstants
 		Dim Area As Double
 
 		ExtentXRange = aclsExtent.EastingMaximum - aclsExtent.EastingMinimum
 		ExtentYRange = aclsExtent.NorthingMaximum - aclsExtent.NorthingMinimum
 
-		ea = ExtentXRange * ExtentYRange
+		ExtentArea = ExtentXRange * ExtentYRange
 		' About 10,000 cells cover the extent: a 200 by 50 extent gives an increment of 1 and a
 		' cell area of 1. Both ranges must be positive, since the increment is the loop step.
-		YIncrement = System.Math.Sqrt(0.0001 * ea)
+		YIncrement = System.Math.Sqrt(0.0001 * ExtentArea)
 		'UPGRADE_NOTE: xall was upgraded to xall_Renamed. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
 		Dim xall_Renamed As Integer
 		xall_Renamed = 0
@@ -747,14 +747,14 @@ ErrorHandler:
 		' one whole cell.
 		xsmall = ((0.5 * YIncrement) + aclsExtent.EastingMinimum)
 
-		ba = ExtentXRange + aclsExtent.EastingMinimum
+		xlarge = ExtentXRange + aclsExtent.EastingMinimum
 		ysmall = ((0.5 * YIncrement) + aclsExtent.NorthingMinimum)
-		Dim bb As Double
-		bb = ExtentYRange + aclsExtent.NorthingMinimum
+		Dim ylarge As Double
+		ylarge = ExtentYRange + aclsExtent.NorthingMinimum
 
 
-		For y_Renamed = ysmall To bb Step YIncrement
-			For x_Renamed = xsmall To ba Step YIncrement
+		For y_Renamed = ysmall To ylarge Step YIncrement
+			For x_Renamed = xsmall To xlarge Step YIncrement
 				If aclsPolygons Is Nothing Then
 					xall_Renamed = xall_Renamed + 1
 				Else
