@@ -729,7 +729,6 @@ ErrorHandler:
 		Dim xlarge As Double
 		Dim ExtentArea As Double
 		Dim aclsSADAConstants As New clsSADAConstants
-		Dim Area As Double
 
 		ExtentXRange = aclsExtent.EastingMaximum - aclsExtent.EastingMinimum
 		ExtentYRange = aclsExtent.NorthingMaximum - aclsExtent.NorthingMinimum
@@ -765,9 +764,7 @@ ErrorHandler:
 			Next 
 		Next y_Renamed
 
-		Area = xall_Renamed * (YIncrement) ^ 2
-
-		AreaOfPolygon = Area
+		AreaOfPolygon = xall_Renamed * (YIncrement) ^ 2
 		abProceed = True
 
 	End Function
