@@ -26,7 +26,6 @@ Partial Module modGeneralModeling
         Dim liDataColumn As Integer
         Dim lsField As String
         Dim lclsDataManagmentConstants As clsDataManagmentConstants
-        Dim lsCase As String
         Dim lsName() As String
         Dim lbExists() As Boolean
         Dim liIndex As Integer
@@ -202,10 +201,9 @@ Partial Module modGeneralModeling
                         Exit Sub
                     End If
 
-                    lsCase = lsField
                     ' Field names match case-sensitively. Unknown names are ignored, and a
                     ' repeated name keeps the last column given.
-                    Select Case lsCase
+                    Select Case lsField
 
                         Case "Name"
                             alPrimaryDataColumns(0) = liDataColumn

@@ -383,9 +383,7 @@ Partial Module modGeneralModeling
                     ' already been cleared. For example, 101 by 100 locations is 10100, which is
                     ' over the limit.
                     If llLocation1 * llLocation2 > 10000 Then
-                        Dim lsTemp As String
-                        lsTemp = "Your parameters require " & CStr(llLocation1 * llLocation2) & " sample points. This is too many for SADA to draw."
-                        MsgBox(lsTemp)
+                        MsgBox("Your parameters require " & CStr(llLocation1 * llLocation2) & " sample points. This is too many for SADA to draw.")
                         lbBOK = False
                         aclsErrorReport.ErrorID = -1
                         Exit Sub
