@@ -25,7 +25,7 @@ Partial Module modDatabaseOperations
 		
 		Dim sLabelField, sLabelFieldSQL, sWHERE, sSQL, sDistinctSQL As String
 		Dim lTempNumberOfData, lCurrentNumberOfData, lLocalDupsNumberOfData As Integer
-		Dim declocal, decGrabber As Double
+		Dim dX, dY As Double
 		Dim i, J As Integer
 		Dim rsData, rsDuplicateData As Recordset
 		Dim strLabel As String
@@ -124,17 +124,17 @@ Partial Module modDatabaseOperations
 			End If
 			rsData.MoveNext()
 			For i = 2 To lNumberOfIterations
-				declocal = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(2))).Value
-				decGrabber = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(3))).Value
-				Dim declocal2 As Double = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(4))).Value
+				dX = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(2))).Value
+				dY = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(3))).Value
+				Dim dZ As Double = rsData.Fields(aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(4))).Value
 				' Equal locations are only merged when they sit on adjacent rows, which the ORDER
 				' BY on X, Y, Z guarantees. The match is exact Double equality, so any difference
 				' at all starts a new slot.
-				If (declocal <> dLOCAL_X(J)) Or (decGrabber <> dLOCAL_Y(J)) Or (declocal2 <> dLOCAL_Z(J)) Then
+				If (dX <> dLOCAL_X(J)) Or (dY <> dLOCAL_Y(J)) Or (dZ <> dLOCAL_Z(J)) Then
 					J = J + 1
-					dLOCAL_X(J) = declocal
-					dLOCAL_Y(J) = decGrabber
-					dLOCAL_Z(J) = declocal2
+					dLOCAL_X(J) = dX
+					dLOCAL_Y(J) = dY
+					dLOCAL_Z(J) = dZ
 					If sLabelFieldSQL <> "" Then
 						If Not IsDBNull(rsData.Fields(sLabelField).Value) Then
 							asLabel(J) = rsData.Fields(sLabelField).Value
