@@ -12,10 +12,10 @@ Partial Module modDatabaseOperations
 		Dim ldbfDatabaseField As DAO.Field
 		Dim ldbiDatabaseIndex As DAO.Index
 		Dim lrsRecordSet As DAO.Recordset
-		Dim llMaters As Integer
+		Dim llNumberOfContaminants As Integer
 		
 		
-		llMaters = UBound(abContaminantIsIncluded)
+		llNumberOfContaminants = UBound(abContaminantIsIncluded)
 		
 		' From here on errors are ignored, so deleting a table that does not yet exist does not
 		' stop the rebuild. Any later failure is skipped as well.
@@ -51,7 +51,7 @@ Partial Module modDatabaseOperations
 		
 		lrsRecordSet = adbSADAFile.OpenRecordset("Contaminants Currently Included")
 		
-		For i = 1 To llMaters
+		For i = 1 To llNumberOfContaminants
 			lrsRecordSet.AddNew()
 			' CInt(True) is -1 in Visual Basic, so an included contaminant is stored as -1 and an
 			' excluded one as 0. Element 0 is never written; ChemicalID is the array index,
