@@ -11,8 +11,8 @@ Partial Module modGraphicFunctionsLibrary
         '--------------------------------------------------------------------------------------------
         ' procedure to set the legend scaling
         '--------------------------------------------------------------------------------------------
-        Dim lds As Double
-        Dim liw As Double
+        Dim ldLegendHeight As Double
+        Dim ldLegendWidth As Double
         Dim lDataPlotMaximum As Double
         Dim lDataPlotMinimum As Double
         Dim lclsSADAConstants As clsSADAConstants
@@ -20,76 +20,76 @@ Partial Module modGraphicFunctionsLibrary
 
         lclsSADAConstants = New clsSADAConstants
         llegendCanvas_Renamed = aclsLegend.LegendCanvas
-        lds = aclsLegend.LegendPictureBox.Height
-        liw = aclsLegend.LegendPictureBox.Width
+        ldLegendHeight = aclsLegend.LegendPictureBox.Height
+        ldLegendWidth = aclsLegend.LegendPictureBox.Width
         With aclsLegend.LegendPositionData
             .LegendPictureLeft = 0.0#
-            .LegendPictureRight = liw
-            .LegendPictureTop = lds
+            .LegendPictureRight = ldLegendWidth
+            .LegendPictureTop = ldLegendHeight
             .LegendPictureBottom = 0.0#
             ' The colour bar spans 5% to 25% of the width. Tick labels start at 30% so they clear
             ' the bar.
-            .LegendBorderLeft = 0.05 * liw
-            .LegendBorderRight = 0.25 * liw
-            .LegendFixedUpperLimitTop = 0.9 * lds
-            .LegendFixedUpperLimitBottom = 0.9 * lds
+            .LegendBorderLeft = 0.05 * ldLegendWidth
+            .LegendBorderRight = 0.25 * ldLegendWidth
+            .LegendFixedUpperLimitTop = 0.9 * ldLegendHeight
+            .LegendFixedUpperLimitBottom = 0.9 * ldLegendHeight
             ' By default the gradient fills 10% to 90% of the height, and both fixed-limit bands
             ' have zero height.
-            .LegendGradientTop = 0.9 * lds
-            .LegendGradientBottom = 0.1 * lds
-            .LegendFixedLowerLimitTop = 0.1 * lds
-            .LegendFixedLowerLimitBottom = 0.1 * lds
+            .LegendGradientTop = 0.9 * ldLegendHeight
+            .LegendGradientBottom = 0.1 * ldLegendHeight
+            .LegendFixedLowerLimitTop = 0.1 * ldLegendHeight
+            .LegendFixedLowerLimitBottom = 0.1 * ldLegendHeight
         End With
         If aclsLegend.FixedContinuousLegend Or aclsLegend.Style = 2 Then
-            Dim lr As Double
-            Dim ld As Double
+            Dim ldLegendMaximum As Double
+            Dim ldLegendMinimum As Double
             If aclsLegend.FixedContinuousLegend Then
-                ld = aclsLegend.FixedContinuousLegendMinimum
-                lr = aclsLegend.FixedContinuousLegendMaximum
+                ldLegendMinimum = aclsLegend.FixedContinuousLegendMinimum
+                ldLegendMaximum = aclsLegend.FixedContinuousLegendMaximum
             Else
                 ' Category thresholds are read from index 1 to NumberOfCategories, so the first
                 ' and last thresholds bound the legend.
-                ld = aclsLegend.CategoryThreshold(1)
-                lr = aclsLegend.CategoryThreshold(aclsLegend.NumberOfCategories)
+                ldLegendMinimum = aclsLegend.CategoryThreshold(1)
+                ldLegendMaximum = aclsLegend.CategoryThreshold(aclsLegend.NumberOfCategories)
             End If
             ' The plot range is widened to include the fixed legend limits, so it can only exceed
             ' them on the data side. Example: limits 1 to 100 and data 0.5 to 250 give a range of
             ' 0.5 to 250, which opens both the upper and the lower overflow bands below.
-            lDataPlotMinimum = Min(adDataPlotMinimum, ld)
-            lDataPlotMaximum = Max(adDataPlotMaximum, lr)
+            lDataPlotMinimum = Min(adDataPlotMinimum, ldLegendMinimum)
+            lDataPlotMaximum = Max(adDataPlotMaximum, ldLegendMaximum)
             ' The upper overflow band appears only when the data maximum is above the legend
             ' maximum. At a height of 200 the band runs from 160 to 180, and the gradient then
             ' starts at 156, leaving a 2% gap.
-            If lDataPlotMaximum > lr Then
+            If lDataPlotMaximum > ldLegendMaximum Then
                 With aclsLegend.LegendPositionData
-                    .LegendFixedUpperLimitTop = 0.9 * lds
-                    .LegendFixedUpperLimitBottom = 0.8 * lds
-                    .LegendGradientTop = 0.78 * lds
+                    .LegendFixedUpperLimitTop = 0.9 * ldLegendHeight
+                    .LegendFixedUpperLimitBottom = 0.8 * ldLegendHeight
+                    .LegendGradientTop = 0.78 * ldLegendHeight
                 End With
             Else
                 With aclsLegend.LegendPositionData
-                    .LegendFixedUpperLimitTop = 0.9 * lds
-                    .LegendFixedUpperLimitBottom = 0.9 * lds
-                    .LegendGradientTop = 0.9 * lds
+                    .LegendFixedUpperLimitTop = 0.9 * ldLegendHeight
+                    .LegendFixedUpperLimitBottom = 0.9 * ldLegendHeight
+                    .LegendGradientTop = 0.9 * ldLegendHeight
                 End With
             End If
             ' The lower overflow band mirrors the upper one. At a height of 200 it runs from 20 to
             ' 40, and the gradient ends at 44.
-            If lDataPlotMinimum < ld Then
+            If lDataPlotMinimum < ldLegendMinimum Then
                 With aclsLegend.LegendPositionData
-                    .LegendGradientBottom = 0.22 * lds
-                    .LegendFixedLowerLimitTop = 0.2 * lds
-                    .LegendFixedLowerLimitBottom = 0.1 * lds
+                    .LegendGradientBottom = 0.22 * ldLegendHeight
+                    .LegendFixedLowerLimitTop = 0.2 * ldLegendHeight
+                    .LegendFixedLowerLimitBottom = 0.1 * ldLegendHeight
                 End With
             Else
                 With aclsLegend.LegendPositionData
-                    .LegendGradientBottom = 0.1 * lds
-                    .LegendFixedLowerLimitTop = 0.1 * lds
-                    .LegendFixedLowerLimitBottom = 0.1 * lds
+                    .LegendGradientBottom = 0.1 * ldLegendHeight
+                    .LegendFixedLowerLimitTop = 0.1 * ldLegendHeight
+                    .LegendFixedLowerLimitBottom = 0.1 * ldLegendHeight
                 End With
             End If
         End If
-        aclsLegend.LegendPositionData.LegendTickLabelLeft = 0.3 * liw
+        aclsLegend.LegendPositionData.LegendTickLabelLeft = 0.3 * ldLegendWidth
         lclsSADAConstants = Nothing
     End Sub
 
