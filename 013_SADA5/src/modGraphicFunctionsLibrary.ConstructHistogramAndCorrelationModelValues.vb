@@ -578,10 +578,10 @@ ErrHandler:
         Dim liNumberOfColumns As Integer = aclsGridDefinition.NumberOfX
         Dim liNumberOfRows As Integer = aclsGridDefinition.NumberOfY
         Dim liNumberOfLayers As Integer = acolLayers.NumberOfLayers
-        Dim lincornum As Integer
+        Dim liBlockCounter As Integer
 
         'Reset the block counter
-        lincornum = 0
+        liBlockCounter = 0
 
         ' Example: a 10 x 5 grid with 3 layers gives "Blocks: 10 x 5 x 3=150".
         aTheMap.BlockResolutionCaption = "Blocks: " & liNumberOfColumns & " x " & liNumberOfRows & " x " & liNumberOfLayers & "=" & liNumberOfColumns * liNumberOfRows * liNumberOfLayers
@@ -600,11 +600,11 @@ ErrHandler:
                 ' columns, 5 rows, layer 2, row 3 and column 4 give 50 + 20 + 4 = 74.
                 liArrayCounter = (alZLevel - 1) * liNumberOfColumns * liNumberOfRows + (liRow - 1) * liNumberOfColumns + liColumn
                 ' Map blocks are numbered from 1 within this one layer, row by row.
-                lincornum = lincornum + 1
+                liBlockCounter = liBlockCounter + 1
 
-                aTheMap.IncludeTheBlock(lincornum) = abIncludeBlock(liArrayCounter)
+                aTheMap.IncludeTheBlock(liBlockCounter) = abIncludeBlock(liArrayCounter)
 
-                aTheMap.BlockValue(lincornum) = adTheEstimatedValues(liArrayCounter)
+                aTheMap.BlockValue(liBlockCounter) = adTheEstimatedValues(liArrayCounter)
 
 
             Next liColumn
@@ -616,10 +616,10 @@ ErrHandler:
         Dim liNumberOfColumns As Integer = aclsGeospatialParameters.GridDefinition.NumberOfX
         Dim liNumberOfRows As Integer = aclsGeospatialParameters.GridDefinition.NumberOfY
         Dim liNumberOfLayers As Integer = aclsGeospatialParameters.Layers.Count
-        Dim lincornum As Integer
+        Dim liBlockCounter As Integer
 
         'Reset the block counter
-        lincornum = 0
+        liBlockCounter = 0
 
         aTheMap.BlockResolutionCaption = "Rows: " & liNumberOfRows & " Columns:  " & liNumberOfColumns & " Layers: " & liNumberOfLayers
         aTheMap.NumberOfHorizontalBlocks = liNumberOfColumns
@@ -631,12 +631,12 @@ ErrHandler:
 
         For liRow = 1 To liNumberOfRows
             For liColumn = 1 To liNumberOfColumns
-                lincornum = lincornum + 1
+                liBlockCounter = liBlockCounter + 1
 
-                aTheMap.IncludeTheBlock(lincornum) = True
+                aTheMap.IncludeTheBlock(liBlockCounter) = True
                 ' This array is indexed directly as (layer, row, column) rather than flattened,
                 ' and every block is included.
-                aTheMap.BlockValue(lincornum) = alUserDefinedValues(alZLevel, liRow, liColumn)
+                aTheMap.BlockValue(liBlockCounter) = alUserDefinedValues(alZLevel, liRow, liColumn)
 
             Next liColumn
 
@@ -648,10 +648,10 @@ ErrHandler:
         Dim liNumberOfColumns As Integer = aclsGeospatialParameters.GridDefinition.NumberOfX
         Dim liNumberOfRows As Integer = aclsGeospatialParameters.GridDefinition.NumberOfY
         Dim liNumberOfLayers As Integer = aclsGeospatialParameters.Layers.Count
-        Dim lincornum As Integer
+        Dim liBlockCounter As Integer
 
         'Reset the block counter
-        lincornum = 0
+        liBlockCounter = 0
 
         aTheMap.BlockResolutionCaption = "Blocks: " & liNumberOfColumns & " x " & liNumberOfRows & " x " & liNumberOfLayers & "=" & liNumberOfColumns * liNumberOfRows * liNumberOfLayers
 
@@ -665,10 +665,10 @@ ErrHandler:
         For liRow = 1 To liNumberOfRows
             For liColumn = 1 To liNumberOfColumns
                 liArrayCounter = (alZLevel - 1) * liNumberOfColumns * liNumberOfRows + (liRow - 1) * liNumberOfColumns + liColumn
-                lincornum = lincornum + 1
+                liBlockCounter = liBlockCounter + 1
 
                 ' Only the include flags are set here; block values are left as they were.
-                aTheMap.IncludeTheBlock(lincornum) = abIncludeBlock(liArrayCounter)
+                aTheMap.IncludeTheBlock(liBlockCounter) = abIncludeBlock(liArrayCounter)
 
             Next liColumn
         Next liRow
