@@ -15,7 +15,7 @@ Module modGraphicFunctionsLibrary
 
             Select Case alPictureContent
 
-                Case 1
+                Case clsPictureTypes.DataPlot
 
                     lbShowThreeDimensional = abShowThreeDimensional
                     lbShowTwoDimensional = Not (lbShowThreeDimensional)
@@ -26,7 +26,7 @@ Module modGraphicFunctionsLibrary
                     ' depend on the viewer state being 1 or not.
                     lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
 
-                Case 4, 8, 9, 10, 14, 15, 16, 17, 18, 23, 24, 30, 31, 32, 33, 36, 37, 39, 45, 46, 48, 49, 50, 51, 52, 54
+                Case clsPictureTypes.SumOfFractions, clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.ElevationMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap, clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap, clsPictureTypes.CrossValidationMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations, clsPictureTypes.SmoothedDataPlot, clsPictureTypes.RatioMap
 
                     lbShowThreeDimensional = abShowThreeDimensional
                     lbShowTwoDimensional = Not (lbShowThreeDimensional)
@@ -34,27 +34,27 @@ Module modGraphicFunctionsLibrary
                     lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
 
 
-                Case 11
+                Case clsPictureTypes.EmptyPlotMap
 
                     lbShowThreeDimensional = False
                     lbShowTwoDimensional = True
                     lbShowDefaultTwoDimensionalView = False
                     lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
 
-                Case 34
+                Case clsPictureTypes.RoseVariographyDiagram
 
                     lbShowThreeDimensional = False
                     lbShowTwoDimensional = True
                     lbShowDefaultTwoDimensionalView = True
                     lbAnnotationShouldBeShown = False
-                Case 2, 5, 6, 12, 43, 44, 47
+                Case clsPictureTypes.HistogramPlot, clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.HistogramOfModelResults, clsPictureTypes.CostBenefitPlot, clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues, clsPictureTypes.AnalyteAndCoAnalytePlot
 
                     lbShowThreeDimensional = False
                     lbShowTwoDimensional = True
                     lbShowDefaultTwoDimensionalView = False
                     lbAnnotationShouldBeShown = False
 
-                Case 7, 13, 19, 20, 42
+                Case clsPictureTypes.GridMap, clsPictureTypes.NewSampleMap, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.ScreenByConcentration, clsPictureTypes.MARSSIMDataComboPlot
 
 
                     lbShowThreeDimensional = False
@@ -64,7 +64,7 @@ Module modGraphicFunctionsLibrary
                     lbShowDefaultTwoDimensionalView = ((aclsPictureProperties.TwoDimensionalViewerState = 1) And (ChemicalID > 0))
                     lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
 
-                Case 55, 56, 57, 58, 59, 60, 61
+                Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 
 
                     lbShowThreeDimensional = False
@@ -72,7 +72,7 @@ Module modGraphicFunctionsLibrary
                     lbShowDefaultTwoDimensionalView = False
                     lbAnnotationShouldBeShown = False
 
-                Case 3, 38, 53
+                Case clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.BetaDistributionPlot, clsPictureTypes.MultipleVerticalProfilePlot
 
                     'Do Nothing
 
@@ -83,7 +83,7 @@ Module modGraphicFunctionsLibrary
         ' Case Else with every flag still False, which hides all viewers and annotation boxes.
         Select Case alPictureContent
 
-            Case 3, 38, 53
+            Case clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.BetaDistributionPlot, clsPictureTypes.MultipleVerticalProfilePlot
 
                 'Do Nothing
             Case Else
