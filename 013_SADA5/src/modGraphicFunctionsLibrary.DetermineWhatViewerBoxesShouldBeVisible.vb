@@ -21,17 +21,17 @@ Module modGraphicFunctionsLibrary
                     lbShowTwoDimensional = Not (lbShowThreeDimensional)
                     ' Data subtype 4 never gets the default 2-D view, even when the viewer state
                     ' is 1.
-                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = 1 And (Not (alDataSubType = 4))
+                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault And (Not (alDataSubType = 4))
                     ' Annotations and the default 2-D view are mutually exclusive, since both
                     ' depend on the viewer state being 1 or not.
-                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
+                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault)
 
                 Case clsPictureTypes.SumOfFractions, clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.ElevationMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap, clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap, clsPictureTypes.CrossValidationMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations, clsPictureTypes.SmoothedDataPlot, clsPictureTypes.RatioMap
 
                     lbShowThreeDimensional = abShowThreeDimensional
                     lbShowTwoDimensional = Not (lbShowThreeDimensional)
-                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = 1
-                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
+                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault
+                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault)
 
 
                 Case clsPictureTypes.EmptyPlotMap
@@ -39,7 +39,7 @@ Module modGraphicFunctionsLibrary
                     lbShowThreeDimensional = False
                     lbShowTwoDimensional = True
                     lbShowDefaultTwoDimensionalView = False
-                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
+                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault)
 
                 Case clsPictureTypes.RoseVariographyDiagram
 
@@ -61,8 +61,8 @@ Module modGraphicFunctionsLibrary
                     lbShowTwoDimensional = True
                     ' The default view here also needs a chemical to be selected, meaning
                     ' ChemicalID must be greater than zero.
-                    lbShowDefaultTwoDimensionalView = ((aclsPictureProperties.TwoDimensionalViewerState = 1) And (ChemicalID > 0))
-                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = 1)
+                    lbShowDefaultTwoDimensionalView = ((aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault) And (ChemicalID > 0))
+                    lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault)
 
                 Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 
