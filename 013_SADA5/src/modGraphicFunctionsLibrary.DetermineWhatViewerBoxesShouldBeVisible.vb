@@ -101,7 +101,7 @@ Module modGraphicFunctionsLibrary
                         ' with whatever visibility they already had.
                         Select Case .AnnotationOption
 
-                            Case 0
+                            Case clsGraphicalConstants.EngineeringAnnotations_UseAll
                                 apbxAnnotationBottom.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightUpper.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightLower.Visible = lbAnnotationShouldBeShown
@@ -109,25 +109,25 @@ Module modGraphicFunctionsLibrary
                                 ' The memo appears only when annotations are on and the memo
                                 ' itself is flagged to show.
                                 aMemoLabel.Visible = lbAnnotationShouldBeShown And .Memo.Show
-                            Case 1
+                            Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyBottom
                                 apbxAnnotationBottom.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightUpper.Visible = False
                                 apbxAnnotationRightLower.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationLowerRightCorner.Visible = lbAnnotationShouldBeShown
                                 aMemoLabel.Visible = lbAnnotationShouldBeShown And .Memo.Show
-                            Case 4
+                            Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyBottomMinusLogoBox
                                 apbxAnnotationBottom.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightUpper.Visible = False
                                 apbxAnnotationRightLower.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationLowerRightCorner.Visible = False
                                 aMemoLabel.Visible = lbAnnotationShouldBeShown And .Memo.Show
-                            Case 2
+                            Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyRight
                                 apbxAnnotationBottom.Visible = False
                                 apbxAnnotationRightUpper.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightLower.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationLowerRightCorner.Visible = False
                                 aMemoLabel.Visible = False
-                            Case 3
+                            Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyRightPlusLogoBox
                                 apbxAnnotationBottom.Visible = False
                                 apbxAnnotationRightUpper.Visible = lbAnnotationShouldBeShown
                                 apbxAnnotationRightLower.Visible = lbAnnotationShouldBeShown
