@@ -9,7 +9,7 @@ Module modGraphicFunctionsLibrary
         Dim lbShowTwoDimensional As Boolean = False
         Dim lbShowDefaultTwoDimensionalView As Boolean = False
         Dim lbAnnotationShouldBeShown As Boolean = False
-        Dim laclsPictureTypes As New clsGraphicalConstants
+        Dim lclsGraphicalConstants As New clsGraphicalConstants
 
         With aclsPictureTypes
 
@@ -151,7 +151,7 @@ Module modGraphicFunctionsLibrary
         End Select
 
 
-        With laclsPictureTypes
+        With lclsGraphicalConstants
             ' The default view draws its own frame, so the 2-D panel border is dropped while it is
             ' visible.
             If lbShowDefaultTwoDimensionalView = True Then
