@@ -40,7 +40,7 @@ Partial Module modGraphicFunctionsLibrary
 			' Each picture-content test is a separate If, not an ElseIf chain. If no code matches,
 			' the three titles stay Nothing on the first pass and keep the first pass's values on
 			' the second.
-			If alPictureContent = 47 Then
+			If alPictureContent = clsPictureTypes.AnalyteAndCoAnalytePlot Then
 				' Optional arguments are positional. The number of skipped commas decides which
 				' parameter receives asCoAnalyteName, so keep the count when editing. Throughout
 				' this loop the second argument is 6 for main titles, 1 for X titles and 2 for Y
@@ -50,7 +50,7 @@ Partial Module modGraphicFunctionsLibrary
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2, asContaminantName, asCasNumber, , , , , , , , , , , , , , , asCoAnalyteName)
 			End If
 			
-			If alPictureContent = 3 Then
+			If alPictureContent = clsPictureTypes.CoreHoleScanPlot Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, , , acolCurrentLayers)
 				' For this picture content the axis titles are used exactly as resolved, with no
 				' substitution.
@@ -58,56 +58,56 @@ Partial Module modGraphicFunctionsLibrary
 				YTitle = ResolvedYTitle
 			End If
 			
-			If alPictureContent = 41 Then
+			If alPictureContent = clsPictureTypes.PlotResultsGallery Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, , , acolCurrentLayers)
 				XTitle = ResolvedXTitle
 				YTitle = ResolvedYTitle
 			End If
 			
-			If alPictureContent = 38 Then
+			If alPictureContent = clsPictureTypes.BetaDistributionPlot Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2)
 				XTitle = ResolvedXTitle
 				YTitle = ResolvedYTitle
 			End If
 			
-			If alPictureContent = 2 Then
+			If alPictureContent = clsPictureTypes.HistogramPlot Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 43 Then
+			If alPictureContent = clsPictureTypes.CDFPictureForData Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 34 Then
+			If alPictureContent = clsPictureTypes.RoseVariographyDiagram Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 44 Then
+			If alPictureContent = clsPictureTypes.CDFPictureForModeledValues Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 5 Then
+			If alPictureContent = clsPictureTypes.OrdinaryCorrelationPlot Then
 				' adIKCutoffValue reaches the title only for this picture content.
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, , , , , , , , , , adIKCutoffValue)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 6 Then
+			If alPictureContent = clsPictureTypes.HistogramOfModelResults Then
 				MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers)
 				XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 				YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 			End If
 			
-			If alPictureContent = 12 Or alPictureContent = 40 Then
+			If alPictureContent = clsPictureTypes.CostBenefitPlot Or alPictureContent = clsPictureTypes.SoftCostBenefitMap Then
 				ThisAnalysisType = aclsAnalysisTypes.SelectedAnalysis
 				
 				If ThisAnalysisType = 1 Then
