@@ -110,13 +110,13 @@ Partial Module modGraphicFunctionsLibrary
 			If alPictureContent = clsPictureTypes.CostBenefitPlot Or alPictureContent = clsPictureTypes.SoftCostBenefitMap Then
 				ThisAnalysisType = aclsAnalysisTypes.SelectedAnalysis
 				
-				If ThisAnalysisType = 1 Then
+				If ThisAnalysisType = clsAnalysisTypeConstants.General Then
 					MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, , , , , aclsAnalysisTypes, alDecisionFrameworkScale)
 					XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 					YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
 				End If
 				
-				If ThisAnalysisType = 2 Then
+				If ThisAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
 					MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, , , , , aclsAnalysisTypes, alDecisionFrameworkScale, aclsRiskParameters)
 					XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
 					YTitle = ResultingTitle(ResolvedYTitle, 2, alPictureContent, i = 2)
@@ -124,7 +124,7 @@ Partial Module modGraphicFunctionsLibrary
 				
 				' For a decision basis other than 1 or 2, only YTitle is rebuilt. MainTitle and
 				' XTitle keep their earlier values.
-				If ThisAnalysisType = 3 Then
+				If ThisAnalysisType = clsAnalysisTypeConstants.Ecological Then
 					If alEcologicalDecisionBasis = 1 Then
 						MainTitle = ResultingTitle(ResolvedMainTitle, 6, alPictureContent, i = 2, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, , , , , aclsAnalysisTypes, alDecisionFrameworkScale, , aclsEcologicalParameters)
 						XTitle = ResultingTitle(ResolvedXTitle, 1, alPictureContent, i = 2)
