@@ -68,15 +68,15 @@ Partial Module modGraphicFunctionsLibrary
              
             ' Picture contents 55 to 61 get an empty main title in both the window and the
             ' gallery.
-            Case 55, 56, 57, 58, 59, 60, 61
+            Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
                 lsTitle = ""
             ' This case passes the contaminant name with an empty CAS number.
-            Case 16
+            Case clsPictureTypes.ElevationMap
                 '
                 ' Main title
                 '
                 lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, "", aclsMediaData, acolCurrentLayers, Nothing, "", "", "", 0, Nothing, 0, Nothing, Nothing, 0, "", 0, "")
-            Case 1, 4, 20, 41, 42, 54
+            Case clsPictureTypes.DataPlot, clsPictureTypes.SumOfFractions, clsPictureTypes.ScreenByConcentration, clsPictureTypes.PlotResultsGallery, clsPictureTypes.MARSSIMDataComboPlot, clsPictureTypes.RatioMap
                     
                 'Main title
                 '
@@ -86,7 +86,7 @@ Partial Module modGraphicFunctionsLibrary
             
             ' These pictures differ from the non-mass group above only by also passing the
             ' geospatial parameters.
-            Case 7, 8, 14, 15, 23, 24, 30, 31, 36, 37, 39, 45, 46, 48, 49, 50, 51
+            Case clsPictureTypes.GridMap, clsPictureTypes.EstimationMap, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap, clsPictureTypes.CrossValidationMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations
             
                 ' Maps with concentration bars
                 '
@@ -94,17 +94,17 @@ Partial Module modGraphicFunctionsLibrary
             
             ' Only this case passes alNewSamplingChoice, and it passes both the risk and the
             ' ecological parameters at once.
-            Case 13
+            Case clsPictureTypes.NewSampleMap
                 
                 lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, "", "", "", alNewSamplingChoice, aclsAnalysisTypes, 0, aclsRiskParameters, aclsEcologicalParameters, 0, asSelectedCriteriaFieldName, adSelectedCriteriaValue, "")
             
-            Case 11
+            Case clsPictureTypes.EmptyPlotMap
                 ' This case passes no contaminant name, CAS number or media data.
                 lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), "", "", Nothing, acolCurrentLayers, Nothing, "", "", "", 0, Nothing, 0, Nothing, Nothing, 0, "", 0, "")
             
             ' Only analysis types 2 and 3 set a title for these pictures. Any other type keeps the
             ' earlier lsTitle.
-            Case 18, 32
+            Case clsPictureTypes.PointRiskMap, clsPictureTypes.PointDoseMap
                 ' Type 2 branches pass the risk parameters and type 3 branches pass the ecological
                 ' parameters, never both.
                 If llAnalysisType = 2 Then
@@ -125,7 +125,7 @@ Partial Module modGraphicFunctionsLibrary
                     lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, Nothing, "", "", "", 0, aclsAnalysisTypes, 0, Nothing, aclsEcologicalParameters, 0, "", 0, "")
                 End If
                 
-            Case 19
+            Case clsPictureTypes.ScreenByAnalysis
                 
                 If llAnalysisType = 2 Then
                     '
@@ -169,12 +169,12 @@ Partial Module modGraphicFunctionsLibrary
                 End If
                 
             ' This case passes the ecological parameters whatever the selected analysis type is.
-            Case 33
+            Case clsPictureTypes.DoseMap
                 
                 lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, "", "", "", 0, aclsAnalysisTypes, 0, Nothing, aclsEcologicalParameters, 0, "", 0, "")
                 
             ' Only this case passes alDecisionFrameworkScale. Every other case passes 0.
-            Case 10
+            Case clsPictureTypes.RemedialMap
                 
                 If llAnalysisType = 2 Then
                     '
@@ -219,7 +219,7 @@ Partial Module modGraphicFunctionsLibrary
             
             ' These Ifs are not exclusive. When more than one matches, the last assignment wins,
             ' so reordering them can change the title.
-            Case 9, 17
+            Case clsPictureTypes.ProbabilityMap, clsPictureTypes.ContouredRiskMap
                 If llAnalysisType = 2 Then
                     '
                     ' Main title
