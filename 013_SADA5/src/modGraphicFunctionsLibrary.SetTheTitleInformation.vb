@@ -107,7 +107,7 @@ Partial Module modGraphicFunctionsLibrary
             Case clsPictureTypes.PointRiskMap, clsPictureTypes.PointDoseMap
                 ' Type 2 branches pass the risk parameters and type 3 branches pass the ecological
                 ' parameters, never both.
-                If llAnalysisType = 2 Then
+                If llAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                     '
                     ' Main title
                     '
@@ -116,7 +116,7 @@ Partial Module modGraphicFunctionsLibrary
                     lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, Nothing, "", "", "", 0, aclsAnalysisTypes, 0, aclsRiskParameters, Nothing, 0, "", 0, "")
                 End If
             
-                If llAnalysisType = 3 Then
+                If llAnalysisType = clsAnalysisTypeConstants.Ecological Then
                     '
                     ' Main title
                     '
@@ -127,7 +127,7 @@ Partial Module modGraphicFunctionsLibrary
                 
             Case clsPictureTypes.ScreenByAnalysis
                 
-                If llAnalysisType = 2 Then
+                If llAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                     '
                     ' Main title
                     '
@@ -136,7 +136,7 @@ Partial Module modGraphicFunctionsLibrary
                     lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, Nothing, "", "", "", 0, aclsAnalysisTypes, 0, aclsRiskParameters, Nothing, 0, "", 0, "")
                 End If
                 
-                If llAnalysisType = 3 Then
+                If llAnalysisType = clsAnalysisTypeConstants.Ecological Then
                     ' Basis 1 and basis 2 make the same call here. Any other basis value assigns
                     ' nothing in this block.
                     If alEcologicalDecisionBasis = 1 Then
@@ -176,7 +176,7 @@ Partial Module modGraphicFunctionsLibrary
             ' Only this case passes alDecisionFrameworkScale. Every other case passes 0.
             Case clsPictureTypes.RemedialMap
                 
-                If llAnalysisType = 2 Then
+                If llAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                     '
                     ' Puts titles on relative concentration maps
                     '
@@ -186,7 +186,7 @@ Partial Module modGraphicFunctionsLibrary
                 
                 ' Basis 1 and basis 2 make the same call here. Any other basis value assigns
                 ' nothing in this block.
-                If llAnalysisType = 3 Then
+                If llAnalysisType = clsAnalysisTypeConstants.Ecological Then
                     If alEcologicalDecisionBasis = 1 Then
                         '
                         ' Puts titles on relative concentration maps
@@ -207,7 +207,7 @@ Partial Module modGraphicFunctionsLibrary
                 
                 End If
                 
-                If llAnalysisType = 1 Then
+                If llAnalysisType = clsAnalysisTypeConstants.General Then
                     '
                     ' Main title
                     '
@@ -220,7 +220,7 @@ Partial Module modGraphicFunctionsLibrary
             ' These Ifs are not exclusive. When more than one matches, the last assignment wins,
             ' so reordering them can change the title.
             Case clsPictureTypes.ProbabilityMap, clsPictureTypes.ContouredRiskMap
-                If llAnalysisType = 2 Then
+                If llAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                     '
                     ' Main title
                     '
@@ -229,7 +229,7 @@ Partial Module modGraphicFunctionsLibrary
                     lsTitle = ResultingTitle(lsMainAutoTitle, 6, alPictureContent, (llCounter = 2), asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aclsGeospatialParameters, "", "", "", 0, aclsAnalysisTypes, 0, aclsRiskParameters, Nothing, 0, "", 0, "")
                 End If
                 
-                If llAnalysisType = 3 Then
+                If llAnalysisType = clsAnalysisTypeConstants.Ecological Then
                     ' Basis 1 and basis 2 make the same call here. Any other basis value assigns
                     ' nothing in this block.
                     If alEcologicalDecisionBasis = 1 Then
@@ -256,7 +256,7 @@ Partial Module modGraphicFunctionsLibrary
                 
                 End If
                 
-                If llAnalysisType = 1 Then
+                If llAnalysisType = clsAnalysisTypeConstants.General Then
                     '
                     ' Mon-mass based
                     '
