@@ -525,27 +525,27 @@ Partial Module modGraphicFunctionsLibrary
         'assume that graph is appropriate unless it is definitively inappropriate so that we are not plotting an unused plot type
 
         Select Case alPictureContent
-            Case 23, 24, 38, 45, 47
+            Case clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.BetaDistributionPlot, clsPictureTypes.AverageOfSimulations, clsPictureTypes.AnalyteAndCoAnalytePlot
                 lbIsAppropriate = True
-            Case 2, 3, 6, 43, 44
+            Case clsPictureTypes.HistogramPlot, clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.HistogramOfModelResults, clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues
                 lbIsAppropriate = False
-            Case 12, 17
+            Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.ContouredRiskMap
                 lbIsAppropriate = True
-            Case 1, 16, 33, 36
+            Case clsPictureTypes.DataPlot, clsPictureTypes.ElevationMap, clsPictureTypes.DoseMap, clsPictureTypes.CrossValidationMap
                 lbIsAppropriate = True
-            Case 7, 8, 11, 46
+            Case clsPictureTypes.GridMap, clsPictureTypes.EstimationMap, clsPictureTypes.EmptyPlotMap, clsPictureTypes.GeostatisticalSimulationMap
                 lbIsAppropriate = True
-            Case 13, 37, 42, 49, 53
+            Case clsPictureTypes.NewSampleMap, clsPictureTypes.LISAMap, clsPictureTypes.MARSSIMDataComboPlot, clsPictureTypes.MapMath, clsPictureTypes.MultipleVerticalProfilePlot
                 lbIsAppropriate = True
-            Case 25, 26, 27, 28, 30, 31
+            Case clsPictureTypes.NRCOrdinaryKrigingProbabilityMap, clsPictureTypes.NRCOrdinaryKrigingVarianceMap, clsPictureTypes.NRCAlphaMap, clsPictureTypes.NRCBetaMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap
                 lbIsAppropriate = True
-            Case 5, 18, 29, 32, 41, 50
+            Case clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.PointRiskMap, clsPictureTypes.NRCPseudoSampleMap, clsPictureTypes.PointDoseMap, clsPictureTypes.PlotResultsGallery, clsPictureTypes.ProbabilityFromSimulations
                 lbIsAppropriate = True
-            Case 9, 10, 19, 20, 34, 52
+            Case clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.ScreenByConcentration, clsPictureTypes.RoseVariographyDiagram, clsPictureTypes.SmoothedDataPlot
                 lbIsAppropriate = True
-            Case 4, 14, 15, 39, 40, 51, 54
+            Case clsPictureTypes.SumOfFractions, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.VarianceFromSimulations, clsPictureTypes.RatioMap
                 lbIsAppropriate = True
-            Case 55, 56, 57, 58, 59, 60, 61
+            Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
                 lbIsAppropriate = True
         End Select
 
