@@ -40,8 +40,8 @@ Partial Module modGraphicFunctionsLibrary
         ''''''Scale the data
 
         'Is the picture type selected a map constituent or combo of map constituents?
-        lbMapConstituent = CBool(alPictureContent = clsPictureTypes.ScreenByAnalysis Or alPictureContent = clsPictureTypes.ScreenByConcentration _
-            Or alPictureContent = clsPictureTypes.SumOfFractions)
+        lbMapConstituent = alPictureContent = clsPictureTypes.ScreenByAnalysis Or alPictureContent = clsPictureTypes.ScreenByConcentration _
+            Or alPictureContent = clsPictureTypes.SumOfFractions
 
         'Was there something in the ith column (> the TIC index)?
         '   If yes, set the "include point data = true" flag in the data structure
