@@ -421,180 +421,180 @@ Partial Module modDatabaseOperations
 
 
         '       Add to collection of axis formats one object for each picture type
-        acolAxisFormats.Add(lsAxisFormats, CStr(1))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.DataPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(2))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.HistogramPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(3))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.CoreHoleScanPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(5))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.OrdinaryCorrelationPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(6))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.HistogramOfModelResults))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(7))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.GridMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(8))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EstimationMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(9))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ProbabilityMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(10))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.RemedialMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(12))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.CostBenefitPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(13))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NewSampleMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(14))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.VarianceMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(17))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ContouredRiskMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(18))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.PointRiskMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(19))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ScreenByAnalysis))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(20))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ScreenByConcentration))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(23))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.BayesianBasedProbabilityMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(24))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.BayesianBasedVarianceMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(27))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCAlphaMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(28))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCBetaMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(25))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCOrdinaryKrigingProbabilityMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(26))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCOrdinaryKrigingVarianceMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(29))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCPseudoSampleMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(30))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCPriorMuMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(31))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.NRCPriorSigmaMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(32))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.PointDoseMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(33))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.DoseMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(11))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPlotMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(34))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.RoseVariographyDiagram))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(36))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.CrossValidationMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(37))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.LISAMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(38))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.BetaDistributionPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(39))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.SoftAreaOfConcernMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(40))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.SoftCostBenefitMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(41))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.PlotResultsGallery))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(42))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.MARSSIMDataComboPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(43))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.CDFPictureForData))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(44))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.CDFPictureForModeledValues))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(16))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ElevationMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(46))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.GeostatisticalSimulationMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(47))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.AnalyteAndCoAnalytePlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(48))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.UserDefinedModelPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(15))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.StoredModelPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(49))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.MapMath))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(45))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.AverageOfSimulations))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(50))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.ProbabilityFromSimulations))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(51))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.VarianceFromSimulations))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(52))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.SmoothedDataPlot))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(53))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.MultipleVerticalProfilePlot))
 
         lsAxisFormats = New clsAxisFormats
         ' Key "4" is added near the end. A lookup by key still works, but enumeration reaches it
         ' after "53".
-        acolAxisFormats.Add(lsAxisFormats, CStr(4))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.SumOfFractions))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(54))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.RatioMap))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(55))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotT))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(56))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotU))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(57))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotV))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(58))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotW))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(59))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotX))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(60))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotY))
 
         lsAxisFormats = New clsAxisFormats
-        acolAxisFormats.Add(lsAxisFormats, CStr(61))
+        acolAxisFormats.Add(lsAxisFormats, CStr(clsPictureTypes.EmptyPictureTypeSlotZ))
 
 
         '-----------------------------------
