@@ -367,235 +367,235 @@ Partial Module modDatabaseOperations
 		
 		ltcBoxPlot = lsConstants.PictureTypes
 		
-		acolTitles.Add(lsTitle, CStr(1))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.DataPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(2))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.HistogramPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(3))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.CoreHoleScanPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(5))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.OrdinaryCorrelationPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(6))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.HistogramOfModelResults))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(7))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.GridMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(8))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EstimationMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(9))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ProbabilityMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(10))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.RemedialMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(12))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.CostBenefitPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(13))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NewSampleMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(14))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.VarianceMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(17))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ContouredRiskMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(18))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.PointRiskMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(19))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ScreenByAnalysis))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(20))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ScreenByConcentration))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(23))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.BayesianBasedProbabilityMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(24))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.BayesianBasedVarianceMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(27))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCAlphaMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(28))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCBetaMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(25))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCOrdinaryKrigingProbabilityMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(26))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCOrdinaryKrigingVarianceMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(29))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCPseudoSampleMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(30))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCPriorMuMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(31))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.NRCPriorSigmaMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(32))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.PointDoseMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(33))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.DoseMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(11))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPlotMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(34))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.RoseVariographyDiagram))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(36))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.CrossValidationMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(37))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.LISAMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(38))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.BetaDistributionPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(39))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.SoftAreaOfConcernMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(40))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.SoftCostBenefitMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(41))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.PlotResultsGallery))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(42))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.MARSSIMDataComboPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(43))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.CDFPictureForData))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(44))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.CDFPictureForModeledValues))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(16))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ElevationMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(46))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.GeostatisticalSimulationMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(47))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.AnalyteAndCoAnalytePlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(48))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.UserDefinedModelPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(15))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.StoredModelPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(49))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.MapMath))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(45))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.AverageOfSimulations))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(50))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.ProbabilityFromSimulations))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(51))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.VarianceFromSimulations))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(52))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.SmoothedDataPlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(53))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.MultipleVerticalProfilePlot))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(4))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.SumOfFractions))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(54))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.RatioMap))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(55))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotT))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(56))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotU))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(57))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotV))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(58))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotW))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(59))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotX))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(60))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotY))
 		
 		lsTitle = New clsTitles
 		
-		acolTitles.Add(lsTitle, CStr(61))
+		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotZ))
 		
 		ltcBoxPlot = Nothing
 		
