@@ -357,7 +357,7 @@ Partial Module modDatabaseOperations
 		Dim lsResult As clsResult
 		Dim lsTitle As clsTitles
 		Dim lsConstants As clsSADAConstants
-		Dim ltcBoxPlot As clsPictureTypes
+		Dim lclsPictureTypes As clsPictureTypes
 		
 		lsConstants = New clsSADAConstants
 		
@@ -365,7 +365,7 @@ Partial Module modDatabaseOperations
 		
 		lsTitle = New clsTitles
 		
-		ltcBoxPlot = lsConstants.PictureTypes
+		lclsPictureTypes = lsConstants.PictureTypes
 		
 		acolTitles.Add(lsTitle, CStr(clsPictureTypes.DataPlot))
 		
@@ -597,7 +597,7 @@ Partial Module modDatabaseOperations
 		
 		acolTitles.Add(lsTitle, CStr(clsPictureTypes.EmptyPictureTypeSlotZ))
 		
-		ltcBoxPlot = Nothing
+		lclsPictureTypes = Nothing
 		
 		' Errors are ignored from here on, so a result whose title cannot be added is skipped and
 		' the loop goes on with the next one.
