@@ -116,74 +116,74 @@ Partial Friend Class frmControlPanel
 
         With oControlPanel
             Select Case alInterviewID
-                Case 29
-                    lPictureContent = 16
-                Case 13
+                Case .InterviewTypes.DrawElevationMap
+                    lPictureContent = .PictureTypes.ElevationMap
+                Case .InterviewTypes.DrawGriddedModelInterview
                     Select Case alDataSubType
-                        Case 1, 2, 3, 9
-                            lPictureContent = 48
-                        Case 10
-                            lPictureContent = 15
+                        Case .DataSubTypes.StandardEstimates, .DataSubTypes.StandardProbability, .DataSubTypes.Geobayesian, .DataSubTypes.HabitatQuality
+                            lPictureContent = .PictureTypes.UserDefinedModelPlot
+                        Case .DataSubTypes.StoredModel
+                            lPictureContent = .PictureTypes.StoredModelPlot
                     End Select
-                Case 23
-                    lPictureContent = 41
-                Case 20
-                    lPictureContent = 39
-                Case 21
-                    lPictureContent = 40
-                Case 22
-                    lPictureContent = 37
-                Case 19, 27
-                    lPictureContent = 11
-                Case 5
-                    lPictureContent = 5
-                Case 2
+                Case .InterviewTypes.ShowGalleryResultsInterview
+                    lPictureContent = .PictureTypes.PlotResultsGallery
+                Case .InterviewTypes.StaticRemedialInterview
+                    lPictureContent = .PictureTypes.SoftAreaOfConcernMap
+                Case .InterviewTypes.StaticCostBenefitPlotInterview
+                    lPictureContent = .PictureTypes.SoftCostBenefitMap
+                Case .InterviewTypes.LISAMapInteriew
+                    lPictureContent = .PictureTypes.LISAMap
+                Case .InterviewTypes.EmptyPlotInterview, .InterviewTypes.SetupMySite
+                    lPictureContent = .PictureTypes.EmptyPlotMap
+                Case .InterviewTypes.OrdinaryCorrelationInterview
+                    lPictureContent = .PictureTypes.OrdinaryCorrelationPlot
+                Case .InterviewTypes.ScreenByAnalysisInterview
                     ' Interview 2 is the only case whose picture depends on the selected analysis.
-                    If aclsAnalysisType.SelectedAnalysis = 1 Then
-                        lPictureContent = 20
+                    If aclsAnalysisType.SelectedAnalysis = .AnalysisTypeConstants.General Then
+                        lPictureContent = .PictureTypes.ScreenByConcentration
                     Else
-                        lPictureContent = 19
+                        lPictureContent = .PictureTypes.ScreenByAnalysis
                     End If
-                Case 3
-                    lPictureContent = 18
-                Case 4
-                    lPictureContent = 32
-                Case 10
-                    lPictureContent = 17
-                Case 11
-                    lPictureContent = 33
-                Case 8
-                    lPictureContent = 14
-                Case 6
-                    lPictureContent = 7
-                Case 31
-                    lPictureContent = 49
-                Case 7
-                    lPictureContent = 8
-                Case 28
-                    lPictureContent = 46
-                Case 9
-                    lPictureContent = 9
-                Case 15
-                    lPictureContent = 23
-                Case 14
-                    lPictureContent = 31
-                Case 16
-                    lPictureContent = 24
-                Case 12
-                    lPictureContent = 10
-                Case 17
-                    lPictureContent = 12
-                Case 18
-                    lPictureContent = 13
-                Case 1
-                    lPictureContent = 1
-                Case 34
-                    lPictureContent = 54
-                Case 32
-                    lPictureContent = 52
-                Case 33
-                    lPictureContent = 4
+                Case .InterviewTypes.PointRiskInterview
+                    lPictureContent = .PictureTypes.PointRiskMap
+                Case .InterviewTypes.PointDoseInterview
+                    lPictureContent = .PictureTypes.PointDoseMap
+                Case .InterviewTypes.ContouredRiskInterview
+                    lPictureContent = .PictureTypes.ContouredRiskMap
+                Case .InterviewTypes.DoseInterview
+                    lPictureContent = .PictureTypes.DoseMap
+                Case .InterviewTypes.VarianceInterview
+                    lPictureContent = .PictureTypes.VarianceMap
+                Case .InterviewTypes.GridInterview
+                    lPictureContent = .PictureTypes.GridMap
+                Case .InterviewTypes.MapAlgebra
+                    lPictureContent = .PictureTypes.MapMath
+                Case .InterviewTypes.EstimationInterview
+                    lPictureContent = .PictureTypes.EstimationMap
+                Case .InterviewTypes.GeostatisticalSimulationInterview
+                    lPictureContent = .PictureTypes.GeostatisticalSimulationMap
+                Case .InterviewTypes.ProbabilityInterview
+                    lPictureContent = .PictureTypes.ProbabilityMap
+                Case .InterviewTypes.UpdateProbabilityInterview
+                    lPictureContent = .PictureTypes.BayesianBasedProbabilityMap
+                Case .InterviewTypes.DrawGeobayesianVariance
+                    lPictureContent = .PictureTypes.NRCPriorSigmaMap
+                Case .InterviewTypes.UpdateGeobayesianVarianceInterview
+                    lPictureContent = .PictureTypes.BayesianBasedVarianceMap
+                Case .InterviewTypes.RemedialInterview
+                    lPictureContent = .PictureTypes.RemedialMap
+                Case .InterviewTypes.CostBenefitPlotInterview
+                    lPictureContent = .PictureTypes.CostBenefitPlot
+                Case .InterviewTypes.NewSampleInterview
+                    lPictureContent = .PictureTypes.NewSampleMap
+                Case .InterviewTypes.DataPlotInterview
+                    lPictureContent = .PictureTypes.DataPlot
+                Case .InterviewTypes.RatioMapInterview
+                    lPictureContent = .PictureTypes.RatioMap
+                Case .InterviewTypes.SmoothTheDataInterview
+                    lPictureContent = .PictureTypes.SmoothedDataPlot
+                Case .InterviewTypes.SumOfFractions
+                    lPictureContent = .PictureTypes.SumOfFractions
             End Select
         End With
 
