@@ -84,7 +84,8 @@ Partial Friend Class frmControlPanel
 		' as failed.
 		abOk = False
 		' lChemicalID comes from the GUI-selected information set and is used only for the
-		' variography lookup in step 36. Every other lookup here uses the alChemicalID argument.
+		' variography lookup in the CrossValidationMap case. Every other lookup here uses the
+		' alChemicalID argument.
 		lChemicalID = aclsGUISelectedInformationSet.ChemicalID
         ' In some cases interview is reset to something higher and then the user selects a data quality objective approach
         ' In terms of establishing whether estimation has occurred, don't let it reset it
@@ -92,7 +93,7 @@ Partial Friend Class frmControlPanel
             lNewPictureContent = 26
         Else
             ' lNewPictureContent carries the sample choice into the grid, geospatial and
-            ' sample-design checks, and picks the branch under step 13. alPictureContent picks the
+            ' sample-design checks, and picks the branch under NewSampleMap. alPictureContent picks the
             ' outer branch, so the two numbers can differ.
             lNewPictureContent = aclsSelectionState.GUISelectedSampleChoice
         End If
@@ -119,17 +120,17 @@ Partial Friend Class frmControlPanel
                 With clsSADAConstants.PictureTypes
                     'Check model specifications for Particular Form
                     Select Case alPictureContent
-                        Case 53
-                        Case 20
-                        Case 4, 19
-                        Case 18
-                        Case 32
-                        Case 41
+                        Case .MultipleVerticalProfilePlot
+                        Case .ScreenByConcentration
+                        Case .SumOfFractions, .ScreenByAnalysis
+                        Case .PointRiskMap
+                        Case .PointDoseMap
+                        Case .PlotResultsGallery
                             'Notice that there is no work is done in this code block
-                        Case 42
-                        Case 2
-                        Case 11
-                        Case 1
+                        Case .MARSSIMDataComboPlot
+                        Case .HistogramPlot
+                        Case .EmptyPlotMap
+                        Case .DataPlot
                             ' A logarithm needs values above zero, so one value at or below zero
                             ' turns the log plot off. This is not a failure: abOk stays True and
                             ' the step goes on.
@@ -152,20 +153,20 @@ Partial Friend Class frmControlPanel
                                     End If
                                 Next lObservationID
                             End If
-                        Case 43
-                        Case 38
-                        Case 44
-                        Case 34
-                        Case 48
-                        Case 52
+                        Case .CDFPictureForData
+                        Case .BetaDistributionPlot
+                        Case .CDFPictureForModeledValues
+                        Case .RoseVariographyDiagram
+                        Case .UserDefinedModelPlot
+                        Case .SmoothedDataPlot
                             aclsStepForms.StepBoreHoleSmoothing.CheckParameters(abOk)
                             If abOk = False Then Exit Sub
-                        Case 49
+                        Case .MapMath
                             ' The stored simple model result is taken at index alChemicalID, so
                             ' that ID must be a valid index into SimpleSpatialModelResults.
                             aclsStepForms.StepMapAlgebra.CheckForm(abOk, adbSADAFile, clsSADAConstants, aclsStoredModelResults.SimpleSpatialModelResults(alChemicalID), aclsSelectionState.MapAlgebraSelectedFunctionID)
                             If abOk = False Then Exit Sub
-                        Case 36
+                        Case .CrossValidationMap
                             ' Only data subtype 2 needs the helper-data check; other subtypes go
                             ' straight to the model checks.
                             If alDataSubType = 2 Then
@@ -191,7 +192,7 @@ Partial Friend Class frmControlPanel
                             ' correlation model and the cutoffs have passed.
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 46
+                        Case .GeostatisticalSimulationMap
                             ' In the simulation step, the scheme and the grid are checked before
                             ' the correlation model. Every correlation and cutoff check below uses
                             ' the simulation choice instead of the interpolation choice.
@@ -202,7 +203,7 @@ Partial Friend Class frmControlPanel
                             ' Notice that you load the simulation based on selection state not the GuiSelected choice here
                             DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedSimulationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
                             ' lIndex is taken from the simulation choice, after the load call, for
-                            ' the same reason as in step 36.
+                            ' the same reason as in the CrossValidationMap case.
                             lIndex = aclsSelectionState.GUISelectedSimulationChoice
                             CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
                             If abOk = False Then Exit Sub
@@ -210,7 +211,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 12
+                        Case .CostBenefitPlot
                             If alDataSubType = 2 Then
                                 CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                 If abOk = False Then Exit Sub
@@ -251,24 +252,24 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 40
+                        Case .SoftCostBenefitMap
                             ' Decision framework parameters can only be uncertainty or standard deviation mapping
                             aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                             aclsStepForms.ChooseCostValues.CheckParameters(abOk)
                             If abOk = False Then Exit Sub
-                        Case 37
+                        Case .LISAMap
                             ' NOte you can also perform LISA grid for the resulting data.  Since this is the same algorithm
                             ' Then add the LISA check
                             aclsStepForms.SetLISAParameters.CheckForm(abOk)
                             If abOk = False Then Exit Sub
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 5
+                        Case .OrdinaryCorrelationPlot
                             aclsStepForms.SetCorrelationModelingParameters.CheckConeForm(abThreeDimensional, abAutoFitVariogramValues, abOk, clsSADAConstants)
                             If abOk = False Then Exit Sub
-                        Case 8
-                            ' Here the grid is checked before the interpolation form, while step
-                            ' 12 checks the grid last.
+                        Case .EstimationMap
+                            ' Here the grid is checked before the interpolation form, while the
+                            ' CostBenefitPlot case checks the grid last.
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
@@ -283,7 +284,7 @@ Partial Friend Class frmControlPanel
 
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 17
+                        Case .ContouredRiskMap
                             ' Model checks run only for IDs up to alNumberOfContaminants. Higher
                             ' IDs get just the grid check below.
                             If alChemicalID <= alNumberOfContaminants Then
@@ -300,7 +301,7 @@ Partial Friend Class frmControlPanel
                             End If
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 9
+                        Case .ProbabilityMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
@@ -318,7 +319,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 23
+                        Case .BayesianBasedProbabilityMap
                             If alDataSubType = 2 Then
                                 CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                 If abOk = False Then Exit Sub
@@ -335,11 +336,12 @@ Partial Friend Class frmControlPanel
 
                             CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
                             If abOk = False Then Exit Sub
-                            ' Steps 23, 14 and 24 have no indicator-cutoff check, so the
-                            ' geospatial check follows the correlation check directly.
+                            ' BayesianBasedProbabilityMap, VarianceMap and BayesianBasedVarianceMap
+                            ' have no indicator-cutoff check, so the geospatial check follows the
+                            ' correlation check directly.
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 14
+                        Case .VarianceMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
@@ -350,8 +352,8 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 16
-                        Case 10
+                        Case .ElevationMap
+                        Case .RemedialMap
                             If alDataSubType = 2 Then
                                 CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                 If abOk = False Then Exit Sub
@@ -361,7 +363,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             ' Only check this if we have a contaminant surface or if this analysis is not a single blank contaminant
                             If alChemicalID <= alNumberOfContaminants Then
-                                ' The checks match step 12 inside this block.
+                                ' The checks match the CostBenefitPlot case inside this block.
                                 aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, (aclsMediaData.MediaId = 8), aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                                 If abOk = False Then Exit Sub
                                 aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
@@ -377,11 +379,11 @@ Partial Friend Class frmControlPanel
                                 CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
                                 If abOk = False Then Exit Sub
                             End If
-                            ' Unlike step 12, no cost check and no second ecological check follow;
+                            ' Unlike CostBenefitPlot, no cost check and no second ecological check follow;
                             ' only the grid is checked.
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 24
+                        Case .BayesianBasedVarianceMap
                             If alDataSubType = 2 Then
                                 CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                 If abOk = False Then Exit Sub
@@ -395,17 +397,17 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        ' Steps 30, 31 and 7 check only the grid.
-                        Case 30
+                        ' NRCPriorMuMap, NRCPriorSigmaMap and GridMap check only the grid.
+                        Case .NRCPriorMuMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 31
+                        Case .NRCPriorSigmaMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 7
+                        Case .GridMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
-                        Case 33
+                        Case .DoseMap
                             aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
@@ -418,23 +420,24 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
-                        Case 39
-                            ' Step 39 checks only the decision criteria.
+                        Case .SoftAreaOfConcernMap
+                            ' SoftAreaOfConcernMap checks only the decision criteria.
                             aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                             If abOk = False Then Exit Sub
-                        Case 6
-                        Case 13
+                        Case .HistogramOfModelResults
+                        Case .NewSampleMap
                             'Chooses a sample design.  In order for this to work we need a set of WithSelectedSampleChoice
                             'Enumerations that will allow this.
                             With clsSADAConstants.SamplingDesigns
                                 ' This branches on the sample choice, not on alPictureContent.
-                                ' Choices 13, 29, 30, 11, 12, 18 and any unlisted value have no
-                                ' checks here, but they still reach the sample-design check below.
+                                ' The ellipgrid, standard grid and hot-spot search choices and any
+                                ' unlisted value have no checks here, but they still reach the
+                                ' sample-design check below.
                                 Select Case lNewPictureContent
-                                    Case 13, 29, 30
-                                    Case 11, 12, 18
-                                    Case 14, 15
-                                        ' The checks match step 17, with the helper-data check
+                                    Case .ThreeDimensionalEllipgrid, .StandardGridSampleDesign, .StandardUnalignedGridSampleDesign
+                                    Case .HotSpotSearchWithUnknownHotSpot, .HotSpotSearchCalculateProbability, .HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef
+                                    Case .SimpleEstimateRank, .SimpleAOCBoundaryDesign
+                                        ' The checks match ContouredRiskMap, with the helper-data check
                                         ' added in front.
                                         If alDataSubType = 2 Then
                                             CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
@@ -454,19 +457,19 @@ Partial Friend Class frmControlPanel
                                         End If
                                         aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
-                                    Case 27, 28
+                                    Case .EstimateRankSoftDataOnly, .AOCBoundaryDesignSoftDataOnly
                                         aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
-                                    Case 21, 22, 23
+                                    Case .RipleysKSampleDesign, .MoransISampleDesign, .GearysCSampleDesign
                                         aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
                                         ' LISA parameters are checked after the grid here, which
-                                        ' is the reverse of step 37.
+                                        ' is the reverse of the LISAMap case.
                                         aclsStepForms.SetLISAParameters.CheckForm(abOk)
                                         If abOk = False Then Exit Sub
-                                    ' The checks match step 10 without the decision-criteria
+                                    ' The checks match RemedialMap without the decision-criteria
                                     ' check.
-                                    Case 3
+                                    Case .AOCBoundaryDesign
                                         If alDataSubType = 2 Then
                                             CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                             If abOk = False Then Exit Sub
@@ -495,13 +498,13 @@ Partial Friend Class frmControlPanel
                                 aclsStepForms.ChooseSampleDesign.CheckForm(lNewPictureContent, aclsSiteBoundaries, aclsStoredModelResults.UserDefinedModels(alChemicalID), abOk, bThisComponentIsKnownToHaveEmptyExtents, aclsSelectionState.WarnUserInThisFileAboutDenseGrids)
                                 If abOk = False Then Exit Sub
                             End With
-                        Case 55
-                        Case 56
-                        Case 57
-                        Case 58
-                        Case 59
-                        Case 60
-                        Case 61
+                        Case .EmptyPictureTypeSlotT
+                        Case .EmptyPictureTypeSlotU
+                        Case .EmptyPictureTypeSlotV
+                        Case .EmptyPictureTypeSlotW
+                        Case .EmptyPictureTypeSlotX
+                        Case .EmptyPictureTypeSlotY
+                        Case .EmptyPictureTypeSlotZ
                     End Select
 
                     ' This is reached only when the step passed every check, because each failure
