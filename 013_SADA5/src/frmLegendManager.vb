@@ -54,7 +54,7 @@ Partial Friend Class frmLegendManager
         dblSpacing = 5
         With aclsSADAConstants.GraphicalConstants
             Select Case aclsCurrentlySelectedLegend.Style
-                Case 4
+                Case .PurelyCategoricalPalette
                     chkEvenSpacing.Visible = False
                     chkFixedLegend.Visible = False
                     grpFixedLimits.Visible = False
@@ -83,7 +83,7 @@ Partial Friend Class frmLegendManager
                     grpNumberNotFoundColor.Enabled = bEditableNumberNotFound
                     grpBoxEditCategories.Enabled = bEditable
 
-                Case 2
+                Case .CategoricalPalette
                     chkFixedLegend.Visible = False
                     grpFixedLimits.Visible = False
                     grpNumberNotFoundColor.Visible = False
@@ -118,7 +118,7 @@ Partial Friend Class frmLegendManager
 
                     grpBoxEditCategories.Enabled = bEditable
                     grpOutOfRangeColors.Enabled = bEditable
-                Case 1, 3
+                Case .ColorPalette, .GrayScalePalette
                     grpNumberNotFoundColor.Visible = False
                     grpBoxEditCategories.Visible = False
                     chkEvenSpacing.Visible = False
