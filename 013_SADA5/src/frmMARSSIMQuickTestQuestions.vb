@@ -31,25 +31,25 @@ Public Class frmMARSSIMQuickTestQuestions
 		
 		With aclsSADAConstants.SamplingDesigns
 			Select Case aclsMARSSIMSampleDesign.Classification
-				Case 0
+				Case .MARSSIMClassI
 					optClass1.Checked = True
 					optClass2.Checked = False
 					optClass3.Checked = False
-				Case 1
+				Case .MARSSIMClassII
 					optClass2.Checked = True
 					optClass1.Checked = False
 					optClass3.Checked = False
-				Case 2
+				Case .MARSSIMClassIII
 					optClass3.Checked = True
 					optClass2.Checked = False
 					optClass1.Checked = False
 			End Select
 			
 			Select Case aclsMARSSIMSampleDesign.StatisticalTest
-				Case 1
+				Case .NumberOfSamplesBasedOnSignTest
 					optSignTest.Checked = True
 					optWRSTest.Checked = False
-				Case 2
+				Case .NumberOfSamplesBasedOnWilcoxonRankSum
 					optWRSTest.Checked = True
 					optSignTest.Checked = False
 			End Select
