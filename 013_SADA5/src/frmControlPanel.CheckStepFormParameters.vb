@@ -71,7 +71,7 @@ Partial Friend Class frmControlPanel
         Dim lChemicalIDSubCheck1 As Integer
         Dim lChemicalIDSubCheck2 As Integer
         Dim bProceedWithCheck As Boolean
-        Dim lNewPictureContent As Integer
+        Dim lSamplingChoice As Integer
         Dim alIgnoredForms(10) As Boolean
         
         clsSADAConstants = New clsSADAConstants
@@ -90,12 +90,12 @@ Partial Friend Class frmControlPanel
         ' In some cases interview is reset to something higher and then the user selects a data quality objective approach
         ' In terms of establishing whether estimation has occurred, don't let it reset it
         If aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 Then
-            lNewPictureContent = 26
+            lSamplingChoice = 26
         Else
-            ' lNewPictureContent carries the sample choice into the grid, geospatial and
+            ' lSamplingChoice carries the sample choice into the grid, geospatial and
             ' sample-design checks, and picks the branch under NewSampleMap. alPictureContent picks the
             ' outer branch, so the two numbers can differ.
-            lNewPictureContent = aclsSelectionState.GUISelectedSampleChoice
+            lSamplingChoice = aclsSelectionState.GUISelectedSampleChoice
         End If
         aclsStepForms.SetCorrelationModelingParameters.grdVariographyParameters.Row = 0 ' This appears to prevent a CR/LP VB bug
 
@@ -190,7 +190,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             ' This is the last of the model checks, so it runs only once the
                             ' correlation model and the cutoffs have passed.
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .GeostatisticalSimulationMap
                             ' In the simulation step, the scheme and the grid are checked before
@@ -198,7 +198,7 @@ Partial Friend Class frmControlPanel
                             ' the simulation choice instead of the interpolation choice.
                             aclsStepForms.ChooseSimulationScheme.CheckSimulationForm(abOk)
                             If abOk = False Then Exit Sub
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             ' Notice that you load the simulation based on selection state not the GuiSelected choice here
                             DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedSimulationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
@@ -209,7 +209,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedSimulationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                             If abOk = False Then Exit Sub
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .CostBenefitPlot
                             If alDataSubType = 2 Then
@@ -240,7 +240,7 @@ Partial Friend Class frmControlPanel
                                 CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                                 If abOk = False Then Exit Sub
                                 ' Notice that in the call below we make sure to pick up information from the previous form
-                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                                 If abOk = False Then Exit Sub
                             End If
                             ' This runs for every chemical ID. For a contaminant it is the second
@@ -250,7 +250,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseCostValues.CheckParameters(abOk)
                             If abOk = False Then Exit Sub
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .SoftCostBenefitMap
                             ' Decision framework parameters can only be uncertainty or standard deviation mapping
@@ -262,7 +262,7 @@ Partial Friend Class frmControlPanel
                             ' Then add the LISA check
                             aclsStepForms.SetLISAParameters.CheckForm(abOk)
                             If abOk = False Then Exit Sub
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .OrdinaryCorrelationPlot
                             aclsStepForms.SetCorrelationModelingParameters.CheckConeForm(abThreeDimensional, abAutoFitVariogramValues, abOk, clsSADAConstants)
@@ -270,7 +270,7 @@ Partial Friend Class frmControlPanel
                         Case .EstimationMap
                             ' Here the grid is checked before the interpolation form, while the
                             ' CostBenefitPlot case checks the grid last.
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
                             If abOk = False Then Exit Sub
@@ -282,7 +282,7 @@ Partial Friend Class frmControlPanel
                             CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                             If abOk = False Then Exit Sub
 
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .ContouredRiskMap
                             ' Model checks run only for IDs up to alNumberOfContaminants. Higher
@@ -296,13 +296,13 @@ Partial Friend Class frmControlPanel
                                 If abOk = False Then Exit Sub
                                 CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                                 If abOk = False Then Exit Sub
-                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
                                 If abOk = False Then Exit Sub
                             End If
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .ProbabilityMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
                             If abOk = False Then Exit Sub
@@ -317,7 +317,7 @@ Partial Friend Class frmControlPanel
                             ' correlation model and the cutoffs.
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
                             If abOk = False Then Exit Sub
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .BayesianBasedProbabilityMap
                             If alDataSubType = 2 Then
@@ -325,7 +325,7 @@ Partial Friend Class frmControlPanel
                                 If abOk = False Then Exit Sub
                             End If
                             If abOk = False Then Exit Sub
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
                             ' This is the only branch that stops right after loading the
@@ -339,10 +339,10 @@ Partial Friend Class frmControlPanel
                             ' BayesianBasedProbabilityMap, VarianceMap and BayesianBasedVarianceMap
                             ' have no indicator-cutoff check, so the geospatial check follows the
                             ' correlation check directly.
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .VarianceMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
                             If abOk = False Then Exit Sub
@@ -350,7 +350,7 @@ Partial Friend Class frmControlPanel
                             lIndex = aclsSelectionState.GUISelectedInterpolationChoice
                             CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
                             If abOk = False Then Exit Sub
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .ElevationMap
                         Case .RemedialMap
@@ -376,39 +376,39 @@ Partial Friend Class frmControlPanel
                                 If abOk = False Then Exit Sub
                                 CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                                 If abOk = False Then Exit Sub
-                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters.Item(CStr(alChemicalID)).NumberOfCoAnalytes)
                                 If abOk = False Then Exit Sub
                             End If
                             ' Unlike CostBenefitPlot, no cost check and no second ecological check follow;
                             ' only the grid is checked.
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .BayesianBasedVarianceMap
                             If alDataSubType = 2 Then
                                 CheckThatHelperDataAreSelected(acolGeospatialParameters.Item(CStr(alChemicalID)), abOk)
                                 If abOk = False Then Exit Sub
                             End If
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             DetermineIfCorrelationParametersShouldBeLoadedFromStepFormForSpatialModelingAndThenLoadThem(aclsSelectionState.GUISelectedInterpolationChoice, alCutoffCounter, alChemicalID > alNumberOfContaminants, acolVariographySets, alCorrelationModelStructureIDIndex, aclsStepForms, abOk)
                             ' SET 'lIndex' in the same order = set it equal to actual index value chosen on stepform after call to the above sub
                             lIndex = aclsSelectionState.GUISelectedInterpolationChoice
                             CheckCorrelationModelParameters(acolVariographySets, lIndex, aclsSelectionState.GUISelectedCokrigingModelChoice, aclsSelectionState.GUISelectedIntrinsicVariableChoice, aclsSelectionState.GUISelectedCokrigingDataTransform, clsSADAConstants, aclsGUISelectedGeospatialParameters, alChemicalID, alCutoffCounter, abOk, asContaminantnames)
                             If abOk = False Then Exit Sub
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         ' NRCPriorMuMap, NRCPriorSigmaMap and GridMap check only the grid.
                         Case .NRCPriorMuMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .NRCPriorSigmaMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .GridMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                         Case .DoseMap
-                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                            aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                             If abOk = False Then Exit Sub
                             aclsStepForms.ChooseInterpolationScheme.CheckInterpolationForm(alComboIndexToInterpolationMethodArray, abThreeDimensional, aclsGUISelectedInformationSet.DataType = 2, abOk)
                             If abOk = False Then Exit Sub
@@ -418,7 +418,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                             CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                             If abOk = False Then Exit Sub
-                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                             If abOk = False Then Exit Sub
                         Case .SoftAreaOfConcernMap
                             ' SoftAreaOfConcernMap checks only the decision criteria.
@@ -433,7 +433,7 @@ Partial Friend Class frmControlPanel
                                 ' The ellipgrid, standard grid and hot-spot search choices and any
                                 ' unlisted value have no checks here, but they still reach the
                                 ' sample-design check below.
-                                Select Case lNewPictureContent
+                                Select Case lSamplingChoice
                                     Case .ThreeDimensionalEllipgrid, .StandardGridSampleDesign, .StandardUnalignedGridSampleDesign
                                     Case .HotSpotSearchWithUnknownHotSpot, .HotSpotSearchCalculateProbability, .HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef
                                     Case .SimpleEstimateRank, .SimpleAOCBoundaryDesign
@@ -452,16 +452,16 @@ Partial Friend Class frmControlPanel
                                             If abOk = False Then Exit Sub
                                             CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                                             If abOk = False Then Exit Sub
-                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                                             If abOk = False Then Exit Sub
                                         End If
-                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
                                     Case .EstimateRankSoftDataOnly, .AOCBoundaryDesignSoftDataOnly
-                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
                                     Case .RipleysKSampleDesign, .MoransISampleDesign, .GearysCSampleDesign
-                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
                                         ' LISA parameters are checked after the grid here, which
                                         ' is the reverse of the LISAMap case.
@@ -488,14 +488,14 @@ Partial Friend Class frmControlPanel
                                             If abOk = False Then Exit Sub
                                             CheckThatIndicatorCutoffsAreMonotonicIncreasing(aclsSelectionState.GUISelectedInterpolationChoice, aclsGUISelectedInformationSet.StandardSampledData.SampledValue, aclsGUISelectedInformationSet.StandardSampledData.Include, abUseOnlySelectedData, acolVariographySets.Item(alChemicalID, alChemicalID), abOk)
                                             If abOk = False Then Exit Sub
-                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lNewPictureContent, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
+                                            CreateTemporaryGeospatialClassAndCheckGeospatialParameters(adbSADAFile, aclsSelectionState, lSamplingChoice, aclsResult, aclsMediaData.MediaId, aclsStoredModelResults, acolLayerDesigns, acolLayerDesigns.CurrentLayerDesign.Layers, aclsStepForms.SetEmptyFileExtents.cmbLayerDesigns, aclsAnalysistypes, aclsMARSIMMSampleDesign, aclsStoredModelResults, alChemicalID, alNumberOfContaminants, aclsStepForms, abThreeDimensional, alPictureContent, asLayerDesignComboBoxToClassArray, alComboIndexToStoredModelChemicalID, abOk, acolGeospatialParameters(CStr(alChemicalID)).NumberOfCoAnalytes)
                                             If abOk = False Then Exit Sub
                                         End If
-                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lNewPictureContent, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
+                                        aclsStepForms.SetGridSpecs.CheckForm(aclsSiteBoundaries, aclsSelectionState, lSamplingChoice, abOk, aclsGUISelectedInformationSet.DataSubtype, bThisComponentIsKnownToHaveEmptyExtents)
                                         If abOk = False Then Exit Sub
                                 End Select
                                 ' Try to minimize the chance of gridding out of the study area for multiple information sets
-                                aclsStepForms.ChooseSampleDesign.CheckForm(lNewPictureContent, aclsSiteBoundaries, aclsStoredModelResults.UserDefinedModels(alChemicalID), abOk, bThisComponentIsKnownToHaveEmptyExtents, aclsSelectionState.WarnUserInThisFileAboutDenseGrids)
+                                aclsStepForms.ChooseSampleDesign.CheckForm(lSamplingChoice, aclsSiteBoundaries, aclsStoredModelResults.UserDefinedModels(alChemicalID), abOk, bThisComponentIsKnownToHaveEmptyExtents, aclsSelectionState.WarnUserInThisFileAboutDenseGrids)
                                 If abOk = False Then Exit Sub
                             End With
                         Case .EmptyPictureTypeSlotT
