@@ -101,7 +101,7 @@ Friend Class frmChangeSoftModel
             ' 0.
             For lMediaId = 1 To 13
                 If aclsMediaData.MediaIsAvailable(lMediaId) Then
-                    If lMediaId <> 10 Then
+                    If lMediaId <> clsMediaTypes.ResultsGalleryMedia Then
                         L = L + 1
                         mlMediaIdIndex(L) = lMediaId
                         cmbMediaType.Items.Add(aclsMediaData.MediaName(lMediaId))
@@ -114,7 +114,7 @@ Friend Class frmChangeSoftModel
             L = 0
             For lMediaId = 1 To 13
                 If aclsMediaData.MediaIsAvailable(lMediaId) Then
-                    If lMediaId <> 10 Then
+                    If lMediaId <> clsMediaTypes.ResultsGalleryMedia Then
                         L = L + 1
                         If lMediaId = lColumnPosition Then
                             lColumnPosition = L

@@ -468,7 +468,7 @@ Friend Class frmChooseTwoContaminants
 			
 			' Avoid adding the non media and the non-QC items to this combo box
 			
-			If aclsMediaData.MediaIsAvailable(lMediaTemp) And lMediaTemp <> 12 And lMediaTemp <> 8 Then
+			If aclsMediaData.MediaIsAvailable(lMediaTemp) And lMediaTemp <> clsMediaTypes.ImportedModel And lMediaTemp <> clsMediaTypes.UserDefinedModel Then
 				lMediaIndex = lMediaIndex + 1
                 acmbMediaComboBox.Items.Add(aclsMediaData(lMediaTemp))
 				If lMediaIndex = 0 Then lMinimumMediaIndex = lMediaTemp
@@ -483,7 +483,7 @@ Friend Class frmChooseTwoContaminants
 			' MediaType that is not listed also falls back to index 0.
 			If aclsSelectionState.MediaType Then
 				For lMediaTemp = 1 To 13
-					If aclsMediaData.MediaIsAvailable(lMediaTemp) And lMediaTemp <> 12 And lMediaTemp <> 8 Then
+					If aclsMediaData.MediaIsAvailable(lMediaTemp) And lMediaTemp <> clsMediaTypes.ImportedModel And lMediaTemp <> clsMediaTypes.UserDefinedModel Then
 						lMediaIndex = lMediaIndex + 1
 						
 						If aclsSelectionState.MediaType = lMediaTemp Then

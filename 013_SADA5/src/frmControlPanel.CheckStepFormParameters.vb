@@ -222,7 +222,7 @@ Partial Friend Class frmControlPanel
                             ' Only check this if we have a contaminant surface or if this analysis is not a single blank contaminant
                             If alChemicalID <= alNumberOfContaminants Then
                                 ' Decision framework parameters can only be uncertainty or standard deviation mapping
-                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                                 If abOk = False Then Exit Sub
                                 aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
                                 If abOk = False Then Exit Sub
@@ -254,7 +254,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                         Case .SoftCostBenefitMap
                             ' Decision framework parameters can only be uncertainty or standard deviation mapping
-                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                             aclsStepForms.ChooseCostValues.CheckParameters(abOk)
                             If abOk = False Then Exit Sub
                         Case .LISAMap
@@ -364,7 +364,7 @@ Partial Friend Class frmControlPanel
                             ' Only check this if we have a contaminant surface or if this analysis is not a single blank contaminant
                             If alChemicalID <= alNumberOfContaminants Then
                                 ' The checks match the CostBenefitPlot case inside this block.
-                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, (aclsMediaData.MediaId = 8), aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                                aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, (aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel), aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                                 If abOk = False Then Exit Sub
                                 aclsStepForms.SetEcologicalFramework.CheckParameters(aclsAnalysistypes, aclsMediaData, abOk)
                                 If abOk = False Then Exit Sub
@@ -422,7 +422,7 @@ Partial Friend Class frmControlPanel
                             If abOk = False Then Exit Sub
                         Case .SoftAreaOfConcernMap
                             ' SoftAreaOfConcernMap checks only the decision criteria.
-                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = 8, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
+                            aclsStepForms.SetDecisionCriteria.CheckParameters(abOk, alChemicalID > alNumberOfContaminants, aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel, aclsStepForms.ChooseInterpolationScheme.TypeOfInterpolationCurrentlySelectedOnThisForm, alPictureContent, aclsStepForms.ChooseInterpolationScheme.TypeOfGeostatisticalResult_mean_percentile_SelectedOnThisForm)
                             If abOk = False Then Exit Sub
                         Case .HistogramOfModelResults
                         Case .NewSampleMap

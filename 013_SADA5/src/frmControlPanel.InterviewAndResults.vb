@@ -469,7 +469,7 @@ Partial Friend Class frmControlPanel
         ' The point-information grid stays disabled for media ID 8 even when no canvas event is in
         ' progress.
         gfrmPointQueryResults.grdPointInformation.Enabled = lbEnabledProperty And _
-                                                            Not (aclsMediaData.MediaId = 8)
+                                                            Not (aclsMediaData.MediaId = clsMediaTypes.UserDefinedModel)
     End Sub
     ''' <summary>
     ''' Redraws only when the current picture, or for media ID 10 the stored result, is a data-view
@@ -481,7 +481,7 @@ Partial Friend Class frmControlPanel
             Or IsBasedOnAGridDefinition(glPictureContent, _
                                         gclsNewSampleDesignParameters.NewSampleDesignID, _
                                         gclsDataQueryTools.MediaData.MediaId) _
-            Or ((gclsDataQueryTools.MediaData.MediaId = 10) _
+            Or ((gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia) _
                  And (IsaDataViewMap(gclsResult.ResultType, gclsResult.SampleDesignID) _
                         Or IsBasedOnAGridDefinition(gclsResult.ResultType, _
                                              gclsResult.SampleDesignID, _

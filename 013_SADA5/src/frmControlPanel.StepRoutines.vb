@@ -45,7 +45,7 @@ Partial Friend Class frmControlPanel
                         Call GetBackgroundDataMatch(gclsDataQueryTools.ContaminantNames, _
                                                     gclsDataQueryTools.MediaTypeContaminantArray, _
                                                     gclsDataQueryTools.ContaminantMayBeIncluded, _
-                                                    gclsDataQueryTools.NumberOfMediaContaminants(11), _
+                                                    gclsDataQueryTools.NumberOfMediaContaminants(clsMediaTypes.BackGroundMedia), _
                                                     glBackGroundMatch(ChemicalID))
                         Call ConstructBackGroundMatchTable(gclsDataQueryTools.SADAFile, gclsDataQueryTools.NumberOfContaminants, gclsDataQueryTools.ContaminantNames, glBackGroundMatch, lbOk)
                     End If

@@ -24,7 +24,7 @@ Public Class frmMARSSIMQuickDataChoice
         Dim saContaminantNames() As String
         abOK = False
         On Error GoTo ERROR_LABEL
-        lMediaOfInterest = 2
+        lMediaOfInterest = clsMediaTypes.Soil
         mbNeedBackGroundData = abNeedBackGroundData
 
         AlphabetizeContaminantNamesForGivenMedia(aclsDataQueryTools.ContaminantIsIncluded, aclsDataQueryTools.SADAFile, aclsDataQueryTools.NumberOfMediaContaminants(lMediaOfInterest), aclsDataQueryTools.MediaTypeContaminantArray, lMediaOfInterest, aclsDataQueryTools.ContaminantNames, saContaminantNames, lChemicalIDArray)
@@ -32,7 +32,7 @@ Public Class frmMARSSIMQuickDataChoice
 
 
         If abNeedBackGroundData Then
-            lMediaOfInterest = 11
+            lMediaOfInterest = clsMediaTypes.BackGroundMedia
             AlphabetizeContaminantNamesForGivenMedia(aclsDataQueryTools.ContaminantMayBeIncluded, aclsDataQueryTools.SADAFile, aclsDataQueryTools.NumberOfMediaContaminants(lMediaOfInterest), aclsDataQueryTools.MediaTypeContaminantArray, lMediaOfInterest, aclsDataQueryTools.ContaminantNames, saContaminantNames, lBackgroundIDArray)
             PopulateComboBox(saContaminantNames, cmbBackgroundChoices)
         End If

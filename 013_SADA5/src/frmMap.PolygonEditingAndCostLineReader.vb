@@ -56,7 +56,7 @@ Partial Friend Class frmMap
         ' For media 10 the result decides whether a line graph is shown; otherwise the picture
         ' content decides. When a line graph is shown, none of the polygon handling runs, only the
         ' final Focus.
-        If gclsDataQueryTools.MediaData.MediaId = 10 Then
+        If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
             lbTestForTraversal = Not gclsResult.IsALineGraph
         Else
             lbTestForTraversal = Not IsALineGraph(glPictureContent)
