@@ -89,8 +89,8 @@ Partial Friend Class frmControlPanel
 		lChemicalID = aclsGUISelectedInformationSet.ChemicalID
         ' In some cases interview is reset to something higher and then the user selects a data quality objective approach
         ' In terms of establishing whether estimation has occurred, don't let it reset it
-        If aclsSelectionState.interview = 18 And aclsSelectionState.GUISelectedSampleChoice = 26 Then
-            lSamplingChoice = 26
+        If aclsSelectionState.interview = clsSADAConstants.InterviewTypes.NewSampleInterview And aclsSelectionState.GUISelectedSampleChoice = clsSADAConstants.SamplingDesigns.MarssimGridSampleDesign Then
+            lSamplingChoice = clsSADAConstants.SamplingDesigns.MarssimGridSampleDesign
         Else
             ' lSamplingChoice carries the sample choice into the grid, geospatial and
             ' sample-design checks, and picks the branch under NewSampleMap. alPictureContent picks the
