@@ -8,9 +8,10 @@ Imports DAO
 Partial Friend Class frmControlPanel
 	Inherits System.Windows.Forms.Form
     ''' <summary>
-    ''' Applies only when the interpolation choice is 3, 4 or 9 and the remedial uncertainty
-    ''' selection is 2. For every other combination abOk stays True and no message is shown. Any
-    ''' rejection sets abOk to False, and so does a No answer to the prompt.
+    ''' Applies only when the interpolation choice is ordinary kriging, indicator kriging or
+    ''' cokriging and the remedial uncertainty selection is percentile bands. For every other
+    ''' combination abOk stays True and no message is shown. Any rejection sets abOk to False, and
+    ''' so does a No answer to the prompt.
     ''' </summary>
     Public Sub CheckThatUserIsUsingPercentileMappingWithUncertaintyAOCMappings(ByRef aclsSelectionState As clsSelectionState, ByRef abOk As Boolean, ByRef aclsSADAConstants As clsSADAConstants)
         Dim dCenterValue As Double
@@ -21,16 +22,16 @@ Partial Friend Class frmControlPanel
         abOk = True
         clsGeospatialConstants = aclsSADAConstants.GeospatialConstants
         'AT THIS POINT WE ARE GOING TO CHECK THAT THE USER IS NOT DOING UNCERTAINTY MAPPING WITH PERCENTILES.
-        If aclsSelectionState.GUISelectedInterpolationChoice = 3 Or _
-               aclsSelectionState.GUISelectedInterpolationChoice = 4 Or _
-                aclsSelectionState.GUISelectedInterpolationChoice = 9 Then
+        If aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Ordinarykriging Or _
+               aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.IndicatorKriging Or _
+                aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Cokriging Then
             'NOW CHECK THAT WE ARE DOING UNCERTAINTY BANDING:
-            If aclsSelectionState.GUISelectedRemedialUncertaintySelection = 2 Then
+            If aclsSelectionState.GUISelectedRemedialUncertaintySelection = clsGeospatialConstants.Remedial_PercentileBands Then
                 'NOW CHECK THAT WE ARE USING PERCENTILE MAPPING
-                If aclsSelectionState.GUISelectedPercentileKrigingID = 1 Then
-                    ' A percentile kriging ID of 1 is treated here as the percentile option not
-                    ' being chosen. Banding by percentile intervals needs that option, so the
-                    ' settings are rejected before any band values are read.
+                If aclsSelectionState.GUISelectedPercentileKrigingID = clsGeospatialConstants.MeanKriging Then
+                    ' A percentile kriging ID of MeanKriging is treated here as the percentile
+                    ' option not being chosen. Banding by percentile intervals needs that option,
+                    ' so the settings are rejected before any band values are read.
                     MsgBox("You have chosen to do uncertainty banding on you area of concern based on percentile intervals. Before you can do this you must select the percentile option for your kriging approach (interpolation step)")
                     abOk = False
                 Else
