@@ -99,7 +99,7 @@ Friend Class frmChangeSoftModel
             cmbMediaType.Items.Add("None Yet")
             ' Media id 10 is never listed. mlMediaIdIndex(0) stays 0, so "None Yet" maps to media
             ' 0.
-            For lMediaId = 1 To 13
+            For lMediaId = 1 To clsMediaTypes.NumberOfMediaTypes
                 If aclsMediaData.MediaIsAvailable(lMediaId) Then
                     If lMediaId <> clsMediaTypes.ResultsGalleryMedia Then
                         L = L + 1
@@ -112,7 +112,7 @@ Friend Class frmChangeSoftModel
             ' media, and "None Yet" sits at 0, so L equals the combo index. If no row matched, it
             ' stays 0 and "None Yet" is selected.
             L = 0
-            For lMediaId = 1 To 13
+            For lMediaId = 1 To clsMediaTypes.NumberOfMediaTypes
                 If aclsMediaData.MediaIsAvailable(lMediaId) Then
                     If lMediaId <> clsMediaTypes.ResultsGalleryMedia Then
                         L = L + 1

@@ -464,7 +464,7 @@ Friend Class frmChooseTwoContaminants
 		Dim bMediaInitiallySelected As Boolean
 		
 		lMediaIndex = - 1
-		For lMediaTemp = 1 To 13
+		For lMediaTemp = 1 To clsMediaTypes.NumberOfMediaTypes
 			
 			' Avoid adding the non media and the non-QC items to this combo box
 			
@@ -482,7 +482,7 @@ Friend Class frmChooseTwoContaminants
 			' Under Option Strict Off a MediaType of 0 is read as False here and gives index 0. A
 			' MediaType that is not listed also falls back to index 0.
 			If aclsSelectionState.MediaType Then
-				For lMediaTemp = 1 To 13
+				For lMediaTemp = 1 To clsMediaTypes.NumberOfMediaTypes
 					If aclsMediaData.MediaIsAvailable(lMediaTemp) And lMediaTemp <> clsMediaTypes.ImportedModel And lMediaTemp <> clsMediaTypes.UserDefinedModel Then
 						lMediaIndex = lMediaIndex + 1
 						

@@ -65,7 +65,7 @@ Friend Class frmContaminantInclusionForm
 		
 		DropDownCounter = 0
 		cmbMediaTypes.Items.Clear()
-		For MediaId = 1 To 13
+		For MediaId = 1 To clsMediaTypes.NumberOfMediaTypes
 			If aclsMediaData.MediaIsAvailable(MediaId) Then
 				DropDownCounter = DropDownCounter + 1
 				' Combo position k maps to media id mlMediaIdIndex(k). For example, if only media

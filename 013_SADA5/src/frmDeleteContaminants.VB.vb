@@ -48,7 +48,7 @@ Public Class frmDeleteContaminants
 
         Me.cmbAvailableMedia.Items.Clear()
 
-        For i = 1 To 13
+        For i = 1 To clsMediaTypes.NumberOfMediaTypes
             If aclsDataQueryTools.MediaData.MediaIsAvailable(i) = True Then
                 lCounter = lCounter + 1
                 ' Combo position p maps to media index alMediaComboToIndexArray(p). For example,
