@@ -53,14 +53,14 @@ Public Class frmDepthVariableDecisionCriteria
         ' ZMin and ZMax are locked on every row, and the header row is locked below. Only the
         ' Decision Value cells of data rows stay editable.
         For lRow = 0 To grdDepthVariableCritiera.DataRowCount - 1
-            CType((grdDepthVariableCritiera.CellAt(lRow, 0)), BeeGrid10.SGCell).ReadOnly = True
-            CType((grdDepthVariableCritiera.CellAt(lRow, 1)), BeeGrid10.SGCell).ReadOnly = True
+            grdDepthVariableCritiera.CellAt(lRow, 0).ReadOnly = True
+            grdDepthVariableCritiera.CellAt(lRow, 1).ReadOnly = True
         Next lRow
 
         '    Make the top row read only
         Dim lcolcounter As Integer
         For lcolcounter = 0 To grdDepthVariableCritiera.DataColCount - 1
-            CType((grdDepthVariableCritiera.CellAt(0, lcolcounter)), BeeGrid10.SGCell).ReadOnly = True
+            grdDepthVariableCritiera.CellAt(0, lcolcounter).ReadOnly = True
         Next
         '     now that it's filled, get it looking right.
         grdDepthVariableCritiera.RefreshGroups()

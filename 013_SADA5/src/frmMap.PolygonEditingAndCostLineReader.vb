@@ -428,7 +428,7 @@ Partial Friend Class frmMap
             ' turned into the grid's text color.
             lcol = RGB(aGraph(liLineNumber), aGraph.LineGreenValue(liLineNumber), aGraph.LineBlueValue(liLineNumber))
             'UPGRADE_WARNING: Couldn't resolve default property of object afrmLineReader.grdPointInformation.CellForeColor. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-            afrmLineReader.grdPointInformation.CellForeColor = System.Drawing.Color.FromArgb(CType(lclsColorConversion.ConvertRGBValuesToARGBValues(lcol, 255), Integer))
+            afrmLineReader.grdPointInformation.CellForeColor = System.Drawing.Color.FromArgb(lclsColorConversion.ConvertRGBValuesToARGBValues(lcol, 255))
             'UPGRADE_WARNING: Couldn't resolve default property of object afrmLineReader.grdPointInformation.TextMatrix. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             afrmLineReader.grdPointInformation.set_TextMatrix(liLineNumber, 0, aGraph.LegendName(liLineNumber))
             'UPGRADE_WARNING: Couldn't resolve default property of object afrmLineReader.grdPointInformation.TextMatrix. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
