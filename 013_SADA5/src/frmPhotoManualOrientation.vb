@@ -14,7 +14,7 @@ Public Class frmPhotoManualOrientation
         Dim deltax As Double
         Dim deltay As Double
         Dim dRotation As Double
-        Dim clsFer As clsOrthoQuadData
+        Dim lclsOrthoQuadData As clsOrthoQuadData
 
         'put original rotation into a local variable and make the rotation
         'negative for correct direction
@@ -24,16 +24,16 @@ Public Class frmPhotoManualOrientation
         'and get the resulting location of the upper left
         RotatePointsAboutACenterLocation_Talrovo(aclsGISInternal.OrthoQuadData.PinDownLocation.X, aclsGISInternal.OrthoQuadData.PinDownLocation.Y, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.X, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.Y, dRotation, deltax, deltay)
 
-        clsFer = aclsGISInternal.OrthoQuadData
+        lclsOrthoQuadData = aclsGISInternal.OrthoQuadData
 
         'show values in text boxes
-        Me.txtHorizontalExtent.Text = CStr(clsFer.Dimension.X)
-        Me.txtVerticalExtent.Text = CStr(clsFer.Dimension.Y)
+        Me.txtHorizontalExtent.Text = CStr(lclsOrthoQuadData.Dimension.X)
+        Me.txtVerticalExtent.Text = CStr(lclsOrthoQuadData.Dimension.Y)
         ' The box shows the upper left after rotation about the old pin, but on OK the typed value
         ' is stored unrotated as the new upper left.
         Me.txtUpperEasting.Text = CStr(deltax)
         Me.txtUpperNorthing.Text = CStr(deltay)
-        Me.txtRotation.Text = CStr(clsFer.Rotation)
+        Me.txtRotation.Text = CStr(lclsOrthoQuadData.Rotation)
 
         Me.ShowDialog()
         
@@ -42,17 +42,17 @@ Public Class frmPhotoManualOrientation
         ' On cancel the orthoquad data is left exactly as it was.
         If mbOk = True Then
             ' CDbl cannot fail here because OK only sets mbOk after every box passed IsNumeric.
-            clsFer.Dimension.X = CDbl(txtHorizontalExtent.Text)
-            clsFer.Dimension.Y = CDbl(txtVerticalExtent.Text)
-            clsFer.CoordinateOfPictureUpperLeft.X = CDbl(txtUpperEasting.Text)
-            clsFer.CoordinateOfPictureUpperLeft.Y = CDbl(txtUpperNorthing.Text)
+            lclsOrthoQuadData.Dimension.X = CDbl(txtHorizontalExtent.Text)
+            lclsOrthoQuadData.Dimension.Y = CDbl(txtVerticalExtent.Text)
+            lclsOrthoQuadData.CoordinateOfPictureUpperLeft.X = CDbl(txtUpperEasting.Text)
+            lclsOrthoQuadData.CoordinateOfPictureUpperLeft.Y = CDbl(txtUpperNorthing.Text)
             ' Pin is moved onto the entered upper left, which is the shift the note on the form
             ' warns about.
-            clsFer.PinDownLocation.X = clsFer.CoordinateOfPictureUpperLeft.X
-            clsFer.PinDownLocation.Y = clsFer.CoordinateOfPictureUpperLeft.Y
-            clsFer.Rotation = CDbl(txtRotation.Text)
+            lclsOrthoQuadData.PinDownLocation.X = lclsOrthoQuadData.CoordinateOfPictureUpperLeft.X
+            lclsOrthoQuadData.PinDownLocation.Y = lclsOrthoQuadData.CoordinateOfPictureUpperLeft.Y
+            lclsOrthoQuadData.Rotation = CDbl(txtRotation.Text)
         End If
-        clsFer = Nothing
+        lclsOrthoQuadData = Nothing
 
     End Sub
 
