@@ -11,8 +11,8 @@ Public Class frmPhotoManualOrientation
     'passed clsGISInternal data structure
     Public Sub ShowTheForm(ByRef aclsGISInternal As clsGISInternal, ByRef abOk As Boolean)
 
-        Dim deltax As Double
-        Dim deltay As Double
+        Dim dRotatedUpperLeftX As Double
+        Dim dRotatedUpperLeftY As Double
         Dim dRotation As Double
         Dim lclsOrthoQuadData As clsOrthoQuadData
 
@@ -22,7 +22,7 @@ Public Class frmPhotoManualOrientation
 
         'rotate the upper left about the original pindown location
         'and get the resulting location of the upper left
-        RotatePointsAboutACenterLocation_Talrovo(aclsGISInternal.OrthoQuadData.PinDownLocation.X, aclsGISInternal.OrthoQuadData.PinDownLocation.Y, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.X, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.Y, dRotation, deltax, deltay)
+        RotatePointsAboutACenterLocation_Talrovo(aclsGISInternal.OrthoQuadData.PinDownLocation.X, aclsGISInternal.OrthoQuadData.PinDownLocation.Y, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.X, aclsGISInternal.OrthoQuadData.CoordinateOfPictureUpperLeft.Y, dRotation, dRotatedUpperLeftX, dRotatedUpperLeftY)
 
         lclsOrthoQuadData = aclsGISInternal.OrthoQuadData
 
@@ -31,8 +31,8 @@ Public Class frmPhotoManualOrientation
         Me.txtVerticalExtent.Text = CStr(lclsOrthoQuadData.Dimension.Y)
         ' The box shows the upper left after rotation about the old pin, but on OK the typed value
         ' is stored unrotated as the new upper left.
-        Me.txtUpperEasting.Text = CStr(deltax)
-        Me.txtUpperNorthing.Text = CStr(deltay)
+        Me.txtUpperEasting.Text = CStr(dRotatedUpperLeftX)
+        Me.txtUpperNorthing.Text = CStr(dRotatedUpperLeftY)
         Me.txtRotation.Text = CStr(lclsOrthoQuadData.Rotation)
 
         Me.ShowDialog()
