@@ -144,7 +144,7 @@ Partial Friend Class frmMap
 				ElseIf gclsCanvasEvents.MeasuringDistance Then 
 					ControlMeasuringTool()
 				ElseIf gclsCanvasEvents.InEditUserModelMode Then 
-					mbbiteme = Not mbbiteme
+					mbUserModelEditClickToggle = Not mbUserModelEditClickToggle
 					
 					' Undo snapshots rotate through keys 1 to 5. For example, edit 7 uses 7 Mod 5
 					' = 2, and edit 10 gives 0, which maps to slot 5. So at most five snapshots

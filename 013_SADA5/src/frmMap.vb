@@ -43,7 +43,7 @@ Partial Friend Class frmMap
     Private mclsSADAConstants As New clsSADAConstants
     Private mclsSpatialMapper As New clsSpatialMapper
     Private mclsPaintBucketFills As New clsPaintBucketFills
-    Private mbbiteme As Boolean
+    Private mbUserModelEditClickToggle As Boolean
 
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
