@@ -229,14 +229,14 @@ Friend Class frmChooseTwoContaminants
 		Dim aclsSADAConstants As New clsSADAConstants
 		Dim lResidualsMoved As Boolean
 		Dim bMovementSuccessful As Boolean
-        Dim T1 As String
-        Dim s1 As String
+        Dim lsApplicationDirectory As String
+        Dim lsDirectoryLocationOfRiskImages As String
 		
 		
-		T1 = SADADirectoryLocation()
-        s1 = SADADirectoryLocation()
+		lsApplicationDirectory = SADADirectoryLocation()
+        lsDirectoryLocationOfRiskImages = SADADirectoryLocation()
 
-        aclsResultDocumentation = New clsResultDocumentation(T1, s1)
+        aclsResultDocumentation = New clsResultDocumentation(lsApplicationDirectory, lsDirectoryLocationOfRiskImages)
         aclsErrorReport = New clsErrorReport
 		aclsMapStructure = New clsMapStructure
 		
