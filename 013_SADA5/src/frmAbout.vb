@@ -9,9 +9,7 @@ Public Class frmAbout
     End Sub
 
     Public Sub ShowTheForm()
-        Dim sTemp As String
-        sTemp = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
-        lblExactVersionNumber.Text = "This version of SADA 5 is " & sTemp & "."
+        lblExactVersionNumber.Text = "This version of SADA 5 is " & System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString & "."
         Me.ShowDialog()
     End Sub
 
