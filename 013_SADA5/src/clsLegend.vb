@@ -2100,8 +2100,8 @@ Public Class clsLegend
         SADAConstants = Nothing
     End Sub
     ''' <summary>
-    ''' Approximates a visible wavelength in nm as an RGB number. Note that fb feeds red, fi green
-    ''' and fg blue. Wavelengths outside 380..780 give black.
+    ''' Approximates a visible wavelength in nm as an RGB number. Wavelengths outside 380..780 give
+    ''' black.
     ''' </summary>
     Private Function RGBColorGivenWavelength(ByRef WaveLength As Double) As Integer
 
@@ -2111,9 +2111,9 @@ Public Class clsLegend
 
         ' Any runtime error jumps to L0, and the function returns 0, which is black.
         On Error GoTo L0
-        Dim fi As Double
         Dim fg As Double
         Dim fb As Double
+        Dim fr As Double
         Dim col As Double
         Dim factor As Double
         Dim gamma As Double
@@ -2135,39 +2135,39 @@ Public Class clsLegend
         ' falls; 510-580 red rises; 580-645 green falls; 645-780 red only. Segments share
         ' endpoints, and the later test wins with the same value.
         If ldWavelength >= 380 And ldWavelength <= 440 Then
-            fb = -1 * (ldWavelength - 440) / (440 - 380)
-            fi = 0
-            fg = 1
+            fr = -1 * (ldWavelength - 440) / (440 - 380)
+            fg = 0
+            fb = 1
         End If
 
         If ldWavelength >= 440 And ldWavelength <= 490 Then
-            fb = 0
-            fi = (ldWavelength - 440) / (490 - 440)
-            fg = 1
+            fr = 0
+            fg = (ldWavelength - 440) / (490 - 440)
+            fb = 1
         End If
 
         If ldWavelength >= 490 And ldWavelength <= 510 Then
-            fb = 0
-            fi = 1
-            fg = -1 * (ldWavelength - 510) / (510 - 490)
+            fr = 0
+            fg = 1
+            fb = -1 * (ldWavelength - 510) / (510 - 490)
         End If
 
         If ldWavelength >= 510 And ldWavelength <= 580 Then
-            fb = (ldWavelength - 510) / (580 - 510)
-            fi = 1
-            fg = 0
+            fr = (ldWavelength - 510) / (580 - 510)
+            fg = 1
+            fb = 0
         End If
 
         If ldWavelength >= 580 And ldWavelength <= 645 Then
-            fb = 1
-            fi = -1 * (ldWavelength - 645) / (645 - 580)
-            fg = 0
+            fr = 1
+            fg = -1 * (ldWavelength - 645) / (645 - 580)
+            fb = 0
         End If
 
         If ldWavelength >= 645 And ldWavelength <= 780 Then
-            fb = 1
-            fi = 0
+            fr = 1
             fg = 0
+            fb = 0
         End If
 
         ' Intensity fades linearly toward 0.3 at both ends of the visible range, below 420 nm and
@@ -2180,13 +2180,13 @@ Public Class clsLegend
             factor = 1
         End If
 
-        col = fb * factor
+        col = fr * factor
         ' Gamma 0.8 brightens mid values. Example at 530 nm: red fraction (530 - 510) / 70 = 0.286
         ' gives Int(255 * 0.286^0.8) = 93, so the color is RGB(93, 255, 0).
         r = Int(MaxIntensity * col ^ gamma)
-        col = fi * factor
-        g = Int(MaxIntensity * col ^ gamma)
         col = fg * factor
+        g = Int(MaxIntensity * col ^ gamma)
+        col = fb * factor
         b = Int(MaxIntensity * col ^ gamma)
 
         RGBColorGivenWavelength = RGB(r, g, b)
