@@ -1742,10 +1742,10 @@ Error_Handler:
 
         ' The (1,0,0,-1) part undoes the canvas flip, so text reads upright at the anchor. The
         ' stored flip matrix is cloned, so the shared matrix itself is never changed.
-        Dim lenght3 As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
+        Dim lXTitleMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
                  CInt(ThePicture.XAxisTitleHorizontalPosition), CInt(ThePicture.XAxisTitleVerticalPosition))
         pTransform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
-        pTransform.Multiply(lenght3)
+        pTransform.Multiply(lXTitleMatrix)
         pPicture.Transform = pTransform
         pPicture.DrawString(ThePicture.XAxisTitle, pFont, pMask, 0, 0, pStringFormat)
         pPicture.Transform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas
@@ -1759,10 +1759,10 @@ Error_Handler:
         pStyle = ThePicture.TitleInformation.YTitleFont.Style
         pFont = New Drawing.Font(pFontFamily, CSng(ThePicture.YTitleFontSizeScaled), pStyle)
 
-        Dim lenght8 As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
+        Dim lYTitleMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
                          CInt(ThePicture.YAxisTitleHorizontalPosition), CInt(ThePicture.YAxisTitleVerticalPosition))
         pTransform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
-        pTransform.Multiply(lenght8)
+        pTransform.Multiply(lYTitleMatrix)
 
 
         pPicture.Transform = pTransform
@@ -1782,10 +1782,10 @@ Error_Handler:
             pStyle = ThePicture.TitleInformation.MainTitleFont.Style
             pFont = New Drawing.Font(pFontFamily, CSng(ThePicture.MainTitleFontSizeScaled), pStyle)
 
-            Dim lenght9 As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
+            Dim lMainTitleMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
                      CInt(ThePicture.TitleHorizontalPosition), CInt(ThePicture.TitleVerticalPosition))
             pTransform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
-            pTransform.Multiply(lenght9)
+            pTransform.Multiply(lMainTitleMatrix)
 
 
             pPicture.Transform = pTransform
@@ -1826,10 +1826,10 @@ Error_Handler:
              ThePicture.AxisFormat.XAxisLabelRotation, vXSizeLabel)
 
         ' The label is centred under its tick, moved down by half the rotated label height.
-        Dim lenght15 As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, CInt(sngXStartTickPosition), _
+        Dim lXLabelMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, CInt(sngXStartTickPosition), _
              CInt(ThePicture.XAxisLabelVerticalPosition) - vXSizeLabel.Height / 2)
         pTransform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
-        pTransform.Multiply(lenght15)
+        pTransform.Multiply(lXLabelMatrix)
 
             pPicture.Transform = pTransform
             pPicture.RotateTransform(ThePicture.AxisFormat.XAxisLabelRotation)
@@ -1873,10 +1873,10 @@ Error_Handler:
             ' measure these labels. Otherwise the label column width no longer fits the labels.
             vString = mclsGeneralAxisAndTitleCalculationTools.TickFormatter(vRealWorldY, ThePicture.XAxisNumberFormat)
 
-        Dim lenght16 As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
+        Dim lYLabelMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
              CInt(ThePicture.YAxisLabelsHorizontalPosition), CInt(sngYStartTickPosition))
         pTransform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
-        pTransform.Multiply(lenght16)
+        pTransform.Multiply(lYLabelMatrix)
 
             pPicture.Transform = pTransform
             pPicture.RotateTransform(ThePicture.AxisFormat.YAxisLabelRotation)
