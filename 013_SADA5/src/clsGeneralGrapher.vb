@@ -97,11 +97,11 @@ Public Class clsGeneralGrapher
         ' From here to the end of the method, errors continue at the next statement instead of
         ' jumping to Error_Handler. ErrorID is therefore only set for failures before this line.
         On Error Resume Next
-        pFont = New Drawing.Font(pFontFamily, CSng(aclsGraphStructure.MainTitleFontSizeScaled), pStyle)
+        pFont = New Drawing.Font(pFontFamily, aclsGraphStructure.MainTitleFontSizeScaled, pStyle)
         If Err.Number > 0 Then
             pFont.Dispose()
             pFont = Nothing
-            pFont = New Drawing.Font(pFontFamily, CSng(aclsGraphStructure.MainTitleFontSizeScaled), pStyle)
+            pFont = New Drawing.Font(pFontFamily, aclsGraphStructure.MainTitleFontSizeScaled, pStyle)
         End If
 
         vSizeLabel = pPictureCanvas.MeasureString(aclsGraphStructure.Maintitle, pFont)
@@ -111,7 +111,7 @@ Public Class clsGeneralGrapher
         pStyle = aclsGraphStructure.TitleInformation.MainTitleFont.Style
         ' From here, pFont has the X-axis size, and every later string in this method is drawn
         ' with it.
-        pFont = New Drawing.Font(pFontFamily, CSng(aclsGraphStructure.XAxisFontSizeScaled), pStyle)
+        pFont = New Drawing.Font(pFontFamily, aclsGraphStructure.XAxisFontSizeScaled, pStyle)
         ' The size of a "W" serves as the unit margin for the compass letters, the band labels and
         ' the padding around the diagram.
         TriangleSize = pPictureCanvas.MeasureString("W", pFont)
@@ -1738,7 +1738,7 @@ Error_Handler:
         strYFontName = ThePicture.TitleInformation.XTitleFont.FontFamily.Name
         pFontFamily = New Drawing.FontFamily(strYFontName)
         pStyle = ThePicture.TitleInformation.XTitleFont.Style
-        pFont = New Drawing.Font(pFontFamily, CSng(ThePicture.XTitleFontSizeScaled), pStyle)
+        pFont = New Drawing.Font(pFontFamily, ThePicture.XTitleFontSizeScaled, pStyle)
 
         ' The (1,0,0,-1) part undoes the canvas flip, so text reads upright at the anchor. The
         ' stored flip matrix is cloned, so the shared matrix itself is never changed.
@@ -1757,7 +1757,7 @@ Error_Handler:
         strYFontName = ThePicture.TitleInformation.YTitleFont.FontFamily.Name
         pFontFamily = New Drawing.FontFamily(strYFontName)
         pStyle = ThePicture.TitleInformation.YTitleFont.Style
-        pFont = New Drawing.Font(pFontFamily, CSng(ThePicture.YTitleFontSizeScaled), pStyle)
+        pFont = New Drawing.Font(pFontFamily, ThePicture.YTitleFontSizeScaled, pStyle)
 
         Dim lYTitleMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
                          CInt(ThePicture.YAxisTitleHorizontalPosition), CInt(ThePicture.YAxisTitleVerticalPosition))
@@ -1780,7 +1780,7 @@ Error_Handler:
             strYFontName = ThePicture.TitleInformation.MainTitleFont.FontFamily.Name
             pFontFamily = New Drawing.FontFamily(strYFontName)
             pStyle = ThePicture.TitleInformation.MainTitleFont.Style
-            pFont = New Drawing.Font(pFontFamily, CSng(ThePicture.MainTitleFontSizeScaled), pStyle)
+            pFont = New Drawing.Font(pFontFamily, ThePicture.MainTitleFontSizeScaled, pStyle)
 
             Dim lMainTitleMatrix As New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, _
                      CInt(ThePicture.TitleHorizontalPosition), CInt(ThePicture.TitleVerticalPosition))

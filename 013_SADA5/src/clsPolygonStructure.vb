@@ -530,7 +530,7 @@ End Function
         End Get
         Set(ByVal Value As Boolean)
 
-            mbExclude = CBool(Value)
+            mbExclude = Value
         End Set
     End Property
     Public Property Grouped() As Boolean
