@@ -92,7 +92,7 @@ Public Class clsSimulationResult
         Dim lsSimulationResultTableName As String
         Dim lsNewSimulationResultTableName As String
         Dim labOk As Boolean
-        Dim lslSimulationArray As String
+        Dim lsSimulationFileName As String
         Dim llNumberOfSimulationsStored As Integer
         Dim lclsErrorReport As New clsErrorReport
         Dim lfrmModelStorageAndExtractionProgress As frmModelStorageAndExtractionProgress
@@ -134,11 +134,11 @@ Public Class clsSimulationResult
                     llNumberOfSimulationsStored = llNumberOfSimulationsStored + 1
                     ' For example, a results name "Run" and simulation 2 give "Run2.out" in the
                     ' simulation directory.
-                    lslSimulationArray = lsSimulationDirectoryLocation & "\" & asSimulationFileName & llSimulationNumber & ".out"
+                    lsSimulationFileName = lsSimulationDirectoryLocation & "\" & asSimulationFileName & llSimulationNumber & ".out"
                     ' The TableIndexer key is the running count of stored files, not the
                     ' simulation number. If simulation 2 fails to store, simulation 3 is saved
                     ' under key 2, so stored keys always run 1 to the stored count with no gaps.
-                    Call AddASimulationFileToSADAFile(adbSADAFile, asNewSimulationName, lslSimulationArray, llNumberOfSimulationsStored, lclsErrorReport)
+                    Call AddASimulationFileToSADAFile(adbSADAFile, asNewSimulationName, lsSimulationFileName, llNumberOfSimulationsStored, lclsErrorReport)
                     ' A nonzero ErrorID after the call counts this simulation as not stored. The
                     ' report is not reset between iterations.
                     If lclsErrorReport.ErrorID <> 0 Then
