@@ -2291,10 +2291,10 @@ L0:
        ByRef adTheMaximumLegendValue As Double) As Integer
 
         Dim aInterpretColorLegend As New System.Drawing.Color
-        Dim lnRGB As Integer
+        Dim lnARGB As Integer
         'Gives the three-D viewer an RGB number instead of a color
-        lnRGB = InterpretColorLegend(adTheValueYouArePlotting, adTheMinimumLegendValue, adTheMaximumLegendValue).ToArgb
-        Return mclsColorConversion.ConvertARGBValuesToRGBValues(lnRGB)
+        lnARGB = InterpretColorLegend(adTheValueYouArePlotting, adTheMinimumLegendValue, adTheMaximumLegendValue).ToArgb
+        Return mclsColorConversion.ConvertARGBValuesToRGBValues(lnARGB)
     End Function
     Public Property Key_ThreeDViewer() As String
         Get
