@@ -33,10 +33,10 @@ Public Class colElevationModels
 	''' Returns the first flagged model, or Nothing.
 	''' </summary>
 	Public Function CurrentlyActiveElevationModel() As SADA5.clsSimpleSpatialModelResult
-		Dim radReplace As SADA5.clsSimpleSpatialModelResult
-		For Each radReplace In CollectionOfElevationModels
-			If radReplace.BasicParameters.CurrentElevationChoice Then
-				CurrentlyActiveElevationModel = radReplace
+		Dim ClsElevationModel As SADA5.clsSimpleSpatialModelResult
+		For Each ClsElevationModel In CollectionOfElevationModels
+			If ClsElevationModel.BasicParameters.CurrentElevationChoice Then
+				CurrentlyActiveElevationModel = ClsElevationModel
                 Return CurrentlyActiveElevationModel
 			End If
 		Next 
