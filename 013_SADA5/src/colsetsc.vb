@@ -185,14 +185,14 @@ Public Class colSimulationResults
 		Get 
 			' Find a simulation stored in this collection of results 
 			' using the simulations naming convention
-			Dim vaiResults As clsSimulationResult = Nothing
+			Dim lclsSimulationResult As clsSimulationResult = Nothing
 			
             On Error Resume Next
-            vaiResults = mCol.Item(asModelResultsName)
+            lclsSimulationResult = mCol.Item(asModelResultsName)
             ' A missing name returns Nothing instead of raising, so callers test the result rather
             ' than trap errors.
-            If Err.Number <> 0 Then vaiResults = Nothing
-            Item = vaiResults
+            If Err.Number <> 0 Then lclsSimulationResult = Nothing
+            Item = lclsSimulationResult
 			
         End Get
     End Property
