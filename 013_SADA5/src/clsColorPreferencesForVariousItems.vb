@@ -36,16 +36,16 @@ Public Class clsColorPreferencesForVariousItems
 
         ' mclsSADAConstants is created in New, so this read needs a constructed object.
         lcAOCConstants = mclsSADAConstants.GeospatialConstants
-        ' Select Case compares the Double exactly. 1.0 matches Case 1, but 1.5 or 3 falls through
-        ' to Case Else.
+        ' Select Case compares the Double exactly. 1.0 matches BlockFailsThresholdValue (1), but
+        ' 1.5 or 3 falls through to Case Else.
         Select Case adAOCBlockValue
-            Case 1
+            Case lcAOCConstants.BlockFailsThresholdValue
                 theColor = BlockFails.ColorValue
-            Case 2
+            Case lcAOCConstants.BlockIsOnlyPartOfOverburden
                 theColor = BlockIsOverburden.ColorValue
-            Case 4
+            Case lcAOCConstants.BlockMightBeAboveThreshold
                 theColor = BlockMightFail.ColorValue
-            Case 5
+            Case lcAOCConstants.BlockMightBeBelowThreshold
                 theColor = BlockMightNotFail.ColorValue
             Case Else
                 theColor = System.Drawing.Color.Black
