@@ -779,11 +779,11 @@ Public Class clsEngineeringAnnotations
             Select Case Me.LogoImageFitOption
                 ' Fit option 1 stretches the logo to the box, 0 copies it at its own size, and 3
                 ' centres it. Any other value leaves the corner as just cleared.
-                Case 1
+                Case clsGraphicalConstants.PictureBox_StretchImage
                     LowerCornerBitmap = New Drawing.Bitmap(Me.NotesBitmap, Me.LowercornerPictureBox.Width, Me.LowercornerPictureBox.Height)
-                Case 0
+                Case clsGraphicalConstants.Picturebox_NormalImage
                     LowerCornerBitmap = New Drawing.Bitmap(Me.NotesBitmap, Me.NotesBitmap.Width, Me.NotesBitmap.Height)
-                Case 3
+                Case clsGraphicalConstants.PictureBox_CenterImage
                     Dim lLowerCornerBitmap As Drawing.Bitmap
                     Dim lClippedLowerCornerGraphics As Drawing.Graphics
                     ' The canvas is as large as the larger of the box and the logo, so a big logo
@@ -911,8 +911,8 @@ Public Class clsEngineeringAnnotations
         mcolAnnotationElements(msAnnotationKeys(mclTitle)).Font.Size = 10
         mcolAnnotationElements(msAnnotationKeys(mclTrueNorth)).Font.Style = System.Drawing.FontStyle.Bold
         mcolAnnotationElements(msAnnotationKeys(mclSpatialScale)).Font.Style = System.Drawing.FontStyle.Bold
-        Me.AnnotationOption = 0
-        Me.LogoImageFitOption = 1
+        Me.AnnotationOption = clsGraphicalConstants.EngineeringAnnotations_UseAll
+        Me.LogoImageFitOption = clsGraphicalConstants.PictureBox_StretchImage
     End Sub
     ''' <summary>
     ''' Restores the logo, viewer size, panel percentages and annotation option from the settings
