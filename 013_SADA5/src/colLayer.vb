@@ -164,10 +164,10 @@ Public Class colLayer
 			End If
 			' Orientation 2 reverses the order: with 3 layers, index 1 gets ZOrder 3. Any other
 			' value keeps ZOrder equal to the index. The key is always the ZOrder, not the index.
-			If alVerticalOrientation = 1 Then
+			If alVerticalOrientation = lclsSADAConstants.TopIsUp Then
 				lclsLayer.ZOrder = LayerIndex
 			End If
-			If alVerticalOrientation = 2 Then
+			If alVerticalOrientation = lclsSADAConstants.TopIsDown Then
 				lclsLayer.ZOrder = nLayers - LayerIndex + 1
 			End If
 			lclsLayer.Interpolate = abInterpolate(LayerIndex)
@@ -322,7 +322,7 @@ Public Class colLayer
 		mclsSiteBoundary = New clsDataSpatialExtent
 		' Defaults: current layer 1 and bottom-up orientation 1.
 		mlCurrentLayerZOrder = 1
-		mlVerticalOrientation = 1
+		mlVerticalOrientation = lclsSADAConstants.TopIsUp
 		lclsSADAConstants = Nothing
 	End Sub
 End Class
