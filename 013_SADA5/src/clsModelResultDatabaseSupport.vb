@@ -700,7 +700,7 @@ L0:
         End If
         ' The simulation table has no Data Subtype column, so every simulation read back is given
         ' subtype 5.
-        aclsModelStorageBasicParameters.DataSubType = 5
+        aclsModelStorageBasicParameters.DataSubType = clsDataSubTypes.GeospatialSimulation
         aclsModelStorageBasicParameters.IsATemporaryResult = lrs.Fields("Is A Temporary Result").Value
         aclsModelStorageBasicParameters.ModelResultsName = lrs.Fields("Model Results Name").Value
         aclsModelStorageBasicParameters.LayerName = lrs.Fields("Layer Name").Value
@@ -883,7 +883,7 @@ L0:
         For l = 1 To alNumberOfContaminants
             ' The loop index l is the contaminant ID. Code 10 collects the IDs for the simple
             ' spatial results.
-            If alDataSubTypes(l) = 10 Then
+            If alDataSubTypes(l) = clsDataSubTypes.StoredModel Then
                 liLast = liLast + 1
                 ReDim Preserve aiIDs(liLast)
                 aiIDs(liLast) = l
@@ -900,7 +900,7 @@ L0:
         For l = 1 To alNumberOfContaminants
             ' IDs with code 11 go to the elevation models, which are built by the same simple
             ' spatial builder.
-            If alDataSubTypes(l) = 11 Then
+            If alDataSubTypes(l) = clsDataSubTypes.Elevation Then
                 liLast = liLast + 1
                 ReDim Preserve aiIDs(liLast)
                 aiIDs(liLast) = l
@@ -914,10 +914,10 @@ L0:
         liLast = 0
         Erase aiIDs
         For l = 1 To alNumberOfContaminants
-            If (alDataSubTypes(l) = 3 Or _
-            alDataSubTypes(l) = 1 Or _
-            alDataSubTypes(l) = 2 Or _
-            alDataSubTypes(l) = 9) Then
+            If (alDataSubTypes(l) = clsDataSubTypes.Geobayesian Or _
+            alDataSubTypes(l) = clsDataSubTypes.StandardEstimates Or _
+            alDataSubTypes(l) = clsDataSubTypes.StandardProbability Or _
+            alDataSubTypes(l) = clsDataSubTypes.HabitatQuality) Then
                 liLast = liLast + 1
                 ReDim Preserve aiIDs(liLast)
                 ' aiSub2 holds each ID's subtype code in the matching slot, so the builder
