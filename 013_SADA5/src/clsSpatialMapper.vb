@@ -1864,10 +1864,10 @@ L0:
 
     lLinePen = New Pen(Color.Black)
     lBrush = New SolidBrush(Color.Black)
-    Dim tmprectif As RectangleF
-    Dim trectif As RectangleF
-    trectif = New RectangleF
-    tmprectif = New RectangleF
+    Dim lTargetRectangle As RectangleF
+    Dim lSourceRectangle As RectangleF
+    lSourceRectangle = New RectangleF
+    lTargetRectangle = New RectangleF
 
     ' Drawing onto a clone leaves PictureBoxBitmap untouched until the cropped copy is laid over
     ' it. Areas outside the target rectangle keep their current content.
@@ -1929,25 +1929,25 @@ L0:
     Dim lTransformedBitmap As Bitmap
     lTransformedBitmap = CType(lBitmap.Clone(), Bitmap)
     lBitmap.Dispose()
-    DetermineTheTargetAndSourceRectangleDomainsForGISLayerDrawings(aclsPictureProperties, ThePicture, tmprectif, trectif, lTransformedBitmap)
+    DetermineTheTargetAndSourceRectangleDomainsForGISLayerDrawings(aclsPictureProperties, ThePicture, lTargetRectangle, lSourceRectangle, lTransformedBitmap)
     ' A zero-sized source or target means nothing of the layer is in view. The routine returns
     ' here, before the pin is drawn.
-    If (tmprectif.Width = 0 Or tmprectif.Height = 0 Or trectif.Width = 0 Or trectif.Height = 0) Then
+    If (lTargetRectangle.Width = 0 Or lTargetRectangle.Height = 0 Or lSourceRectangle.Width = 0 Or lSourceRectangle.Height = 0) Then
       lTransformedBitmap.Dispose()
       Exit Sub
     End If
     ' The copied pixels are already screen-oriented. A second Y flip anchored at the target's
     ' upper-left corner keeps them from being drawn upside down. That corner becomes the local
     ' origin, which is why X and Y are reset to 0.
-    lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, tmprectif.X, tmprectif.Y)
+    lMatrix2 = New Drawing2D.Matrix(1, 0, 0, -1, lTargetRectangle.X, lTargetRectangle.Y)
 
     lMatrix = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas.Clone()
     lMatrix.Multiply(lMatrix2, Drawing2D.MatrixOrder.Prepend)
     ThePicture.GraphicsCanvas.Transform = lMatrix
-    tmprectif.X = 0
-    tmprectif.Y = 0
+    lTargetRectangle.X = 0
+    lTargetRectangle.Y = 0
     ' The source rectangle is in pixels and the target in map units, so the copy is scaled to fit.
-    ThePicture.GraphicsCanvas.DrawImage(lTransformedBitmap, tmprectif, trectif, GraphicsUnit.Pixel)
+    ThePicture.GraphicsCanvas.DrawImage(lTransformedBitmap, lTargetRectangle, lSourceRectangle, GraphicsUnit.Pixel)
     lTransformedBitmap.Dispose()
 
     ThePicture.GraphicsCanvas.Transform = ThePicture.MatrixUsedToFlipAndScaleGraphicsCanvas
