@@ -206,12 +206,6 @@ Public Class clsGeospatialConstants
   Public Const FullCoRegionalization As Integer = Cokriging_LinearModel
   Public Const NormalScoreCoKriging As Integer = 102
   ''' <summary>
-  ''' Structure offsets in a variography set: rg5 is the ordinary variogram, XMark18 the unit
-  ''' mean/variance transform (the transform option it is chosen for).
-  ''' </summary>
-  Public Const rg5 As Integer = OrdinaryCorrelationDataPosition
-  Public Const XMark18 As Integer = MeanZeroUnitVarianceTransformPosition
-  ''' <summary>
   ''' The cokriging data transform that leaves the data as they are.
   ''' </summary>
   Public Const ESTIMATE_COK_NODATA_TRANSFORM As Integer = Cokriging_NoDataTransform

@@ -31,8 +31,8 @@ Partial Friend Class frmControlPanel
 
         'sets correlation model screen type
         Dim lRGModel As Integer
-        ' rg5 is the structure tested for both the simple random field and the local mean models.
-        lRGModel = aclsSADAConstants.GeospatialConstants.rg5
+        ' The ordinary correlation structure is tested for both the simple random field and the local mean models.
+        lRGModel = aclsSADAConstants.GeospatialConstants.OrdinaryCorrelationDataPosition
 
         'gets/sets correlation model parameters
         Select Case alChosenSpatialModel
@@ -45,7 +45,7 @@ Partial Friend Class frmControlPanel
                 End With
             Case aclsSADAConstants.GeospatialConstants.IndependentRandomField
                 With acolVariographySet.Item(alChemicalID, alChemicalID, "")
-                    ' The independent random field is checked against its own structure, not rg5.
+                    ' The independent random field is checked against its own structure, not the ordinary one.
                     abCanProceed = .Item(gColumnsOfCorrelationModelStructuresIDs.gIdIndpendentRandomField).IsComplete
                     If abCanProceed = False Then
                         MsgBox("You must complete your normal score transform correlation model for  " & asContaminantNames(alChemicalID) & " first.")
@@ -91,14 +91,14 @@ Partial Friend Class frmControlPanel
                 End If
 
                 ' The transform option sets the model structure index tested in every cokriging
-                ' case below. Option 0 tests index 0 and option 1 tests XMark18. Any other value
+                ' case below. Option 0 tests index 0 and option 1 the unit mean/variance transform's. Any other value
                 ' leaves the index at 0 and the label empty.
                 Select Case alGUISelectedCokrigingDataTransformOption
                     Case 0
                         lTransformSpatialModel = 0
                         sTransformType = " (untransformed) "
                     Case 1
-                        lTransformSpatialModel = aclsSADAConstants.GeospatialConstants.XMark18
+                        lTransformSpatialModel = aclsSADAConstants.GeospatialConstants.MeanZeroUnitVarianceTransformPosition
                         sTransformType = " (unit mean/variance) "
                 End Select
 
