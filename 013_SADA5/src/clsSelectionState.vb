@@ -47,7 +47,7 @@ Public Class clsSelectionState
         GUISelectedKrigingPercentileValue = 0
         GUISelectedRemedialUncertaintySelection = 0
         GUISelectedPercentileKrigingID = gePercentileKrigEstimate.ePercentEstimate
-        GUISelectedIntrinsicVariableChoice = gePfunkIV.ePrimaryVariable
+        GUISelectedIntrinsicVariableChoice = geIntrinsicVariable.ePrimaryVariable
         mlAnalysisType = gePrimaryAnalysis.eSpatialAnalysis
         ' Interpolation starts at 1, sample at 6, simulation at 8 and interview at 19. These are
         ' literal IDs with no named constant, so a search for constants will not find these

@@ -256,7 +256,7 @@ Module modConstantsEtc
         ePercentEstimate = clsGeospatialConstants.PercentileKriging
     End Enum
 
-    Public Enum gePfunkIV
+    Public Enum geIntrinsicVariable
         ePrimaryVariable = clsGeospatialConstants.IntrinsicModel_UsePrimary
     End Enum
 
