@@ -437,7 +437,7 @@ Partial Public Class clsCalcContiguousRegions
             aClsSimulationResult_Temporary.AllHaveBeenExtracted = True
 
             aClsSimulationResult_Temporary.PopulateModelResultWithBasicParameters(adbSADAFile, _
-            5, acolSimulationResults.CurrentSimulationResult.BasicParameters.GridDefinition, _
+            clsDataSubTypes.GeospatialSimulation, acolSimulationResults.CurrentSimulationResult.BasicParameters.GridDefinition, _
             "TemporarySimulation", acolLayerDesigns, acolSimulationResults.CurrentSimulationResult.BasicParameters.ChemicalId, aclsErrorReport)
             If aclsErrorReport.ThereAreErrors Then Exit Sub
             ' Added to the caller's collection after all simulations are processed, so it appears
