@@ -24,9 +24,9 @@ Friend Class frmSetBackGroundData
         Dim lBackListCount As Integer
 		Dim lAvailableBackgroundContaminantList As Integer
 		For lIndex = 1 To alNumberOfBackGroundContaminants
-			' Row 11 of the media-type array holds the contaminant index. It indexes both the
+			' The background media's row of the media-type array holds the contaminant index. It indexes both the
 			' included flags and the names.
-			If abContaminantIsIncluded(alMediaTypeContaminantArray(11, lIndex)) Then
+			If abContaminantIsIncluded(alMediaTypeContaminantArray(clsMediaTypes.BackGroundMedia, lIndex)) Then
 				lAvailableBackgroundContaminantList = lAvailableBackgroundContaminantList + 1
 			End If
 		Next lIndex
@@ -36,10 +36,10 @@ Friend Class frmSetBackGroundData
 		ReDim alComboBoxToContaminantListArray(lAvailableBackgroundContaminantList)
 		cmbBackGroundData.Items.Clear()
 		For lIndex = 1 To alNumberOfBackGroundContaminants
-			If abContaminantIsIncluded(alMediaTypeContaminantArray(11, lIndex)) Then
+			If abContaminantIsIncluded(alMediaTypeContaminantArray(clsMediaTypes.BackGroundMedia, lIndex)) Then
 				lBackListCount = lBackListCount + 1
-				alComboBoxToContaminantListArray(lBackListCount - 1) = alMediaTypeContaminantArray(11, lIndex)
-                cmbBackGroundData.Items.Add(asContaminantNames(alMediaTypeContaminantArray(11, lIndex)))
+				alComboBoxToContaminantListArray(lBackListCount - 1) = alMediaTypeContaminantArray(clsMediaTypes.BackGroundMedia, lIndex)
+                cmbBackGroundData.Items.Add(asContaminantNames(alMediaTypeContaminantArray(clsMediaTypes.BackGroundMedia, lIndex)))
 			End If
 		Next lIndex
 		' "(none)" is always present, so SelectedIndex 0 is valid even when no contaminant is
