@@ -144,14 +144,14 @@ Public Class clsMARSSIMSampleDesign
     ReadOnly Property GridTypeName() As String
         Get
             Dim lclsSADAConstants As New clsSADAConstants
-            If mlClass = 2 Then
+            If mlClass = clsSampleDesigns.MARSSIMClassIII Then
                 GridTypeName = "Random"
             End If
-            If mlClass = 0 Or mlClass = 1 Then
-                If mlGridType = 1 Then
+            If mlClass = clsSampleDesigns.MARSSIMClassI Or mlClass = clsSampleDesigns.MARSSIMClassII Then
+                If mlGridType = clsSampleDesigns.SimpleGridStyleSquare Then
                     GridTypeName = "Square Grid"
                 End If
-                If mlGridType = 2 Then
+                If mlGridType = clsSampleDesigns.SimpleGridStyleTriangular Then
                     GridTypeName = "Triangular Grid"
                 End If
             End If
