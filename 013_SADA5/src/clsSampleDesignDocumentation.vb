@@ -971,7 +971,7 @@ L0:
             ' The seed is looked up only for option 2, the seeded random tie breaker. Other
             ' options ignore TieBreakerSeed.
             Select Case aclsSampleDesignParameters.TieBreaker
-                Case 2
+                Case clsSampleDesigns.BreakTieWithRandomSeed
                     lsTemporary = CStr(aclsSampleDesignParameters.TieBreakerSeed)
                 Case Else
                     lsTemporary = ""
@@ -980,13 +980,13 @@ L0:
             ' For example, TieBreaker 2 with a seed of 17 reads "Random (seed=17)", while option 1
             ' reads "Random (no seed)".
             Select Case aclsSampleDesignParameters.TieBreaker
-                Case 4
+                Case clsSampleDesigns.BreakTieWithAdaptiveFill
                     lsTieBreakerFirst = "Maximize Coverage"
-                Case 3
+                Case clsSampleDesigns.BreakTieWithClosestToCenter
                     lsTieBreakerFirst = "Closest to Center"
-                Case 1
+                Case clsSampleDesigns.BreakTieWithRandom
                     lsTieBreakerFirst = "Random (no seed)"
-                Case 2
+                Case clsSampleDesigns.BreakTieWithRandomSeed
                     lsTieBreakerFirst = "Random (seed=" & lsTemporary & ")"
                 Case Else
                     lsTieBreakerFirst = ""
