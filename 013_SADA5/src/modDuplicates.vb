@@ -522,7 +522,7 @@ Module modDuplicates
 						alFinalResolutionOption = 3
 					Else
 						sLastDate = rs.Fields.Item("MaxOfDate").Value
-						sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & CStr(sLastDate) & "# AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(6)) & "] = " & "'1'"
+						sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & sLastDate & "# AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(6)) & "] = " & "'1'"
 					End If
 				End If
 				rs.Close()
@@ -540,7 +540,7 @@ Module modDuplicates
 				End If
 				rs.Close()
 				If alFinalResolutionOption = 3 Then
-					sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & CStr(sLastDate) & "#"
+					sWhereClause = "SELECT * FROM [Selected Data] " & asWhereClause & " AND DuplicateID = " & CStr(alDuplicateID) & " AND [" & aclsDataQueryTools.ColumnNames(aclsDataQueryTools.PrimaryDataColumn(8)) & "] = #" & sLastDate & "#"
 				End If
 			End If
 			
