@@ -15,9 +15,9 @@ Module modDeleteContaminantCodes
     Public Sub DeleteAGriddedExternalModel(ByRef acolStoredModels As SADA5.colSimpleSpatialModelResults, ByRef alChemicalID As Integer, ByRef aclsDataQueryTools As SADA5.clsDataQueryTools, ByRef acolLayerDesigns As SADA5.colLayerDesigns)
         
         'delete the model form the collection
-        acolLayerDesigns.Remove(acolStoredModels.Item(CInt(CStr(alChemicalID))).BasicParameters.LayerName)
+        acolLayerDesigns.Remove(acolStoredModels.Item(alChemicalID).BasicParameters.LayerName)
         'delete the external model from disk and delete the interemediate data from the database
-        acolStoredModels.Item(CInt(CStr(alChemicalID))).DeleteMySelfFromTheDatabase(aclsDataQueryTools.SADAFile)
+        acolStoredModels.Item(alChemicalID).DeleteMySelfFromTheDatabase(aclsDataQueryTools.SADAFile)
         ' This is removed from the collection last, because the two lines above look up this entry
         ' to read its layer name and delete its stored data.
         acolStoredModels.Remove(alChemicalID)
@@ -27,9 +27,9 @@ Module modDeleteContaminantCodes
     Public Sub DeleteAGriddedExternalModel(ByRef acolElevationModels As SADA5.colElevationModels, ByRef alChemicalID As Integer, ByRef aclsDataQueryTools As SADA5.clsDataQueryTools, ByRef acolLayerDesigns As SADA5.colLayerDesigns)
         
         'delete the model form the collection
-        acolLayerDesigns.Remove(acolElevationModels.Item(CInt(CStr(alChemicalID))).BasicParameters.LayerName)
+        acolLayerDesigns.Remove(acolElevationModels.Item(alChemicalID).BasicParameters.LayerName)
         'delete the external model from disk and delete the interemediate data from the database
-        acolElevationModels.Item(CInt(CStr(alChemicalID))).DeleteMySelfFromTheDatabase(aclsDataQueryTools.SADAFile)
+        acolElevationModels.Item(alChemicalID).DeleteMySelfFromTheDatabase(aclsDataQueryTools.SADAFile)
         ' The order matches the stored-model version: the entry is looked up twice before it is
         ' removed.
         acolElevationModels.Remove(alChemicalID)
