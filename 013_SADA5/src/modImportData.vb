@@ -512,7 +512,7 @@ ErrorHandlerEnd:
         Dim lColumnCounter As Integer
         Dim bSampleLocationsOverlap() As Boolean
         Dim clsBoundaries As New clsDataSpatialExtent
-        Dim spidered(,) As Integer
+        Dim lContaminantPointers(,) As Integer
         Dim sImportContaminantNames() As String
         Dim sImportContaminantCASNumbers() As String
         Dim lNonDeletedContaminantCASNumbers() As Integer
@@ -720,14 +720,14 @@ ErrorHandlerEnd:
                                      lPermissiblePrimaryDataFields, _
                                      lNumberOfNewSamples, _
                                      lNonDeletedContaminantPositions, _
-                                     spidered, clsMedia, lSelectedContaminantsGridID, bSuccess)
+                                     lContaminantPointers, clsMedia, lSelectedContaminantsGridID, bSuccess)
         Else
             GoTo ErrorHandler
         End If
 
         If bSuccess Then
             ' Section here is needed to place each data column in the order that it is expected by SADA.
-            Call ConstructSampleDatabase(aclsDataQueryTools.SADAFile, lNumberOfContaminants, lNonDeletedContaminantPositions, spidered, lNumberOfImportcolumnsNames, _
+            Call ConstructSampleDatabase(aclsDataQueryTools.SADAFile, lNumberOfContaminants, lNonDeletedContaminantPositions, lContaminantPointers, lNumberOfImportcolumnsNames, _
                              sImportColumnNames, lPermissiblePrimaryDataFields, dEasting, dNorthing, dDeltaDepth, _
                       dBottomZ, dZMin, dZMax, bMediaPrimaryDataFieldFound, _
                       sImportContaminantNames, sImportContaminantCASNumbers, alNumberOfExistingContaminants + 1, bSuccess)
@@ -1241,7 +1241,7 @@ ErrorHandler:
         Dim lUserChoice As Integer
         Dim lNewContaminantGridIDs() As Integer
         Dim lColumnMatch() As Integer
-        Dim spidered(,) As Integer
+        Dim lContaminantPointers(,) As Integer
         Dim lNonDeletedContaminantMediaTypes() As Integer
         Dim lNonDeletedContaminantCASNumbers() As Integer
         Dim lDetectionFlagOption As Integer
@@ -1645,7 +1645,7 @@ ErrorHandler:
                                      lNewPrimaryDataColumns, _
                                      lNumberOfNewSamples, _
                                      lNonDeletedContaminantPositions, _
-                                     spidered, clsNewMediaData, lSelectedContaminantsGridID, abOk)
+                                     lContaminantPointers, clsNewMediaData, lSelectedContaminantsGridID, abOk)
             If Not abOk Then
                 Exit Sub
             End If
@@ -1660,7 +1660,7 @@ ErrorHandler:
             If abOk Then
                 Call AppendNewDataToSampleDataBase(aclsDataQueryTools.SADAFile, sOldImportColumnNames, sImportColumnNames, lNewToOldColumn, _
                                                    lOldPrimaryDataColumns, lMatchedContaminants, aclsDataQueryTools.ContaminantIsIncluded, _
-                                                   lNonDeletedContaminantPositions, spidered, lNumberOfOldContaminants, lNewNumberOfContaminants, _
+                                                   lNonDeletedContaminantPositions, lContaminantPointers, lNumberOfOldContaminants, lNewNumberOfContaminants, _
                                                    sNewColumnNames, bOk)
                 If Not bOk Then
                     abOk = False
