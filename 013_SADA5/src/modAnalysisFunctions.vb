@@ -352,7 +352,7 @@ errhandler:
 
         On Error Resume Next
         'Find Out what Analysis you are deleting
-        If alSelectedAnalysis = 1 Then
+        If alSelectedAnalysis = clsAnalysisTypeConstants.General Then
         ElseIf alSelectedAnalysis = gntHHRA_ME_ANALYSIS_INDEX Then
 
             adbSADAFile.TableDefs.Delete("Chemical Parameters")
@@ -372,7 +372,7 @@ errhandler:
 
         ' Selected analyses 2 and 3 skip the generic delete. Every other index, including 1, goes
         ' through it.
-        If Not (alSelectedAnalysis = 3 Or alSelectedAnalysis = 2) Then
+        If Not (alSelectedAnalysis = gntCER_ANALYSIS_INDEX Or alSelectedAnalysis = gntHHRA_ME_ANALYSIS_INDEX) Then
             '///////////////////////////////////////////////////////////////////
             DeleteAnalysis = New FSERAv5.DeleteAnalysisClass()
 

@@ -1021,7 +1021,7 @@ PROC_EXIT:
         ' Only the first chemical in alChemicalIDsToUse is used for this lookup. abOk is only ever
         ' set to False here; on success, or for any other analysis, it keeps the value it already
         ' had.
-        If aclsAnalysisTypes.SelectedAnalysis = 3 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
             Call RetrieveEcologicalDecisionGoal(adaoSADAFile, _
                                                 aclsMediaData, _
                                                 asContaminantNames(alChemicalIDsToUse(1)), _

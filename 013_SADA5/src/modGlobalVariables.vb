@@ -860,8 +860,8 @@ Module modGlobalVariables
         gclsAnalysisTypes = New clsAnalysisTypes
         ' Analyses are numbered 1 to Number, and gbAnalysiswasSetup is sized to match, with index
         ' 0 not set here. Only the selected analysis, 1, starts marked as set up.
-        gclsAnalysisTypes.Number = 5
-        gclsAnalysisTypes.SelectedAnalysis = 1
+        gclsAnalysisTypes.Number = clsAnalysisTypeConstants.NumberOfAnalysisTypes
+        gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
         ReDim gbAnalysiswasSetup(5)
         gbAnalysiswasSetup(1) = True
         gbAnalysiswasSetup(2) = False

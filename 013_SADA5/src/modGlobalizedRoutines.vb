@@ -1516,7 +1516,7 @@ EngineeringAnnotationsError:
 
         If ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
-            If gclsAnalysisTypes.SelectedAnalysis = 2 And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) Then
+            If gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) Then
 
             End If
         End If

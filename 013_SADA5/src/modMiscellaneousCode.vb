@@ -702,7 +702,7 @@ Module modMiscellaneousCode
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.SimpleSpatialModelResults.Item(alChemicalId).BasicParameters.LayerName
                 Case 5
                 Case Else
-                    If aclsAnalysisTypes.SelectedAnalysis = 5 Then
+                    If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
                         acolLayerDesigns.CurrentLayerDesignName = aclsMARSSIMSampleDesign.LayerDesignName
                         lbEstablishedLayerDesign = True
                     Else
@@ -824,7 +824,7 @@ Module modMiscellaneousCode
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.SimpleSpatialModelResults.Item(alChemicalId).BasicParameters.LayerName
                 Case 5
                 Case Else
-                    If aclsAnalysisTypes.SelectedAnalysis = 5 Then
+                    If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
                         acolLayerDesigns.CurrentLayerDesignName = aclsMARSSIMSampleDesign.LayerDesignName
                         lbEstablishedLayerDesign = True
                     Else
@@ -1437,7 +1437,7 @@ Module modMiscellaneousCode
         Dim llEndCounter As Integer = UBound(abContaminantMayBeIncluded) - 13
         If abShowOnlyRegisteredContaminants Then
 
-            If alAnalysisType = 1 Then
+            If alAnalysisType = clsAnalysisTypeConstants.General Then
                 For llCounter = 1 To llEndCounter
                     abContaminantIsIncluded(llCounter) = abContaminantMayBeIncluded(llCounter) And Not (abContaminantIsDeleted(llCounter))
                 Next llCounter
