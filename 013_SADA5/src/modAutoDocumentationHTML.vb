@@ -806,7 +806,7 @@ ErrorHandler:
 		' When alPictureContent is 46 the method comes from ChosenSimulationScheme. For every
 		' other value it comes from ChosenInterpolationScheme. Both are decoded by the same code
 		' table below.
-		If alPictureContent = 46 Then
+		If alPictureContent = clsPictureTypes.GeostatisticalSimulationMap Then
 			liInterpolate = aclsGeospatialParameters.ChosenSimulationScheme
 		Else
 			liInterpolate = aclsGeospatialParameters.ChosenInterpolationScheme
@@ -1898,7 +1898,7 @@ ErrorHandler:
 		' is written for picture content 10 or 12 whatever the analysis index is, and for 19 only
 		' when glAnalysisIndexes(ChemicalID) is 2. For example, content 10 with index 1 still gets
 		' the row, and content 19 with index 1 does not.
-		If glPictureContent = 10 Or glPictureContent = 12 Or glPictureContent = 19 And glAnalysisIndexes(ChemicalID) = 2 Then
+		If glPictureContent = clsPictureTypes.RemedialMap Or glPictureContent = clsPictureTypes.CostBenefitPlot Or glPictureContent = clsPictureTypes.ScreenByAnalysis And glAnalysisIndexes(ChemicalID) = 2 Then
 			lsMessage(0) = "Target Risk"
 			lsMessage(1) = gclsRiskParameters.TargetRisk
 			Call HTMLTableAddRow(asFileName, lsMessage, liColNumber)

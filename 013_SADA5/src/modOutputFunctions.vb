@@ -715,9 +715,9 @@ ErrorGoTo:
                             If gcolResultDocuments.Item(CStr(glPictureContent)).MapResult.FinalMapValues(liCount) <> -1.0E+20 Then
                                 ' Picture content 7 writes NA in place of the number. Picture
                                 ' content 10 writes Yes for any nonzero value and No for zero.
-                                If glPictureContent = 7 Then
+                                If glPictureContent = clsPictureTypes.GridMap Then
                                     lsExportedValue = "NA"
-                                ElseIf glPictureContent = 10 Then
+                                ElseIf glPictureContent = clsPictureTypes.RemedialMap Then
                                     If gcolResultDocuments.Item(CStr(glPictureContent)).MapResult.FinalMapValues(liCount) <> 0 Then
                                         lsExportedValue = "Yes"
                                     Else
@@ -776,7 +776,7 @@ ErrorGoTo:
 
         ' Picture content 7 gets the header only, with no null value and no grid values.
         Select Case alPictureContent
-            Case 7
+            Case clsPictureTypes.GridMap
 
 
             Case Else
@@ -844,7 +844,7 @@ ErrorGoTo:
         Next liCount
 
         Select Case alPictureContent
-            Case 7
+            Case clsPictureTypes.GridMap
             Case Else
                 'This next print statement establishes the null value
                 'used in the calculated grid file. A null value is how
