@@ -1690,10 +1690,10 @@ ErrorHandler:
 		
 		' Scale 2 is site scale and scale 1 is block scale. Any other value writes no scale line,
 		' but the block count and volume lines are still written.
-		If gclsRemedialDesign.DecisionFrameworkScale = 2 Then
+		If gclsRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.SiteScale Then
 			lsMessage = "Decision framework is site scale."
 			Call AddLineOfText(asFileName, lsMessage, , , True, True)
-		ElseIf gclsRemedialDesign.DecisionFrameworkScale = 1 Then 
+		ElseIf gclsRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.BlockScale Then 
 			lsMessage = "Decision framework is block scale."
 			Call AddLineOfText(asFileName, lsMessage, , , True, True)
 		End If

@@ -259,11 +259,11 @@ Module modCostFunctions
 
         ' Scale 2 is site scale and 1 is block scale. Any other value builds no curve, and abOk
         ' keeps the value the caller passed in.
-        If cloneRemedialDesign.DecisionFrameworkScale = 2 Then 'Site scale analysis
+        If cloneRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.SiteScale Then 'Site scale analysis
             Call ReturnSiteScaleCurve(aclsRemedialDesign, chemicalIndex, mclsGridDefinition, ColLayers, rawEstimationValues, upperPercentile, lowerPercentile, abIncludedBlocks, varianceArray, abOk, afrmProgressForm, aclsGeospatialParameters, mclsSADAConstants)
         End If
 
-        If cloneRemedialDesign.DecisionFrameworkScale = 1 Then 'Block scale analysis
+        If cloneRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.BlockScale Then 'Block scale analysis
             Call ReturnBlockScaleCurve(rawEstimationValues, upperPercentile, lowerPercentile, abIncludedBlocks, aclsRemedialDesign, mclsGridDefinition, ColLayers, chemicalIndex, afrmProgressForm, abOk)
         End If
 

@@ -472,7 +472,7 @@ Module modGlobalVariables
         gbThreeDimensionalFramework = False
         gclsSelectionState.InitialSetup = Nothing
         glSubChemicalID = Nothing
-        gclsRemedialDesign.DecisionFrameworkScale = 1
+        gclsRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.BlockScale
         QualifiedSample = Nothing
         NumberOfQualifyingSampleNodes = Nothing
         LocalNumberofNonDetects = Nothing
@@ -810,7 +810,7 @@ Module modGlobalVariables
         Dim aform As Form = Nothing
         On Error Resume Next   'In the event a form has not yet been created, but we need to access the object
         gclsRemedialDesign = New clsRemedialDesign
-        gclsRemedialDesign.DecisionFrameworkScale = 1
+        gclsRemedialDesign.DecisionFrameworkScale = clsGeospatialConstants.BlockScale
 
         gclsCrossValidationInformation = New clsCrossValidationInformation
         gclsCrossValidationInformation.ReportCrossValidationResults = True
