@@ -814,32 +814,32 @@ ErrorHandler:
 		
 		' Codes: 1 Nearest Neighbor, 2 Inverse Distance, 3 Ordinary Kriging, 4 Indicator Kriging,
 		' 5 Natural Neighbor. Any other code writes nothing, and the function still returns True.
-		If liInterpolate = 1 Then
+		If liInterpolate = clsGeospatialConstants.NearestNeighbor Then
 			Call AddLineOfText(asFileName, "Interpolation Method : Nearest Neighbor ", , False, True, True)
 		End If
-		If liInterpolate = 5 Then
+		If liInterpolate = clsGeospatialConstants.NaturalNeighbor Then
 			Call AddLineOfText(asFileName, "Interpolation Method : Natural Neighbor ", , False, True, True)
 		End If
-		If liInterpolate = 2 Then
+		If liInterpolate = clsGeospatialConstants.InverseDistance Then
 			Call AddLineOfText(asFileName, "Interpolation Method : Inverse Distance ", , False, True, True)
 		End If
-		If liInterpolate = 3 Then
+		If liInterpolate = clsGeospatialConstants.Ordinarykriging Then
 			Call AddLineOfText(asFileName, "Interpolation Method : Ordinary Kriging ", , False, True, True)
 			' Estimate type applies only to the two kriging codes. Option 1 is Mean and option 2
 			' is Percentile with EstimationPercentile. Any other option writes no estimate line.
-			If aclsGeospatialParameters.EstimationOption = 1 Then
+			If aclsGeospatialParameters.EstimationOption = clsGeospatialConstants.MeanKriging Then
 				Call AddLineOfText(asFileName, "Estimate Type: Mean", , False, True, True)
 			End If
-			If aclsGeospatialParameters.EstimationOption = 2 Then
+			If aclsGeospatialParameters.EstimationOption = clsGeospatialConstants.PercentileKriging Then
 				Call AddLineOfText(asFileName, "Estimate Type: Percentile (" & aclsGeospatialParameters.EstimationPercentile & ")", , False, True, True)
 			End If
 		End If
-		If liInterpolate = 4 Then
+		If liInterpolate = clsGeospatialConstants.IndicatorKriging Then
 			Call AddLineOfText(asFileName, "Interpolation Method : Indicator Kriging", , False, True, True)
-			If aclsGeospatialParameters.EstimationOption = 1 Then
+			If aclsGeospatialParameters.EstimationOption = clsGeospatialConstants.MeanKriging Then
 				Call AddLineOfText(asFileName, "Estimate Type: Mean", , False, True, True)
 			End If
-			If aclsGeospatialParameters.EstimationOption = 2 Then
+			If aclsGeospatialParameters.EstimationOption = clsGeospatialConstants.PercentileKriging Then
 				Call AddLineOfText(asFileName, "Estimate Type: Percentile (" & aclsGeospatialParameters.EstimationPercentile & ")", , False, True, True)
 			End If
 		End If
@@ -919,7 +919,7 @@ ErrorHandler:
 		
 		' The Power row is written only for interpolation code 2, the inverse distance code used
 		' by InterpolationMethod.
-		If gcolGeospatialParameters.Item(CStr(ChemicalID)).ChosenInterpolationScheme = 2 Then
+		If gcolGeospatialParameters.Item(CStr(ChemicalID)).ChosenInterpolationScheme = clsGeospatialConstants.InverseDistance Then
 			lsMessage(0) = "Power"
 			lsMessage(1) = lclsGeospatialParameters.InverseDistancePower
 			Call HTMLTableAddRow(asFileName, lsMessage, 2)

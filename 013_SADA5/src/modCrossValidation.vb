@@ -172,7 +172,7 @@ Module modCrossValidation
                     ' Scheme 5 estimates directly at the sample point through the natural
                     ' neighbour routine. Every other scheme goes through a full contour map run on
                     ' the 1 by 1 grid.
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 5 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
                         ReDim dColumnLocations(1)
                         ReDim dRowLocations(1)
                         ReDim dInterpolatedData(1)

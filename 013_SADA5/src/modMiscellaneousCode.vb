@@ -914,7 +914,7 @@ Module modMiscellaneousCode
 
         IsBasedOnASimpleStoredModelResult = False
         If InterviewRequiresAnInterpolation(aclsSelectionState.interview, alSamplingChoice) Then
-            If aclsSelectionState.GUISelectedInterpolationChoice = 6 Then
+            If aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.UseStoredResult Then
                 IsBasedOnASimpleStoredModelResult = (aclsSelectionState.interview <> 28)
             End If
         End If
