@@ -1145,7 +1145,7 @@ ErrorHandler:
 
     Select Case alDataSubtype
 
-      Case 10
+      Case clsDataSubTypes.StoredModel
         lclsSimpleSpatialModelResult = New clsSimpleSpatialModelResult
         Call lclsSimpleSpatialModelResult.PopulateModelResultWithBasicParametersAndModelValues(adbDatabase, alDataSubtype, aclsGridDefinition, asResultName, acolLayerDesigns, adEstimatedValues, alChemicalID, aclsErrorReportNewCopy, abPleaseCreateLockAndAddTheCurrentLayerDesign, asIAlreadyCreatedLockedAndAddedLayerDesignName)
         If aclsErrorReportNewCopy.ErrorID = 0 Then
@@ -1153,7 +1153,7 @@ ErrorHandler:
         Else
           GoTo ExitSubroutine
         End If
-      Case 5
+      Case clsDataSubTypes.GeospatialSimulation
         lclsSimulationResult = aclsStoredModelResults.SimulationResults.CurrentSimulationResult.CompleteSimulationCopyIncludingDatabaseTables(adbDatabase, asResultName, alChemicalID, acolLayerDesigns, aclsErrorReportNewCopy)
         ' This flag must be set before StoreSimulationResultsInBasicParametersTable receives
         ' BasicParameters.

@@ -172,12 +172,12 @@ ErrorHandlerEnd:
                 ' Only subtype 11 offers the .dem filter. Subtypes not listed leave sFilter
                 ' empty.
                 Select Case alNewDataSubType
-                    Case .USER_HABITAT_ID, 10
+                    Case .USER_HABITAT_ID, .StoredModel
                         sFilter = "SADA Standard Grid Format (*.csv)|*.csv" _
                                   & "|Float Grid (*.hdr)|*.hdr" _
                                   & "|ASCII Grid Format(*.txt)|*.txt"
 
-                    Case 11
+                    Case .Elevation
                         sFilter = "SADA Standard Grid Format (*.csv)|*.csv" _
                                   & "|Float Grid (*.hdr)|*.hdr" _
                                   & "|ASCII Grid Format(*.txt)|*.txt" _

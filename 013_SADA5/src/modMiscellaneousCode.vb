@@ -692,15 +692,15 @@ Module modMiscellaneousCode
         Else
 
             Select Case alDataSubtype
-                Case 11
+                Case clsDataSubTypes.Elevation
                     acolLayerDesigns.CurrentLayerDesignName = lclsSADAConstants.LayerConstants.SurfaceLayerName
                     lbEstablishedLayerDesign = True
-                Case 1, 2, 3
+                Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian
                     lbEstablishedLayerDesign = True
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.UserDefinedModels.Item(modGlobalVariables.ChemicalID).LayerDesignName
-                Case 10
+                Case clsDataSubTypes.StoredModel
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.SimpleSpatialModelResults.Item(alChemicalId).BasicParameters.LayerName
-                Case 5
+                Case clsDataSubTypes.GeospatialSimulation
                 Case Else
                     If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
                         acolLayerDesigns.CurrentLayerDesignName = aclsMARSSIMSampleDesign.LayerDesignName
@@ -814,15 +814,15 @@ Module modMiscellaneousCode
             End If
         Else
             Select Case alDataSubtype
-                Case 11
+                Case clsDataSubTypes.Elevation
                     acolLayerDesigns.CurrentLayerDesignName = lclsSADAConstants.LayerConstants.SurfaceLayerName
                     lbEstablishedLayerDesign = True
-                Case 1, 2, 3
+                Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian
                     lbEstablishedLayerDesign = True
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.UserDefinedModels.Item(modGlobalVariables.ChemicalID).LayerDesignName
-                Case 10
+                Case clsDataSubTypes.StoredModel
                     acolLayerDesigns.CurrentLayerDesignName = aclsStoredModelResult.SimpleSpatialModelResults.Item(alChemicalId).BasicParameters.LayerName
-                Case 5
+                Case clsDataSubTypes.GeospatialSimulation
                 Case Else
                     If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
                         acolLayerDesigns.CurrentLayerDesignName = aclsMARSSIMSampleDesign.LayerDesignName
@@ -886,13 +886,13 @@ Module modMiscellaneousCode
             DetermineCurrentGridDefinition.GridIsStatic = True
         Else
             Select Case alDataSubType
-                Case 3
+                Case clsDataSubTypes.Geobayesian
                     DetermineCurrentGridDefinition = aclsStoredModelResults.UserDefinedModels.Item(alChemicalid).GeobayesianModel.GridDefinition
-                Case 1, 2, 9
+                Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
                     DetermineCurrentGridDefinition = aclsStoredModelResults.UserDefinedModels.Item(alChemicalid).UserDefinedModel.GridDefinition
-                Case 10
+                Case clsDataSubTypes.StoredModel
                     DetermineCurrentGridDefinition = aclsStoredModelResults.SimpleSpatialModelResults.Item(alChemicalid).BasicParameters.GridDefinition
-                Case 11
+                Case clsDataSubTypes.Elevation
                     DetermineCurrentGridDefinition = aclsStoredModelResults.ElevationModels.Item(alChemicalid).BasicParameters.GridDefinition
                 Case Else
                     DetermineCurrentGridDefinition = aclsEditableGridDefinition
