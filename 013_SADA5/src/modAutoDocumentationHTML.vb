@@ -623,7 +623,7 @@ ErrorHandler:
 				Call AddLineOfText(asFileName, "Polygon Name: " & lcolNewPolygonStructure.Name, , True, , , True)
 				' if the style is an elipse then print the center and the radius
 				
-				If lcolNewPolygonStructure.Style = 2 Then
+				If lcolNewPolygonStructure.Style = clsGraphicalConstants.Ellipse Then
 					'  Center of ellipse
 					
 					Call AddLineOfText(asFileName, "Style: Ellipse", , True, , , , True)
@@ -638,7 +638,7 @@ ErrorHandler:
 					Call AddLineOfText(asFileName, "Radius in X Direction: " & lcolNewPolygonStructure.SecondX(1), , True, , , , True)
 					Call AddLineOfText(asFileName, "Radius in Y Direction: " & lcolNewPolygonStructure.SecondY(1), , True, , , , True)
 					
-				ElseIf lcolNewPolygonStructure.Style = 3 Then 'if the style is rectangle, then print the corners
+				ElseIf lcolNewPolygonStructure.Style = clsGraphicalConstants.Rectangle Then 'if the style is rectangle, then print the corners
 					Call AddLineOfText(asFileName, "Style: Rectangle", , True, , , , True)
 					Call AddLineOfText(asFileName, "Format: ( X , Y ) -> ( X , Y )", , True, , , , True)
 					' A rectangle always prints edges 1 to 4 as start point -> end point.
@@ -654,7 +654,7 @@ ErrorHandler:
 						lsMessage(8) = " )"
 						Call AddLineOfText(asFileName, lsMessage(0) & lsMessage(1) & lsMessage(2) & lsMessage(3) & lsMessage(4) & lsMessage(5) & lsMessage(6) & lsMessage(7) & lsMessage(8), , True, , , , True)
 					Next liTempVar
-				ElseIf lcolNewPolygonStructure.Style = 1 Then 
+				ElseIf lcolNewPolygonStructure.Style = clsGraphicalConstants.Polygon Then 
 					Call AddLineOfText(asFileName, "Style: Polygon", , True, , , , True)
 					Call AddLineOfText(asFileName, "Format: ( X , Y ) -> ( X , Y )", , True, , , , True)
 					

@@ -161,7 +161,7 @@ Module modOutputFunctions
                 Select Case lclsPolygonStructure.Style
                     ' Styles 1 and 3 are written as record type 1: a line count, then one segment
                     ' per line as x1,y1,x2,y2.
-                    Case 1, 3
+                    Case clsGraphicalConstants.Polygon, clsGraphicalConstants.Rectangle
                         PrintLine(liTheFileNumber, 1)
                         PrintLine(liTheFileNumber, lclsPolygonStructure.NumberOfLines)
                         With lclsPolygonStructure
@@ -171,7 +171,7 @@ Module modOutputFunctions
                         End With
                     ' Style 2 is written as record type 2 with two opposite corners of the
                     ' ellipse's box (start of the top side, end of the bottom side), one a line.
-                    Case 2
+                    Case clsGraphicalConstants.Ellipse
                         PrintLine(liTheFileNumber, 2)
                         PrintLine(liTheFileNumber, lclsPolygonStructure.FirstX(1) & "," & lclsPolygonStructure.FirstY(1))
                         PrintLine(liTheFileNumber, lclsPolygonStructure.SecondX(2) & "," & lclsPolygonStructure.SecondY(2))

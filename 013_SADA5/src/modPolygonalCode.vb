@@ -248,7 +248,7 @@ Module modPolygonalCode
         ' by this name.
         currentPoly.Name = CStr(lPolygonsCounter) & "/" & acolLines.Key
         currentPoly.TemporaryTag = acolLines.Key
-        currentPoly.Style = 1
+        currentPoly.Style = clsGraphicalConstants.Polygon
 
 
         ' Seeds the first polygon with the first line only.
@@ -293,7 +293,7 @@ Module modPolygonalCode
                                 currentPoly = New clsPolygonStructure
                                 currentPoly.Name = CStr(lPolygonsCounter) & "/" & acolLines.Key
                                 currentPoly.TemporaryTag = acolLines.Key
-                                currentPoly.Style = 1
+                                currentPoly.Style = clsGraphicalConstants.Polygon
                                 If lNumberOflines < acolLines.Count Then
 
 
