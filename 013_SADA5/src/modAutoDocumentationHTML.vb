@@ -121,62 +121,62 @@ ErrorHandler:
 		' the caller.
 		Select Case gclsNewSampleDesignParameters.NewSampleDesignID
 			
-			Case 6 'Judgement Sample
+			Case clsSampleDesigns.JudgementalDesign 'Judgement Sample
 				lsMessage = "Sample Design Type = Judgemental Sampling"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 7 'Simple Random
+			Case clsSampleDesigns.SimpleRandomDesign 'Simple Random
 				lsMessage = "Sample Design Type = Simple Random"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 19 'Simple Grid
+			Case clsSampleDesigns.SimpleGrid 'Simple Grid
 				lsMessage = "Sample Design Type = Simple Grid"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 8 'Simple Unaligned Grid
+			Case clsSampleDesigns.SimpleUnAlignedGrid 'Simple Unaligned Grid
 				lsMessage = "Sample Design Type = Simple Unaligned Grid"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 29 'Standard Grid
+			Case clsSampleDesigns.StandardGridSampleDesign 'Standard Grid
 				lsMessage = "Sample Design Type = Standard Grid"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 30 'Standard Unaligned Grid
+			Case clsSampleDesigns.StandardUnalignedGridSampleDesign 'Standard Unaligned Grid
 				lsMessage = "Sample Design Type = Standard Unaligned Grid"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 9 'Threshold Radial Sampling
+			Case clsSampleDesigns.RadialNested 'Threshold Radial Sampling
 				lsMessage = "Sample Design Type = Threshold Radial"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 12 'Probabilistic Hotspot Search
+			Case clsSampleDesigns.HotSpotSearchCalculateProbability 'Probabilistic Hotspot Search
 				lsMessage = "Sample Design Type = Hot spot search (Probability)"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 18 'Hotspot Search BY hot spot definition
+			Case clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef 'Hotspot Search BY hot spot definition
 				lsMessage = "Sample Design Type = Hot spot search (By Hot Spot Def)"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 11 'Simple Hotspot
+			Case clsSampleDesigns.HotSpotSearchWithUnknownHotSpot 'Simple Hotspot
 				lsMessage = "Sample Design Type = Hot spot search (Unknown Hot Spot)"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 13 '3D-Hot Spot search
+			Case clsSampleDesigns.ThreeDimensionalEllipgrid '3D-Hot Spot search
 				lsMessage = "Sample Design Type = 3D Hot Spot Sampling"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 1 'Checkerboard
+			Case clsSampleDesigns.StoredSampleDesign 'Checkerboard
 				lsMessage = "Sample Design Type = Stored Design"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 5 'Adaptive Fill
+			Case clsSampleDesigns.AdaptiveFill 'Adaptive Fill
 				lsMessage = "Sample Design Type = Adaptive Fill"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 14
+			Case clsSampleDesigns.SimpleEstimateRank
 				lsMessage = "Sample Design Type = High Value"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
 				
-			Case 3 'AOC Grid Nodes
+			Case clsSampleDesigns.AOCBoundaryDesign 'AOC Grid Nodes
 				lsMessage = "Sample Design Type = AOC Boundary Design"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 15 'AOC Boundary
+			Case clsSampleDesigns.SimpleAOCBoundaryDesign 'AOC Boundary
 				lsMessage = "Sample Design Type = AOC Boundary Design"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 21 'Ripleys K
+			Case clsSampleDesigns.RipleysKSampleDesign 'Ripleys K
 				lsMessage = "Sample Design Type = Riply's K"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 22 'Morans I
+			Case clsSampleDesigns.MoransISampleDesign 'Morans I
 				lsMessage = "Sample Design Type = Moran's I"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
-			Case 23 'Gerys C
+			Case clsSampleDesigns.GearysCSampleDesign 'Gerys C
 				lsMessage = "Sample Design Type = Geary's C"
 				Call AddLineOfText(asFileName, lsMessage, , , True, True)
 			Case Else
