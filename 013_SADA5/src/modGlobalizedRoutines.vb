@@ -484,7 +484,7 @@ OpenError:
 
         '''' Default default is now to always start up with sampling media.
         'First media typed
-        For llTempMediaType = 1 To 13
+        For llTempMediaType = 1 To clsMediaTypes.NumberOfMediaTypes
             If gclsDataQueryTools.MediaData.MediaIsAvailable(llTempMediaType) Then
                 gclsDataQueryTools.MediaData.MediaId = llTempMediaType
                 Exit For
@@ -1115,7 +1115,7 @@ handleerror:
         ' yet in use.
         Call gcolGeospatialParameters.Add(CStr(gclsDataQueryTools.NumberOfContaminants + 13), lclsGeospatialParameters)
 
-        For llMediaType = 1 To 13
+        For llMediaType = 1 To clsMediaTypes.NumberOfMediaTypes
 
             gclsDataQueryTools.MediaTypeContaminantArray(llMediaType, gclsDataQueryTools.NumberOfMediaContaminants(llMediaType) + 1) = gclsDataQueryTools.NumberOfContaminants + llMediaType
 
@@ -1123,7 +1123,7 @@ handleerror:
 
         ' Recounts included contaminants per media over real contaminants only; the "All" slot
         ' after them is not counted.
-        For llMediaType = 1 To 13
+        For llMediaType = 1 To clsMediaTypes.NumberOfMediaTypes
 
             gclsDataQueryTools.NumberOfIncludedContaminants(llMediaType) = 0
 
