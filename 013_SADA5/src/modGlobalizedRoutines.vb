@@ -611,7 +611,7 @@ OpenError:
 
         gfrmStepsWindow.LoadProgressBar.Value = 20
 
-        For llIndex = 1 To 13
+        For llIndex = 1 To clsMediaTypes.NumberOfMediaTypes
 
             ' The slot right after each media's last contaminant holds that media's "All" entry.
             ' Example: with 20 contaminants and 3 of them in media 2, slot 4 of media 2 holds 22.
@@ -620,7 +620,7 @@ OpenError:
         Next llIndex
 
         ' Counted over real contaminants only; the "All" slot after them is left out.
-        For llIndex = 1 To 13
+        For llIndex = 1 To clsMediaTypes.NumberOfMediaTypes
 
             gclsDataQueryTools.NumberOfIncludedContaminants(llIndex) = 0
 

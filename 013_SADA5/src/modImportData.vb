@@ -1677,7 +1677,7 @@ ErrorHandler:
 
             ' The 13 media flags are combined, so a media stays available if either the old or
             ' the new data has it.
-            For lCounter = 1 To 13
+            For lCounter = 1 To clsMediaTypes.NumberOfMediaTypes
                 clsNewMediaData.MediaIsAvailable(lCounter) = clsNewMediaData.MediaIsAvailable(lCounter) Or aclsDataQueryTools.MediaData.MediaIsAvailable(lCounter)
             Next
 

@@ -949,7 +949,7 @@ Module modMiscellaneousCode
 
         DetermineMediaFromMediaTypeContaminantArray = 0
 
-        For llCounter = 1 To 13
+        For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
             For llContaminantCounter = 1 To alNumberOfMediaContaminants(llCounter)
                 If alMediaTypeContaminantArray(llCounter, llContaminantCounter) = alChemicalID Then
                     DetermineMediaFromMediaTypeContaminantArray = llCounter
@@ -980,7 +980,7 @@ Module modMiscellaneousCode
         Dim llIndex As Integer = -1
         Dim llFirstAvailableMedia As Integer
         Dim llNumberOfMediaAvailable As Integer = 0
-        For llCounter = 1 To 13
+        For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
             If aclsMediaData.MediaIsAvailable(llCounter) Then
                 llIndex = llIndex + 1
                 llNumberOfMediaAvailable = llNumberOfMediaAvailable + 1
@@ -1005,7 +1005,7 @@ Module modMiscellaneousCode
             If Not aclsSelectionState Is Nothing Then
 
                 If aclsSelectionState.MediaType <> 0 Then
-                    For llCounter = 1 To 13
+                    For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
                         If aclsMediaData.MediaIsAvailable(llCounter) Then
                             llIndex = llIndex + 1
                             ' llIndex counts only available media, so it is the zero-based
@@ -1092,7 +1092,7 @@ Module modMiscellaneousCode
         Dim lclsMediaTypes As clsMediaTypes
         lclsMediaTypes = New clsMediaTypes
 
-        For llCounter = 1 To 13
+        For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
             If aclsMediaData.MediaIsAvailable(llCounter) Then
                 DetermineTheOpeningMediaType = llCounter
                 Exit For
@@ -1123,7 +1123,7 @@ Module modMiscellaneousCode
         If abAllowNone And acmbComboBox.SelectedIndex = 0 Then
             MediaIdFromComboBoxIndex = 0
         Else
-            For llCounter = 1 To 13
+            For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
                 If aclsMediaData.MediaIsAvailable(llCounter) Then
                     llIndex = llIndex + 1
                     If llIndex = acmbComboBox.SelectedIndex + llSkipIndex Then
@@ -1148,8 +1148,8 @@ Module modMiscellaneousCode
 
         MediaIdFromComboBoxIndexWhereResultsAndGeoBayAreRestricted = 0
 
-        For llCounter = 1 To 13
-            If aclsMediaData.MediaIsAvailable(llCounter) And (llCounter <> 10) And (llCounter <> 8) Then
+        For llCounter = 1 To clsMediaTypes.NumberOfMediaTypes
+            If aclsMediaData.MediaIsAvailable(llCounter) And (llCounter <> clsMediaTypes.ResultsGalleryMedia) And (llCounter <> clsMediaTypes.UserDefinedModel) Then
                 llIndex = llIndex + 1
                 If llIndex = acmbComboBox.SelectedIndex + 1 Then
                     MediaIdFromComboBoxIndexWhereResultsAndGeoBayAreRestricted = llCounter
