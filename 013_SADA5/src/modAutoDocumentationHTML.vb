@@ -1703,7 +1703,7 @@ ErrorHandler:
 		Call AddLineOfText(asFileName, lsMessage, , , True, True)
 		' For media id 8 the density, mass and post-concentration lines are left out. The block
 		' count and volume above are written for every media.
-		If gclsDataQueryTools.MediaData.MediaId <> 8 Then
+		If gclsDataQueryTools.MediaData.MediaId <> clsMediaTypes.UserDefinedModel Then
 			lsMessage = "Density = " & gclsRemedialDesign.Density
 			Call AddLineOfText(asFileName, lsMessage, , True)
 			lsMessage = "Mass to Clean = " & gclsRemedialDesign.TotalContaminantedMassToRemove
