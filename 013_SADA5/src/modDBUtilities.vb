@@ -35,10 +35,7 @@ Module modDBUtilities
     ''' O'Brien becomes O''Brien.
     ''' </summary>
     Public Function escapeCharsInStringForDB(ByRef strStringToEscape As String) As String
-        Dim strTem As String
-        strTem = strStringToEscape
-        strTem = Replace(strStringToEscape, "'", "''")
-        escapeCharsInStringForDB = strTem
+        escapeCharsInStringForDB = Replace(strStringToEscape, "'", "''")
     End Function
     ''' <summary>
     ''' Does nothing when the table is missing or already has the field. The default value is set
