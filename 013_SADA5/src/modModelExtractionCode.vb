@@ -175,9 +175,7 @@ NoErrorHandler:
     End Function
 
     Public Function getBlobFieldAsRawByteArray(ByRef fd As DAO.Field) As Byte()
-        Dim bytArray(fd.FieldSize) As Byte
-        bytArray = fd.GetChunk(0, fd.FieldSize)
-        Return bytArray
+        Return fd.GetChunk(0, fd.FieldSize)
     End Function
 
 End Module
