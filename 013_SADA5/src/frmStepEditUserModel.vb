@@ -580,19 +580,19 @@ TryAgain:
     Public Sub RefreshThePicture()
         ' Does nothing while the flag is False, which it is during the two UpdateForm... calls.
         If mbThisFormIsPermittedToRespondToEvents Then
-            Dim llBlah As Integer
+            Dim lPictureContent As Integer
             ' This one value is both the row used in gsLegendKey and the argument to
             ' InitiateMajorMappingFunctions, so the two must stay the same.
-            llBlah = 48
+            lPictureContent = clsPictureTypes.UserDefinedModelPlot
             If gcolInformationSets.PrimaryInformationSet.UserDefinedModel.IsStandardGrid Then
-                gsLegendKey(llBlah, ChemicalID) = gcolInformationSets.PrimaryInformationSet.UserDefinedModel.UserDefinedModel.MyLegendName
+                gsLegendKey(lPictureContent, ChemicalID) = gcolInformationSets.PrimaryInformationSet.UserDefinedModel.UserDefinedModel.MyLegendName
             End If
             ' Both flags are tested separately. If both were set, the probability legend name
             ' assigned here would win because it is written last.
             If gcolInformationSets.PrimaryInformationSet.UserDefinedModel.IsGeobayesian Then
-                gsLegendKey(llBlah, ChemicalID) = gcolInformationSets.PrimaryInformationSet.UserDefinedModel.GeobayesianModel.MyProbabilityLegendName
+                gsLegendKey(lPictureContent, ChemicalID) = gcolInformationSets.PrimaryInformationSet.UserDefinedModel.GeobayesianModel.MyProbabilityLegendName
             End If
-            gfrmTheMainForm.InitiateMajorMappingFunctions(llBlah, Nothing, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+            gfrmTheMainForm.InitiateMajorMappingFunctions(lPictureContent, Nothing, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
             gfrmStepsWindow.SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
         End If
     End Sub
