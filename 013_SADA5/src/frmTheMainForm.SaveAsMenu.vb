@@ -14,7 +14,7 @@ Partial Friend Class frmTheMainForm
 
     Public Sub SaveAsMenu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SaveAsMenu.Click
 
-        Dim ss2, ss3, sss, ssTableName, sCurrentTableName, sSaveas As String
+        Dim sFilter, sSampleTableName, sNewSADAFileName, ssTableName, sCurrentTableName, sSaveas As String
         Dim i As Integer
         Dim bGo As Boolean
 
@@ -53,15 +53,15 @@ Partial Friend Class frmTheMainForm
         ' receive bGo.
         If bGo Then
 
-            ss2 = "SADA File (.sda)|*.sda"
+            sFilter = "SADA File (.sda)|*.sda"
 
             UpdateSADAFile(gclsDataQueryTools.SADAFile, gfrmTheMainForm.StatusBar1, 1)
 
-            BrowseDialogBox(mclsSADAConstants.SaveAsDialogueBox, "*.sda", sSaveas, ss2, bGo, mclsSADAConstants)
+            BrowseDialogBox(mclsSADAConstants.SaveAsDialogueBox, "*.sda", sSaveas, sFilter, bGo, mclsSADAConstants)
 
             If bGo Then
                 'Extract the path and file name only.
-                sss = sSaveas
+                sNewSADAFileName = sSaveas
 
                 ' The folder that is current after browsing is remembered. The drive is its first
                 ' character, so "D:\Projects" gives "D".
@@ -75,15 +75,15 @@ Partial Friend Class frmTheMainForm
             bGo = True
 
             'If there is no dot in the filename then add an SDA extension
-            For i = 1 To Len(sss)
-                If Mid(sss, i, 1) = "." Then
+            For i = 1 To Len(sNewSADAFileName)
+                If Mid(sNewSADAFileName, i, 1) = "." Then
                     bGo = False
                     Exit For
                 End If
             Next
 
             'if there is no extension in the string, then put one in
-            If bGo = True Then sss = sss & ".sda"
+            If bGo = True Then sNewSADAFileName = sNewSADAFileName & ".sda"
             'The next two lines are needed before the save because the program may blow up
             'after this because the FSESRA.INI file may not be where it says is is, see below
 
@@ -95,9 +95,9 @@ Partial Friend Class frmTheMainForm
                 ssTableName = WorkingTable.Name
             End If
             If SampleTable Is Nothing Then
-                ss3 = ""
+                sSampleTableName = ""
             Else
-                ss3 = SampleTable.Name
+                sSampleTableName = SampleTable.Name
             End If
 
             If CurrentTable Is Nothing Then
@@ -121,10 +121,10 @@ Partial Friend Class frmTheMainForm
 
             ' The copy is a snapshot. Work carries on in the interim file, which is reopened
             ' below, so later edits reach the new file only through another save.
-            FileCopy(gsIterimSadaFileName, sss)
+            FileCopy(gsIterimSadaFileName, sNewSADAFileName)
 
             If VB.Err.Number = 0 Then
-                TheSADAFileName = sss
+                TheSADAFileName = sNewSADAFileName
             Else
                 VB.MsgBox(VB.Err.Description, VB.MsgBoxStyle.Exclamation)
             End If
@@ -141,8 +141,8 @@ Partial Friend Class frmTheMainForm
                 ' "TableIndexer" is applied again.
                 WorkingTable.Index = "TableIndexer"
             End If
-            If ss3 <> "" Then
-                SampleTable = gclsDataQueryTools.SADAFile.OpenRecordset(ss3)
+            If sSampleTableName <> "" Then
+                SampleTable = gclsDataQueryTools.SADAFile.OpenRecordset(sSampleTableName)
                 SampleTable.Index = "TableIndexer"
             End If
             If sCurrentTableName <> "" Then
