@@ -87,7 +87,7 @@ Public Class frmStepEcologicalFramework
 
         ' Dose is validated only for analysis type 3 with media 2. Any other case, or a
         ' benchmark-based decision, returns abOk True.
-        If aclsAnalysisTypes.SelectedAnalysis = 3 And aclsMediaData.MediaId = 2 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And aclsMediaData.MediaId = 2 Then
             If optEcoDecisionDoseBased.Checked = True Then
                 ' Checks run in order: empty, then non-numeric, then non-positive. The first
                 ' failure shows a message and returns abOk False. For example, "0" and "-5" fail

@@ -46,7 +46,7 @@ Partial Public Class frmStepEmptyFileExtents
 		Else
 			' With analysis type 5 the design's boundaries are used even when it is not locked,
 			' and the user-boundary flag stays False.
-			If aclsAnalysisTypes.SelectedAnalysis = 5 Then
+			If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
 				aclsSiteBoundaries = aclsMARSSIMSampleDesign.SiteBoundaries
 			Else
 				'Current test for DQO parameters should match the conditions under which setup the site extents
@@ -298,7 +298,7 @@ Partial Public Class frmStepEmptyFileExtents
 			' With no polygon level, summaries show for analysis type 5, or when a locked MARSSIM
 			' design is in use under interview 18 with choice 26 or under interview 24.
 			If aclsCurrentLayerDesign.Layers.CurrentLayer.PolygonLevel Is Nothing Then
-				If alAnalysisType = 5 Then
+				If alAnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
 					SitePolygonsLockedFixedGrid = True
 				Else
 					If aclsCurrentMARSSIMSampleDesign IsNot Nothing Then

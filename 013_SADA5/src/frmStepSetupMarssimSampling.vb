@@ -157,7 +157,7 @@ Public Class frmStepSetupMarssimSampling
         If Not mcolMARSSIMSampleDesigns Is Nothing Then
             For Each lclsMARSSIMSampleDesign In mcolMARSSIMSampleDesigns
                 If lclsMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
-                    If mlSelectedAnalysis <> 5 Or lclsMARSSIMSampleDesign.ChemicalID = mlChemicalID Then
+                    If mlSelectedAnalysis <> clsAnalysisTypeConstants.MARSSIMDataAnalysis Or lclsMARSSIMSampleDesign.ChemicalID = mlChemicalID Then
                         cmbMARSSIMSampleDesignList.Items.Add(lclsMARSSIMSampleDesign.Name)
                     End If
                 End If

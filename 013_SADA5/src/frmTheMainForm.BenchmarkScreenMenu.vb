@@ -368,7 +368,7 @@ Partial Friend Class frmTheMainForm
             ReDim lcolAnalysisMaps(gclsAnalysisTypes.Number)
             ' The selection goes back to 1 before the combo box is refilled, because the deleted
             ' analysis index may no longer exist in the reread table.
-            gclsAnalysisTypes.SelectedAnalysis = 1
+            gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
 		End If
 		
@@ -397,7 +397,7 @@ Partial Friend Class frmTheMainForm
             ReDim lcolAnalysisMaps(gclsAnalysisTypes.Number)
 			' As with the ecological delete, selection returns to the first analysis before the
 			' drop-down is rebuilt.
-			gclsAnalysisTypes.SelectedAnalysis = 1
+			gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
 		End If
 		
@@ -439,7 +439,7 @@ Partial Friend Class frmTheMainForm
             ReDim lcolAnalysisMaps(gclsAnalysisTypes.Number)
 			' The selection is reset before the combo box is refilled and before the title and
 			' axis formats are shifted for the removed custom analysis.
-			gclsAnalysisTypes.SelectedAnalysis = 1
+			gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
 			
 			

@@ -213,13 +213,13 @@ Partial Friend Class frmTheMainForm
 
 
             ' Analyses 1 and 4 leave button 9 disabled, as the loop above already left it.
-            If gclsAnalysisTypes.SelectedAnalysis = 1 Or gclsAnalysisTypes.SelectedAnalysis = 4 Then
+            If gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.General Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.NRCDCGLScreening Then
 
                 ToolBarNate.Buttons(9).Enabled = False
             End If
 
             ' Custom analyses share the button 9 rules of analyses 2 and 3.
-            If gclsAnalysisTypes.SelectedAnalysis = 2 Or gclsAnalysisTypes.SelectedAnalysis = 3 Or gclsAnalysisTypes.CurrentAnalysisIsCustom Then
+            If gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Or gclsAnalysisTypes.CurrentAnalysisIsCustom Then
 
                 If MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) Then
 
@@ -243,7 +243,7 @@ Partial Friend Class frmTheMainForm
             ' And binds tighter than Or. So the MediaId 3 exclusion only applies when
             ' SelectedAnalysis is 3, and analysis 2 passes here for any media. The ChemicalID test
             ' applies to both.
-            If (gclsAnalysisTypes.SelectedAnalysis = 2 Or gclsAnalysisTypes.SelectedAnalysis = 3 _
+            If (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological _
                                                       And Not gclsDataQueryTools.MediaData.MediaId = 3) _
                                                       And ChemicalID > gclsDataQueryTools.NumberOfContaminants Then
 
@@ -265,7 +265,7 @@ Partial Friend Class frmTheMainForm
             ' Same precedence as the block above: MediaId 3 is excluded only for analysis 3. This
             ' branch covers ChemicalID values within NumberOfContaminants, and the block above
             ' covers the values beyond it, so at most one of the two sets button 10.
-            If (gclsAnalysisTypes.SelectedAnalysis = 2 Or gclsAnalysisTypes.SelectedAnalysis = 3 And Not gclsDataQueryTools.MediaData.MediaId = 3) And
+            If (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And Not gclsDataQueryTools.MediaData.MediaId = 3) And
                 ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
                 ToolBarNate.Buttons(10).Enabled = CanvasEventNow And
@@ -273,12 +273,12 @@ Partial Friend Class frmTheMainForm
                     Not gbANullPictureIsPresent And
                     Not gclsDataQueryTools.MediaData.MediaId = 8 And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
-                    Not (gclsAnalysisTypes.SelectedAnalysis = 3 And gclsDataQueryTools.MediaData.MediaId = 3) And
+                    Not (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And gclsDataQueryTools.MediaData.MediaId = 3) And
                     (Not glPictureContent = 14 And Not glPictureContent = 9 And Not glPictureContent = 17 And Not glPictureContent = 5 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 40 And Not glPictureContent = 33 And Not glPictureContent = 32 And Not glPictureContent = 13) Or glPictureContent = 6 And glPictureContent = 8 'toolbar ratio
 
                 mnuShowDailyExposureDose.Enabled = CanvasEventNow And
                     gclsDataQueryTools.MediaData.MediaId = 2 And
-                    gclsAnalysisTypes.SelectedAnalysis = 3 And
+                    gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
                     (Not glPictureContent = 14 And
                     Not glPictureContent = 5 And
@@ -334,8 +334,8 @@ Partial Friend Class frmTheMainForm
 
             ' The human health, ecological and custom menus are shown only for their own analysis
             ' type, so at most one of them is visible at a time.
-            .mnuHumanHealthRisk.Visible = (gclsAnalysisTypes.SelectedAnalysis = 2)
-            .mnuHumanHealthRisk.Enabled = CanvasEventNow And (gclsAnalysisTypes.SelectedAnalysis = 2)
+            .mnuHumanHealthRisk.Visible = (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth)
+            .mnuHumanHealthRisk.Enabled = CanvasEventNow And (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth)
 
             .CalculateRBGsMenu.Enabled = Not gbANullPictureIsPresent And CanvasEventNow And
                 MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And (gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) Or ChemicalID > gclsDataQueryTools.NumberOfContaminants)
@@ -354,10 +354,10 @@ Partial Friend Class frmTheMainForm
 
             .ScenarioParametersMenu.Enabled = MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
                     Not gclsDataQueryTools.MediaData.MediaId = 8 And
-                    gclsAnalysisTypes.SelectedAnalysis = 2
+                    gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
 
             .ToxicologicalParametersMenu.Enabled = Not gclsDataQueryTools.MediaData.MediaId = 8 And
-               gclsAnalysisTypes.SelectedAnalysis = 2
+               gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
 
             ' This is the last of three assignments to ToxicologicalLinkMenu in this method, so it
             ' alone decides the menu's enabled state when a file is open.
@@ -367,19 +367,19 @@ Partial Friend Class frmTheMainForm
                                              gclsDataQueryTools.MediaData.MediaId = 3 Or
                                              gclsDataQueryTools.MediaData.MediaId = 4) And
                                              Not gclsDataQueryTools.MediaData.MediaId = 8 And
-                                             (gclsAnalysisTypes.SelectedAnalysis = 2 Or gclsAnalysisTypes.SelectedAnalysis = 3)
+                                             (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological)
 
 
-            .mnuTargetRisk.Enabled = gclsAnalysisTypes.SelectedAnalysis = 2
+            .mnuTargetRisk.Enabled = gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
 
-            .ToxicologicalLinkMenu.Visible = (gclsAnalysisTypes.SelectedAnalysis = 2)
-            .mnuTargetRisk.Visible = (gclsAnalysisTypes.SelectedAnalysis = 2)
-            .ScenarioParametersMenu.Visible = gclsAnalysisTypes.SelectedAnalysis = 2
-            .ToxicologicalParametersMenu.Visible = (gclsAnalysisTypes.SelectedAnalysis = 2)
-            .mnuEcological.Visible = (gclsAnalysisTypes.SelectedAnalysis = 3)
+            .ToxicologicalLinkMenu.Visible = (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth)
+            .mnuTargetRisk.Visible = (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth)
+            .ScenarioParametersMenu.Visible = gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
+            .ToxicologicalParametersMenu.Visible = (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth)
+            .mnuEcological.Visible = (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological)
 
             .mnuEcological.Enabled = CanvasEventNow And
-                (gclsAnalysisTypes.SelectedAnalysis = 3)
+                (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological)
 
             .mnuViewBenchmarks.Enabled = MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
                 Not gbANullPictureIsPresent And (gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) Or ChemicalID > gclsDataQueryTools.NumberOfContaminants)

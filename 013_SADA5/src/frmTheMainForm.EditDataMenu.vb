@@ -30,13 +30,13 @@ Partial Friend Class frmTheMainForm
         ReDim alMyAnalysisIndexes(gclsDataQueryTools.NumberOfContaminants + 13)
         SetNamesAndCasNumbersForSelectedAnalysis(gclsDataQueryTools.SADAFile, "General Indexes", asDataHeadings, asCASNumbers, abContaminantIsRegistered, alMyAnalysisIndexes, bSelectDataOkay)
 
-        SetupTheEcologicalRiskAssessment(gclsDataQueryTools.SADAFile, asDataHeadings, asCASNumbers, gbContaminantIsRegisteredForCurrentAnalysis, gclsDataQueryTools.MediaType, glAnalysisIndexes, gclsDataQueryTools.NumberOfContaminants, gclsAnalysisTypes, gbAnalysiswasSetup(3), bSelectDataOkay)
+        SetupTheEcologicalRiskAssessment(gclsDataQueryTools.SADAFile, asDataHeadings, asCASNumbers, gbContaminantIsRegisteredForCurrentAnalysis, gclsDataQueryTools.MediaType, glAnalysisIndexes, gclsDataQueryTools.NumberOfContaminants, gclsAnalysisTypes, gbAnalysiswasSetup(clsAnalysisTypeConstants.Ecological), bSelectDataOkay)
         ' Analysis state changes only when the setup dialog reports success. The menu refresh and
         ' report-button check still run either way.
         If bSelectDataOkay = True Then
-            gclsAnalysisTypes.Setup(3) = True
-            gclsAnalysisTypes.SelectedAnalysis = 3
-            gclsSelectionState.AnalysisType = 3
+            gclsAnalysisTypes.Setup(clsAnalysisTypeConstants.Ecological) = True
+            gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological
+            gclsSelectionState.AnalysisType = clsAnalysisTypeConstants.Ecological
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
         End If
         ' Any change in risk set-up that would affect the automatic documentation disables adding
@@ -360,8 +360,8 @@ ErrorHandler: 'if error occured accessing or creating record set then exit funct
         If bSetupOK = True Then
             ' The locked-design reminder is turned off once an analysis uses the design.
             gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign.RemindUserMARSSIMDesignWasLocked = False
-            gclsAnalysisTypes.SelectedAnalysis = (5) ' You jumped to the MARSSIM analysis.
-            gclsSelectionState.AnalysisType = 5
+            gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis ' You jumped to the MARSSIM analysis.
+            gclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)
             MsgBox("The MARSSIM data analysis was successfully setup.")
         End If

@@ -530,7 +530,7 @@ Partial Friend Class frmTheMainForm
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
                     ' For analysis type 3, the benchmark value is replaced by the remediation
                     ' design's single decision goal after the map is built.
-                    If gclsAnalysisTypes.SelectedAnalysis = 3 Then
+                    If gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
                         gdBenchmarkValue = gclsRemedialDesign.TheSingleDecisionGoal  'point value
                     End If
 

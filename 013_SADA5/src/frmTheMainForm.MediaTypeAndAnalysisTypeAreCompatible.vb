@@ -141,7 +141,7 @@ Partial Friend Class frmTheMainForm
 		
 		bMedisTypeAndAnalysisTypeAreCompatible = True
 		
-		If alAnalysisType = 1 Then 'all media are compatible with confirmatory analysis
+		If alAnalysisType = clsAnalysisTypeConstants.General Then 'all media are compatible with confirmatory analysis
 			
 		Else
 			If aclsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
@@ -149,14 +149,14 @@ Partial Friend Class frmTheMainForm
 			End If
 			
 			' Types 2, 3 and 4 are tested after the custom check, so their result replaces it.
-			If alAnalysisType = 2 Then
+			If alAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
 				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = 2 _
 																Or alMediaId = 4 _
 																Or alMediaId = 1 _
 																Or alMediaId = 3)
 			End If
 			
-			If alAnalysisType = 3 Then
+			If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
 				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = 2 _
 																Or alMediaId = 4 _
 																Or alMediaId = 1 _
@@ -164,7 +164,7 @@ Partial Friend Class frmTheMainForm
 			End If
 			
 			
-			If alAnalysisType = 4 Then
+			If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
 				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId <> 8 And alMediaId <> 10)
 			End If
 			

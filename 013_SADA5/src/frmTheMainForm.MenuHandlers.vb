@@ -299,12 +299,12 @@ Partial Friend Class frmTheMainForm
         Dim CASNumbersFieldLocation As Integer
         Dim NewCustomAnalysisName As String
 
-        NamesRecordset = gclsDataQueryTools.SADAFile.OpenRecordset(gclsAnalysisTypes.Name(1) & " Indexes")
+        NamesRecordset = gclsDataQueryTools.SADAFile.OpenRecordset(gclsAnalysisTypes.Name(clsAnalysisTypeConstants.General) & " Indexes")
         ContaminantNamesFieldLocation = FieldLocationGivenFieldName(NamesRecordset, "Assigned Contaminant Names")
         CASNumbersFieldLocation = FieldLocationGivenFieldName(NamesRecordset, "Assigned CasNumbers")
         NamesRecordset.Close()
 
-        Call SetupACustomAnalysis(gclsDataQueryTools, gclsAnalysisTypes.Name(1) & " Indexes", ContaminantNamesFieldLocation, CASNumbersFieldLocation, NewCustomAnalysisName, gbContaminantIsRegisteredForCurrentAnalysis, succeeded)
+        Call SetupACustomAnalysis(gclsDataQueryTools, gclsAnalysisTypes.Name(clsAnalysisTypeConstants.General) & " Indexes", ContaminantNamesFieldLocation, CASNumbersFieldLocation, NewCustomAnalysisName, gbContaminantIsRegisteredForCurrentAnalysis, succeeded)
         If succeeded Then
             Call SetupTheCodeAfterAnAnalysisHasBeenAdded()
             FillInTheAnalysisTypeComboBox(gclsAnalysisTypes, gclsDataQueryTools.MediaData, gclsSelectionState)

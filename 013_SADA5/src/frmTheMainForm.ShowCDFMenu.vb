@@ -58,7 +58,7 @@ Public Sub mnuRematchThisContaminant_Click(ByVal eventSender As System.Object, B
 				
 				gbContaminantIsRegisteredForCurrentAnalysis(ReBuildThematicMap) = True
 				
-				MediaType = Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsAnalysisTypes.SelectedAnalysis = 5)
+				MediaType = Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis)
 				
 				' A contaminant is included only when it is registered for the current analysis
 				' and also allowed by ContaminantMayBeIncluded. Both flags must be True.
@@ -299,7 +299,7 @@ Public Sub mnusetPhysicalParameters_Click(ByVal eventSender As System.Object, By
 		Dim CASNumbersFieldLocation As Integer
 		Dim response As Integer
 		
-		NamesRecordset = gclsDataQueryTools.SADAFile.OpenRecordset(gclsAnalysisTypes.Name(1) & " Indexes")
+		NamesRecordset = gclsDataQueryTools.SADAFile.OpenRecordset(gclsAnalysisTypes.Name(clsAnalysisTypeConstants.General) & " Indexes")
 		
 		ContaminantNamesFieldLocation = FieldLocationGivenFieldName(NamesRecordset, "Assigned Contaminant Names")
 		
@@ -318,7 +318,7 @@ Public Sub mnusetPhysicalParameters_Click(ByVal eventSender As System.Object, By
 			' example, a stored 3 is sent as 2.
 			ResetCustomAnalysis _
 					(gclsDataQueryTools.SADAFile, _
-					gclsAnalysisTypes.Name(1) & " Indexes", _
+					gclsAnalysisTypes.Name(clsAnalysisTypeConstants.General) & " Indexes", _
 					ContaminantNamesFieldLocation, _
 					CASNumbersFieldLocation, _
 					gclsAnalysisTypes.Name(gclsAnalysisTypes.SelectedAnalysis), _

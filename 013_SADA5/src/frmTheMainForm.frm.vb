@@ -213,7 +213,7 @@ Partial Friend Class frmTheMainForm
         asInterviewStrings(6) = "Draw block design"
         asInterviewStrings(7) = "Interpolate my data"
         '   These interview strings differ under different analyses
-        If aclsAnalysisType.SelectedAnalysis = 4 Then
+        If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.NRCDCGLScreening Then
             asInterviewStrings(9) = "Probability of exceeding DCGL map"
             asInterviewStrings(12) = "Define elevated area map"
             asInterviewStrings(17) = "Cost vs DCGL"
@@ -307,13 +307,13 @@ Partial Friend Class frmTheMainForm
             ' from whatever array the caller passed in.
             Case Else
                 If aclsSelectionState.Analyte > 0 Then '   A chemical has been selected
-                    If aclsAnalysisType.SelectedAnalysis = 5 Then   '   MARSSIM
+                    If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then   '   MARSSIM
                         ' Analysis 5 offers only step 24, whatever the data type.
                         lNumberOfInterviews = 1
                         ReDim alComboBoxIndexToInterviewTypeArray(lNumberOfInterviews)
                         alComboBoxIndexToInterviewTypeArray(1) = 24
                     End If
-                    If aclsAnalysisType.SelectedAnalysis = 1 Then
+                    If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.General Then
                         If alDataType = 2 Then
                             lNumberOfInterviews = 2
                             ReDim alComboBoxIndexToInterviewTypeArray(lNumberOfInterviews)
@@ -391,7 +391,7 @@ Partial Friend Class frmTheMainForm
                             End Select
                         End If
                     End If          '   End of "If aclsAnalysisType.SelectedAnalysis = 1 Then"
-                    If aclsAnalysisType.SelectedAnalysis = 2 Then
+                    If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
                         If alDataType = 2 Then
                             lNumberOfInterviews = 6
                             ReDim alComboBoxIndexToInterviewTypeArray(lNumberOfInterviews)
@@ -424,7 +424,7 @@ Partial Friend Class frmTheMainForm
                             Call InterviewStepsForGriddedDAtaUnderNonGeneralAnalysis(alComboBoxIndexToInterviewTypeArray, alDataSubType, lNumberOfInterviews, clsConstants)
                         End If
                     End If
-                    If aclsAnalysisType.SelectedAnalysis = 3 Then
+                    If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
                         If alDataType = 2 Then
                             lNumberOfInterviews = 2
                             ReDim alComboBoxIndexToInterviewTypeArray(lNumberOfInterviews)
@@ -455,7 +455,7 @@ Partial Friend Class frmTheMainForm
                             Call InterviewStepsForGriddedDAtaUnderNonGeneralAnalysis(alComboBoxIndexToInterviewTypeArray, alDataSubType, lNumberOfInterviews, clsConstants)
                         End If
                     End If
-                    If aclsAnalysisType.SelectedAnalysis = 4 Then
+                    If aclsAnalysisType.SelectedAnalysis = clsAnalysisTypeConstants.NRCDCGLScreening Then
                         If alDataType = 2 Then
                             lNumberOfInterviews = 2
                             ReDim alComboBoxIndexToInterviewTypeArray(lNumberOfInterviews)
@@ -667,11 +667,11 @@ Partial Friend Class frmTheMainForm
         ' analysis 6 with content 12 gives True, while analysis 5 with the same content gives
         ' False.
         AChangeInCustomAnalysisWouldAffectAutoDocumentation = abAnalysisBasedDecisionAnalysis And _
-             Not alSelectedAnalysis = 1 And _
-             Not alSelectedAnalysis = 2 And _
-             Not alSelectedAnalysis = 3 And _
-             Not alSelectedAnalysis = 4 And _
-             Not alSelectedAnalysis = 5 And _
+             Not alSelectedAnalysis = clsAnalysisTypeConstants.General And _
+             Not alSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth And _
+             Not alSelectedAnalysis = clsAnalysisTypeConstants.Ecological And _
+             Not alSelectedAnalysis = clsAnalysisTypeConstants.NRCDCGLScreening And _
+             Not alSelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis And _
              (alPictureContent = 19 Or _
              alPictureContent = 10 Or _
              alPictureContent = 12 Or _
@@ -701,7 +701,7 @@ Partial Friend Class frmTheMainForm
         AChangeInRiskWouldAffectAutoDocumentation = alPictureContent = 18 Or _
                                                 alPictureContent = 19 Or _
                                                 alPictureContent = 17 Or _
-                                                abAnalysisBasedDecisionAnalysis And alSelectedAnalysis = 2 And _
+                                                abAnalysisBasedDecisionAnalysis And alSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth And _
                 (alPictureContent = 12 Or _
                  alPictureContent = 9 Or _
                  alPictureContent = 13 Or _
