@@ -362,7 +362,7 @@ Partial Public Class frmStepCorrelationModeling
 
 		' The media type on this step's own selection state is fixed at load, whatever was stored
 		' in it before.
-		mclsCorrelationModelingSpecificSelectionState.MediaType = 2
+		mclsCorrelationModelingSpecificSelectionState.MediaType = clsMediaTypes.Soil
 
 		SetHelpContextIDForEveryObjectOnAForm(Me, mclHelpContextID)
     End Sub

@@ -461,7 +461,7 @@ Public Class frmStepDataEntry
             ' Lognormal is also blocked for media id 8 and for chemical IDs above the number of
             ' contaminants.
             .chkAssumeLogNormal.Enabled = bEnterComponentOfFormIsEnabled And _
-                    Not (aclsDataQueryTools.MediaData.MediaId = 8) And _
+                    Not (aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel) And _
                     alChemicalID <= aclsDataQueryTools.NumberOfContaminants
 
         End With

@@ -56,7 +56,7 @@ Public Class frmStepEcologicalFramework
         With Me
             ' The whole group is enabled only when no canvas event is in progress, the contaminant
             ' is registered for ecology and the media id is 2.
-            .fEcoDecisionFrame.Enabled = abNoCanvasEventInProgress And abContaminantIsRegisteredForEcology And alMediaId = 2
+            .fEcoDecisionFrame.Enabled = abNoCanvasEventInProgress And abContaminantIsRegisteredForEcology And alMediaId = clsMediaTypes.Soil
             .optEcoDecisionBenchmarkBased.Enabled = .fEcoDecisionFrame.Enabled
             .optEcoDecisionDoseBased.Enabled = .fEcoDecisionFrame.Enabled
             .txtDoseCriteria.Enabled = .fEcoDecisionFrame.Enabled
@@ -87,7 +87,7 @@ Public Class frmStepEcologicalFramework
 
         ' Dose is validated only for analysis type 3 with media 2. Any other case, or a
         ' benchmark-based decision, returns abOk True.
-        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And aclsMediaData.MediaId = 2 Then
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And aclsMediaData.MediaId = clsMediaTypes.Soil Then
             If optEcoDecisionDoseBased.Checked = True Then
                 ' Checks run in order: empty, then non-numeric, then non-positive. The first
                 ' failure shows a message and returns abOk False. For example, "0" and "-5" fail

@@ -51,7 +51,7 @@ Partial Public Class frmStepEmptyFileExtents
 			Else
 				'Current test for DQO parameters should match the conditions under which setup the site extents
 				'information is not needed.
-				If aclsMediaData.MediaId = 10 Then
+				If aclsMediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
 					aclsSiteBoundaries = aclsResult.DataExtent
 				Else
 					aclsSiteBoundaries = aclsUserDefinedSiteBoundaries
@@ -294,7 +294,7 @@ Partial Public Class frmStepEmptyFileExtents
 		SitePolygonsLockedFixedGrid = False
 
 		' Media 10 never shows polygon summaries.
-		If Not alMediaId = 10 Then
+		If Not alMediaId = clsMediaTypes.ResultsGalleryMedia Then
 			' With no polygon level, summaries show for analysis type 5, or when a locked MARSSIM
 			' design is in use under interview 18 with choice 26 or under interview 24.
 			If aclsCurrentLayerDesign.Layers.CurrentLayer.PolygonLevel Is Nothing Then

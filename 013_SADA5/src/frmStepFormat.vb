@@ -52,7 +52,7 @@ Public Class frmStepFormat
             ' content number as a string otherwise. gcolTitleFormats and gcolAxisFormats must both
             ' hold an entry under this key. The same choice is repeated in cmdEditFont_Click,
             ' SetupTheFormatForm and AFormatOptionWasSelected.
-            If gclsDataQueryTools.MediaData.MediaId = 10 Then
+            If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
                 sPict = gclsResult.Name
             Else
                 sPict = CStr(glPictureContent)
@@ -177,7 +177,7 @@ Public Class frmStepFormat
         Dim clsAxisFormats As clsAxisFormats
         Dim sPict As String
 
-        If gclsDataQueryTools.MediaData.MediaId = 10 Then
+        If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
             sPict = gclsResult.Name
         Else
             sPict = CStr(glPictureContent)
@@ -332,7 +332,7 @@ L0:
             Next lLoopIndex
         End With
 
-        If gclsDataQueryTools.MediaData.MediaId = 10 Then
+        If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
             sPict = gclsResult.Name
         Else
             sPict = CStr(glPictureContent)
@@ -482,7 +482,7 @@ L0:
         Dim bOk As Boolean
         Dim sPict As String
         'if the item alNewFormatSelection is cancelled then we need to reset the form
-        If gclsDataQueryTools.MediaData.MediaId = 10 Then
+        If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
             sPict = gclsResult.Name
         Else
             sPict = CStr(glPictureContent)

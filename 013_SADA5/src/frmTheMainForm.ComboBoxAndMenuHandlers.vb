@@ -289,7 +289,7 @@ Partial Friend Class frmTheMainForm
                 Next i
             Else
                 'Creates the labels array and queries the database for label data
-                If gclsDataQueryTools.MediaData.MediaId = 10 Then
+                If gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Then
                     ' For media id 10 the labels are blanked and the database is not queried.
                     ReDim gcolInformationSets.PrimaryInformationSet.StandardSampledData.Label(gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData)
                 Else

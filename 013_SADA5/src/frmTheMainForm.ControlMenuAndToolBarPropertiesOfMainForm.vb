@@ -141,11 +141,11 @@ Partial Friend Class frmTheMainForm
 
             .ToolBarNate.Buttons(8).Enabled = (ChemicalID > 0 And CanvasEventNow) And
                 Not gbANullPictureIsPresent And UserHasSelectedAMedia And
-                Not gclsDataQueryTools.MediaData.MediaId = 10
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia
 
             ' Picture content 13 is allowed explicitly because it makes UserHasSelectedAMedia
             ' False.
-            .ToolBarNate.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = 13) And Not gclsDataQueryTools.MediaData.MediaId = 10)
+            .ToolBarNate.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = 13) And Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia)
 
             .ToolBarNate.Buttons(5).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
@@ -244,7 +244,7 @@ Partial Friend Class frmTheMainForm
             ' SelectedAnalysis is 3, and analysis 2 passes here for any media. The ChemicalID test
             ' applies to both.
             If (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological _
-                                                      And Not gclsDataQueryTools.MediaData.MediaId = 3) _
+                                                      And Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.GroundWater) _
                                                       And ChemicalID > gclsDataQueryTools.NumberOfContaminants Then
 
                 MediaHasRegisteredContaminants = False
@@ -265,19 +265,19 @@ Partial Friend Class frmTheMainForm
             ' Same precedence as the block above: MediaId 3 is excluded only for analysis 3. This
             ' branch covers ChemicalID values within NumberOfContaminants, and the block above
             ' covers the values beyond it, so at most one of the two sets button 10.
-            If (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And Not gclsDataQueryTools.MediaData.MediaId = 3) And
+            If (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.GroundWater) And
                 ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
                 ToolBarNate.Buttons(10).Enabled = CanvasEventNow And
                     MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
                     Not gbANullPictureIsPresent And
-                    Not gclsDataQueryTools.MediaData.MediaId = 8 And
+                    Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
-                    Not (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And gclsDataQueryTools.MediaData.MediaId = 3) And
+                    Not (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.GroundWater) And
                     (Not glPictureContent = 14 And Not glPictureContent = 9 And Not glPictureContent = 17 And Not glPictureContent = 5 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 40 And Not glPictureContent = 33 And Not glPictureContent = 32 And Not glPictureContent = 13) Or glPictureContent = 6 And glPictureContent = 8 'toolbar ratio
 
                 mnuShowDailyExposureDose.Enabled = CanvasEventNow And
-                    gclsDataQueryTools.MediaData.MediaId = 2 And
+                    gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.Soil And
                     gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
                     (Not glPictureContent = 14 And
@@ -353,20 +353,20 @@ Partial Friend Class frmTheMainForm
             .ToxicologicalLinkMenu.Enabled = False
 
             .ScenarioParametersMenu.Enabled = MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
-                    Not gclsDataQueryTools.MediaData.MediaId = 8 And
+                    Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
                     gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
 
-            .ToxicologicalParametersMenu.Enabled = Not gclsDataQueryTools.MediaData.MediaId = 8 And
+            .ToxicologicalParametersMenu.Enabled = Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
                gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth
 
             ' This is the last of three assignments to ToxicologicalLinkMenu in this method, so it
             ' alone decides the menu's enabled state when a file is open.
             .ToxicologicalLinkMenu.Enabled = MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And
-                                             (gclsDataQueryTools.MediaData.MediaId = 2 Or
-                                             gclsDataQueryTools.MediaData.MediaId = 1 Or
-                                             gclsDataQueryTools.MediaData.MediaId = 3 Or
-                                             gclsDataQueryTools.MediaData.MediaId = 4) And
-                                             Not gclsDataQueryTools.MediaData.MediaId = 8 And
+                                             (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.Soil Or
+                                             gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.SurfaceWater Or
+                                             gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.GroundWater Or
+                                             gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.Sediment) And
+                                             Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
                                              (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological)
 
 
@@ -426,12 +426,12 @@ Partial Friend Class frmTheMainForm
             .mnuViewCustomValues.Enabled = CanvasEventNow And
                 Not gbANullPictureIsPresent And
                 (ChemicalID > gclsDataQueryTools.NumberOfContaminants Or gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID)) And
-                Not gclsDataQueryTools.MediaData.MediaId = 8
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel
 
             .mnuRematchThisContaminant.Enabled = CanvasEventNow And
-                Not gclsDataQueryTools.MediaData.MediaId = 10 And
-                Not gclsDataQueryTools.MediaData.MediaId = 8 And
-                Not gclsDataQueryTools.MediaData.MediaId = 8
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia And
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel
 
             ' This mirrors button 9, so it also depends on that button being set earlier in the
             ' method.
@@ -456,7 +456,7 @@ Partial Friend Class frmTheMainForm
             'There is not a media id it it and the picture is not the null picture
             .mnuUnivariateStatistics.Enabled = ChemicalID > 0 And CanvasEventNow And
                 Not gbANullPictureIsPresent And
-                Not gclsDataQueryTools.MediaData.MediaId = 10 And
+                Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia And
                 UserHasSelectedAMedia
 
 
@@ -467,12 +467,12 @@ Partial Friend Class frmTheMainForm
 
             .mnuSignTest.Enabled = CanvasEventNow And
                 Not gbANullPictureIsPresent And
-                Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsDataQueryTools.MediaData.MediaId = 8) And
+                Not (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel) And
                 UserHasSelectedAMedia
 
             .mnuWilcoxonRankSumTest.Enabled = CanvasEventNow And
                 Not gbANullPictureIsPresent And
-                Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsDataQueryTools.MediaData.MediaId = 8) And
+                Not (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel) And
                 UserHasSelectedAMedia
 
 
@@ -483,7 +483,7 @@ Partial Friend Class frmTheMainForm
             ' ChemicalID values up to NumberOfContaminants always pass the last test. Values above
             ' it are blocked only when picture content is 1.
             .ShowHistogramMenu.Enabled = ChemicalID > 0 And Not gbANullPictureIsPresent And
-                                         Not gclsDataQueryTools.MediaData.MediaId = 10 And
+                                         Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia And
                                          (UserHasSelectedAMedia And
                                          (ChemicalID <= gclsDataQueryTools.NumberOfContaminants Or
                                          (ChemicalID >= gclsDataQueryTools.NumberOfContaminants And Not glPictureContent = 1)))
@@ -534,7 +534,7 @@ Partial Friend Class frmTheMainForm
 
             .mnuSearchLabels.Visible = True
             .mnuSearchLabels.Enabled = ChemicalID > 0 And CanvasEventNow And
-                Not (gclsDataQueryTools.MediaData.MediaId = 8 Or gclsDataQueryTools.MediaData.MediaId = 10) And
+                Not (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia) And
                 Not (IsALineGraph(glPictureContent) Or gbViewThreeDimensional)
 
             ' ChemicalID 0 is handled in its own branch. And does not short-circuit, so this If is
@@ -569,8 +569,8 @@ Partial Friend Class frmTheMainForm
 
             .LabelCombo.Enabled = CanvasEventNow And
                 ChemicalID > 0 And Not (glPictureContent = 34 _
-                                   Or gclsDataQueryTools.MediaData.MediaId = 8 _
-                                   Or gclsDataQueryTools.MediaData.MediaId = 10) And
+                                   Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel _
+                                   Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia) And
                 Not (IsALineGraph(glPictureContent) Or gbViewThreeDimensional)
 
             ' Picture content 34 shows the rose layer list. It also disables buttons 12 to 16, the

@@ -145,27 +145,27 @@ Partial Friend Class frmTheMainForm
 			
 		Else
 			If aclsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
-				bMedisTypeAndAnalysisTypeAreCompatible = (alMediaId <> 8 And alMediaId <> 10)
+				bMedisTypeAndAnalysisTypeAreCompatible = (alMediaId <> clsMediaTypes.UserDefinedModel And alMediaId <> clsMediaTypes.ResultsGalleryMedia)
 			End If
 			
 			' Types 2, 3 and 4 are tested after the custom check, so their result replaces it.
 			If alAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
-				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = 2 _
-																Or alMediaId = 4 _
-																Or alMediaId = 1 _
-																Or alMediaId = 3)
+				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = clsMediaTypes.Soil _
+																Or alMediaId = clsMediaTypes.Sediment _
+																Or alMediaId = clsMediaTypes.SurfaceWater _
+																Or alMediaId = clsMediaTypes.GroundWater)
 			End If
 			
 			If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
-				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = 2 _
-																Or alMediaId = 4 _
-																Or alMediaId = 1 _
-																Or alMediaId = 5)
+				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId = clsMediaTypes.Soil _
+																Or alMediaId = clsMediaTypes.Sediment _
+																Or alMediaId = clsMediaTypes.SurfaceWater _
+																Or alMediaId = clsMediaTypes.Biota)
 			End If
 			
 			
 			If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
-				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId <> 8 And alMediaId <> 10)
+				[bMedisTypeAndAnalysisTypeAreCompatible] = (alMediaId <> clsMediaTypes.UserDefinedModel And alMediaId <> clsMediaTypes.ResultsGalleryMedia)
 			End If
 			
 			aclsMediaTypes = Nothing

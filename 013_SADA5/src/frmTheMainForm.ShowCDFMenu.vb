@@ -58,7 +58,7 @@ Public Sub mnuRematchThisContaminant_Click(ByVal eventSender As System.Object, B
 				
 				gbContaminantIsRegisteredForCurrentAnalysis(ReBuildThematicMap) = True
 				
-				MediaType = Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis)
+				MediaType = Not (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis)
 				
 				' A contaminant is included only when it is registered for the current analysis
 				' and also allowed by ContaminantMayBeIncluded. Both flags must be True.

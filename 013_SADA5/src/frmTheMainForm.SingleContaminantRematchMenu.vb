@@ -267,7 +267,7 @@ Partial Friend Class frmTheMainForm
                     Next
                 End If
                 lTheEcologicalIndexDynaset.Close()
-                lbIncludeFlag = Not (gclsDataQueryTools.MediaData.MediaId = 10 Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis)
+                lbIncludeFlag = Not (gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia Or gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis)
                 ' After the rematch, the chosen contaminant is included only if it is now
                 ' registered and is also allowed to be included.
                 gclsDataQueryTools.ContaminantIsIncluded(lTheTableIndexerInTheSampleDesignView) = gbContaminantIsRegisteredForCurrentAnalysis(lTheTableIndexerInTheSampleDesignView) And gclsDataQueryTools.ContaminantMayBeIncluded(lTheTableIndexerInTheSampleDesignView)
