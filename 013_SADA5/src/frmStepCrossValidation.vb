@@ -47,7 +47,7 @@ Partial Public Class frmStepCrossValidation
         ' Nothing runs while the initial setup is in progress.
         If Not gclsSelectionState.InitialSetup Then
 
-            lObtainPictureContent = 36
+            lObtainPictureContent = clsPictureTypes.CrossValidationMap
 
             Call gfrmTheMainForm.InitiateMajorMappingFunctions(lObtainPictureContent, lclsErrorReport, _
                                                         gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)

@@ -563,7 +563,7 @@ Public Class frmStepDataEntry
                 gclsPictureProperties.ShowDataPlotWithLogValues = (chkShowLogValues.CheckState = 1)
                 ' The map is only redrawn when picture content is 1. In every other case only the
                 ' stored setting changes.
-                If glPictureContent = 1 Then
+                If glPictureContent = clsPictureTypes.DataPlot Then
                     gfrmTheMainForm.InitiateMajorMappingFunctions(1, clsErrReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
                     gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And Not gfrmTheMainForm.AChangeInAssumeLogNormalWouldAffectAutoDocumentation(glPictureContent)
                     gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()

@@ -68,7 +68,7 @@ Partial Public Class frmStepEmptyFileExtents
                 ' Picture content 52 takes its coordinates and include flags from the smoothed
                 ' data set. Every other view uses the primary information set.
                 Select Case glPictureContent
-                    Case 52
+                    Case clsPictureTypes.SmoothedDataPlot
                         Call ConfigureSpatialInclusions(glPictureContent, gclsSmoothedDataSet.StandardSampledData.Easting, gclsSmoothedDataSet.StandardSampledData.Northing, gclsSmoothedDataSet.StandardSampledData.Depth, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters(ChemicalID).GridDefinition, gcolResultDocuments(glPictureContent).MapResult.IncludeBlock, gclsSmoothedDataSet.StandardSampledData.Include, gcolResultDocuments(glPictureContent).MapResult.IncludePoint, lclsErrorWasTrapped, gclsDataQueryTools.MediaData, gclsNewSampleDesignParameters.NewSampleDesignID, True)
                     Case Else
                         Call ConfigureSpatialInclusions(glPictureContent, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Depth, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters(ChemicalID).GridDefinition, gcolResultDocuments(glPictureContent).MapResult.IncludeBlock, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Include, gcolResultDocuments(glPictureContent).MapResult.IncludePoint, lclsErrorWasTrapped, gclsDataQueryTools.MediaData, gclsNewSampleDesignParameters.NewSampleDesignID, True)

@@ -56,7 +56,7 @@ Partial Public Class frmStepEmptyFileExtents
             .cmdApplyExtents.Enabled = bFrameIsEnabled
             ' This ignores bFrameIsEnabled, so Snap stays usable during a canvas event. It is
             ' disabled only when the picture content is 42 and the current design is locked.
-            .cmdSnap.Enabled = Not ((alPictureContent = 42) AndAlso Not (aclsCurrentMARSSIMSampleDesign Is Nothing) AndAlso (aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked))
+            .cmdSnap.Enabled = Not ((alPictureContent = clsPictureTypes.MARSSIMDataComboPlot) AndAlso Not (aclsCurrentMARSSIMSampleDesign Is Nothing) AndAlso (aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked))
 
             ' The delete button is shown, not just enabled, and only while polygon editing is on,
             ' a polygon is being edited and VertexId is above zero.

@@ -85,7 +85,7 @@ Public Class frmStepFormat
 
         With Me
             ' The cost plot options are shown only for picture content 12 or 40.
-            .grpCostPictureFormat.Visible = alPictureContent = 12 Or alPictureContent = 40
+            .grpCostPictureFormat.Visible = alPictureContent = clsPictureTypes.CostBenefitPlot Or alPictureContent = clsPictureTypes.SoftCostBenefitMap
             .FormatFrame.Left = 0
             .FormatFrame.Top = 0
             sngControlSpacer = 0 'based on the former formpicture step form (now called formatpicturestep1) - 5
@@ -100,27 +100,27 @@ Public Class frmStepFormat
             .optMainTitle.Visible = True
             sngCurrentTop = .optMainTitle.Top + .optMainTitle.Height + sngControlSpacer
             ' For picture content 34 only the title and legend options are left in the list.
-            .optHorizontalTitle.Visible = alPictureContent <> 34
+            .optHorizontalTitle.Visible = alPictureContent <> clsPictureTypes.RoseVariographyDiagram
             If .optHorizontalTitle.Visible = True Then
                 .optHorizontalTitle.Top = sngCurrentTop
                 sngCurrentTop = sngCurrentTop + .optHorizontalTitle.Height + sngControlSpacer
             End If
-            .optVerticalTitle.Visible = alPictureContent <> 34
+            .optVerticalTitle.Visible = alPictureContent <> clsPictureTypes.RoseVariographyDiagram
             If .optVerticalTitle.Visible = True Then
                 .optVerticalTitle.Top = sngCurrentTop
                 sngCurrentTop = sngCurrentTop + .optVerticalTitle.Height + sngControlSpacer
             End If
-            .optHorizontalAxis.Visible = alPictureContent <> 34
+            .optHorizontalAxis.Visible = alPictureContent <> clsPictureTypes.RoseVariographyDiagram
             If .optHorizontalAxis.Visible = True Then
                 .optHorizontalAxis.Top = sngCurrentTop
                 sngCurrentTop = sngCurrentTop + .optHorizontalTitle.Height + sngControlSpacer
             End If
-            .optVerticalAxis.Visible = alPictureContent <> 34
+            .optVerticalAxis.Visible = alPictureContent <> clsPictureTypes.RoseVariographyDiagram
             If .optVerticalAxis.Visible = True Then
                 .optVerticalAxis.Top = sngCurrentTop
                 sngCurrentTop = sngCurrentTop + .optVerticalAxis.Height + sngControlSpacer
             End If
-            .optLegend.Visible = alPictureContent <> 43 And alPictureContent <> 44
+            .optLegend.Visible = alPictureContent <> clsPictureTypes.CDFPictureForData And alPictureContent <> clsPictureTypes.CDFPictureForModeledValues
             If .optLegend.Visible = True Then
                 .optLegend.Top = sngCurrentTop
             End If

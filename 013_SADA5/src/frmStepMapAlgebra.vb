@@ -599,7 +599,7 @@ Public Class frmStepMapAlgebra
         Dim clsErrorReport As clsErrorReport
         Dim lPictureContent As Integer
         '
-        lPictureContent = 49
+        lPictureContent = clsPictureTypes.MapMath
         ' make sure that we use a different function '
         gcolGeospatialParameters.Item(CStr(ChemicalID)).MapAlgebra.PerformTwoMapFunction = True
         ' The selection state is 2 only for the duration of the mapping call and is reset to 0
@@ -648,7 +648,7 @@ Public Class frmStepMapAlgebra
         '
         Dim lPictureContent As Integer
         '
-        lPictureContent = 49
+        lPictureContent = clsPictureTypes.MapMath
         'prevent a one map function from using the more than one map selected function id
         gcolGeospatialParameters.Item(CStr(ChemicalID)).MapAlgebra.PerformTwoMapFunction = False
         ' PerformTwoMapFunction was just cleared so this run cannot pick up a two-map function

@@ -88,7 +88,7 @@ Partial Public Class frmStepSampleDesign
 
             ' This can only clear the enable flag, never set it. It is cleared while picture
             ' content is 13.
-            gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And glPictureContent <> 13
+            gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And glPictureContent <> clsPictureTypes.NewSampleMap
             gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()
 
         End If

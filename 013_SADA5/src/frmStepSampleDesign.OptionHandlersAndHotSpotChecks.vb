@@ -325,7 +325,7 @@ Partial Public Class frmStepSampleDesign
 		lclsSADAConstants = New clsSADAConstants
 		' Because of the And, this line can only turn the button off (when picture content is 13)
 		' and never turns it back on.
-		gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And Not (glPictureContent = 13)
+		gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And Not (glPictureContent = clsPictureTypes.NewSampleMap)
 		lclsSADAConstants = Nothing
 	End Sub
 	

@@ -14,7 +14,7 @@ Partial Public Class frmStepSampleDesign
         Dim lsNewName As String
         ' Saving is allowed only when the picture content code is 13. Anything else stops here
         ' with a message.
-        If glPictureContent <> 13 Then
+        If glPictureContent <> clsPictureTypes.NewSampleMap Then
             MsgBox("You must first have a new sample design available in the graphics window.")
             Exit Sub
         End If

@@ -543,7 +543,7 @@ Partial Public Class frmStepSampleDesign
             ' runs. If the name is still "(New)", nothing further happens.
             If gclsNewSampleDesignParameters.CurrentUserDefinedSampleDesignName <> "(New)" Then
                 MsgBox("Add your own sample locations by clicking on the picture. When you're done press the Done button. If you want to add more points later, just press Show The Results again.")
-                glPictureContent = 13
+                glPictureContent = clsPictureTypes.NewSampleMap
                 gclsCanvasEvents.AddingJudgmentalPoints = True
                 cmdEditJudgmentalDesign.Text = "Done"
                 gfrmGraphicsViewer.Refresh()

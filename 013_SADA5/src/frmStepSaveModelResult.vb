@@ -68,7 +68,7 @@ Public Class frmStepSaveModelResult
     ''' </summary>
     Public Sub LoadTheForm(ByVal alPictureContent As Integer, ByRef asResultName As String)
         Dim mclsSADAConstants As New clsSADAConstants
-        If alPictureContent = 46 Then asResultName = Me.cmbSimulationResult.Text
+        If alPictureContent = clsPictureTypes.GeostatisticalSimulationMap Then asResultName = Me.cmbSimulationResult.Text
         mclsSADAConstants = Nothing
     End Sub
     ''' <summary>
@@ -92,13 +92,13 @@ Public Class frmStepSaveModelResult
         aclsErrorReportTemp.ErrorID = -1
         ' Interview 28 requires picture content 46, and every other interview requires content 8.
         If alInterviewID = 28 Then
-            If alPictureContent <> 46 Then
+            If alPictureContent <> clsPictureTypes.GeostatisticalSimulationMap Then
                 MsgBox("You do not currently have a simulation showing.")
                 aclsErrorReport = aclsErrorReportTemp.Clone
                 Exit Sub
             End If
         Else
-            If alPictureContent <> 8 Then
+            If alPictureContent <> clsPictureTypes.EstimationMap Then
                 MsgBox("You do not currently have a model showing.")
                 aclsErrorReport = aclsErrorReportTemp.Clone
                 Exit Sub
@@ -110,7 +110,7 @@ Public Class frmStepSaveModelResult
             aclsErrorReport = aclsErrorReportTemp.Clone
             Exit Sub
         End If
-        If alPictureContent = 46 Then
+        If alPictureContent = clsPictureTypes.GeostatisticalSimulationMap Then
             ' This reserved name is refused only when saving a simulation.
             If asModelName = "TemporarySimulation" Then
                 MsgBox("You cannot use the name TemporarySimulation. Please choose another.")

@@ -49,8 +49,8 @@ Partial Friend Class frmTheMainForm
         ThisIsADrawingEvent = (CanvasEventNow And ThereIsAFileNameForTheSADAFile)
         ' UserHasSelectedAMedia is False for picture contents 5, 12, 40 and 13 and True for every
         ' other value, including 0.
-        UserHasSelectedAMedia = (Not ((glPictureContent = 5 Or glPictureContent = 12 Or glPictureContent = 40 Or glPictureContent = 13)))
-        ChemicalIsSelected = (glPictureContent = 1 Or glPictureContent = 20 Or glPictureContent = 19 Or glPictureContent = 18)
+        UserHasSelectedAMedia = (Not ((glPictureContent = clsPictureTypes.OrdinaryCorrelationPlot Or glPictureContent = clsPictureTypes.CostBenefitPlot Or glPictureContent = clsPictureTypes.SoftCostBenefitMap Or glPictureContent = clsPictureTypes.NewSampleMap)))
+        ChemicalIsSelected = (glPictureContent = clsPictureTypes.DataPlot Or glPictureContent = clsPictureTypes.ScreenByConcentration Or glPictureContent = clsPictureTypes.ScreenByAnalysis Or glPictureContent = clsPictureTypes.PointRiskMap)
 
         mnuSetup.Visible = True
 
@@ -145,7 +145,7 @@ Partial Friend Class frmTheMainForm
 
             ' Picture content 13 is allowed explicitly because it makes UserHasSelectedAMedia
             ' False.
-            .ToolBarNate.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = 13) And Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia)
+            .ToolBarNate.Buttons(7).Enabled = (CanvasEventNow And Not gbANullPictureIsPresent And (UserHasSelectedAMedia Or glPictureContent = clsPictureTypes.NewSampleMap) And Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia)
 
             .ToolBarNate.Buttons(5).Enabled = CanvasEventNow And Not gbANullPictureIsPresent
 
@@ -164,40 +164,40 @@ Partial Friend Class frmTheMainForm
                                                And Not gbANullPictureIsPresent _
                                                And Not IsALineGraph(glPictureContent) _
                                                And Not gbViewThreeDimensional _
-                                               And Not glPictureContent = 34 'toolbar disable
+                                               And Not glPictureContent = clsPictureTypes.RoseVariographyDiagram 'toolbar disable
             .ToolBarNate.Buttons(13).Enabled = Not gclsCanvasEvents.NonZoomInEventInProgress And
                 Not gbANullPictureIsPresent And
                 Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
-                                               Not glPictureContent = 34 'toolbar disable
+                                               Not glPictureContent = clsPictureTypes.RoseVariographyDiagram 'toolbar disable
             .ToolBarNate.Buttons(14).Enabled = Not gclsCanvasEvents.NonZoomOutEventInProgress And
                 Not gbANullPictureIsPresent And
                  Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
-                                               Not glPictureContent = 34 'toolbar disable
+                                               Not glPictureContent = clsPictureTypes.RoseVariographyDiagram 'toolbar disable
             .ToolBarNate.Buttons(15).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
                 Not gbANullPictureIsPresent And
                  Not IsALineGraph(glPictureContent) And
                 Not gbViewThreeDimensional And
-                                               Not glPictureContent = 34 'toolbar disable
+                                               Not glPictureContent = clsPictureTypes.RoseVariographyDiagram 'toolbar disable
             .ToolBarNate.Buttons(16).Enabled = Not gclsCanvasEvents.NonShiftingEventInProgress And
                                                 Not gclsCanvasEvents.NonZoomInEventInProgress And
                                                 Not gclsCanvasEvents.NonZoomOutEventInProgress And
                                                 Not gbANullPictureIsPresent And
                                                 Not IsALineGraph(glPictureContent) And
                                                 Not gbViewThreeDimensional And
-                                                Not glPictureContent = 34 'toolbar disable
+                                                Not glPictureContent = clsPictureTypes.RoseVariographyDiagram 'toolbar disable
 
             ' Button 18 stays usable during a canvas event only when that event is drawing cost
             ' reader lines.
             .ToolBarNate.Buttons(18).Enabled = Not (gclsCanvasEvents.CanvasEventInProgress And Not gclsCanvasEvents.DrawingCostReaderLines) _
-                                               And (glPictureContent = 12 Or glPictureContent = 40) _
+                                               And (glPictureContent = clsPictureTypes.CostBenefitPlot Or glPictureContent = clsPictureTypes.SoftCostBenefitMap) _
                                                And Not gbANullPictureIsPresent 'toolbar vertical profiles
 
             .ToolBarNate.Buttons(19).Enabled = Not gclsCanvasEvents.CanvasEventInProgress _
-                                               And (glPictureContent = 12 Or glPictureContent = 40 _
-                                               Or glPictureContent = 43 _
-                                               Or glPictureContent = 44) _
+                                               And (glPictureContent = clsPictureTypes.CostBenefitPlot Or glPictureContent = clsPictureTypes.SoftCostBenefitMap _
+                                               Or glPictureContent = clsPictureTypes.CDFPictureForData _
+                                               Or glPictureContent = clsPictureTypes.CDFPictureForModeledValues) _
                                                And Not gbANullPictureIsPresent 'toolbar show costs
 
             ' During a canvas event, button 20 is allowed only while a vertical profile selection
@@ -225,7 +225,7 @@ Partial Friend Class frmTheMainForm
 
                     If ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
 
-                        ToolBarNate.Buttons(9).Enabled = CanvasEventNow And Not gbANullPictureIsPresent And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And (glPictureContent = 1 Or glPictureContent = 19)
+                        ToolBarNate.Buttons(9).Enabled = CanvasEventNow And Not gbANullPictureIsPresent And gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And (glPictureContent = clsPictureTypes.DataPlot Or glPictureContent = clsPictureTypes.ScreenByAnalysis)
 
                     End If
 
@@ -259,7 +259,7 @@ Partial Friend Class frmTheMainForm
 
                 ToxicologicalLinkMenu.Enabled = False
 
-                ToolBarNate.Buttons(10).Enabled = CanvasEventNow And MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And Not gbANullPictureIsPresent And Not glPictureContent = 17 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 13 'toolbar ratio
+                ToolBarNate.Buttons(10).Enabled = CanvasEventNow And MediaTypeAndAnalysisTypeAreCompatible(gclsDataQueryTools.MediaData.MediaId, gclsAnalysisTypes.SelectedAnalysis) And Not gbANullPictureIsPresent And Not glPictureContent = clsPictureTypes.ContouredRiskMap And Not glPictureContent = clsPictureTypes.RemedialMap And Not glPictureContent = clsPictureTypes.CostBenefitPlot And Not glPictureContent = clsPictureTypes.NewSampleMap 'toolbar ratio
             End If
 
             ' Same precedence as the block above: MediaId 3 is excluded only for analysis 3. This
@@ -274,21 +274,21 @@ Partial Friend Class frmTheMainForm
                     Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
                     Not (gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.GroundWater) And
-                    (Not glPictureContent = 14 And Not glPictureContent = 9 And Not glPictureContent = 17 And Not glPictureContent = 5 And Not glPictureContent = 10 And Not glPictureContent = 12 And Not glPictureContent = 40 And Not glPictureContent = 33 And Not glPictureContent = 32 And Not glPictureContent = 13) Or glPictureContent = 6 And glPictureContent = 8 'toolbar ratio
+                    (Not glPictureContent = clsPictureTypes.VarianceMap And Not glPictureContent = clsPictureTypes.ProbabilityMap And Not glPictureContent = clsPictureTypes.ContouredRiskMap And Not glPictureContent = clsPictureTypes.OrdinaryCorrelationPlot And Not glPictureContent = clsPictureTypes.RemedialMap And Not glPictureContent = clsPictureTypes.CostBenefitPlot And Not glPictureContent = clsPictureTypes.SoftCostBenefitMap And Not glPictureContent = clsPictureTypes.DoseMap And Not glPictureContent = clsPictureTypes.PointDoseMap And Not glPictureContent = clsPictureTypes.NewSampleMap) Or glPictureContent = clsPictureTypes.HistogramOfModelResults And glPictureContent = clsPictureTypes.EstimationMap 'toolbar ratio
 
                 mnuShowDailyExposureDose.Enabled = CanvasEventNow And
                     gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.Soil And
                     gclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.Ecological And
                     gbContaminantIsRegisteredForCurrentAnalysis(ChemicalID) And
-                    (Not glPictureContent = 14 And
-                    Not glPictureContent = 5 And
-                    Not glPictureContent = 9 And
-                    Not glPictureContent = 17 And
-                    Not glPictureContent = 10 And
-                    Not glPictureContent = 12 And
-                    Not glPictureContent = 40 And
-                    Not glPictureContent = 13) Or glPictureContent = 6 And
-                    glPictureContent = 8
+                    (Not glPictureContent = clsPictureTypes.VarianceMap And
+                    Not glPictureContent = clsPictureTypes.OrdinaryCorrelationPlot And
+                    Not glPictureContent = clsPictureTypes.ProbabilityMap And
+                    Not glPictureContent = clsPictureTypes.ContouredRiskMap And
+                    Not glPictureContent = clsPictureTypes.RemedialMap And
+                    Not glPictureContent = clsPictureTypes.CostBenefitPlot And
+                    Not glPictureContent = clsPictureTypes.SoftCostBenefitMap And
+                    Not glPictureContent = clsPictureTypes.NewSampleMap) Or glPictureContent = clsPictureTypes.HistogramOfModelResults And
+                    glPictureContent = clsPictureTypes.EstimationMap
 
             End If
 
@@ -486,7 +486,7 @@ Partial Friend Class frmTheMainForm
                                          Not gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia And
                                          (UserHasSelectedAMedia And
                                          (ChemicalID <= gclsDataQueryTools.NumberOfContaminants Or
-                                         (ChemicalID >= gclsDataQueryTools.NumberOfContaminants And Not glPictureContent = 1)))
+                                         (ChemicalID >= gclsDataQueryTools.NumberOfContaminants And Not glPictureContent = clsPictureTypes.DataPlot)))
             ' CDF follows the histogram rule exactly, so this line must stay after the histogram
             ' assignment.
             .mnuShowCDF.Enabled = .ShowHistogramMenu.Enabled
@@ -563,35 +563,35 @@ Partial Friend Class frmTheMainForm
 
             ' The layer list ignores CanvasEventNow and is locked only by polygon editing, picture
             ' content 34, line graphs and the 3D view.
-            .cmbLayers.Enabled = Not (gclsCanvasEvents.PolygonEditingIsOn Or glPictureContent = 34 _
+            .cmbLayers.Enabled = Not (gclsCanvasEvents.PolygonEditingIsOn Or glPictureContent = clsPictureTypes.RoseVariographyDiagram _
                                       Or IsALineGraph(glPictureContent) Or
                                       gbViewThreeDimensional)
 
             .LabelCombo.Enabled = CanvasEventNow And
-                ChemicalID > 0 And Not (glPictureContent = 34 _
+                ChemicalID > 0 And Not (glPictureContent = clsPictureTypes.RoseVariographyDiagram _
                                    Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel _
                                    Or gclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ResultsGalleryMedia) And
                 Not (IsALineGraph(glPictureContent) Or gbViewThreeDimensional)
 
             ' Picture content 34 shows the rose layer list. It also disables buttons 12 to 16, the
             ' layer list and the label list.
-            .cmbRoseLayers.Visible = glPictureContent = 34
+            .cmbRoseLayers.Visible = glPictureContent = clsPictureTypes.RoseVariographyDiagram
             .cmbRoseLayers.Enabled = CanvasEventNow
 
         End With
 
         ' Picture content 13 enables the legend box even though it makes UserHasSelectedAMedia
         ' False.
-        gfrmGraphicsViewer.pbxDefaultViewLegendBox.Enabled = ((UserHasSelectedAMedia) Or glPictureContent = 13)
+        gfrmGraphicsViewer.pbxDefaultViewLegendBox.Enabled = ((UserHasSelectedAMedia) Or glPictureContent = clsPictureTypes.NewSampleMap)
 
         'Set enabled properties of buttons for showing and inspecting simulations
 
         gfrmGraphicsViewer.pnlSimulationViews.Enabled = (CanvasEventNow And
-            glPictureContent = 46)
+            glPictureContent = clsPictureTypes.GeostatisticalSimulationMap)
         gfrmGraphicsViewer.txtSimulationNumber.Enabled = (CanvasEventNow And
-            glPictureContent = 46)
+            glPictureContent = clsPictureTypes.GeostatisticalSimulationMap)
         gfrmGraphicsViewer.cmdPreviousSimulation.Enabled = (CanvasEventNow And
-            glPictureContent = 46)
+            glPictureContent = clsPictureTypes.GeostatisticalSimulationMap)
 
         ' The Previous button is first set from the picture state and then forced off on
         ' simulation 1, so this check must come after that assignment.
@@ -600,7 +600,7 @@ Partial Friend Class frmTheMainForm
         End If
 
         gfrmGraphicsViewer.cmdNextSimulation.Enabled = (CanvasEventNow And
-            glPictureContent = 46)
+            glPictureContent = clsPictureTypes.GeostatisticalSimulationMap)
 
         ' NumberOfSimulations is read only when stored results and a current result both exist.
         ' For example, with 10 simulations, showing simulation 10 disables Next.

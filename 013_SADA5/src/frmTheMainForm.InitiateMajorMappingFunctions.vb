@@ -68,17 +68,17 @@ Partial Friend Class frmTheMainForm
         ' the later Select statements assume the form was set up here for every other type that
         ' reaches them.
         Select Case alRequestedPictureContent
-            Case Is = 11
+            Case Is = clsPictureTypes.EmptyPlotMap
                 'not used
-            Case Is = 3, 5, 34
+            Case Is = clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.RoseVariographyDiagram
                 Call SetupAdvancedProgressFormForXYPlots(noticeBegin)
                 noticeBegin.ShowTheForm(gfrmTheMainForm, "Working....")
                 noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
-            Case Is = 4, 15, 18, 19, 20, 32, 42, 48, 49, 54
+            Case Is = clsPictureTypes.SumOfFractions, clsPictureTypes.StoredModelPlot, clsPictureTypes.PointRiskMap, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.ScreenByConcentration, clsPictureTypes.PointDoseMap, clsPictureTypes.MARSSIMDataComboPlot, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.RatioMap
                 Call SetupAdvancedProgressFormForDataPlots(noticeBegin)
                 noticeBegin.ShowTheForm(gfrmTheMainForm, "Working")
                 noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
-            Case Is = 1
+            Case Is = clsPictureTypes.DataPlot
                 ' The 1000-point threshold decides whether a Data Plot Map shows a progress form
                 ' at all. The same test is repeated for every later progress update of picture 1,
                 ' so changing it here means changing each of those tests too. At 1000 points or
@@ -88,31 +88,31 @@ Partial Friend Class frmTheMainForm
                     noticeBegin.ShowTheForm(gfrmTheMainForm, "Working")
                     noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
                 End If
-            Case Is = 8, 9, 10, 12, 13, 14, 17, 23, 33, 36
+            Case Is = clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.CostBenefitPlot, clsPictureTypes.NewSampleMap, clsPictureTypes.VarianceMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.DoseMap, clsPictureTypes.CrossValidationMap
                 Call SetupAdvancedProgressFormForStandardSpatialModel(noticeBegin)
                 noticeBegin.ShowTheForm(gfrmTheMainForm, "Working")
                 noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
-            Case Is = 7, 16, 37, 39, 40, 41, 47, 52, 53
+            Case Is = clsPictureTypes.GridMap, clsPictureTypes.ElevationMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.PlotResultsGallery, clsPictureTypes.AnalyteAndCoAnalytePlot, clsPictureTypes.SmoothedDataPlot, clsPictureTypes.MultipleVerticalProfilePlot
                 Call SetupAdvancedProgressFormForEasyPlots(noticeBegin)
                 noticeBegin.ShowTheForm(gfrmTheMainForm, "Working")
                 noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
-            Case Is = 46
+            Case Is = clsPictureTypes.GeostatisticalSimulationMap
                 Call SetupAdvancedProgressFormForSpatialSimulation(noticeBegin)
                 noticeBegin.ShowTheForm(gfrmTheMainForm, "Working")
                 noticeBegin.SetFirstBarInformation(True, "Checking information...", 0, 3, 1, False, False, False, False)
-            Case Is = 55
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotT
                 ' uncertainty and Monte Carlo map
-            Case Is = 56
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotU
                 ' notice. This has to be the same as below
-            Case Is = 57
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotV
                 ' bootstrap mean risk
-            Case Is = 58
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotW
                 ' bootstrap mean dose
-            Case Is = 59
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotX
                 ' Uncertainty map for categories of Risk
-            Case Is = 60
+            Case Is = clsPictureTypes.EmptyPictureTypeSlotY
                 ' Uncertainty map for categories of Dose
-            Case 61
+            Case clsPictureTypes.EmptyPictureTypeSlotZ
                 ' areas to consider map
         End Select
 #End Region 'draw the notice begin
@@ -149,16 +149,16 @@ Partial Friend Class frmTheMainForm
             ' 6 named "(New)" turns it back on, further down.
             gclsCanvasEvents.AddingJudgmentalPoints = False
             Select Case alRequestedPictureContent
-                Case Is = 11
+                Case Is = clsPictureTypes.EmptyPlotMap
                     'not used
-                Case Is = 1
+                Case Is = clsPictureTypes.DataPlot
                     If gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData > 1000 Then
                         noticeBegin.SetFirstBarInformation(True, "Checking done.", 0, 3, 3, False, False, False, False)
                         noticeBegin.SetSecondBarInformation(True, "Loading information...", 0, 3, 2, False, False, False, False)
                     End If
                 ' These types were given no progress layout above, so the "Checking done" updates
                 ' are skipped for them as well.
-                Case Is = 55, 56, 57, 58, 59, 60, 61
+                Case Is = clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
                     ' not used
                 Case Else
                     noticeBegin.SetFirstBarInformation(True, "Checking done.", 0, 3, 3, False, False, False, False)
@@ -186,13 +186,13 @@ Partial Friend Class frmTheMainForm
 
 #Region " Map the selected picture content "
             Select Case alRequestedPictureContent
-                Case Is = 11
+                Case Is = clsPictureTypes.EmptyPlotMap
                     ' not used                                  '  Site Info
-                Case Is = 55, 56, 57, 58, 59, 60, 61
+                Case Is = clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
                     ' not used
                 Case Else
                     ' Mirrors the point-count test used when the form was shown for picture 1.
-                    If alRequestedPictureContent = 1 Then
+                    If alRequestedPictureContent = clsPictureTypes.DataPlot Then
                         If gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData > 1000 Then
                             noticeBegin.SetSecondBarInformation(True, "Loading done", 0, 3, 3, False, False, False, False)
                             ' The second bar is reused with a new range of 0 to 2 for the
@@ -207,7 +207,7 @@ Partial Friend Class frmTheMainForm
             End Select
             Select Case alRequestedPictureContent
 
-                Case Is = 34                                        '  Rose Diagram
+                Case Is = clsPictureTypes.RoseVariographyDiagram                                        '  Rose Diagram
                     ' The variography set is looked up by primary chemical, secondary chemical and
                     ' an empty key, and then by the current cutoff. The same expression is passed
                     ' again as the routine's argument, so both refer to this item.
@@ -251,7 +251,7 @@ Partial Friend Class frmTheMainForm
                         End If
                     End With
 
-                Case Is = 5                                         '  Correlogram
+                Case Is = clsPictureTypes.OrdinaryCorrelationPlot                                         '  Correlogram
                     With gcolVariographySets.Item(gclsStepForms.SetCorrelationModelingParameters.CurrentlySelectedPrimaryChemicalID, gclsStepForms.SetCorrelationModelingParameters.CurrentlySelectedSecondaryChemicalID, "").Item(glCutoffCounter)
                         ' The correlogram also proceeds when automatic fitting is on or the model
                         ' is complete.
@@ -291,7 +291,7 @@ Partial Friend Class frmTheMainForm
                 ' Site information is assembled from the boundaries, vertical layers and GIS data
                 ' currently loaded, with no computation step, so there is no error test before
                 ' drawing.
-                Case Is = 11
+                Case Is = clsPictureTypes.EmptyPlotMap
                     ' not used                                  '  Site Info
                     glPictureContent = lLocalPictureContent
                     gbReDrawTrueThreeD = True
@@ -302,7 +302,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 4                                         '  Sum of Fractions
+                Case Is = clsPictureTypes.SumOfFractions                                         '  Sum of Fractions
                     ' Like the other computing branches, this routine writes its result into the
                     ' result document keyed by the picture type number. glPictureContent is
                     ' assigned only after ErrorID is tested, so a failed computation never becomes
@@ -327,7 +327,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                     gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 54                                        '  Data Ratios
+                Case Is = clsPictureTypes.RatioMap                                        '  Data Ratios
                     Call DevelopDataRatioMap(gclsDataQueryTools, ChemicalID, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                     gclsDataQueryTools.ContaminantNames, gcolGeospatialParameters(CStr(ChemicalID)), _
                     gclsRemedialDesign, gclsEcologicalRiskParameters, gclsAnalysisTypes, _
@@ -343,7 +343,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                     gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 19, 20                                    '  Dry Run/Data Screen, Dry Run/Data Screen with Check Points
+                Case Is = clsPictureTypes.ScreenByAnalysis, clsPictureTypes.ScreenByConcentration                                    '  Dry Run/Data Screen, Dry Run/Data Screen with Check Points
                     Call DevelopDataScreenMap(gclsDataQueryTools, ChemicalID, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                         gclsDataQueryTools.ContaminantNames, gcolGeospatialParameters(CStr(ChemicalID)), _
                         gclsRemedialDesign, gclsEcologicalRiskParameters, gclsAnalysisTypes, _
@@ -358,7 +358,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                      gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 18                                        '  Total Risk
+                Case Is = clsPictureTypes.PointRiskMap                                        '  Total Risk
                     Call DevelopTotalPointRiskMap(gclsDataQueryTools, ChemicalID, _
                     gclsDataQueryTools.ContaminantNames, gclsAnalysisTypes, gclsDataQueryTools.NumberOfMediaContaminants(gclsDataQueryTools.MediaData.MediaId), _
                     gclsDataQueryTools.LogTransformed, gclsDataQueryTools.MediaTypeContaminantArray, _
@@ -379,7 +379,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 32                                        '  Point Dose/Risk
+                Case Is = clsPictureTypes.PointDoseMap                                        '  Point Dose/Risk
                     Call DevelopPointDoseMap(gclsDataQueryTools, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                         gclsDataQueryTools.ContaminantNames(ChemicalID), gsBenchmarkChoice, gdBenchmarkValue, gclsEcologicalRiskParameters, iDrawGrid, _
                         aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
@@ -393,7 +393,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 17                                        '  Total Area of Risk
+                Case Is = clsPictureTypes.ContouredRiskMap                                        '  Total Area of Risk
                     Call DevelopContouredRiskMap(gclsStoredModelResults, gclsDataQueryTools, gclsAnalysisTypes, gclsRiskParameters, ChemicalID, _
                     gclsDataQueryTools.NumberOfMediaContaminants(gclsDataQueryTools.MediaData.MediaId), gclsDataQueryTools.MediaTypeContaminantArray, glAnalysisIndexes, _
                     gbContaminantIsRegisteredForCurrentAnalysis, gclsDataQueryTools.ContaminantIsIncluded, gclsDataQueryTools.ContaminantNames, gbUseOnlySelectedDataForInterpolation, _
@@ -407,7 +407,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                         gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 33                                        '  Ecological Action Levels
+                Case Is = clsPictureTypes.DoseMap                                        '  Ecological Action Levels
                     Call DevelopContouredEcologicalDoseMap(gclsStoredModelResults, gclsDataQueryTools, _
                         gclsDataQueryTools.ContaminantNames(ChemicalID), gbUseOnlySelectedDataForInterpolation, gcolGeospatialParameters(CStr(ChemicalID)), _
                         gcolVariographySets, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, gclsDataQueryTools.LogTransformed(ChemicalID), _
@@ -421,7 +421,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 14                                        '  Variance Map
+                Case Is = clsPictureTypes.VarianceMap                                        '  Variance Map
                     Call DevelopVarianceMap(gclsStoredModelResults, gclsDataQueryTools, _
                         gfrmTheMainForm.StatusBar1, gbUseOnlySelectedDataForInterpolation, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters(CStr(ChemicalID)), _
                         gcolVariographySets, gclsDataQueryTools.LogTransformed(ChemicalID), iDrawGrid, aclsErrorReport, ChemicalID, noticeBegin, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
@@ -433,7 +433,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 7                                         '  Grid Map
+                Case Is = clsPictureTypes.GridMap                                         '  Grid Map
                     Call DevelopGridMap(gclsDataQueryTools, gfrmTheMainForm.StatusBar1, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters(CStr(ChemicalID)), iDrawGrid, aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
 
@@ -441,14 +441,14 @@ Partial Friend Class frmTheMainForm
                     ' Literal case numbers are assigned to glPictureContent in some branches. They
                     ' have to match the Case label so the right result document is used for the
                     ' documentation and the log.
-                    glPictureContent = 7
+                    glPictureContent = clsPictureTypes.GridMap
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 46                                        '  Spatial Simulation
+                Case Is = clsPictureTypes.GeostatisticalSimulationMap                                        '  Spatial Simulation
                     If gclsSelectionState.CurrentStep = clsInterviewSteps.PostProcessGeostatisticalSimulations AndAlso Not gclsStoredModelResults.SimulationResults.CurrentSimulationResult Is Nothing Then
                         ' Post process results: the realizations on show become their contiguous regions above the
                         ' decision criteria (1, or 2 where a region is larger than the volume the step gives).
@@ -473,7 +473,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 23                                        '  Probability Map
+                Case Is = clsPictureTypes.BayesianBasedProbabilityMap                                        '  Probability Map
                     Call DevelopUpdatedPriorInformationMap(gclsDataQueryTools, gcolInformationSets.PrimaryInformationSet, _
                         gbUseOnlySelectedDataForInterpolation, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolGeospatialParameters(CStr(ChemicalID)), gcolVariographySets, _
                         aclsErrorReport, ChemicalID, noticeBegin, mclsSADAConstants, _
@@ -486,7 +486,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 8                                         '  Estimation Map
+                Case Is = clsPictureTypes.EstimationMap                                         '  Estimation Map
                     Call DevelopEstimationMap(gclsStoredModelResults, gclsDataQueryTools, _
                         gbUseOnlySelectedDataForInterpolation, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                         gcolGeospatialParameters(CStr(ChemicalID)), gcolVariographySets, gclsDataQueryTools.LogTransformed(ChemicalID), _
@@ -500,7 +500,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 9                                         '  Probability Map (formerly)
+                Case Is = clsPictureTypes.ProbabilityMap                                         '  Probability Map (formerly)
                     Call DevelopProbabilityMap(gclsStoredModelResults, gclsDataQueryTools, gclsAnalysisTypes, gclsDataQueryTools.ContaminantNames, _
                         gclsRiskParameters, gclsEcologicalRiskParameters, _
                         ChemicalID, gclsRemedialDesign, gclsDataQueryTools.NumberOfMediaContaminants(gclsDataQueryTools.MediaData.MediaId), _
@@ -517,7 +517,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 10                                        '  Action Levels (point by point) Map
+                Case Is = clsPictureTypes.RemedialMap                                        '  Action Levels (point by point) Map
                     ' Action Levels resets the first bar's text because it skips the separate
                     ' loading stage.
                     noticeBegin.SetFirstBarInformation(True, "Loading information (done)", 0, 3, 3, False, False, False, False)
@@ -546,7 +546,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 12, 40                                    '  Cost-Effectiveness/Analyses Map, Sampling-Related Costs Map
+                Case Is = clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap                                    '  Cost-Effectiveness/Analyses Map, Sampling-Related Costs Map
                     ' glPictureContent has not been updated yet at this point, so the IncludeBlock
                     ' passed in comes from the result document of the picture shown before this
                     ' request, not from the cost map being built.
@@ -568,7 +568,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 13                                        '  Sample Design Map
+                Case Is = clsPictureTypes.NewSampleMap                                        '  Sample Design Map
                     ' The success counter is reset before the design run, so a failed or empty run
                     ' does not report the previous design's count.
                     gclsNewSampleDesignParameters.NumberOfSuccessfulNewSamples = 0
@@ -579,7 +579,7 @@ Partial Friend Class frmTheMainForm
                                              noticeBegin, mclsSADAConstants, gclsDataQueryTools.DataSubTypes(ChemicalID) = clsDataSubTypes.StoredModel, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)), gclsColorPreferencesForVariousItems)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 13
+                    glPictureContent = clsPictureTypes.NewSampleMap
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
@@ -640,7 +640,7 @@ Partial Friend Class frmTheMainForm
                             gclsCanvasEvents.AddingJudgmentalPoints = True
                             gclsStepForms.ChooseSampleDesign.HandleNewAndExistingJudgmentalEditing()
                         Else
-                            glPictureContent = 13
+                            glPictureContent = clsPictureTypes.NewSampleMap
                             ' The sample collection starts empty before AddJudgementalVertices
                             ' fills it from the arrays.
                             gclsNewSampleDesignParameters.UserDefinedSamples = New colUserSamples
@@ -661,7 +661,7 @@ Partial Friend Class frmTheMainForm
                         End If
                     End If
 
-                Case Is = 1                                         '  Data Plot Map
+                Case Is = clsPictureTypes.DataPlot                                         '  Data Plot Map
                     Call DevelopDataPlotMap(gclsDataQueryTools, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                     aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)), gclsPictureProperties.ShowDataPlotWithLogValues)
                     If gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData > 1000 Then
@@ -669,7 +669,7 @@ Partial Friend Class frmTheMainForm
                     End If
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 1
+                    glPictureContent = clsPictureTypes.DataPlot
                     gbReDrawTrueThreeD = True
                     If gcolInformationSets.PrimaryInformationSet.StandardSampledData.NumberOfData > 1000 Then
                         noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
@@ -678,12 +678,12 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 52                                        '  Smoothed Borehole Data
+                Case Is = clsPictureTypes.SmoothedDataPlot                                        '  Smoothed Borehole Data
                     Call BoreHoleSmoother(gcolInformationSets.PrimaryInformationSet.StandardSampledData, gclsDataQueryTools, gclsSmoothedDataSet.StandardSampledData, noticeBegin, aclsErrorReport, mclsSADAConstants, gcolLayerDesigns.CurrentLayerDesign.Layers)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
 
-                    glPictureContent = 52
+                    glPictureContent = clsPictureTypes.SmoothedDataPlot
                     ' The result document for the smoothed picture takes its point values and
                     ' include flags from the smoothed data set that BoreHoleSmoother just filled,
                     ' not from the primary data set.
@@ -700,21 +700,21 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                       gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 48                                        '  User-Defined Model Plot
+                Case Is = clsPictureTypes.UserDefinedModelPlot                                        '  User-Defined Model Plot
                     Call DevelopAUserDefinedModelPlot(gclsDataQueryTools, gclsDataQueryTools.ContaminantNames(ChemicalID), _
                     gfrmTheMainForm.StatusBar1, iDrawGrid, aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
 
-                    glPictureContent = 48
+                    glPictureContent = clsPictureTypes.UserDefinedModelPlot
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 49                                        '  Mapping Mathematics
+                Case Is = clsPictureTypes.MapMath                                        '  Mapping Mathematics
                     ' The result document is seeded from the primary data set only the first time,
                     ' when FinalMapValues is Nothing. Later requests pass in the values and
                     ' include flags already stored in this document instead of reloading them from
@@ -734,40 +734,40 @@ Partial Friend Class frmTheMainForm
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 49
+                    glPictureContent = clsPictureTypes.MapMath
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 15                                        '  Import Model Information
+                Case Is = clsPictureTypes.StoredModelPlot                                        '  Import Model Information
                     Call DevelopAnImportedModel(gclsDataQueryTools, gclsDataQueryTools.ContaminantNames(ChemicalID), _
                         gcolInformationSets.PrimaryInformationSet.SimpleSpatialModelResult, _
                         gfrmTheMainForm.StatusBar1, iDrawGrid, aclsErrorReport, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 15
+                    glPictureContent = clsPictureTypes.StoredModelPlot
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 36                                        'Cross-validation Map
+                Case Is = clsPictureTypes.CrossValidationMap                                        'Cross-validation Map
                     Call DevelopCrossValidationMap(gclsDataQueryTools, gclsStoredModelResults, gfrmTheMainForm.StatusBar1, gbUseOnlySelectedDataForInterpolation, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                        gcolGeospatialParameters(CStr(ChemicalID)), gcolVariographySets, gclsDataQueryTools.LogTransformed(ChemicalID), gclsCrossValidationInformation, iDrawGrid, aclsErrorReport, gfrmTheMainForm, ChemicalID, noticeBegin, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 36
+                    glPictureContent = clsPictureTypes.CrossValidationMap
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                     gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 37                                        '  LISA Map
+                Case Is = clsPictureTypes.LISAMap                                        '  LISA Map
                     Call DevelopLISAMap(gclsDataQueryTools, gfrmTheMainForm.StatusBar1, gbUseOnlySelectedDataForInterpolation, gbThreeDimensional, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                                         gcolGeospatialParameters(CStr(ChemicalID)), iDrawGrid, aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
@@ -780,7 +780,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 39                                        '  Soft Remedial
+                Case Is = clsPictureTypes.SoftAreaOfConcernMap                                        '  Soft Remedial
                     Call DevelopSoftRemedialMap(gclsDataQueryTools, gclsRemedialDesign, gfrmTheMainForm.StatusBar1, True, _
                         gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)), gclsColorPreferencesForVariousItems)
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
@@ -793,7 +793,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 41                                        '  Releases
+                Case Is = clsPictureTypes.PlotResultsGallery                                        '  Releases
                     glPictureContent = lLocalPictureContent
                     gbReDrawTrueThreeD = True
 
@@ -801,7 +801,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 42                                        '  MARSSIM with Data Map
+                Case Is = clsPictureTypes.MARSSIMDataComboPlot                                        '  MARSSIM with Data Map
                     Call DevelopDataMARSSIMComboMap(gclsDataQueryTools, gclsNewSampleDesignParameters.CurrentMARSSIMSampleDesign, gcolLayerDesigns.CurrentLayerDesign.Layers, _
                     gclsNewSampleDesignParameters.NumberOfNewSamples, gclsNewSampleDesignParameters.NewSampleEasting, gclsNewSampleDesignParameters.NewSampleNorthing, gclsNewSampleDesignParameters.NewSampleDepth, _
                     aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
@@ -809,7 +809,7 @@ Partial Friend Class frmTheMainForm
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)
 
                     If aclsErrorReport.ErrorID <> 0 Then GoTo lbl_ErrorHandler
-                    glPictureContent = 42
+                    glPictureContent = clsPictureTypes.MARSSIMDataComboPlot
                     gbReDrawTrueThreeD = True
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
@@ -818,7 +818,7 @@ Partial Friend Class frmTheMainForm
 
                 ' The boxplot is shown in its own auxiliary form instead of the main viewer, so no
                 ' MasterGraphControl call is made and the progress form is hidden first.
-                Case Is = 3
+                Case Is = clsPictureTypes.CoreHoleScanPlot
                     '  Boxplot
                     glPictureContent = lLocalPictureContent
                     gbReDrawTrueThreeD = False
@@ -831,8 +831,8 @@ Partial Friend Class frmTheMainForm
                     ' referring to it and not to the auxiliary plot.
                     glPictureContent = alPreviousPictureContent
 
-                Case Is = 16                                        '  Elevation Map Plot
-                    glPictureContent = 16
+                Case Is = clsPictureTypes.ElevationMap                                        '  Elevation Map Plot
+                    glPictureContent = clsPictureTypes.ElevationMap
                     gbReDrawTrueThreeD = True
 
                     Call DevelopElevationMap(gclsDataQueryTools, gcolInformationSets.PrimaryInformationSet.ElevationModel, gcolLayerDesigns, iDrawGrid, aclsErrorReport, ChemicalID, noticeBegin, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
@@ -846,7 +846,7 @@ Partial Friend Class frmTheMainForm
                     MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, _
                       gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
-                Case Is = 53                                        '  Vertical Profile
+                Case Is = clsPictureTypes.MultipleVerticalProfilePlot                                        '  Vertical Profile
                     glPictureContent = lLocalPictureContent
                     gbReDrawTrueThreeD = True
 
@@ -864,7 +864,7 @@ Partial Friend Class frmTheMainForm
                         glPictureContent = alPreviousPictureContent
                         GoTo lbl_ErrorHandler
                     End If
-                    glPictureContent = 53
+                    glPictureContent = clsPictureTypes.MultipleVerticalProfilePlot
                     gbReDrawTrueThreeD = False
 
                     noticeBegin.SetFifthBarInformation(True, "Drawing...", 0, 2, 1, False, False, False, False)
@@ -873,8 +873,8 @@ Partial Friend Class frmTheMainForm
                     lfrmAuxiliary.ShowTheForm()
                     glPictureContent = alPreviousPictureContent
 
-                Case Is = 47                                        '   2 dimensional profile
-                    glPictureContent = 47
+                Case Is = clsPictureTypes.AnalyteAndCoAnalytePlot                                        '   2 dimensional profile
+                    glPictureContent = clsPictureTypes.AnalyteAndCoAnalytePlot
                     gbReDrawTrueThreeD = True
                     Call DevelopAnalyteAndCoAnalytePlot(ChemicalID, gcolLayerDesigns.CurrentLayerDesign.Layers, gdAnalyteAndCoAnalyteData, gclsDataQueryTools, gcolGeospatialParameters(CStr(ChemicalID)), aclsErrorReport, gcolInformationSets.PrimaryInformationSet, gclsStoredModelResults, noticeBegin, gcolResultDocuments.Item(CStr(lLocalPictureContent)))
 
@@ -895,9 +895,9 @@ Partial Friend Class frmTheMainForm
                 ' All seven types are drawn under picture content 55 and its result document. No
                 ' computation is done here, and the progress form was not laid out for these
                 ' types.
-                Case 55, 56, 57, 58, 59, 60, 61
+                Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
                     ' uncertainty map for Monte Carlo simulation, average Risk and Dose Bootstrap estimator results are computed by risk levels at each sample location
-                    glPictureContent = 55
+                    glPictureContent = clsPictureTypes.EmptyPictureTypeSlotT
                     gbReDrawTrueThreeD = True
                     noticeBegin.SetSecondBarInformation(True, "Processing", 0, 2, 1, False, False, False, False)
                     noticeBegin.SetSecondBarInformation(True, "Done", 0, 2, 2, False, False, False, False)

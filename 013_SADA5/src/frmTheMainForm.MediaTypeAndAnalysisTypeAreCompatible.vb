@@ -99,14 +99,14 @@ Partial Friend Class frmTheMainForm
 		aclsSADAConstants = New clsSADAConstants
 		aclsPictureTypes = aclsSADAConstants.PictureTypes
 		
-		bInterpolationChangeWouldAffectAutoDocumetation = (alPictureContent = 8 _
-																	Or alPictureContent = 9 _
-																	Or alPictureContent = 14 _
-																	Or alPictureContent = 17 _
-																	Or alPictureContent = 10 _
-																	Or alPictureContent = 12 _
-																	Or alPictureContent = 6 _
-																	Or (alPictureContent = 13 And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
+		bInterpolationChangeWouldAffectAutoDocumetation = (alPictureContent = clsPictureTypes.EstimationMap _
+																	Or alPictureContent = clsPictureTypes.ProbabilityMap _
+																	Or alPictureContent = clsPictureTypes.VarianceMap _
+																	Or alPictureContent = clsPictureTypes.ContouredRiskMap _
+																	Or alPictureContent = clsPictureTypes.RemedialMap _
+																	Or alPictureContent = clsPictureTypes.CostBenefitPlot _
+																	Or alPictureContent = clsPictureTypes.HistogramOfModelResults _
+																	Or (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
 		aclsPictureTypes = Nothing
 		aclsSADAConstants = Nothing
 		

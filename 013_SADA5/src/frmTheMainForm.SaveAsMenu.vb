@@ -269,10 +269,10 @@ GoHere2:
 
             ' Data-view maps and content 7 become 2, and everything else becomes 6.
             If IsaDataViewMap(glPictureContent, gclsNewSampleDesignParameters.NewSampleDesignID) = True _
-            Or glPictureContent = 7 Then
-                glPictureContent = 2
+            Or glPictureContent = clsPictureTypes.GridMap Then
+                glPictureContent = clsPictureTypes.HistogramPlot
             Else
-                glPictureContent = 6
+                glPictureContent = clsPictureTypes.HistogramOfModelResults
             End If
 
             Call ControlMenuAndToolBarPropertiesOfMainForm()
@@ -296,12 +296,12 @@ GoHere2:
 
                 ' Only 43 and 44 are mapped back, to 2 and 6 respectively. Any other CDF value is
                 ' left unchanged.
-                If glPictureContent = 43 Then
-                    glPictureContent = 2
+                If glPictureContent = clsPictureTypes.CDFPictureForData Then
+                    glPictureContent = clsPictureTypes.HistogramPlot
                 End If
 
-                If glPictureContent = 44 Then
-                    glPictureContent = 6
+                If glPictureContent = clsPictureTypes.CDFPictureForModeledValues Then
+                    glPictureContent = clsPictureTypes.HistogramOfModelResults
                 End If
 
                 Call ControlMenuAndToolBarPropertiesOfMainForm()

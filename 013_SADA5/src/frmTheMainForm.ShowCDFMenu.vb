@@ -467,10 +467,10 @@ Public Sub mnuShowCDF_Click(ByVal eventSender As System.Object, ByVal eventArgs 
 			ShowHistogramMenu.Checked = False
 			mnuShowCDF.Checked = True
 			
-			If IsaDataViewMap(glPictureContent, gclsNewSampleDesignParameters.NewSampleDesignID) Or glPictureContent = 7 Then
-				glPictureContent = 43
+			If IsaDataViewMap(glPictureContent, gclsNewSampleDesignParameters.NewSampleDesignID) Or glPictureContent = clsPictureTypes.GridMap Then
+				glPictureContent = clsPictureTypes.CDFPictureForData
 			Else
-				glPictureContent = 44
+				glPictureContent = clsPictureTypes.CDFPictureForModeledValues
 			End If
 			
 			' This runs after glPictureContent is changed, so the menu and toolbar state follow
@@ -503,8 +503,8 @@ Public Sub mnuShowCDF_Click(ByVal eventSender As System.Object, ByVal eventArgs 
 			
 			' Only histogram codes 2 and 6 are remapped. Any other histogram code stays as it is
 			' but is still redrawn.
-			If glPictureContent = 2 Then glPictureContent = 43
-			If glPictureContent = 6 Then glPictureContent = 44
+			If glPictureContent = clsPictureTypes.HistogramPlot Then glPictureContent = clsPictureTypes.CDFPictureForData
+			If glPictureContent = clsPictureTypes.HistogramOfModelResults Then glPictureContent = clsPictureTypes.CDFPictureForModeledValues
 			
 			ControlMenuAndToolBarPropertiesOfMainForm()
 			

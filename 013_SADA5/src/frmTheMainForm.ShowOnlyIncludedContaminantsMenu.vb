@@ -42,7 +42,7 @@ Partial Friend Class frmTheMainForm
         If bNewRadiusAccepted = True Then
             ' A redraw happens only when the picture content code is 47. Under any other content
             ' the radius is stored and nothing is redrawn.
-            If glPictureContent = 47 Then
+            If glPictureContent = clsPictureTypes.AnalyteAndCoAnalytePlot Then
                 Call MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
             End If
         End If
@@ -64,7 +64,7 @@ Partial Friend Class frmTheMainForm
         If bNewRadiusAccepted Then
             ' A redraw happens only when the picture content code is 5. Under any other content
             ' the radius is stored and nothing is redrawn.
-            If glPictureContent = 5 Then
+            If glPictureContent = clsPictureTypes.OrdinaryCorrelationPlot Then
                 Call MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
             End If
         End If
@@ -312,7 +312,7 @@ Partial Friend Class frmTheMainForm
                 ' chosen name without its extension. For example, "points.shp" becomes "points".
                 sOutFilename = PathWithFileNameWithExtensionStrippedOff(sOutFilename)
                 ' The second argument is True only when the picture content code is 19 or 20.
-                Call ExportCurrentMapPointResultsToTemporaryFile(TheMap, glPictureContent = 19 Or glPictureContent = 20, sInFilename)
+                Call ExportCurrentMapPointResultsToTemporaryFile(TheMap, glPictureContent = clsPictureTypes.ScreenByAnalysis Or glPictureContent = clsPictureTypes.ScreenByConcentration, sInFilename)
                 ExportTemporaryPointFileToPointShapeFile(sInFilename, sOutFilename)
                 MsgBox("Export complete.")
             End If

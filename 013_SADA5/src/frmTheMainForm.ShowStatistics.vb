@@ -34,14 +34,14 @@ Partial Friend Class frmTheMainForm
 		ErrorReport.ErrorLocation = "\ToolBarNate_ButtonClick"
 		
         Select Case glPictureContent
-            Case 6, 44
+            Case clsPictureTypes.HistogramOfModelResults, clsPictureTypes.CDFPictureForModeledValues
                 ' The result document is chosen by glTypeOfPictureInHistogram, not
                 ' glPictureContent. The statistics therefore follow the map the histogram was
                 ' built from.
                 CalculateModelStatisticsNew(gcolResultDocuments(glTypeOfPictureInHistogram).MapResult.FinalMapValues, gclsActiveGridDefinition, gcolLayerDesigns.CurrentLayerDesign.Layers, gcolResultDocuments(glTypeOfPictureInHistogram).MapResult.IncludeBlock, gclsDataQueryTools.ContaminantNames(ChemicalID), gcolHTMLReports)
-            Case 2, 43
+            Case clsPictureTypes.HistogramPlot, clsPictureTypes.CDFPictureForData
                 Select Case glTypeOfPictureInHistogram
-                    Case 52 'smoothed
+                    Case clsPictureTypes.SmoothedDataPlot 'smoothed
                         ' From here to the end of ShowStatistics, a runtime error moves on to the
                         ' next statement. An error in the mask or inside CalculateStatisticsNew is
                         ' then reported and ends the routine.
@@ -79,7 +79,7 @@ Partial Friend Class frmTheMainForm
                     ' its coordinates from the smoothed data set, while 36 uses the primary
                     ' information set.
                     Select Case glPictureContent
-                        Case 36 'Gridded Data is current
+                        Case clsPictureTypes.CrossValidationMap 'Gridded Data is current
                             On Error Resume Next
                             'UPGRADE_WARNING: Upper bound of array bMask was changed from (,) to (UBound() + 1). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EA93815-B989-4ECE-A80A-C0384FB6C5D2"'
                             ReDim bMask(UBound(gcolResultDocuments(glPictureContent).MapResult.PointValues))
@@ -88,7 +88,7 @@ Partial Friend Class frmTheMainForm
                             Next nRow
                             'all of the values in the smoothed environment are estimated, as all points are considered
                             CalculateStatisticsNew(gcolInformationSets.PrimaryInformationSet().StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet().StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet().StandardSampledData.Depth, gcolResultDocuments(glPictureContent).MapResult.PointValues, gcolInformationSets.PrimaryInformationSet().StandardSampledData.Include, bMask, gclsDataQueryTools.ContaminantNames(ChemicalID), gcolHTMLReports)
-                        Case 52 'smoothed data is current
+                        Case clsPictureTypes.SmoothedDataPlot 'smoothed data is current
                             On Error Resume Next
                             'UPGRADE_WARNING: Upper bound of array bMask was changed from (,) to (UBound() + 1). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EA93815-B989-4ECE-A80A-C0384FB6C5D2"'
                             ReDim bMask(UBound(gcolResultDocuments(glPictureContent).MapResult.PointValues))
@@ -127,7 +127,7 @@ Partial Friend Class frmTheMainForm
 		' A ChemicalID of 0 means no contaminant is selected. In that state only picture content
 		' 13 has an information grid to show.
 		If ChemicalID = 0 Then
-            If glPictureContent = 13 Then
+            If glPictureContent = clsPictureTypes.NewSampleMap Then
                 InfoGrid = New frmInfoGrid
                 InfoGrid.ShowInformation()
             Else
@@ -270,7 +270,7 @@ Partial Friend Class frmTheMainForm
             gclsColorPreferencesForVariousItems.NewSampleColor.ColorValue = SelectedColor
             ' The new sample colour is redrawn immediately only when picture content 13 is
             ' showing. Otherwise it takes effect at the next redraw.
-            If glPictureContent = 13 Then
+            If glPictureContent = clsPictureTypes.NewSampleMap Then
                 gbReDrawTrueThreeD = True
                 Call MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
             End If
@@ -284,7 +284,7 @@ Partial Friend Class frmTheMainForm
         If ColorWasChosen Then
             gclsColorPreferencesForVariousItems.ScreeningBoxes.ColorValue = SelectedColor
             ' Screening box colours are redrawn immediately only for picture content 19 or 20.
-            If glPictureContent = 19 Or glPictureContent = 20 Then
+            If glPictureContent = clsPictureTypes.ScreenByAnalysis Or glPictureContent = clsPictureTypes.ScreenByConcentration Then
                 gbReDrawTrueThreeD = True
                 Call MasterGraphControl(TheMap, TheGraph, gfrmGraphicsViewer, gfrmGraphicsViewer.GraphicsPicturebox, gfrmGraphicsViewer.mTwoDViewerBitmap, gfrmGraphicsViewer.mTwoDViewerGraphics, gfrmGraphicsViewer.pbxDefaultViewLegendBox, gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
             End If

@@ -178,7 +178,7 @@ Partial Friend Class frmTheMainForm
                 ReDim aTestValues(NUMBER_OF_CHEMICALS)
                 ' This picture content takes the representative value from the contoured map
                 ' results. Every other content computes it from the sampled data.
-                If glPictureContent = 8 Then
+                If glPictureContent = clsPictureTypes.EstimationMap Then
                     Call DetermineRepresentativeConcentrationBasedOnContouredResults(gcolResultDocuments.Item(glPictureContent).MapResult.FinalMapValues, gcolResultDocuments.Item(glPictureContent).MapResult.IncludeBlock, TEMP_VALUE, 6)
                     aTestValues(1) = TEMP_VALUE
                     Call BuildDataArrayForOneContaminantForTomsDll(gcolInformationSets.PrimaryInformationSet.StandardSampledData.Easting, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Northing, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Depth, gcolInformationSets.PrimaryInformationSet.StandardSampledData.SampledValue, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Include, gcolInformationSets.PrimaryInformationSet.StandardSampledData.Detected, gclsDataQueryTools.ContaminantNames(ChemicalID), SingleObservedData, SamplingLocation, mdKrigedValues, SampleEastings, SampleNorthings, dblNewValues, SingleContaminantIndexes, lbSuccess)

@@ -638,13 +638,13 @@ Partial Friend Class frmTheMainForm
         '   an assumption of a free lognormal distribution was set to false (the case immediately below for which we can infer that the user wishes that the
         ' geostatistical parameters be set appropriately and recalculated or something similar).
         AChangeInAssumeLogNormalWouldAffectAutoDocumentation = (gcolGeospatialParameters(CStr(ChemicalID)).ChosenInterpolationScheme = 3) And _
-                (alPictureContent = 6 Or _
-                alPictureContent = 8 Or _
-                alPictureContent = 14 Or _
-                alPictureContent = 9 Or _
-                alPictureContent = 17 Or _
-                alPictureContent = 12 Or _
-                (alPictureContent = 13 And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
+                (alPictureContent = clsPictureTypes.HistogramOfModelResults Or _
+                alPictureContent = clsPictureTypes.EstimationMap Or _
+                alPictureContent = clsPictureTypes.VarianceMap Or _
+                alPictureContent = clsPictureTypes.ProbabilityMap Or _
+                alPictureContent = clsPictureTypes.ContouredRiskMap Or _
+                alPictureContent = clsPictureTypes.CostBenefitPlot Or _
+                (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
         PictureTypes = Nothing
         clsSADAConstantsObject = Nothing
 
@@ -672,11 +672,11 @@ Partial Friend Class frmTheMainForm
              Not alSelectedAnalysis = clsAnalysisTypeConstants.Ecological And _
              Not alSelectedAnalysis = clsAnalysisTypeConstants.NRCDCGLScreening And _
              Not alSelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis And _
-             (alPictureContent = 19 Or _
-             alPictureContent = 10 Or _
-             alPictureContent = 12 Or _
-             alPictureContent = 9 Or _
-             alPictureContent = 13)
+             (alPictureContent = clsPictureTypes.ScreenByAnalysis Or _
+             alPictureContent = clsPictureTypes.RemedialMap Or _
+             alPictureContent = clsPictureTypes.CostBenefitPlot Or _
+             alPictureContent = clsPictureTypes.ProbabilityMap Or _
+             alPictureContent = clsPictureTypes.NewSampleMap)
         PictureTypes = Nothing
         clsSADAConstantsObject = Nothing
     End Function
@@ -698,14 +698,14 @@ Partial Friend Class frmTheMainForm
         ' when abAnalysisBasedDecisionAnalysis is True and alSelectedAnalysis is 2. For example,
         ' content 17 with the flag False gives True, while content 12 under analysis 3 gives
         ' False.
-        AChangeInRiskWouldAffectAutoDocumentation = alPictureContent = 18 Or _
-                                                alPictureContent = 19 Or _
-                                                alPictureContent = 17 Or _
+        AChangeInRiskWouldAffectAutoDocumentation = alPictureContent = clsPictureTypes.PointRiskMap Or _
+                                                alPictureContent = clsPictureTypes.ScreenByAnalysis Or _
+                                                alPictureContent = clsPictureTypes.ContouredRiskMap Or _
                                                 abAnalysisBasedDecisionAnalysis And alSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth And _
-                (alPictureContent = 12 Or _
-                 alPictureContent = 9 Or _
-                 alPictureContent = 13 Or _
-                 alPictureContent = 10)
+                (alPictureContent = clsPictureTypes.CostBenefitPlot Or _
+                 alPictureContent = clsPictureTypes.ProbabilityMap Or _
+                 alPictureContent = clsPictureTypes.NewSampleMap Or _
+                 alPictureContent = clsPictureTypes.RemedialMap)
         PictureTypes = Nothing
         clsSADAConstantsObject = Nothing
     End Function
