@@ -140,7 +140,7 @@ Public Class frmStepAssessHelperData
         If mbThisFormIsPermittedToRespondToEvents = True Then
             ' Mapping runs only when a helper set exists to select.
             If cmbHelperAnalytes.Items.Count > 0 Then
-                Call gfrmTheMainForm.InitiateMajorMappingFunctions(47, clsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+                Call gfrmTheMainForm.InitiateMajorMappingFunctions(clsPictureTypes.AnalyteAndCoAnalytePlot, clsErrorReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
 
                 'SET THE SPEARMAN AND PEARSON VALUES 
                 If gcolGeospatialParameters.Item(ChemicalID).BivariateAssessment.SpearmanCoefficientForCoAnalyteUnderAssessment() <> clsSADAConstants.MissingParameterValue Then

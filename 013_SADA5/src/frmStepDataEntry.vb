@@ -564,7 +564,7 @@ Public Class frmStepDataEntry
                 ' The map is only redrawn when picture content is 1. In every other case only the
                 ' stored setting changes.
                 If glPictureContent = clsPictureTypes.DataPlot Then
-                    gfrmTheMainForm.InitiateMajorMappingFunctions(1, clsErrReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+                    gfrmTheMainForm.InitiateMajorMappingFunctions(clsPictureTypes.DataPlot, clsErrReport, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
                     gfrmTheMainForm.mbEnableTheAddToReportButton = gfrmTheMainForm.mbEnableTheAddToReportButton And Not gfrmTheMainForm.AChangeInAssumeLogNormalWouldAffectAutoDocumentation(glPictureContent)
                     gfrmTheMainForm.ControlMenuAndToolBarPropertiesOfMainForm()
                 End If

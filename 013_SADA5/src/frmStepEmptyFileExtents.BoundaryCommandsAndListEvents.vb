@@ -96,7 +96,7 @@ Partial Public Class frmStepEmptyFileExtents
 
         mclsErrorWasTrapped = New clsErrorReport
 
-        Call gfrmTheMainForm.InitiateMajorMappingFunctions(16, mclsErrorWasTrapped, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+        Call gfrmTheMainForm.InitiateMajorMappingFunctions(clsPictureTypes.ElevationMap, mclsErrorWasTrapped, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
         gfrmStepsWindow.SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
 
         mclsSADAConstants = Nothing

@@ -43,7 +43,7 @@ Partial Public Class frmStepGridSpecs
 
 	Private Sub cmdShowGrid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdShowGrid.Click
 		If mbThisFormIsPermittedToRespondToEvents Then
-			gfrmTheMainForm.InitiateMajorMappingFunctions(7, Nothing, (gcolResultDocuments.TemporaryLogFile), glPreviousPictureContent)
+			gfrmTheMainForm.InitiateMajorMappingFunctions(clsPictureTypes.GridMap, Nothing, (gcolResultDocuments.TemporaryLogFile), glPreviousPictureContent)
 			gfrmStepsWindow.SetDocumentFormatEnabledProperties(glPictureContent, gbANullPictureIsPresent)
 		End If
 	End Sub

@@ -195,7 +195,7 @@ Partial Friend Class frmTheMainForm
 #Region "Vertical Profile Submenu"
     Private Sub mnuShowAllVerticalProfiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowAllVerticalProfiles.Click
         ' This call uses the previous picture content, not the current one.
-        Call InitiateMajorMappingFunctions(53, Nothing, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
+        Call InitiateMajorMappingFunctions(clsPictureTypes.MultipleVerticalProfilePlot, Nothing, gcolResultDocuments.TemporaryLogFile, glPreviousPictureContent)
     End Sub
 
     Private Sub mnuSetProfileIDMethod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetProfileIDMethod.Click
