@@ -29,7 +29,7 @@ Public Class frmStepEcologicalFramework
     End Sub
     Public Sub UpdateFormWithSelectionPersistentParameters(ByRef alEcologicalDecisionCriteria As Integer)
 
-        Dim lsMMs As New clsSADAConstants
+        Dim lclsSADAConstants As New clsSADAConstants
 
         ' Events are off while the options are set from code, so these changes are not taken as
         ' user edits.
@@ -38,7 +38,7 @@ Public Class frmStepEcologicalFramework
         optEcoDecisionBenchmarkBased.Checked = (alEcologicalDecisionCriteria = 1)
         optEcoDecisionDoseBased.Checked = (alEcologicalDecisionCriteria = 2)
         mbThisFormIsPermittedToRespondToEvents = True
-        lsMMs = Nothing
+        lclsSADAConstants = Nothing
 
     End Sub
     Public Sub UpdateFormWithSelectionSpecificParameters(ByRef adEcologicalDoseCriteria As Double)
@@ -81,7 +81,7 @@ Public Class frmStepEcologicalFramework
     End Sub
     Public Sub CheckParameters(ByRef aclsAnalysisTypes As clsAnalysisTypes, ByRef aclsMediaData As clsMediaData, ByRef abOk As Boolean)
 
-        Dim lsMMs As New clsSADAConstants
+        Dim lclsSADAConstants As New clsSADAConstants
 
         abOk = True
 
