@@ -428,7 +428,6 @@ Partial Friend Class frmTheMainForm
     End Sub
 
     Function ComboBoxIndexFromMediaId(ByRef aclsMediaData As clsMediaData) As Integer
-        Dim lReturnValue As Integer = 0
         Dim lIndex As Integer
         Dim lActualMediaId As Integer = 0
 
@@ -441,9 +440,7 @@ Partial Friend Class frmTheMainForm
             End If
         Next lIndex
 
-        lReturnValue = lActualMediaId - 1
-
-        Return lReturnValue
+        Return lActualMediaId - 1
 
     End Function
 
