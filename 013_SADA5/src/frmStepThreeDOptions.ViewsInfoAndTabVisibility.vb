@@ -82,14 +82,11 @@ Partial Public Class frmStepThreeDOptions
     ''' </summary>
     Public Function getCurrentlySelectedViewName() As String
 
-        Dim SelectedView As String
-
         'Check that manager is initialized
         If (Not (Me.cview3d.getSee3D Is Nothing)) And _
                (Me.listAvailableViews.SelectedIndex > -1) Then
 
-            SelectedView = VB6.GetItemString(Me.listAvailableViews, Me.listAvailableViews.SelectedIndex)
-            getCurrentlySelectedViewName = SelectedView
+            getCurrentlySelectedViewName = VB6.GetItemString(Me.listAvailableViews, Me.listAvailableViews.SelectedIndex)
 
         Else
             getCurrentlySelectedViewName = ""

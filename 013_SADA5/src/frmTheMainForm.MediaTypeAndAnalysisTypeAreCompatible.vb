@@ -92,14 +92,13 @@ Partial Friend Class frmTheMainForm
 	
 	Function InterpolationChangeWouldAffectAutoDocumetation(ByRef alPictureContent As Integer) As Boolean
 		
-		Dim bInterpolationChangeWouldAffectAutoDocumetation As Boolean
 		Dim aclsSADAConstants As clsSADAConstants
 		Dim aclsPictureTypes As clsPictureTypes
 		
 		aclsSADAConstants = New clsSADAConstants
 		aclsPictureTypes = aclsSADAConstants.PictureTypes
 		
-		bInterpolationChangeWouldAffectAutoDocumetation = (alPictureContent = clsPictureTypes.EstimationMap _
+		InterpolationChangeWouldAffectAutoDocumetation = (alPictureContent = clsPictureTypes.EstimationMap _
 																	Or alPictureContent = clsPictureTypes.ProbabilityMap _
 																	Or alPictureContent = clsPictureTypes.VarianceMap _
 																	Or alPictureContent = clsPictureTypes.ContouredRiskMap _
@@ -109,8 +108,6 @@ Partial Friend Class frmTheMainForm
 																	Or (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
 		aclsPictureTypes = Nothing
 		aclsSADAConstants = Nothing
-		
-		InterpolationChangeWouldAffectAutoDocumetation = bInterpolationChangeWouldAffectAutoDocumetation
 	End Function
 	
 	Sub ManuallySwitchLayerDesign(ByRef acmbLayerDesignComboBox As System.Windows.Forms.ComboBox, ByRef asNameToSwitchTo As String)
