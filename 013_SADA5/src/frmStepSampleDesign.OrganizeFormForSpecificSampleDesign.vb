@@ -21,12 +21,12 @@ Partial Public Class frmStepSampleDesign
 		Dim nLeftDistance As Double
 		Dim nTopDistance As Double
 		Dim bShowMiscellaneousFrame As Boolean
-		Dim bijk As Boolean
+		Dim bShowGridSpecFrame As Boolean
 		Dim bShowSimulatedSamplingOption As Object
 		Dim bShowNewSampleSeparationOption As Boolean
 		Dim bShowUserInputRequirement As Boolean
 		Dim bShowRandomSeedRequirement As Boolean
-		Dim bij As Boolean
+		Dim bShowThreeDEllipgridFrames As Boolean
 		Dim bTieBreakerQuestions As Boolean
 		
 		' mclsSADAConstants is not declared in this method, so it must already be set before this
@@ -520,35 +520,35 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAMES FOR SYSTEMATIC SAMPLING WITHIN A 3D ELLIPSE
 			'----------------------------------------------------------------------------------------------
-			bij = alSampleChoice = 13
-			.frameThreeDEllipgrid.Visible = bij
-			.frameThreeDEllipgridEllipseSpecifications.Visible = bij
-			.lblThreeDEllipgridEllipseX.Visible = bij
-			.lblThreeDEllipgridEllipseYLength.Visible = bij
-			.lblThreeDEllipgridEllipseZlength.Visible = bij
-			.lblThreeDEllipGridNumberOfSimulations.Visible = bij
-			.txtThreeDEllipgridEllipseXLength.Visible = bij
-			.txtThreeDEllipgridEllipseYLength.Visible = bij
-			.txtThreeDEllipgridEllipseZLength.Visible = bij
-			.txtThreeDEllipgridNumberOfSimulations.Visible = bij
+			bShowThreeDEllipgridFrames = alSampleChoice = 13
+			.frameThreeDEllipgrid.Visible = bShowThreeDEllipgridFrames
+			.frameThreeDEllipgridEllipseSpecifications.Visible = bShowThreeDEllipgridFrames
+			.lblThreeDEllipgridEllipseX.Visible = bShowThreeDEllipgridFrames
+			.lblThreeDEllipgridEllipseYLength.Visible = bShowThreeDEllipgridFrames
+			.lblThreeDEllipgridEllipseZlength.Visible = bShowThreeDEllipgridFrames
+			.lblThreeDEllipGridNumberOfSimulations.Visible = bShowThreeDEllipgridFrames
+			.txtThreeDEllipgridEllipseXLength.Visible = bShowThreeDEllipgridFrames
+			.txtThreeDEllipgridEllipseYLength.Visible = bShowThreeDEllipgridFrames
+			.txtThreeDEllipgridEllipseZLength.Visible = bShowThreeDEllipgridFrames
+			.txtThreeDEllipgridNumberOfSimulations.Visible = bShowThreeDEllipgridFrames
 			'----------------------------------------------------------------------------------------------
 			
 			
 			'----------------------------------------------------------------------------------------------
 			'GRID SPECIFICATIONS FRAME
 			'----------------------------------------------------------------------------------------------
-			bijk = alSampleChoice = 30 Or
+			bShowGridSpecFrame = alSampleChoice = 30 Or
 				alSampleChoice = 13 Or
 				alSampleChoice = 29
-			.frameGridSpec.Visible = bijk
-			.optGridSpecBySize.Visible = bijk
-			.optGridSpecByNumber.Visible = bijk
-			.lblEasting.Visible = bijk
-			.lblNorthing.Visible = bijk
-			.txtSizeEasting.Visible = bijk
-			.txtSizeNorthing.Visible = bijk
-			.txtNumberEasting.Visible = bijk
-			.txtNumberNorthing.Visible = bijk
+			.frameGridSpec.Visible = bShowGridSpecFrame
+			.optGridSpecBySize.Visible = bShowGridSpecFrame
+			.optGridSpecByNumber.Visible = bShowGridSpecFrame
+			.lblEasting.Visible = bShowGridSpecFrame
+			.lblNorthing.Visible = bShowGridSpecFrame
+			.txtSizeEasting.Visible = bShowGridSpecFrame
+			.txtSizeNorthing.Visible = bShowGridSpecFrame
+			.txtNumberEasting.Visible = bShowGridSpecFrame
+			.txtNumberNorthing.Visible = bShowGridSpecFrame
 			.frameGridSpec.Left = lGridControlTop
 			'----------------------------------------------------------------------------------------------
 			
