@@ -32,7 +32,7 @@ Partial Public Class frmStepEmptyFileExtents
 		' user-defined boundaries.
 		abUserBoundariesAreInEffect = False
 		If aclsSelectionState.interview = 18 Then
-			If aclsSelectionState.GUISelectedSampleChoice = 26 Then
+			If aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign Then
 				If aclsMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
 					aclsSiteBoundaries = aclsMARSSIMSampleDesign.SiteBoundaries
 				Else
@@ -303,7 +303,7 @@ Partial Public Class frmStepEmptyFileExtents
 				Else
 					If aclsCurrentMARSSIMSampleDesign IsNot Nothing Then
 						'Need to test for sample dependent parameters
-						If ((alInterviewID = 18 And alNewSampleChoice = 26) Or (alInterviewID = 24)) And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
+						If ((alInterviewID = 18 And alNewSampleChoice = clsSampleDesigns.MarssimGridSampleDesign) Or (alInterviewID = 24)) And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
 							SitePolygonsLockedFixedGrid = True
 						End If
 					End If
@@ -478,7 +478,7 @@ Partial Public Class frmStepEmptyFileExtents
 
 
 		'Change naming conventions to reflect polygons or survey units, if sample design is sequential calculations
-		If aclsSADAConstants.IntegerConstants.lInterview_SAMPLE_CALCULATIONS = gclsSelectionState.interview Or (gclsSelectionState.GUISelectedSampleChoice = 26 And gclsSelectionState.interview = 18) Then
+		If aclsSADAConstants.IntegerConstants.lInterview_SAMPLE_CALCULATIONS = gclsSelectionState.interview Or (gclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign And gclsSelectionState.interview = 18) Then
 			SpaceDefinitionsFrame.Text = "Survey units"
 		Else
 			SpaceDefinitionsFrame.Text = "Current Layer Polygons"

@@ -365,7 +365,7 @@ Partial Public Class frmStepSampleDesign
 			End If
 		Else
 			' An X length is required only for choices 11 and 12.
-			If (alSampleChoice = 12 Or alSampleChoice = 11) Then
+			If (alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Or alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
 				MsgBox("You must specify the X length in the grid definition.")
 				abProceed = False
 				
@@ -394,7 +394,7 @@ Partial Public Class frmStepSampleDesign
 		Else
 			' An empty Y is an error only for grid index 2 with choice 11 or 12.
 			If (cmbxGridType.SelectedIndex = 2) Then
-				If (alSampleChoice = 12 Or alSampleChoice = 11) Then
+				If (alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Or alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
 					MsgBox("You must specify the Y length in the grid definition.")
 					abProceed = False
 					
@@ -437,7 +437,7 @@ Partial Public Class frmStepSampleDesign
 				End If
 			Else
 				' The area is required only for choices 25, 18 and 12.
-				If (alSampleChoice = 25 Or alSampleChoice = 18 Or alSampleChoice = 12) Then
+				If (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability) Then
 					MsgBox("You must fill in the hot spot area.")
 					abProceed = False
 					
@@ -462,7 +462,7 @@ Partial Public Class frmStepSampleDesign
 					Exit Sub
 				End If
 			Else
-				If (alSampleChoice = 25 Or alSampleChoice = 18 Or alSampleChoice = 12) Then
+				If (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability) Then
 					MsgBox("You must fill in the hot spot axis length.")
 					abProceed = False
 					
@@ -482,7 +482,7 @@ Partial Public Class frmStepSampleDesign
 			If IsNumeric((txtbxProbabilityGoal.Text)) Then
 				' Choice 25 skips the range check but must still be numeric.
 				If (CDbl(txtbxProbabilityGoal.Text) < 10 Or CDbl(txtbxProbabilityGoal.Text) > 100) Then
-					If alSampleChoice <> 25 Then
+					If alSampleChoice <> clsSampleDesigns.BayesianEllipgrid Then
 						MsgBox("The probability goal must contain a value in the range [10, 100].")
 						abProceed = False
 						
@@ -497,7 +497,7 @@ Partial Public Class frmStepSampleDesign
 			End If
 		Else
 			' The probability is required only for choices 25, 18 and 11.
-			If (alSampleChoice = 25 Or alSampleChoice = 18 Or alSampleChoice = 11) Then
+			If (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
 				MsgBox("You must specify the probability.")
 				abProceed = False
 				
@@ -548,7 +548,7 @@ Partial Public Class frmStepSampleDesign
 				End If
 			Else
 				' The angle is required only for choices 25, 12, 18 and 11.
-				If (alSampleChoice = 25 Or alSampleChoice = 12 Or alSampleChoice = 18 Or alSampleChoice = 11) Then
+				If (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Or alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
 					MsgBox("You must specify the hot spot angle.")
 					abProceed = False
 					
@@ -570,7 +570,7 @@ Partial Public Class frmStepSampleDesign
 				abProceed = False
 			End If
 		Else
-			If (alSampleChoice = 25 Or alSampleChoice = 12 Or alSampleChoice = 18 Or alSampleChoice = 11) Then
+			If (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Or alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
 				MsgBox("You must specify the hot spot shape.")
 				abProceed = False
 			End If

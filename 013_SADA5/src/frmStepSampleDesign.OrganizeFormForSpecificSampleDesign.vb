@@ -63,7 +63,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'STORED SAMPLE DESIGNS MISC
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 1 Then
+			If alSampleChoice = clsSampleDesigns.StoredSampleDesign Then
 				' The blocks run in screen order, so moving a block moves its frame in the stack.
 				' Stored designs (choice 1) sit directly under the design frame.
 				.grpStoredDesigns.Top = nTopDistance
@@ -76,22 +76,22 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'CORE SAMPLING OPTIONS
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 3 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 29 Or
-				alSampleChoice = 30 Or
-				alSampleChoice = 6 Or
-				alSampleChoice = 9 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27 Then
+			If alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.StandardGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.JudgementalDesign Or
+				alSampleChoice = clsSampleDesigns.RadialNested Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly Then
 				' This list must stay equal to bShowMiscellaneousFrame below.
 				.frameCoreSampling.Top = nTopDistance
 				.frameCoreSampling.Left = lGridControlTop
@@ -103,7 +103,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'RADIAL
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 9 Then
+			If alSampleChoice = clsSampleDesigns.RadialNested Then
 				.frameRadial.Left = lGridControlTop
 				.frameRadial.Top = nTopDistance
 				nTopDistance = nTopDistance + iVerticalSpacingBetweenFrames + .frameRadial.Height
@@ -114,7 +114,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'JUDGMENTAL SAMPLE DESIGN
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 6 Then
+			If alSampleChoice = clsSampleDesigns.JudgementalDesign Then
 				.frameCustomSampleDesigns.Top = nTopDistance
 				.frameCustomSampleDesigns.Left = lGridControlTop
 				nTopDistance = nTopDistance + iVerticalSpacingBetweenFrames + .frameCustomSampleDesigns.Height
@@ -125,18 +125,18 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'NUMBER OF SAMPLES FRAME
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 3 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27 Then
+			If alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly Then
 				
 				' Same choices as bShowUserInputRequirement below. Choices 9, 29, 30 and 6 get
 				' core options but no sample count.
@@ -150,10 +150,10 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'RANDOM SEED and ALIGNMENT CONSTRAINTS for rectangular grid, hex grid, simple random sampling of n, adaptive cluster sampling with systematic initial design, random sampling within strata, simple random sampling of n within strata plus random sampling within strata
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 30 Then
+			If alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Then
 				
 				' Same choices as bShowRandomSeedRequirement below. For 8 and 30 the unalignment
 				' frame follows directly under the seed frame.
@@ -168,8 +168,8 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'UNALIGNMENT CONSTRAINTS FRAME
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 8 Or
-				alSampleChoice = 30 Then
+			If alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Then
 				
 				.grpUnalignmentConstraints.Top = nTopDistance
 				.grpUnalignmentConstraints.Left = lGridControlTop
@@ -181,7 +181,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAME THAT DESCRIBES THE GRID STYLE FOR SIMPLE GRID SAMPLING
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 19 Then
+			If alSampleChoice = clsSampleDesigns.SimpleGrid Then
 				.frameSimpleGridStyle.Left = lGridControlTop
 				.frameSimpleGridStyle.Top = nTopDistance
 				nTopDistance = nTopDistance + .frameSimpleGridStyle.Height + iVerticalSpacingBetweenFrames
@@ -192,7 +192,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAMES FOR SYSTEMATIC SAMPLING WITHIN A 3D ELLIPSE
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 13 Then
+			If alSampleChoice = clsSampleDesigns.ThreeDimensionalEllipgrid Then
 				.frameThreeDEllipgrid.Left = lGridControlTop
 				.frameThreeDEllipgrid.Top = nTopDistance
 				nTopDistance = nTopDistance + iVerticalSpacingBetweenFrames + .frameThreeDEllipgrid.Height
@@ -210,7 +210,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAME FOR Simple Gird Sampling Within Strata 
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 29 Then
+			If alSampleChoice = clsSampleDesigns.StandardGridSampleDesign Then
 				' Top reads the running position before it is advanced, so setting Left last does
 				' not change where the frame lands.
 				.frameGridSpec.Top = nTopDistance
@@ -222,7 +222,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAME FOR OPTIMZATION SAMPLES WITHIN GIVEN BOUNDARIES
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 30 Then
+			If alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Then
 				
 				.frameGridSpec.Top = nTopDistance
 				nTopDistance = nTopDistance + iVerticalSpacingBetweenFrames + .frameGridSpec.Height
@@ -234,7 +234,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'STANDARD ELLIPTICAL GRID
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 18 Then
+			If alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Then
 				
 				lMiscellaneousTopPosition = 20
 				nLeftDistance = lMiscellaneousTopPosition
@@ -268,7 +268,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'Double ELLIPTICAL GRID
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 25 Then
+			If alSampleChoice = clsSampleDesigns.BayesianEllipgrid Then
 				
 				lMiscellaneousTopPosition = 20
 				nLeftDistance = lMiscellaneousTopPosition
@@ -296,7 +296,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'MULTI PHASE ELLIPTICAL GRID
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 11 Then
+			If alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Then
 				
 				lMiscellaneousTopPosition = 20
 				nLeftDistance = lMiscellaneousTopPosition
@@ -323,7 +323,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'ADAPTIVE CLUSTER SAMPLING OF MANY PHASES
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 12 Then
+			If alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Then
 				
 				lMiscellaneousTopPosition = 20
 				nLeftDistance = lMiscellaneousTopPosition
@@ -348,15 +348,15 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAME FOR TIE BREAKING OPTIONS
 			'----------------------------------------------------------------------------------------------
-			If alSampleChoice = 14 Or
-				alSampleChoice = 3 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27 Then
+			If alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly Then
 				' Same choices as bTieBreakerQuestions below. The tie-break seed box is separate
 				' from the random seed frame, and no choice shows both.
 				.frameTieBreakOptions.Left = lGridControlTop
@@ -369,22 +369,22 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'CORE SAMPLING
 			'----------------------------------------------------------------------------------------------
-			bShowMiscellaneousFrame = alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 3 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 29 Or
-				alSampleChoice = 30 Or
-				alSampleChoice = 6 Or
-				alSampleChoice = 9 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27
+			bShowMiscellaneousFrame = alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.StandardGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.JudgementalDesign Or
+				alSampleChoice = clsSampleDesigns.RadialNested Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly
 			' The visibility pass runs after all placement. It only shows or hides controls and
 			' sets Left again, so no Top moves from here on.
 			.frameCoreSampling.Visible = bShowMiscellaneousFrame
@@ -397,31 +397,31 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'RADIAL DESIGN
 			'----------------------------------------------------------------------------------------------
-			.frameRadial.Visible = alSampleChoice = 9
+			.frameRadial.Visible = alSampleChoice = clsSampleDesigns.RadialNested
 			' Every radial control is tied to choice 9 alone, matching the placement block above.
-			.frameType.Visible = alSampleChoice = 9
-			.rbtnCorners.Visible = alSampleChoice = 9
-			.rbtnNeighbors.Visible = alSampleChoice = 9
-			.rbtnBoth.Visible = alSampleChoice = 9
-			.rbtnUserDefined.Visible = alSampleChoice = 9
-			.frameUserDefined.Visible = alSampleChoice = 9
-			.rbtnSampleNum.Visible = alSampleChoice = 9
-			.txtbxUserAngle.Visible = alSampleChoice = 9
-			.txtbxUserNumber.Visible = alSampleChoice = 9
-			.txtDistFixed.Visible = alSampleChoice = 9
-			.txtbxDistFixed.Visible = alSampleChoice = 9
-			.rbtnAngle.Visible = alSampleChoice = 9
+			.frameType.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnCorners.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnNeighbors.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnBoth.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnUserDefined.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.frameUserDefined.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnSampleNum.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.txtbxUserAngle.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.txtbxUserNumber.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.txtDistFixed.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.txtbxDistFixed.Visible = alSampleChoice = clsSampleDesigns.RadialNested
+			.rbtnAngle.Visible = alSampleChoice = clsSampleDesigns.RadialNested
 			'----------------------------------------------------------------------------------------------
 			
 			
 			'----------------------------------------------------------------------------------------------
 			'JUDGMENTAL SAMPLE DESIGN
 			'----------------------------------------------------------------------------------------------
-			.frameCustomSampleDesigns.Visible = alSampleChoice = 6
-			.lblJudgmentalDesignNames.Visible = alSampleChoice = 6
-			.cmbJudgementalDesign.Visible = alSampleChoice = 6
-			.cmdEditJudgmentalDesign.Visible = alSampleChoice = 6
-			.cmdDeleteJudgmentalDesign.Visible = alSampleChoice = 6
+			.frameCustomSampleDesigns.Visible = alSampleChoice = clsSampleDesigns.JudgementalDesign
+			.lblJudgmentalDesignNames.Visible = alSampleChoice = clsSampleDesigns.JudgementalDesign
+			.cmbJudgementalDesign.Visible = alSampleChoice = clsSampleDesigns.JudgementalDesign
+			.cmdEditJudgmentalDesign.Visible = alSampleChoice = clsSampleDesigns.JudgementalDesign
+			.cmdDeleteJudgmentalDesign.Visible = alSampleChoice = clsSampleDesigns.JudgementalDesign
 			.frameCustomSampleDesigns.Left = lGridControlTop
 			'----------------------------------------------------------------------------------------------
 			
@@ -430,26 +430,26 @@ Partial Public Class frmStepSampleDesign
 			'UNALIGNMENT CONSTRAINT USER INPUTS
 			'----------------------------------------------------------------------------------------------
 			.grpUnalignmentConstraints.Visible =
-				alSampleChoice = 30 Or
-				alSampleChoice = 8
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid
 			'----------------------------------------------------------------------------------------------
 			
 			
 			'----------------------------------------------------------------------------------------------
 			'NUMBER OF SAMPLES
 			'----------------------------------------------------------------------------------------------
-			bShowUserInputRequirement = alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 3 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27
+			bShowUserInputRequirement = alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly
 			
 			.frameNumberOfSamples.Visible = bShowUserInputRequirement
 			.optNumberOfSamples_UserPicks.Visible = bShowUserInputRequirement
@@ -462,10 +462,10 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'SETUP RANDOM SEED FRAME
 			'----------------------------------------------------------------------------------------------
-			bShowRandomSeedRequirement = alSampleChoice = 7 Or
-				alSampleChoice = 8 Or
-				alSampleChoice = 19 Or
-				alSampleChoice = 30
+			bShowRandomSeedRequirement = alSampleChoice = clsSampleDesigns.SimpleRandomDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleUnAlignedGrid Or
+				alSampleChoice = clsSampleDesigns.SimpleGrid Or
+				alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign
 			.frameRandomSeed.Visible = bShowRandomSeedRequirement
 			.lblRandomSeedForAllRandomDesigns.Visible = bShowRandomSeedRequirement
 			.lblRandomSeedExplanation.Visible = bShowRandomSeedRequirement
@@ -477,7 +477,7 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'SIMULATED RANDOM SAMPLING
 			'----------------------------------------------------------------------------------------------
-			bShowSimulatedSamplingOption = alSampleChoice = 3
+			bShowSimulatedSamplingOption = alSampleChoice = clsSampleDesigns.AOCBoundaryDesign
 			' Hidden for every choice, 3 included.
 			.chkSimulatedSampling.Visible = False
 			'----------------------------------------------------------------------------------------------
@@ -486,15 +486,15 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'SAMPLE SEPARATION DISTANCE USER INPUTS
 			'----------------------------------------------------------------------------------------------
-			bShowNewSampleSeparationOption = alSampleChoice = 3 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27
+			bShowNewSampleSeparationOption = alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly
 			
 			.chkNewSampleSeparation.Visible = bShowNewSampleSeparationOption
 			.txtNewSampleSeparationDistance.Visible = bShowNewSampleSeparationOption
@@ -504,8 +504,8 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'FRAME THAT DESCRIBES THE GRID STYLE FOR SIMPLE GRID SAMPLING
 			'----------------------------------------------------------------------------------------------
-			.frameSimpleGridStyle.Visible = alSampleChoice = 19
-			.cmbSimpleGridStyle.Visible = alSampleChoice = 19
+			.frameSimpleGridStyle.Visible = alSampleChoice = clsSampleDesigns.SimpleGrid
+			.cmbSimpleGridStyle.Visible = alSampleChoice = clsSampleDesigns.SimpleGrid
 			.frameSimpleGridStyle.Left = lGridControlTop
 			'----------------------------------------------------------------------------------------------
 			
@@ -513,14 +513,14 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'This frame shows for a stored sample design
 			'----------------------------------------------------------------------------------------------
-			.grpStoredDesigns.Visible = alSampleChoice = 1
+			.grpStoredDesigns.Visible = alSampleChoice = clsSampleDesigns.StoredSampleDesign
 			'----------------------------------------------------------------------------------------------
 			
 			
 			'----------------------------------------------------------------------------------------------
 			'FRAMES FOR SYSTEMATIC SAMPLING WITHIN A 3D ELLIPSE
 			'----------------------------------------------------------------------------------------------
-			bShowThreeDEllipgridFrames = alSampleChoice = 13
+			bShowThreeDEllipgridFrames = alSampleChoice = clsSampleDesigns.ThreeDimensionalEllipgrid
 			.frameThreeDEllipgrid.Visible = bShowThreeDEllipgridFrames
 			.frameThreeDEllipgridEllipseSpecifications.Visible = bShowThreeDEllipgridFrames
 			.lblThreeDEllipgridEllipseX.Visible = bShowThreeDEllipgridFrames
@@ -537,9 +537,9 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'GRID SPECIFICATIONS FRAME
 			'----------------------------------------------------------------------------------------------
-			bShowGridSpecFrame = alSampleChoice = 30 Or
-				alSampleChoice = 13 Or
-				alSampleChoice = 29
+			bShowGridSpecFrame = alSampleChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Or
+				alSampleChoice = clsSampleDesigns.ThreeDimensionalEllipgrid Or
+				alSampleChoice = clsSampleDesigns.StandardGridSampleDesign
 			.frameGridSpec.Visible = bShowGridSpecFrame
 			.optGridSpecBySize.Visible = bShowGridSpecFrame
 			.optGridSpecByNumber.Visible = bShowGridSpecFrame
@@ -556,126 +556,126 @@ Partial Public Class frmStepSampleDesign
 			'----------------------------------------------------------------------------------------------
 			'CONCENTRIC ELLIPTICAL GRID CONTROL DISPLAY
 			'----------------------------------------------------------------------------------------------
-			.cmbxGridType.Visible = (alSampleChoice = 25 Or
-									 alSampleChoice = 11 Or
-									 alSampleChoice = 12 Or
-									 alSampleChoice = 18)
-			.frameElipgrid.Visible = (alSampleChoice = 25 Or
-									  alSampleChoice = 11 Or
-									  alSampleChoice = 18 Or
-									  alSampleChoice = 12)
-			.frameGridAngle.Visible = (alSampleChoice = 25 Or
-									   alSampleChoice = 11 Or
-									   alSampleChoice = 18 Or
-									   alSampleChoice = 12)
-			.frameGridDefinition.Visible = (alSampleChoice = 25 Or
-										   alSampleChoice = 11 Or
-										   alSampleChoice = 18 Or
-										   alSampleChoice = 12)
+			.cmbxGridType.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef)
+			.frameElipgrid.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									  alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									  alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									  alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.frameGridAngle.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.frameGridDefinition.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+										   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+										   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
 			' Excludes 11, matching the placement block for 11 that skips the hotspot definition
 			' frame.
-			.frameHotSpotDefinition.Visible = (alSampleChoice = 25 Or
-											 alSampleChoice = 18 Or
-											 alSampleChoice = 12)
-			.frameHotSpotShape.Visible = (alSampleChoice = 25 Or
-										 alSampleChoice = 11 Or
-										 alSampleChoice = 18 Or
-										 alSampleChoice = 12)
+			.frameHotSpotDefinition.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+											 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+											 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.frameHotSpotShape.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+										 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+										 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
 			' Excludes 12, matching the placement block for 12 that skips the probability frame.
-			.frameProbability.Visible = (alSampleChoice = 25 Or
-										alSampleChoice = 11 Or
-										alSampleChoice = 18)
-			.frameShape.Visible = (alSampleChoice = 25 Or
-								   alSampleChoice = 11 Or
-								   alSampleChoice = 18 Or
-								   alSampleChoice = 12)
-			.iGridType.Visible = (alSampleChoice = 25 Or
-								  alSampleChoice = 11 Or
-								  alSampleChoice = 18 Or
-								  alSampleChoice = 12)
-			.pbxElipse.Visible = (alSampleChoice = 25 Or
-								  alSampleChoice = 11 Or
-								  alSampleChoice = 18 Or
-								  alSampleChoice = 12)
-			.rbtnDegree.Visible = (alSampleChoice = 25 Or
-								   alSampleChoice = 11 Or
-								   alSampleChoice = 18 Or
-								   alSampleChoice = 12)
-			.rbtnRandom.Visible = (alSampleChoice = 25 Or
-								   alSampleChoice = 11 Or
-								   alSampleChoice = 18 Or
-								   alSampleChoice = 12)
-			.txtbxDegrees.Visible = (alSampleChoice = 25 Or
-									 alSampleChoice = 11 Or
-									 alSampleChoice = 18 Or
-									 alSampleChoice = 12)
-			.txtbxHotSpotArea.Visible = (alSampleChoice = 25 Or
-										alSampleChoice = 18 Or
-										alSampleChoice = 12)
-			.txtbxHotSpotAxisLength.Visible = (alSampleChoice = 25 Or
-										alSampleChoice = 18 Or
-										alSampleChoice = 12)
-			.txtbxHotSpotShape.Visible = (alSampleChoice = 25 Or
-										alSampleChoice = 11 Or
-										alSampleChoice = 18 Or
-										alSampleChoice = 12)
-			.txtbxProbabilityGoal.Visible = (alSampleChoice = 25 Or
-											 alSampleChoice = 25 Or
-											 alSampleChoice = 11 Or
-											 alSampleChoice = 18)
-			.txtbxRatio.Visible = (alSampleChoice = 25 Or
-								 alSampleChoice = 11 Or
-								 alSampleChoice = 18 Or
-								 alSampleChoice = 12)
-			.txtbxXlength.Visible = (alSampleChoice = 25 Or
-									alSampleChoice = 11 Or
-									alSampleChoice = 18 Or
-									alSampleChoice = 12)
-			.txtbxYLength.Visible = (alSampleChoice = 25 Or
-									alSampleChoice = 18 Or
-									alSampleChoice = 11 Or
-									alSampleChoice = 12)
-			.txtGridType.Visible = (alSampleChoice = 25 Or
-									alSampleChoice = 11 Or
-									alSampleChoice = 18 Or
-									alSampleChoice = 12)
-			.txtPercentage.Visible = (alSampleChoice = 25 Or
-									  alSampleChoice = 11 Or
-									  alSampleChoice = 18)
-			.txtProbabilityGoal.Visible = (alSampleChoice = 25 Or
-										   alSampleChoice = 11 Or
-										   alSampleChoice = 18)
-			.txtRatio.Visible = (alSampleChoice = 25 Or
-								 alSampleChoice = 11 Or
-								 alSampleChoice = 18 Or
-								 alSampleChoice = 12)
-			.txtShape.Visible = (alSampleChoice = 25 Or
-								 alSampleChoice = 11 Or
-								 alSampleChoice = 18 Or
-								 alSampleChoice = 12)
-			.txtXLength.Visible = (alSampleChoice = 25 Or
-								   alSampleChoice = 11 Or
-								   alSampleChoice = 18 Or
-								   alSampleChoice = 12)
-			.txtYLength.Visible = (alSampleChoice = 25 Or
-								   alSampleChoice = 11 Or
-								   alSampleChoice = 18 Or
-								   alSampleChoice = 12)
+			.frameProbability.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef)
+			.frameShape.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.iGridType.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.pbxElipse.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								  alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.rbtnDegree.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.rbtnRandom.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxDegrees.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxHotSpotArea.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxHotSpotAxisLength.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxHotSpotShape.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+										alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxProbabilityGoal.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+											 alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+											 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+											 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef)
+			.txtbxRatio.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxXlength.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtbxYLength.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtGridType.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+									alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtPercentage.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+									  alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+									  alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef)
+			.txtProbabilityGoal.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+										   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+										   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef)
+			.txtRatio.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtShape.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								 alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtXLength.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
+			.txtYLength.Visible = (alSampleChoice = clsSampleDesigns.BayesianEllipgrid Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Or
+								   alSampleChoice = clsSampleDesigns.HotSpotSearchCalculateProbability)
 			'----------------------------------------------------------------------------------------------
 			
 			
 			'----------------------------------------------------------------------------------------------
 			'TIE BREAKING OPTIONS
 			'----------------------------------------------------------------------------------------------
-			bTieBreakerQuestions = alSampleChoice = 3 Or
-				alSampleChoice = 14 Or
-				alSampleChoice = 15 Or
-				alSampleChoice = 5 Or
-				alSampleChoice = 21 Or
-				alSampleChoice = 22 Or
-				alSampleChoice = 23 Or
-				alSampleChoice = 28 Or
-				alSampleChoice = 27
+			bTieBreakerQuestions = alSampleChoice = clsSampleDesigns.AOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.SimpleEstimateRank Or
+				alSampleChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Or
+				alSampleChoice = clsSampleDesigns.AdaptiveFill Or
+				alSampleChoice = clsSampleDesigns.RipleysKSampleDesign Or
+				alSampleChoice = clsSampleDesigns.MoransISampleDesign Or
+				alSampleChoice = clsSampleDesigns.GearysCSampleDesign Or
+				alSampleChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or
+				alSampleChoice = clsSampleDesigns.EstimateRankSoftDataOnly
 			.optTieBreaker_MaximizeSpatialCoverage.Visible = bTieBreakerQuestions
 			.optTieBreaker_Random.Visible = bTieBreakerQuestions
 			.optTieBreaker_ClosestToCenter.Visible = bTieBreakerQuestions

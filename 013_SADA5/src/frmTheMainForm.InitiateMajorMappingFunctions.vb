@@ -587,7 +587,7 @@ Partial Friend Class frmTheMainForm
                        gfrmGraphicsViewer.mDefaultLegendGraphics, gfrmGraphicsViewer.mDefaultLegendBitmap, Nothing, gfrmTheMainForm.StatusBar1, False)
 
                     ' After design type 26 is drawn, the user is offered a chance to name it.
-                    If gclsNewSampleDesignParameters.NewSampleDesignID = 26 Then
+                    If gclsNewSampleDesignParameters.NewSampleDesignID = clsSampleDesigns.MarssimGridSampleDesign Then
 
                         Dim lReturn As Integer, sName As String
                         Dim nameIsSet As Boolean
@@ -635,7 +635,7 @@ Partial Friend Class frmTheMainForm
                     ' For design type 6, the name "(New)" starts interactive point entry. Any
                     ' other name rebuilds the user samples from the stored coordinate arrays so
                     ' that the viewer and the design parameters hold the same points.
-                    If gclsNewSampleDesignParameters.NewSampleDesignID = 6 Then
+                    If gclsNewSampleDesignParameters.NewSampleDesignID = clsSampleDesigns.JudgementalDesign Then
                         If gclsNewSampleDesignParameters.CurrentUserDefinedSampleDesignName = "(New)" Then
                             gclsCanvasEvents.AddingJudgmentalPoints = True
                             gclsStepForms.ChooseSampleDesign.HandleNewAndExistingJudgmentalEditing()

@@ -105,7 +105,7 @@ Partial Friend Class frmTheMainForm
 																	Or alPictureContent = clsPictureTypes.RemedialMap _
 																	Or alPictureContent = clsPictureTypes.CostBenefitPlot _
 																	Or alPictureContent = clsPictureTypes.HistogramOfModelResults _
-																	Or (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
+																	Or (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> clsSampleDesigns.AdaptiveFill))
 		aclsPictureTypes = Nothing
 		aclsSADAConstants = Nothing
 	End Function

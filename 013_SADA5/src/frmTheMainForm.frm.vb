@@ -644,7 +644,7 @@ Partial Friend Class frmTheMainForm
                 alPictureContent = clsPictureTypes.ProbabilityMap Or _
                 alPictureContent = clsPictureTypes.ContouredRiskMap Or _
                 alPictureContent = clsPictureTypes.CostBenefitPlot Or _
-                (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> 5))
+                (alPictureContent = clsPictureTypes.NewSampleMap And gclsNewSampleDesignParameters.NewSampleDesignID <> clsSampleDesigns.AdaptiveFill))
         PictureTypes = Nothing
         clsSADAConstantsObject = Nothing
 
