@@ -228,7 +228,7 @@ Public Class frmStepChooseHelperAnalytes
 
         ' In interview 15 or 16 only one helper is allowed. The saved list is emptied, every other
         ' row is unchecked, and the list is rebuilt from what is still checked.
-        If gclsSelectionState.interview = 15 Or gclsSelectionState.interview = 16 Then
+        If gclsSelectionState.interview = clsInterviewTypes.UpdateProbabilityInterview Or gclsSelectionState.interview = clsInterviewTypes.UpdateGeobayesianVarianceInterview Then
             gcolGeospatialParameters.Item(CStr(ChemicalID)).NumberOfCoAnalytes = 0
 
             Dim lListBoxSelectedIndex As Integer

@@ -695,7 +695,7 @@ Public Class frmStepChooseInterpolation
             Else
                 ' Load the proper set of interpolators.
                 Select Case alInterviewID
-                    Case 9
+                    Case clsInterviewTypes.ProbabilityInterview
 
                         lNumber_of_interpolators = 3
                         ' The stored-result entry (method 6) is always appended last and appears
@@ -711,7 +711,7 @@ Public Class frmStepChooseInterpolation
                         alComboIndexToInterpolationMethodArray(3) = 9
                         If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(4) = 6
 
-                    Case 8
+                    Case clsInterviewTypes.VarianceInterview
 
                         lNumber_of_interpolators = 2
                         If bStuffIsStoredInTheStoredModelCombobox Then lNumber_of_interpolators = 3
@@ -721,7 +721,7 @@ Public Class frmStepChooseInterpolation
                         alComboIndexToInterpolationMethodArray(2) = 9
                         If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(3) = 6
 
-                    Case 18
+                    Case clsInterviewTypes.NewSampleInterview
 
                         With aclsSADAConstants
                             Select Case alDataSubType

@@ -290,7 +290,7 @@ Partial Public Class frmStepCorrelationModeling
             alCutoffCounter = 1
             cmbCutoff.SelectedIndex = 0
         End Select '   GUISelectedSimulationChoice
-      Case 7, 8, 9, 10, 11, 12, 15, 16, 17, 18, 26
+      Case clsInterviewTypes.EstimationInterview, clsInterviewTypes.VarianceInterview, clsInterviewTypes.ProbabilityInterview, clsInterviewTypes.ContouredRiskInterview, clsInterviewTypes.DoseInterview, clsInterviewTypes.RemedialInterview, clsInterviewTypes.UpdateProbabilityInterview, clsInterviewTypes.UpdateGeobayesianVarianceInterview, clsInterviewTypes.CostBenefitPlotInterview, clsInterviewTypes.NewSampleInterview, clsInterviewTypes.MARSSIMDefineElevatedAreaInterview
         Select Case aclsSelectionState.GUISelectedInterpolationChoice
           Case lclsGeospatialConstants.EstimationParameters.ESTIMATE_UK
             cmbCutoff.Items.Add("None")

@@ -52,7 +52,7 @@ Partial Public Class frmStepCorrelationModeling
                 ' call set them.
                 Select Case aclsSelectionState.interview
 
-                    Case 28
+                    Case clsInterviewTypes.GeostatisticalSimulationInterview
 
                         Select Case aclsSelectionState.GUISelectedSimulationChoice
 
@@ -79,7 +79,7 @@ Partial Public Class frmStepCorrelationModeling
 
                         End Select     'GUISelectedSimulationChoice
 
-                    Case 7, 8, 9, 10, 11, 12, 15, 16, 17, 18, 26
+                    Case clsInterviewTypes.EstimationInterview, clsInterviewTypes.VarianceInterview, clsInterviewTypes.ProbabilityInterview, clsInterviewTypes.ContouredRiskInterview, clsInterviewTypes.DoseInterview, clsInterviewTypes.RemedialInterview, clsInterviewTypes.UpdateProbabilityInterview, clsInterviewTypes.UpdateGeobayesianVarianceInterview, clsInterviewTypes.CostBenefitPlotInterview, clsInterviewTypes.NewSampleInterview, clsInterviewTypes.MARSSIMDefineElevatedAreaInterview
 
                         Select Case aclsSelectionState.GUISelectedInterpolationChoice
 
@@ -261,7 +261,7 @@ Partial Public Class frmStepCorrelationModeling
 
                     ' Every helper is added after the selected analyte with no count check. With
                     ' zero helpers the list holds only the analyte.
-                    Case 5
+                    Case clsInterviewTypes.OrdinaryCorrelationInterview
 
                             llNumberOfChemicalsInvolved = 1
                             ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)

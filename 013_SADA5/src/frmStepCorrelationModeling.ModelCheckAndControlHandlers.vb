@@ -277,7 +277,7 @@ Partial Public Class frmStepCorrelationModeling
 
         ' Only in these two interview modes is a fresh information set built from the secondary
         ' variable. Every other mode reuses the primary information set already loaded.
-        If gclsSelectionState.interview = 15 Or gclsSelectionState.interview = 16 Then
+        If gclsSelectionState.interview = clsInterviewTypes.UpdateProbabilityInterview Or gclsSelectionState.interview = clsInterviewTypes.UpdateGeobayesianVarianceInterview Then
             ' In other programs last loaded primary variable was left loaded;
             ' In this program the indicator variable is loaded instead.
             lclsInformationSet = New clsInformationSet

@@ -31,7 +31,7 @@ Partial Public Class frmStepEmptyFileExtents
 		' The flag is cleared first so that it ends True only on the paths that hand back the
 		' user-defined boundaries.
 		abUserBoundariesAreInEffect = False
-		If aclsSelectionState.interview = 18 Then
+		If aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview Then
 			If aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign Then
 				If aclsMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
 					aclsSiteBoundaries = aclsMARSSIMSampleDesign.SiteBoundaries
@@ -303,7 +303,7 @@ Partial Public Class frmStepEmptyFileExtents
 				Else
 					If aclsCurrentMARSSIMSampleDesign IsNot Nothing Then
 						'Need to test for sample dependent parameters
-						If ((alInterviewID = 18 And alNewSampleChoice = clsSampleDesigns.MarssimGridSampleDesign) Or (alInterviewID = 24)) And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
+						If ((alInterviewID = clsInterviewTypes.NewSampleInterview And alNewSampleChoice = clsSampleDesigns.MarssimGridSampleDesign) Or (alInterviewID = clsInterviewTypes.MARSSIMAnalysisInterview)) And aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked Then
 							SitePolygonsLockedFixedGrid = True
 						End If
 					End If
@@ -478,7 +478,7 @@ Partial Public Class frmStepEmptyFileExtents
 
 
 		'Change naming conventions to reflect polygons or survey units, if sample design is sequential calculations
-		If aclsSADAConstants.IntegerConstants.lInterview_SAMPLE_CALCULATIONS = gclsSelectionState.interview Or (gclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign And gclsSelectionState.interview = 18) Then
+		If aclsSADAConstants.IntegerConstants.lInterview_SAMPLE_CALCULATIONS = gclsSelectionState.interview Or (gclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign And gclsSelectionState.interview = clsInterviewTypes.NewSampleInterview) Then
 			SpaceDefinitionsFrame.Text = "Survey units"
 		Else
 			SpaceDefinitionsFrame.Text = "Current Layer Polygons"

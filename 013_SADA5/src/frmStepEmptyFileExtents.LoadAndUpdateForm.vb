@@ -136,7 +136,7 @@ Partial Public Class frmStepEmptyFileExtents
             .lblLockedPolygonCaption.Enabled = bFrameIsEnabled
             ._lblPolygonSummary_2.Enabled = bFrameIsEnabled
 
-            If (aclsInterview.InterviewType = 18) And (aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign) Then
+            If (aclsInterview.InterviewType = clsInterviewTypes.NewSampleInterview) And (aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign) Then
                 ' When no design is passed, the polygon summary list keeps whatever Enabled state
                 ' it already had.
                 If Not (aclsCurrentMARSSIMSampleDesign Is Nothing) Then

@@ -91,7 +91,7 @@ Public Class frmStepSaveModelResult
         aclsErrorReportTemp.ErrorDescription = "Invalid parameter"
         aclsErrorReportTemp.ErrorID = -1
         ' Interview 28 requires picture content 46, and every other interview requires content 8.
-        If alInterviewID = 28 Then
+        If alInterviewID = clsInterviewTypes.GeostatisticalSimulationInterview Then
             If alPictureContent <> clsPictureTypes.GeostatisticalSimulationMap Then
                 MsgBox("You do not currently have a simulation showing.")
                 aclsErrorReport = aclsErrorReportTemp.Clone
