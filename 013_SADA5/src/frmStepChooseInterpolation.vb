@@ -101,7 +101,7 @@ Public Class frmStepChooseInterpolation
 		abOk = True
 		
 		' Make sure that NN is not used for 3D data
-		If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = 5 Then
+		If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = clsGeospatialConstants.NaturalNeighbor Then
             ' Not binds tighter than And, so this reads "3D and not pooled": pooled 3D data may
             ' still use natural neighbour (method 5). abOk is cleared, but the remaining checks
             ' still run.
@@ -114,7 +114,7 @@ Public Class frmStepChooseInterpolation
 		' For nearest neighbour (method 1), each failing exaggeration resets its box to 1, clears
 		' abOk and returns at once. Only the first bad field is reported per call, and the
 		' percentile checks below are skipped.
-		If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = 1 Then
+		If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = clsGeospatialConstants.NearestNeighbor Then
 
             If Me.txtXExaggeration.Text = "" Then
                 MsgBox("You must specify a valid number for the easting exaggeration. Resetting this value to one.")
@@ -165,9 +165,9 @@ Public Class frmStepChooseInterpolation
         ' The percentile applies only to ordinary kriging (3), indicator kriging (4) and ordinary
         ' cokriging (9), and only when "Percentile" is chosen. Unlike the exaggerations, a bad
         ' percentile is not reset and does not cause an early return.
-        If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = 3 Or _
-        alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = 4 Or _
-         alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = 9 Then
+        If alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = clsGeospatialConstants.Ordinarykriging Or _
+        alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = clsGeospatialConstants.IndicatorKriging Or _
+         alComboIndexToInterpolationMethodArray(Me.cmbInterpolationMethod.SelectedIndex + 1) = clsGeospatialConstants.Cokriging Then
             If optEstimateUsingPercentile.Checked Then
                 If txtPercentile.Text = "" Then
                     MsgBox("You must enter a numerical percentile value between 0 and 1 for your geostatistical modeling options.")
@@ -357,7 +357,7 @@ Public Class frmStepChooseInterpolation
         ' Chemical IDs beyond the contaminant count always get method 1, whatever the combo shows.
         If alChemicalID > alNumberOfContaminants Then
 
-            aclsGeospatialParameters.ChosenInterpolationScheme = 1
+            aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NearestNeighbor
 
         Else
 
@@ -460,7 +460,7 @@ Public Class frmStepChooseInterpolation
               glPictureContent, _
               gclsEnvironmentalPreferences)
 
-            If gclsSelectionState.GUISelectedInterpolationChoice = 6 Then
+            If gclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.UseStoredResult Then
                 If gcolGeospatialParameters(ChemicalID).StoredSimpleModel Is Nothing Then
                 End If
             End If
@@ -565,7 +565,7 @@ Public Class frmStepChooseInterpolation
 		
 		Dim sMessage As String
 
-        If aclsGeospatialParameters.ChosenInterpolationScheme = 6 Then
+        If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
 
             sMessage = "You previously used a stored model that is not available under the current interview " & _
                 "or may have been deleted: switching to nearest neighbor."
@@ -573,12 +573,12 @@ Public Class frmStepChooseInterpolation
             If aclsGeospatialParameters.StoredSimpleModelName Is Nothing Then
 
                 MsgBox(sMessage)
-                aclsGeospatialParameters.ChosenInterpolationScheme = 1
+                aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NearestNeighbor
 
             ElseIf aclsGeospatialParameters.StoredSimpleModelName = "" Then
 
                 MsgBox(sMessage)
-                aclsGeospatialParameters.ChosenInterpolationScheme = 1
+                aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NearestNeighbor
 
             Else
 
@@ -590,7 +590,7 @@ Public Class frmStepChooseInterpolation
                 If Not acmbStoredModelComboBox.Items.Contains(aclsGeospatialParameters.StoredSimpleModelName) Then
 
                     MsgBox(sMessage)
-                    aclsGeospatialParameters.ChosenInterpolationScheme = 1
+                    aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NearestNeighbor
 
                 Else
 
@@ -598,7 +598,7 @@ Public Class frmStepChooseInterpolation
 
             End If
 
-            If aclsGeospatialParameters.ChosenInterpolationScheme = 6 Then
+            If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
 
                 lStoredModelSampleChoice = acmbStoredModelComboBox.Items.IndexOf(aclsGeospatialParameters.StoredSimpleModelName)
                 acmbStoredModelComboBox.SelectedIndex = lStoredModelSampleChoice
@@ -689,7 +689,7 @@ Public Class frmStepChooseInterpolation
                 ' ReDim on the ByRef array replaces the caller's map. Slot 0 is never filled and
                 ' stays 0; slots 1 to the count follow combo order.
                 ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                alComboIndexToInterpolationMethodArray(1) = 5
+                alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.NaturalNeighbor
                 acmbInterpolations.Items.Add("Not applicable")
                 acmbInterpolations.SelectedIndex = 0
             Else
@@ -706,10 +706,10 @@ Public Class frmStepChooseInterpolation
 
                         ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
 
-                        alComboIndexToInterpolationMethodArray(1) = 3
-                        alComboIndexToInterpolationMethodArray(2) = 4
-                        alComboIndexToInterpolationMethodArray(3) = 9
-                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(4) = 6
+                        alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.Ordinarykriging
+                        alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.IndicatorKriging
+                        alComboIndexToInterpolationMethodArray(3) = clsGeospatialConstants.Cokriging
+                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(4) = clsGeospatialConstants.UseStoredResult
 
                     Case clsInterviewTypes.VarianceInterview
 
@@ -717,9 +717,9 @@ Public Class frmStepChooseInterpolation
                         If bStuffIsStoredInTheStoredModelCombobox Then lNumber_of_interpolators = 3
 
                         ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                        alComboIndexToInterpolationMethodArray(1) = 3
-                        alComboIndexToInterpolationMethodArray(2) = 9
-                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(3) = 6
+                        alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.Ordinarykriging
+                        alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.Cokriging
+                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(3) = clsGeospatialConstants.UseStoredResult
 
                     Case clsInterviewTypes.NewSampleInterview
 
@@ -728,12 +728,12 @@ Public Class frmStepChooseInterpolation
                                 Case 10
                                     lNumber_of_interpolators = 1
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 11
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.MarkovBayes
                                 Case 2, 3
                                     lNumber_of_interpolators = 2
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 11
-                                    alComboIndexToInterpolationMethodArray(2) = 9
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.MarkovBayes
+                                    alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.Cokriging
                                 Case 4, 6
                                     ' For 3D data, interview 18 drops natural neighbour and puts
                                     ' inverse distance first. With stored results the list is:
@@ -745,33 +745,33 @@ Public Class frmStepChooseInterpolation
                                             lNumber_of_interpolators = 6
                                         End If
                                         ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                        alComboIndexToInterpolationMethodArray(1) = 2
-                                        alComboIndexToInterpolationMethodArray(2) = 3
-                                        alComboIndexToInterpolationMethodArray(3) = 4
-                                        alComboIndexToInterpolationMethodArray(4) = 9
-                                        alComboIndexToInterpolationMethodArray(5) = 1
+                                        alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.InverseDistance
+                                        alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.Ordinarykriging
+                                        alComboIndexToInterpolationMethodArray(3) = clsGeospatialConstants.IndicatorKriging
+                                        alComboIndexToInterpolationMethodArray(4) = clsGeospatialConstants.Cokriging
+                                        alComboIndexToInterpolationMethodArray(5) = clsGeospatialConstants.NearestNeighbor
 
-                                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(6) = 6
+                                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(6) = clsGeospatialConstants.UseStoredResult
                                     Else
                                         lNumber_of_interpolators = 6
                                         If bStuffIsStoredInTheStoredModelCombobox Then
                                             lNumber_of_interpolators = 7
                                         End If
                                         ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                        alComboIndexToInterpolationMethodArray(1) = 5
-                                        alComboIndexToInterpolationMethodArray(2) = 2
-                                        alComboIndexToInterpolationMethodArray(3) = 3
-                                        alComboIndexToInterpolationMethodArray(4) = 4
-                                        alComboIndexToInterpolationMethodArray(5) = 9
-                                        alComboIndexToInterpolationMethodArray(6) = 1
+                                        alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.NaturalNeighbor
+                                        alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.InverseDistance
+                                        alComboIndexToInterpolationMethodArray(3) = clsGeospatialConstants.Ordinarykriging
+                                        alComboIndexToInterpolationMethodArray(4) = clsGeospatialConstants.IndicatorKriging
+                                        alComboIndexToInterpolationMethodArray(5) = clsGeospatialConstants.Cokriging
+                                        alComboIndexToInterpolationMethodArray(6) = clsGeospatialConstants.NearestNeighbor
 
-                                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(7) = 6
+                                        If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(7) = clsGeospatialConstants.UseStoredResult
 
                                     End If
                                 Case Else
                                     lNumber_of_interpolators = 1
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 1
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.NearestNeighbor
                             End Select
                         End With
                     ' Outside interviews 9, 8 and 18, the list for subtypes 4 and 6 always
@@ -783,29 +783,29 @@ Public Class frmStepChooseInterpolation
                                 Case 10
                                     lNumber_of_interpolators = 1
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 11
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.MarkovBayes
                                 Case 2, 3
                                     lNumber_of_interpolators = 1
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 11
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.MarkovBayes
                                 Case 4, 6
                                     lNumber_of_interpolators = 6
                                     If bStuffIsStoredInTheStoredModelCombobox Then
                                         lNumber_of_interpolators = 7
                                     End If
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 5
-                                    alComboIndexToInterpolationMethodArray(2) = 2
-                                    alComboIndexToInterpolationMethodArray(3) = 3
-                                    alComboIndexToInterpolationMethodArray(4) = 4
-                                    alComboIndexToInterpolationMethodArray(5) = 9
-                                    alComboIndexToInterpolationMethodArray(6) = 1
-                                    If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(7) = 6
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.NaturalNeighbor
+                                    alComboIndexToInterpolationMethodArray(2) = clsGeospatialConstants.InverseDistance
+                                    alComboIndexToInterpolationMethodArray(3) = clsGeospatialConstants.Ordinarykriging
+                                    alComboIndexToInterpolationMethodArray(4) = clsGeospatialConstants.IndicatorKriging
+                                    alComboIndexToInterpolationMethodArray(5) = clsGeospatialConstants.Cokriging
+                                    alComboIndexToInterpolationMethodArray(6) = clsGeospatialConstants.NearestNeighbor
+                                    If bStuffIsStoredInTheStoredModelCombobox Then alComboIndexToInterpolationMethodArray(7) = clsGeospatialConstants.UseStoredResult
 
                                 Case Else
                                     lNumber_of_interpolators = 1
                                     ReDim alComboIndexToInterpolationMethodArray(lNumber_of_interpolators)
-                                    alComboIndexToInterpolationMethodArray(1) = 1
+                                    alComboIndexToInterpolationMethodArray(1) = clsGeospatialConstants.NearestNeighbor
                             End Select
                         End With
 

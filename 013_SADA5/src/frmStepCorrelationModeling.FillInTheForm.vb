@@ -58,7 +58,7 @@ Partial Public Class frmStepCorrelationModeling
 
                             ' Both simulation choices use only the selected analyte, as its own
                             ' primary and secondary.
-                            Case 7
+                            Case clsGeospatialConstants.GaussianSimulation
 
                                 llNumberOfChemicalsInvolved = 1
                                 ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)
@@ -68,7 +68,7 @@ Partial Public Class frmStepCorrelationModeling
                                 mlPrimaryVariableID = alChemicalId
                                 mlSecondaryVariableID = alChemicalId
 
-                            Case 8
+                            Case clsGeospatialConstants.IndicatorSimulation
                                 llNumberOfChemicalsInvolved = 1
                                 ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)
                                 ReDim mlMediaIdsForChemicalsInvolved(llNumberOfChemicalsInvolved)
@@ -83,7 +83,7 @@ Partial Public Class frmStepCorrelationModeling
 
                         Select Case aclsSelectionState.GUISelectedInterpolationChoice
 
-                            Case 3
+                            Case clsGeospatialConstants.Ordinarykriging
                                 llNumberOfChemicalsInvolved = 1
                                 ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)
                                 ReDim mlMediaIdsForChemicalsInvolved(llNumberOfChemicalsInvolved)
@@ -92,7 +92,7 @@ Partial Public Class frmStepCorrelationModeling
                                 mlPrimaryVariableID = alChemicalId
                                 mlSecondaryVariableID = alChemicalId
 
-                            Case 4
+                            Case clsGeospatialConstants.IndicatorKriging
                                 llNumberOfChemicalsInvolved = 1
                                 ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)
                                 ReDim mlMediaIdsForChemicalsInvolved(llNumberOfChemicalsInvolved)
@@ -101,7 +101,7 @@ Partial Public Class frmStepCorrelationModeling
                                 mlPrimaryVariableID = alChemicalId
                                 mlSecondaryVariableID = alChemicalId
 
-                            Case 9
+                            Case clsGeospatialConstants.Cokriging
                                 Select Case aclsSelectionState.GUISelectedCokrigingModelChoice
 
                                     ' This model needs exactly one helper data set. Primary and
@@ -216,7 +216,7 @@ Partial Public Class frmStepCorrelationModeling
                             ' LoadFormParameters does nothing. With several helpers only
                             ' CoAnalyteList(1) is used, and the user is warned but the fill goes
                             ' on.
-                            Case 11
+                            Case clsGeospatialConstants.MarkovBayes
                                 If aclsGeospatialParameters.NumberOfCoAnalytes = 0 Then
                                     llNumberOfChemicalsInvolved = 0
                                     ReDim mlChemicalIdsInvolved(llNumberOfChemicalsInvolved)
@@ -235,7 +235,7 @@ Partial Public Class frmStepCorrelationModeling
                                     End If
                                 End If
 
-                            Case 12
+                            Case clsGeospatialConstants.GeoBayesianUpdate
                                 ' Same as choice 11, except that a missing helper is reported. The
                                 ' fill still continues with an empty list.
                                 If aclsGeospatialParameters.NumberOfCoAnalytes = 0 Then

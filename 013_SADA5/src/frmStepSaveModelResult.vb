@@ -268,7 +268,7 @@ Public Class frmStepSaveModelResult
 
             ' The method array is 1-based, while SelectedIndex is 0-based. For example, method 6
             ' found at i = 3 selects combo index 2.
-            If glComboIndexToSimulationMethodArray(i) = 6 Then
+            If glComboIndexToSimulationMethodArray(i) = clsGeospatialConstants.UseStoredResult Then
 
                 gclsStepForms.ChooseSimulationScheme.cmbInterpolationMethod.SelectedIndex = i - 1
 

@@ -637,7 +637,7 @@ Partial Friend Class frmTheMainForm
         '   Out of an abundance of caution, therefore, I will remove the criterion that an interpolation must be done, either literal in nature or in that
         '   an assumption of a free lognormal distribution was set to false (the case immediately below for which we can infer that the user wishes that the
         ' geostatistical parameters be set appropriately and recalculated or something similar).
-        AChangeInAssumeLogNormalWouldAffectAutoDocumentation = (gcolGeospatialParameters(CStr(ChemicalID)).ChosenInterpolationScheme = 3) And _
+        AChangeInAssumeLogNormalWouldAffectAutoDocumentation = (gcolGeospatialParameters(CStr(ChemicalID)).ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging) And _
                 (alPictureContent = clsPictureTypes.HistogramOfModelResults Or _
                 alPictureContent = clsPictureTypes.EstimationMap Or _
                 alPictureContent = clsPictureTypes.VarianceMap Or _
