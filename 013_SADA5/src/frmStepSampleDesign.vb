@@ -429,19 +429,19 @@ Partial Public Class frmStepSampleDesign
         ' previous value.
         If optTieBreaker_Random.Checked Then
             If txtRandomSeedForTieBreaker.Text = "" Then
-                aclsNewSampleDesign.TieBreaker = 1
+                aclsNewSampleDesign.TieBreaker = clsSampleDesigns.BreakTieWithRandom
             Else
-                aclsNewSampleDesign.TieBreaker = 2
+                aclsNewSampleDesign.TieBreaker = clsSampleDesigns.BreakTieWithRandomSeed
             End If
 
         End If
 
         If optTieBreaker_ClosestToCenter.Checked Then
-            aclsNewSampleDesign.TieBreaker = 3
+            aclsNewSampleDesign.TieBreaker = clsSampleDesigns.BreakTieWithClosestToCenter
         End If
 
         If optTieBreaker_MaximizeSpatialCoverage.Checked Then
-            aclsNewSampleDesign.TieBreaker = 4
+            aclsNewSampleDesign.TieBreaker = clsSampleDesigns.BreakTieWithAdaptiveFill
         End If
 
 
@@ -463,15 +463,15 @@ Partial Public Class frmStepSampleDesign
 
         Select Case aclsNewSampleDesign.TieBreaker
 
-            ' Codes 1 and 2 both select the random option. The seed text is restored separately
+            ' Both random codes select the random option. The seed text is restored separately
             ' from TieBreakerSeed.
-            Case 1, 2
+            Case clsSampleDesigns.BreakTieWithRandom, clsSampleDesigns.BreakTieWithRandomSeed
                 optTieBreaker_Random.Checked = True
 
-            Case 3
+            Case clsSampleDesigns.BreakTieWithClosestToCenter
                 optTieBreaker_ClosestToCenter.Checked = True
 
-            Case 4
+            Case clsSampleDesigns.BreakTieWithAdaptiveFill
                 optTieBreaker_MaximizeSpatialCoverage.Checked = True
 
         End Select
