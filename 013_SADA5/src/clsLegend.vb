@@ -423,7 +423,7 @@ Public Class clsLegend
         'THE BUILD RAINBOW PALETTE
         'Interpolates the wavelength of each category between the category thresholds
         '------------------------------------------------------------------------------------------------------
-        If mlStyle = 1 Then
+        If mlStyle = clsGraphicalConstants.ColorPalette Then
             For lnCounter = 1 To mlNumberofCategories
                 lnNearestNeighbor = 0
                 ' Normalized position of category i in 0..1, for example (151 - 1) / 299, about
@@ -727,7 +727,7 @@ Public Class clsLegend
 
             ' A Style below 1 is changed to 1 here. Calling this function therefore changes the
             ' legend's Style as a side effect.
-            mlStyle = 1
+            mlStyle = clsGraphicalConstants.ColorPalette
         End If
 
         'if the color palette hasn't been set then set it up
@@ -741,7 +741,7 @@ Public Class clsLegend
         If Err.Number > 0 Then
 
             Err.Clear()
-            If mlStyle = 1 Or mlStyle = 3 Then
+            If mlStyle = clsGraphicalConstants.ColorPalette Or mlStyle = clsGraphicalConstants.GrayScalePalette Then
                 Call BuildTheColorPalette()
             End If
         End If
@@ -750,7 +750,7 @@ Public Class clsLegend
         ' raised normally.
         On Error GoTo 0
 
-        If mlStyle = 1 Or mlStyle = 3 Then
+        If mlStyle = clsGraphicalConstants.ColorPalette Or mlStyle = clsGraphicalConstants.GrayScalePalette Then
             ' For styles 1 and 3, a plotted value equal to -1.0E+20 skips every branch and gets
             ' the default Color. Styles 2 and 4 do not test for it.
             If adTheValueYouArePlotting <> -1.0E+20 Then
@@ -779,11 +779,11 @@ Public Class clsLegend
                         ElseIf lnHitcategoryIndex > UBound(mlCategoryRGBNumber) Then
                             lnHitcategoryIndex = UBound(mlCategoryRGBNumber)
                         End If
-                        If mlStyle = 1 Then
+                        If mlStyle = clsGraphicalConstants.ColorPalette Then
                             lColor = mCategoryColor(lnHitcategoryIndex)
                         End If
 
-                        If mlStyle = 3 Then
+                        If mlStyle = clsGraphicalConstants.GrayScalePalette Then
 
                             lColor = mCategoryColor(lnHitcategoryIndex)
                         End If
@@ -800,11 +800,11 @@ Public Class clsLegend
                     ElseIf lnHitcategoryIndex > UBound(mlCategoryRGBNumber) Then
                         lnHitcategoryIndex = UBound(mlCategoryRGBNumber)
                     End If
-                    If mlStyle = 1 Then
+                    If mlStyle = clsGraphicalConstants.ColorPalette Then
                         lColor = mCategoryColor(lnHitcategoryIndex)
                     End If
 
-                    If mlStyle = 3 Then
+                    If mlStyle = clsGraphicalConstants.GrayScalePalette Then
 
                         lColor = mCategoryColor(lnHitcategoryIndex)
                     End If
@@ -813,7 +813,7 @@ Public Class clsLegend
             End If
         End If
 
-        If mlStyle = 2 Then
+        If mlStyle = clsGraphicalConstants.CategoricalPalette Then
 
             ' Interval rule: a value equal to the first threshold takes color 1, and a value below
             ' it takes the too-low color. Above that, color j covers (threshold j, threshold j+1].
@@ -848,7 +848,7 @@ Public Class clsLegend
         'categorical variables map directly to the color values and are thus
         'selected simply as category equal to number X.
 
-        If mlStyle = 4 Then
+        If mlStyle = clsGraphicalConstants.PurelyCategoricalPalette Then
 
             'Loop through all the categories and see which category your data is in.
             bIsTheNumberFound = False
@@ -888,14 +888,14 @@ Public Class clsLegend
         ' If either plot limit equals -1.0E+20, nothing is redrawn, but the picture box below
         ' still receives whatever the bitmap already holds.
         If mdDataPlotMaximum <> -1.0E+20 And mdDataPlotMinimum <> -1.0E+20 Then
-            If mlStyle = 1 Or mlStyle = 3 Then
+            If mlStyle = clsGraphicalConstants.ColorPalette Or mlStyle = clsGraphicalConstants.GrayScalePalette Then
                 Call ContinuousLegendEngine()
             End If
-            If mlStyle = 2 Then
+            If mlStyle = clsGraphicalConstants.CategoricalPalette Then
                 Call CategoricalLegendEngine()
             End If
             ' Style 4 draws exact categories plus a "NA" block for values not found.
-            If mlStyle = 4 Then
+            If mlStyle = clsGraphicalConstants.PurelyCategoricalPalette Then
                 Call PurelyCategoricalLegendEngine()
             End If
         End If
@@ -915,10 +915,10 @@ Public Class clsLegend
         Dim SADAConstants As New clsSADAConstants
 
         If ThePicture.VerticalPlotMinimum <> -1.0E+20 And ThePicture.VerticalPlotMaximum <> -1.0E+20 Then
-            If ThePicture.Legend.Style = 1 Or ThePicture.Legend.Style = 3 Then
+            If ThePicture.Legend.Style = clsGraphicalConstants.ColorPalette Or ThePicture.Legend.Style = clsGraphicalConstants.GrayScalePalette Then
                 Call ContinuousLegendEngineForGraphs(ThePicture)
             End If
-            If ThePicture.Legend.Style = 2 Then
+            If ThePicture.Legend.Style = clsGraphicalConstants.CategoricalPalette Then
                 Call CategoricalLegendEngineForGraphs(ThePicture)
             End If
         End If
@@ -998,10 +998,10 @@ Public Class clsLegend
         ' Loop index i draws category j = n - i + 1 in strip j counted from the bottom, each strip
         ' LegendGradientHeight / n tall. Example: n 300 and height 150 give strips 0.5 units tall.
         For lnCategoryIndex = lnCategoryCountPlusOne To 1 Step -1
-            If mlStyle = 1 Then
+            If mlStyle = clsGraphicalConstants.ColorPalette Then
                 llFontColor = [ColorPalette](lnCategoryCountPlusOne - lnCategoryIndex + 1)
             End If
-            If mlStyle = 3 Then
+            If mlStyle = clsGraphicalConstants.GrayScalePalette Then
 
                 llFontColor = [ColorPalette](lnCategoryCountPlusOne - lnCategoryIndex + 1)
             End If
@@ -1262,10 +1262,10 @@ Public Class clsLegend
 
 
         For lnCategoryIndex = lnCategoryCountPlusOne To 1 Step -1
-            If ThePicture.Legend.Style = 1 Then
+            If ThePicture.Legend.Style = clsGraphicalConstants.ColorPalette Then
                 llFontColor = ThePicture.Legend.[ColorPalette](lnCategoryCountPlusOne - lnCategoryIndex + 1)
             End If
-            If ThePicture.Legend.Style = 3 Then
+            If ThePicture.Legend.Style = clsGraphicalConstants.GrayScalePalette Then
 
                 llFontColor = ThePicture.Legend.[ColorPalette](lnCategoryCountPlusOne - lnCategoryIndex + 1)
             End If
@@ -1831,7 +1831,7 @@ Public Class clsLegend
         'ensure that Style is properly initialized and you won't run into problems later in the program.
 
         Dim SADAConstants As New clsSADAConstants
-        Style = 1
+        Style = clsGraphicalConstants.ColorPalette
 
         SADAConstants = Nothing
 
@@ -1872,7 +1872,7 @@ Public Class clsLegend
     ''' </summary>
     Public Function MakeADefaultCategorical() As clsLegend
         'Build a default Categorical Legend Object
-        Style = 2
+        Style = clsGraphicalConstants.CategoricalPalette
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
         FontSize = 8
         NumberFormat = "Fixed"
@@ -1897,7 +1897,7 @@ Public Class clsLegend
     ''' </summary>
     Public Function MakeADefaultPurelyCategorical() As clsLegend
         'Build a default purely Categorical Legend Object
-        Style = 4
+        Style = clsGraphicalConstants.PurelyCategoricalPalette
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
         FontSize = 8
         NumberFormat = "Fixed"
@@ -1922,7 +1922,7 @@ Public Class clsLegend
     ''' </summary>
     Public Function MakeADefaultContiguousAreaLegend() As clsLegend
         'Build a default Contiguous Area Legend Object
-        Style = 4
+        Style = clsGraphicalConstants.PurelyCategoricalPalette
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
         FontSize = 8
         NumberFormat = "Fixed"
@@ -1949,7 +1949,7 @@ Public Class clsLegend
 
         ' Style must be 3 before BuildTheColorPalette runs, so that the grayscale builder is
         ' chosen.
-        Style = 3
+        Style = clsGraphicalConstants.GrayScalePalette
 
         SADAConstants = Nothing
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
@@ -1981,7 +1981,7 @@ Public Class clsLegend
     ''' red up to 1E-5, 1E-4 and 1E-3, and purple up to 1.
     ''' </summary>
     Public Function BuildADefaultRiskScale() As clsLegend
-        Style = 2
+        Style = clsGraphicalConstants.CategoricalPalette
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
         FontSize = 8
         NumberFormat = "Scientific"
@@ -2007,7 +2007,7 @@ Public Class clsLegend
     ''' Style 2 over probabilities in quarters: 0 to 0.25 black, then blue, green and olive up to 1.
     ''' </summary>
     Public Function BuildADefaultGeobayesianScale() As clsLegend
-        Style = 2
+        Style = clsGraphicalConstants.CategoricalPalette
         FontName = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Left("Arial", 20) & New String(" ", 20), 20)
         FontSize = 8
         NumberFormat = "Fixed"
@@ -2094,9 +2094,9 @@ Public Class clsLegend
         'The color palette built here does NOT contain any category threshold information.
         'category threshold information is stored in mdCategoryThreshold.
         Dim SADAConstants As New clsSADAConstants
-        If Style = 1 Then BuildRainBowPalette()
+        If Style = clsGraphicalConstants.ColorPalette Then BuildRainBowPalette()
         'Only Rainbow palettes are defined by wavelengths
-        If Style = 3 Then BuildTheGrayScalePalette()
+        If Style = clsGraphicalConstants.GrayScalePalette Then BuildTheGrayScalePalette()
         SADAConstants = Nothing
     End Sub
     ''' <summary>
