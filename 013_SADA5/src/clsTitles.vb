@@ -368,17 +368,17 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		
 		Select Case alPictureContent
 			
-			Case 45, 47, 50, 51, 53
+			Case clsPictureTypes.AverageOfSimulations, clsPictureTypes.AnalyteAndCoAnalytePlot, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations, clsPictureTypes.MultipleVerticalProfilePlot
 				lsMainTitle = Maintitle.ConcentrationBased
 			
-			Case 1, 3, 7, 8, 11, 13, 14, 15, 16, 20, 23, 24, 30, 31, 36, 37, 39, 41, 42, 46, 48, 49, 52
+			Case clsPictureTypes.DataPlot, clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.GridMap, clsPictureTypes.EstimationMap, clsPictureTypes.EmptyPlotMap, clsPictureTypes.NewSampleMap, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.ElevationMap, clsPictureTypes.ScreenByConcentration, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap, clsPictureTypes.CrossValidationMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.PlotResultsGallery, clsPictureTypes.MARSSIMDataComboPlot, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.SmoothedDataPlot
 				lsMainTitle = Maintitle.ConcentrationBased
 				
-			Case 2, 5, 6, 34, 38, 43, 44
+			Case clsPictureTypes.HistogramPlot, clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.HistogramOfModelResults, clsPictureTypes.RoseVariographyDiagram, clsPictureTypes.BetaDistributionPlot, clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues
 				lsMainTitle = Maintitle.ConcentrationBased
 				
 				
-			Case 17, 18
+			Case clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap
 				
 				' For types 17 and 18 the title stays Nothing unless analysis 2 or 3 is selected.
 				If liSelectedAnalysis = 2 Then
@@ -389,11 +389,11 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 				' Analysis 3 here always takes the first ecology title, whatever the decision
 				' basis.
 				If liSelectedAnalysis = 3 Then lsMainTitle = Maintitle.EcologyBased(1)
-			Case 32, 33
+			Case clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap
 				
 				' The second ecology title is used for every analysis.
 				lsMainTitle = Maintitle.EcologyBased(2)
-			Case 9, 10, 12, 19, 40, 54
+			Case clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.CostBenefitPlot, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.RatioMap
 				
 				' Analysis values outside 1 to 3 get no title here unless the analysis is custom.
 				If liSelectedAnalysis = 1 Then lsMainTitle = Maintitle.ConcentrationBased
@@ -412,13 +412,13 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 				' That title is looked up with the analysis number less 5 as a string key.
 				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then lsMainTitle = Maintitle(CStr(liSelectedAnalysis - 5))
 				
-			Case 55
+			Case clsPictureTypes.EmptyPictureTypeSlotT
 				
-			Case 56, 57
+			Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 				
-			Case 58, 59
+			Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 				
-			Case 60, 61
+			Case clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 				
 			Case Else
 				
@@ -446,7 +446,7 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		' based X title.
 		Select Case alPictureContent
 			
-			Case 12, 40
+			Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap
 				If liSelectedAnalysis = 1 Then lsXAxisTitle = XTitle.ConcentrationBased
 				If liSelectedAnalysis = 2 Then lsXAxisTitle = XTitle.HumanHealthBased
 				If liSelectedAnalysis = 3 Then
@@ -483,12 +483,12 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		
 		Select Case alPictureContent
 			
-			Case 17, 18
+			Case clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap
 				If liSelectedAnalysis = 2 Then Maintitle.HumanHealthBased = asNewMainTitle
 				If liSelectedAnalysis = 3 Then Maintitle.EcologyBased(1) = asNewMainTitle
-			Case 32, 33
+			Case clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap
 				Maintitle.EcologyBased(2) = asNewMainTitle
-			Case 9, 10, 12, 19, 40, 54
+			Case clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.CostBenefitPlot, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.RatioMap
 				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
 					Maintitle(CStr(liSelectedAnalysis - 5)) = asNewMainTitle
 				ElseIf liSelectedAnalysis = 1 Then
@@ -498,7 +498,7 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 				ElseIf liSelectedAnalysis = 3 Then
 					If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then Maintitle.EcologyBased(alEcologicalDecisionBasis) = asNewMainTitle
 				End If
-			Case 55 To 61
+			Case clsPictureTypes.EmptyPictureTypeSlotT To clsPictureTypes.EmptyPictureTypeSlotZ
 				' These types have no main title.
 			Case Else
 				Maintitle.ConcentrationBased = asNewMainTitle
@@ -516,7 +516,7 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		
 		Select Case alPictureContent
 			
-			Case 12, 40
+			Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap
 				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
 					XTitle(CStr(liSelectedAnalysis - 5)) = asNewXAxisTitle
 				ElseIf liSelectedAnalysis = 1 Then
