@@ -381,14 +381,14 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 			Case clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap
 				
 				' For types 17 and 18 the title stays Nothing unless analysis 2 or 3 is selected.
-				If liSelectedAnalysis = 2 Then
+				If liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
 					
 					lsMainTitle = Maintitle.HumanHealthBased
 				End If
 				
 				' Analysis 3 here always takes the first ecology title, whatever the decision
 				' basis.
-				If liSelectedAnalysis = 3 Then lsMainTitle = Maintitle.EcologyBased(1)
+				If liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then lsMainTitle = Maintitle.EcologyBased(1)
 			Case clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap
 				
 				' The second ecology title is used for every analysis.
@@ -396,9 +396,9 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 			Case clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.CostBenefitPlot, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.RatioMap
 				
 				' Analysis values outside 1 to 3 get no title here unless the analysis is custom.
-				If liSelectedAnalysis = 1 Then lsMainTitle = Maintitle.ConcentrationBased
-				If liSelectedAnalysis = 2 Then lsMainTitle = Maintitle.HumanHealthBased
-				If liSelectedAnalysis = 3 Then
+				If liSelectedAnalysis = clsAnalysisTypeConstants.General Then lsMainTitle = Maintitle.ConcentrationBased
+				If liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then lsMainTitle = Maintitle.HumanHealthBased
+				If liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
 					
 					' Under analysis 3, a decision basis other than 1 or 2 leaves the title
 					' Nothing.
@@ -447,9 +447,9 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		Select Case alPictureContent
 			
 			Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap
-				If liSelectedAnalysis = 1 Then lsXAxisTitle = XTitle.ConcentrationBased
-				If liSelectedAnalysis = 2 Then lsXAxisTitle = XTitle.HumanHealthBased
-				If liSelectedAnalysis = 3 Then
+				If liSelectedAnalysis = clsAnalysisTypeConstants.General Then lsXAxisTitle = XTitle.ConcentrationBased
+				If liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then lsXAxisTitle = XTitle.HumanHealthBased
+				If liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
 					If alEcologicalDecisionBasis = 1 Then lsXAxisTitle = XTitle.EcologyBased(1)
 					If alEcologicalDecisionBasis = 2 Then lsXAxisTitle = XTitle.EcologyBased(2)
 				End If
@@ -484,18 +484,18 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 		Select Case alPictureContent
 			
 			Case clsPictureTypes.ContouredRiskMap, clsPictureTypes.PointRiskMap
-				If liSelectedAnalysis = 2 Then Maintitle.HumanHealthBased = asNewMainTitle
-				If liSelectedAnalysis = 3 Then Maintitle.EcologyBased(1) = asNewMainTitle
+				If liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then Maintitle.HumanHealthBased = asNewMainTitle
+				If liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then Maintitle.EcologyBased(1) = asNewMainTitle
 			Case clsPictureTypes.PointDoseMap, clsPictureTypes.DoseMap
 				Maintitle.EcologyBased(2) = asNewMainTitle
 			Case clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.CostBenefitPlot, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.RatioMap
 				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
 					Maintitle(CStr(liSelectedAnalysis - 5)) = asNewMainTitle
-				ElseIf liSelectedAnalysis = 1 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.General Then
 					Maintitle.ConcentrationBased = asNewMainTitle
-				ElseIf liSelectedAnalysis = 2 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
 					Maintitle.HumanHealthBased = asNewMainTitle
-				ElseIf liSelectedAnalysis = 3 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
 					If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then Maintitle.EcologyBased(alEcologicalDecisionBasis) = asNewMainTitle
 				End If
 			Case clsPictureTypes.EmptyPictureTypeSlotT To clsPictureTypes.EmptyPictureTypeSlotZ
@@ -519,11 +519,11 @@ Public Sub ApplyResultsGalleryTitleToAllTitles()
 			Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap
 				If aclsAnalysisTypes.ThisAnalysisIsCustom(liSelectedAnalysis) = True Then
 					XTitle(CStr(liSelectedAnalysis - 5)) = asNewXAxisTitle
-				ElseIf liSelectedAnalysis = 1 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.General Then
 					XTitle.ConcentrationBased = asNewXAxisTitle
-				ElseIf liSelectedAnalysis = 2 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.HumanHealth Then
 					XTitle.HumanHealthBased = asNewXAxisTitle
-				ElseIf liSelectedAnalysis = 3 Then
+				ElseIf liSelectedAnalysis = clsAnalysisTypeConstants.Ecological Then
 					If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then XTitle.EcologyBased(alEcologicalDecisionBasis) = asNewXAxisTitle
 				End If
 			Case Else
