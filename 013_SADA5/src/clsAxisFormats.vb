@@ -154,10 +154,10 @@ Public Class clsAxisFormats
                         .PostingPlotForResolvingContours
 
                     'set to either .concentration based or .human health/.ecological decision base
-                    If lAnalysisType = 2 Then
+                    If lAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                         sLegendNumberFormat = LegendNumberFormat.HumanHealthBased
                     End If
-                    If lAnalysisType = 3 Then
+                    If lAnalysisType = clsAnalysisTypeConstants.Ecological Then
                         ' An ecological decision basis other than 1 or 2 assigns nothing, so the
                         ' result is Nothing.
                         If alEcologicalDecisionBasis = 1 Then
@@ -172,7 +172,7 @@ Public Class clsAxisFormats
                         ' type 7 looks up key "2".
                         sLegendNumberFormat = LegendNumberFormat(CStr(lAnalysisType - 5))
                     End If
-                    If lAnalysisType = 1 Then
+                    If lAnalysisType = clsAnalysisTypeConstants.General Then
                         sLegendNumberFormat = LegendNumberFormat.ConcentrationBased
                     End If
 
@@ -205,9 +205,9 @@ Public Class clsAxisFormats
                         .TicsFromAListFormat, .UncertaintyBandAboutSpatialModel, .PostingPlotForResolvingContours
                     If aclsAnalysisTypes.ThisAnalysisIsCustom(lAnalysisType) Then
                         LegendNumberFormat(CStr(lAnalysisType - 5)) = asNewLegendNumberFormat
-                    ElseIf lAnalysisType = 2 Then
+                    ElseIf lAnalysisType = clsAnalysisTypeConstants.HumanHealth Then
                         LegendNumberFormat.HumanHealthBased = asNewLegendNumberFormat
-                    ElseIf lAnalysisType = 3 Then
+                    ElseIf lAnalysisType = clsAnalysisTypeConstants.Ecological Then
                         If alEcologicalDecisionBasis = 1 Or alEcologicalDecisionBasis = 2 Then
                             LegendNumberFormat.EcologyBased(alEcologicalDecisionBasis) = asNewLegendNumberFormat
                         End If
