@@ -1068,7 +1068,7 @@ L0:
     Me.DrawContoursOnly(ThePicture, aclsCurrentPolygonalLevel, aclsPictureProperties)
 
     'Then Plot the data.
-    If Not (ThePicture.PictureContent = 14) And Not (ThePicture.PictureContent = 31) Then
+    If Not (ThePicture.PictureContent = clsPictureTypes.VarianceMap) And Not (ThePicture.PictureContent = clsPictureTypes.NRCPriorSigmaMap) Then
       Call DataPlotEngine(ThePicture)
     End If
 
@@ -1164,8 +1164,8 @@ L0:
 
     ' The same test is repeated inside the block loop. Both copies must change together, or the
     ' categorical brushes would be set up for one mode and used in the other.
-    If ThePicture.PictureContent = 10 _
-      Or ThePicture.PictureContent = 39 Or (ThePicture.PictureContent = 13 And (ThePicture.NewSamplingChoice = 28 Or ThePicture.NewSamplingChoice = 3 Or ThePicture.NewSamplingChoice = 15)) Then
+    If ThePicture.PictureContent = clsPictureTypes.RemedialMap _
+      Or ThePicture.PictureContent = clsPictureTypes.SoftAreaOfConcernMap Or (ThePicture.PictureContent = clsPictureTypes.NewSampleMap And (ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Or ThePicture.NewSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign)) Then
       ' FromArgb keeps the preference colour's RGB and replaces its alpha with the legend
       ' transparency. That transparency must lie between 0 and 255, or FromArgb throws and the
       ' handler at L0 ends the drawing.
@@ -1209,8 +1209,8 @@ L0:
                   lGraphicsCanvas.DrawLine(lBlackPenAroundNumbers, lBlockInfo.Left, lBlockInfo.Bottom + lBlockInfo.Height, lBlockInfo.Left + lBlockInfo.Width, lBlockInfo.Bottom)
                 End If
               Else
-                If ThePicture.PictureContent = 10 _
-                  Or ThePicture.PictureContent = 39 Or (ThePicture.PictureContent = 13 And (ThePicture.NewSamplingChoice = 28 Or ThePicture.NewSamplingChoice = 3 Or ThePicture.NewSamplingChoice = 15)) Then
+                If ThePicture.PictureContent = clsPictureTypes.RemedialMap _
+                  Or ThePicture.PictureContent = clsPictureTypes.SoftAreaOfConcernMap Or (ThePicture.PictureContent = clsPictureTypes.NewSampleMap And (ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Or ThePicture.NewSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign)) Then
 
                   ' In the categorical mode the value is a code: 1 uses the BlockFails colour, 2
                   ' BlockIsOverburden, 4 BlockMightFail and 5 BlockMightNotFail. Any other code, 3
@@ -1343,7 +1343,7 @@ L0:
     lclsEngineeringAnnotations.DrawEngineeringAnnotations(ThePicture.TwoDimensionalViewerState, aclsPictureProperties.TwoDViewerShouldBeShown)
 
     'Then notify that I am done with the drawing.
-    If ThePicture.PictureContent = 10 Then
+    If ThePicture.PictureContent = clsPictureTypes.RemedialMap Then
       ' For PictureContent 10 the status bar reports the cleanup totals instead of the usual
       ' message.
       ThePicture.StatusBar.Panels.Item(ThePicture.StatusPanelIndex).text = "Clean " & CStr(ThePicture.NumberOfBlocksToClean) & " blocks. Volume = " & CStr(ThePicture.VolumeToClean) & " cubic (square for 2d) units. Mass = " & CStr(ThePicture.MassToClean)
@@ -1425,8 +1425,8 @@ DisposeTheDrawingTools:
     ThePicture.ColorPreferencesForVariousItems.UnestimatedBlocks.Transparency = ThePicture.Legend.Transparency
     lWhiteBrush.Color = ThePicture.ColorPreferencesForVariousItems.UnestimatedBlocks.ColorValue
 
-    If ThePicture.PictureContent = 10 _
-      Or ThePicture.PictureContent = 39 Or (ThePicture.PictureContent = 13 And (ThePicture.NewSamplingChoice = 28 Or ThePicture.NewSamplingChoice = 3 Or ThePicture.NewSamplingChoice = 15)) Then
+    If ThePicture.PictureContent = clsPictureTypes.RemedialMap _
+      Or ThePicture.PictureContent = clsPictureTypes.SoftAreaOfConcernMap Or (ThePicture.PictureContent = clsPictureTypes.NewSampleMap And (ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Or ThePicture.NewSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign)) Then
       lFailBrush.Color = System.Drawing.Color.FromArgb(ThePicture.Legend.Transparency, ThePicture.ColorPreferencesForVariousItems.BlockFails.ColorValue)
       lIsOverburdenBrush.Color = System.Drawing.Color.FromArgb(ThePicture.Legend.Transparency, ThePicture.ColorPreferencesForVariousItems.BlockIsOverburden.ColorValue)
       lMightFailBrush.Color = System.Drawing.Color.FromArgb(ThePicture.Legend.Transparency, ThePicture.ColorPreferencesForVariousItems.BlockMightFail.ColorValue)
@@ -1457,8 +1457,8 @@ DisposeTheDrawingTools:
                   lGraphicsCanvas.DrawLine(lBlackPenAroundNumbers, lBlockInfo.Left, lBlockInfo.Bottom + lBlockInfo.Height, lBlockInfo.Left + lBlockInfo.Width, lBlockInfo.Bottom)
                 End If
               Else
-                If ThePicture.PictureContent = 10 _
-                  Or ThePicture.PictureContent = 39 Or (ThePicture.PictureContent = 13 And (ThePicture.NewSamplingChoice = 28 Or ThePicture.NewSamplingChoice = 3 Or ThePicture.NewSamplingChoice = 15)) Then
+                If ThePicture.PictureContent = clsPictureTypes.RemedialMap _
+                  Or ThePicture.PictureContent = clsPictureTypes.SoftAreaOfConcernMap Or (ThePicture.PictureContent = clsPictureTypes.NewSampleMap And (ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Or ThePicture.NewSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Or ThePicture.NewSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign)) Then
 
                   If .BlockValue(liCount) = 1 Then
                     lGraphicsCanvas.FillRectangle(lFailBrush, lBlockInfo.Left, lBlockInfo.Bottom, lBlockInfo.Width, lBlockInfo.Height)
@@ -1577,7 +1577,7 @@ DisposeTheDrawingTools:
     lclsEngineeringAnnotations.DrawEngineeringAnnotations(ThePicture.TwoDimensionalViewerState, aclsPictureProperties.TwoDViewerShouldBeShown)
 
     'Then notify that I am done with the drawing.
-    If ThePicture.PictureContent = 10 Then
+    If ThePicture.PictureContent = clsPictureTypes.RemedialMap Then
       ThePicture.StatusBar.Panels.Item(ThePicture.StatusPanelIndex).text = "Clean " & CStr(ThePicture.NumberOfBlocksToClean) & " blocks. Volume = " & CStr(ThePicture.VolumeToClean) & " cubic (square for 2d) units. Mass = " & CStr(ThePicture.MassToClean)
     Else
       ThePicture.StatusBar.Panels.Item(ThePicture.StatusPanelIndex).text = ThePicture.StatusBarMessage
