@@ -78,7 +78,7 @@ Public Class clsInterview
             ' Under first step 18 and subtype 3, interviews 14, 16 and 18 get 31 and all others
             ' get 30.
             Select Case alCurrentInterview
-              Case 14, 16, 18
+              Case clsInterviewTypes.DrawGeobayesianVariance, clsInterviewTypes.UpdateGeobayesianVarianceInterview, clsInterviewTypes.NewSampleInterview
                 lReturnPicture = 31
               Case Else
                 lReturnPicture = 30
@@ -4845,61 +4845,61 @@ Public Class clsInterview
       ' An interview type with no case here leaves slot 1 at 0, and the interview then has zero
       ' steps.
       Select Case mlInterviewType
-        Case 31
+        Case clsInterviewTypes.MapAlgebra
           Call InterviewStringsForMapAlgebraPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 27
+        Case clsInterviewTypes.SetupMySite
           '4-28-04 not geostatistical
           Call InterviewStringsForSetupMySite(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 24
+        Case clsInterviewTypes.MARSSIMAnalysisInterview
           Call InterviewStringsForMARSSIMAnalysis(mlSteps, abShowSetBackGround, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 25
+        Case clsInterviewTypes.MARSSIMDetectElevatedAreaInterview
           Call InterviewStringsForMARSSIMElevatedAreas(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 33
+        Case clsInterviewTypes.SumOfFractions
           Call InterviewStringsForSumOfFractionPlots(mlSteps, aclsSelectionState.AnalysisType, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 32
+        Case clsInterviewTypes.SmoothTheDataInterview
           Call InterviewStringsForSmoothTheDataPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 1
+        Case clsInterviewTypes.DataPlotInterview
           Call InterviewStringsForDataPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 5
+        Case clsInterviewTypes.OrdinaryCorrelationInterview
           Call InterviewStringsForCorrelationModelPlots(mlSteps, mclsSADAConstants)
-        Case 19
+        Case clsInterviewTypes.EmptyPlotInterview
           Call InterviewStringsForEmptyPlots(mlSteps, mclsSADAConstants)
-        Case 6
+        Case clsInterviewTypes.GridInterview
           Call InterviewStringsForGrids(mlSteps, mclsSADAConstants)
-        Case 7
+        Case clsInterviewTypes.EstimationInterview
           Call InterviewStringsForConcentrationContourPlots(mlSteps, aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 28
+        Case clsInterviewTypes.GeostatisticalSimulationInterview
           Call InterviewStringsForGeostatisticalSimulationPlots(msSetOfStepStrings, aclsSelectionState.GUISelectedSimulationChoice, msFullSetOfStepStrings, mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 9
+        Case clsInterviewTypes.ProbabilityInterview
           Call InterviewStringsForProbabilityContourPlots(mlSteps, aclsSelectionState.AnalysisType, aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 12
+        Case clsInterviewTypes.RemedialInterview
           Call InterviewStringsForAreaOfConcernPlots(mlSteps, aclsSelectionState.AnalysisType, aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, mlDataType, alDataSubType, abThreeDViewerIsVisible)
-        Case 20
+        Case clsInterviewTypes.StaticRemedialInterview
           Call InterviewStringsForSoftAreaOfConcernPlots(mlSteps, mclsSADAConstants, mlDataSubType, abThreeDViewerIsVisible)
-        Case 21 'soft cost benefit
+        Case clsInterviewTypes.StaticCostBenefitPlotInterview 'soft cost benefit
           Call InterviewStringsForSoftCostBenefitPlots(mlSteps, mclsSADAConstants, mlDataSubType)
-        Case 17
+        Case clsInterviewTypes.CostBenefitPlotInterview
           Call InterviewStringsForCostBenefitPlots(mlSteps, aclsSelectionState.AnalysisType, aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, mlDataType, mlDataSubType)
-        Case 22
+        Case clsInterviewTypes.LISAMapInteriew
           Call InterviewStringsForLocalIndexForSpatialAssociationMap(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 18
+        Case clsInterviewTypes.NewSampleInterview
           Call InterviewStringsForSampleDesign(mlSteps, aclsSelectionState.AnalysisType, aclsSelectionState.GUISelectedInterpolationChoice, alSamplingChoice, mclsSADAConstants, aclsSelectionState.Analyte, mlDataType, mlDataSubType)
-        Case 8
+        Case clsInterviewTypes.VarianceInterview
           Call InterviewStringsForVarianceContourPlots(mlSteps, aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 10
+        Case clsInterviewTypes.ContouredRiskInterview
           Call InterviewStringsForContourRiskPlots(mlSteps, aclsSelectionState.AnalysisType, aclsSelectionState.GUISelectedInterpolationChoice, abPooledData, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 3
+        Case clsInterviewTypes.PointRiskInterview
           Call InterviewStringsForPointRiskPlots(mlSteps, aclsSelectionState.AnalysisType, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 4
+        Case clsInterviewTypes.PointDoseInterview
           Call InterviewStringsForEcoPointDosePlots(mlSteps, aclsSelectionState.AnalysisType, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 34 'Data Ratio Plot
+        Case clsInterviewTypes.RatioMapInterview 'Data Ratio Plot
           Call InterviewStringsForDataRatioPlots(mlSteps, aclsSelectionState.AnalysisType, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 2
+        Case clsInterviewTypes.ScreenByAnalysisInterview
           Call InterviewStringsForDataScreenPlots(mlSteps, aclsSelectionState.AnalysisType, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 11
+        Case clsInterviewTypes.DoseInterview
           Call InterviewStringsForContouredEcoDosePlots(mlSteps, aclsSelectionState.AnalysisType, _
                                                         aclsSelectionState.GUISelectedInterpolationChoice, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 13
+        Case clsInterviewTypes.DrawGriddedModelInterview
           ' Subtype 11, and any subtype not listed, adds no steps.
           Select Case alDataSubType
             Case 1, 2, 3, 9
@@ -4909,13 +4909,13 @@ Public Class clsInterview
             Case 11
               'not a continuous plot
           End Select
-        Case 14
+        Case clsInterviewTypes.DrawGeobayesianVariance
           Call InterviewStringsForUserDefinedModelPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 15
+        Case clsInterviewTypes.UpdateProbabilityInterview
           Call InterviewStringsForProbabilityUpdatePlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 16
+        Case clsInterviewTypes.UpdateGeobayesianVarianceInterview
           Call InterviewStringsForProbabilityUpdatePlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-        Case 29
+        Case clsInterviewTypes.DrawElevationMap
           Call InterviewStringsForElevationPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
       End Select
     End With
@@ -5278,7 +5278,7 @@ Public Class clsInterview
             .cmbInterpolationMethod.Visible = True
             bShowCombo = False
             ' Interview 28 reads the simulation choice instead of the interpolation choice.
-            If Not aclsSelectionState.interview = 28 Then
+            If Not aclsSelectionState.interview = clsInterviewTypes.GeostatisticalSimulationInterview Then
               ' Schemes 10, 9, 4 and 3 show the IK parameter frame, placed 1 unit below the method
               ' combo. A combo at top 8 with a height of 21 puts the frame at 30.
               If aclsSelectionState.GUISelectedInterpolationChoice = 10 _
@@ -5410,11 +5410,11 @@ Public Class clsInterview
             ' The simulation-result controls appear only for interview 28. The save-model and
             ' convert controls appear in every other interview, so exactly one of the two sets
             ' shows.
-            .cmbSimulationResult.Visible = (aclsSelectionState.interview = 28)
+            .cmbSimulationResult.Visible = (aclsSelectionState.interview = clsInterviewTypes.GeostatisticalSimulationInterview)
             .lblSimulationResult.Visible = .cmbSimulationResult.Visible
             .cmdDeleteSimulationResult.Visible = .cmbSimulationResult.Visible
             .cmdSaveSimulationResult.Visible = .cmbSimulationResult.Visible
-            .cmdSaveModelResults.Visible = Not (aclsSelectionState.interview = 28)
+            .cmdSaveModelResults.Visible = Not (aclsSelectionState.interview = clsInterviewTypes.GeostatisticalSimulationInterview)
             .cmdConvertToUserDefined.Visible = .cmdSaveModelResults.Visible
           End With
         Case clsInterviewSteps.SetGISLayers
@@ -5431,7 +5431,7 @@ Public Class clsInterview
             ' replace the extent frame.
             bShowCombo = aclsSelectionState.MediaType = 10 _
             OrElse aclsSelectionState.AnalysisType = 5 _
-            OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+            OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                 AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)
 
             bHideFromList = aclsCurrentLayerDesign.HideFromList
@@ -5452,12 +5452,12 @@ Public Class clsInterview
             ' analysis type 5 and the locked MARSSIM case.
             ._lblClickToEdit_0.Visible = (bShowPolygonSummaries _
                                         And Not (aclsSelectionState.AnalysisType = 5 _
-                                        OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             ._lblClickToEdit_3.Visible = (bHideFromList _
                                         And Not (aclsSelectionState.AnalysisType = 5 _
-                                        OrElse (aclsSelectionState.interview = 18 AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             .chkShowOnlyActivePolygons.Visible = True
