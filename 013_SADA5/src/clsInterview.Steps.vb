@@ -577,7 +577,7 @@ Public Class clsInterview
     clsStepActivities = aclsSADAConstants.InterviewSteps
 
     lCurrentStep = 1
-    If (alSimulationScheme = 6) Then
+    If (alSimulationScheme = clsGeospatialConstants.UseStoredResult) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -600,7 +600,7 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     End If
 
-    If (alSimulationScheme = 8) Or (alSimulationScheme = 7) Then
+    If (alSimulationScheme = clsGeospatialConstants.IndicatorSimulation) Or (alSimulationScheme = clsGeospatialConstants.GaussianSimulation) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -707,7 +707,7 @@ Public Class clsInterview
     lCurrentStep = 1
     ' The stored-results list: see the data, site, GIS overlays and interpolation method, then the
     ' common tail.
-    If (alInterpolationScheme = 6) Then
+    If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -730,9 +730,9 @@ Public Class clsInterview
 
     ' This is the longest list, with 15 steps before the optional 3D step: grid, interpolation,
     ' helper data, correlation, search and cross validation.
-    If (alInterpolationScheme = 9) _
-      Or (alInterpolationScheme = 10) _
-      Or (alInterpolationScheme = 11) Then
+    If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+      Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+      Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -767,8 +767,8 @@ Public Class clsInterview
     End If
 
     ' Same as schemes 9 to 11 without the helper data steps 39 and 40.
-    If (alInterpolationScheme = 4) Or _
-       (alInterpolationScheme = 3) Then
+    If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Or _
+       (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -799,7 +799,7 @@ Public Class clsInterview
     End If
 
     ' Search neighborhood (13) is kept but correlation modeling (11) is not.
-    If (alInterpolationScheme = 2) Then
+    If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -828,8 +828,8 @@ Public Class clsInterview
     End If
 
     ' Only grid specs and interpolation method come before the common tail, plus cross validation.
-    If (alInterpolationScheme = 1) Or _
-       (alInterpolationScheme = 5) Then
+    If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or _
+       (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -884,7 +884,7 @@ Public Class clsInterview
     ' the list.
     If alAnalysisType = 1 Then
       lCurrentStep = 1
-      If alInterpolationScheme = 6 Then
+      If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -907,9 +907,9 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 9 _
-        Or alInterpolationScheme = 10 _
-        Or alInterpolationScheme = 11 Then
+      If alInterpolationScheme = clsGeospatialConstants.Cokriging _
+        Or alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+        Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -944,8 +944,8 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 4 _
-        Or alInterpolationScheme = 3 Then
+      If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+        Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -976,7 +976,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 2 Then
+      If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1005,8 +1005,8 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 1 _
-        Or alInterpolationScheme = 5 Then
+      If alInterpolationScheme = clsGeospatialConstants.NearestNeighbor _
+        Or alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1039,7 +1039,7 @@ Public Class clsInterview
     ' These lists match the type 1 lists step for step, with 34 in the place of 47.
     If alAnalysisType = 3 Then
       lCurrentStep = 1
-      If alInterpolationScheme = 6 Then
+      If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1062,9 +1062,9 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 9 _
-        Or alInterpolationScheme = 10 _
-        Or alInterpolationScheme = 11 Then
+      If alInterpolationScheme = clsGeospatialConstants.Cokriging _
+        Or alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+        Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1099,8 +1099,8 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 4 _
-        Or alInterpolationScheme = 3 Then
+      If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+        Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1131,7 +1131,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 2 Then
+      If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1160,8 +1160,8 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If alInterpolationScheme = 1 _
-         Or alInterpolationScheme = 5 Then
+      If alInterpolationScheme = clsGeospatialConstants.NearestNeighbor _
+         Or alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1352,9 +1352,9 @@ Public Class clsInterview
       ' For analysis type 4, 31 ("MARSSIM parameters") and 33 follow decision criteria in every
       ' scheme.
       If alAnalysisType = 4 Then
-        If alInterpolationScheme = 9 _
-          Or alInterpolationScheme = 10 _
-          Or alInterpolationScheme = 11 Then
+        If alInterpolationScheme = clsGeospatialConstants.Cokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1393,8 +1393,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 4 _
-          Or alInterpolationScheme = 3 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1429,7 +1429,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 2 Then
+        If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1462,8 +1462,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 1 _
-          Or alInterpolationScheme = 5 Then
+        If alInterpolationScheme = clsGeospatialConstants.NearestNeighbor _
+          Or alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1496,7 +1496,7 @@ Public Class clsInterview
 
         ' Scheme 6 keeps 26, 31 and 33 but drops grid specs, correlation, search and cross
         ' validation.
-        If alInterpolationScheme = 6 Then
+        If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1526,8 +1526,8 @@ Public Class clsInterview
 
       ' Type 2 and custom types get the plain lists with no step between 26 and 4.
       If alAnalysisType = 2 Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
-        If alInterpolationScheme = 4 _
-          Or alInterpolationScheme = 3 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1558,9 +1558,9 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 10 _
-          Or alInterpolationScheme = 9 _
-          Or alInterpolationScheme = 11 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Cokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1595,7 +1595,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 2 Then
+        If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1624,8 +1624,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 1 _
-          Or alInterpolationScheme = 5 Then
+        If alInterpolationScheme = clsGeospatialConstants.NearestNeighbor _
+          Or alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1652,7 +1652,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 6 Then
+        If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1678,8 +1678,8 @@ Public Class clsInterview
 
       ' Type 1 puts 47 after 26 in each scheme.
       If alAnalysisType = 1 Then
-        If alInterpolationScheme = 4 _
-          Or alInterpolationScheme = 3 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1712,9 +1712,9 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 10 _
-          Or alInterpolationScheme = 9 _
-          Or alInterpolationScheme = 11 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Cokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1751,7 +1751,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 2 Then
+        If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1782,8 +1782,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 1 _
-          Or alInterpolationScheme = 5 Then
+        If alInterpolationScheme = clsGeospatialConstants.NearestNeighbor _
+          Or alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1812,7 +1812,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 6 Then
+        If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1840,8 +1840,8 @@ Public Class clsInterview
 
       ' Type 3 puts 34 after 26 in each scheme.
       If alAnalysisType = 3 Then
-        If alInterpolationScheme = 4 _
-          Or alInterpolationScheme = 3 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1874,9 +1874,9 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 10 _
-          Or alInterpolationScheme = 9 _
-          Or alInterpolationScheme = 11 Then
+        If alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.Cokriging _
+          Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1913,7 +1913,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 2 Then
+        If alInterpolationScheme = clsGeospatialConstants.InverseDistance Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1944,8 +1944,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 5 _
-          Or alInterpolationScheme = 1 Then
+        If alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor _
+          Or alInterpolationScheme = clsGeospatialConstants.NearestNeighbor Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1974,7 +1974,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If alInterpolationScheme = 6 Then
+        If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2158,9 +2158,9 @@ Public Class clsInterview
     clsStepActivities = aclsSADAConstants.InterviewSteps
 
     lCurrentStep = 1
-    If (alInterpolationScheme = 10) _
-      Or (alInterpolationScheme = 9) _
-      Or (alInterpolationScheme = 11) Then
+    If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+      Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+      Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2194,8 +2194,8 @@ Public Class clsInterview
 
     End If
 
-    If (alInterpolationScheme = 4) _
-      Or (alInterpolationScheme = 3) Then
+    If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+      Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2225,7 +2225,7 @@ Public Class clsInterview
 
     End If
 
-    If (alInterpolationScheme = 2) Then
+    If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2253,8 +2253,8 @@ Public Class clsInterview
 
     End If
 
-    If (alInterpolationScheme = 1) _
-      Or (alInterpolationScheme = 5) Then
+    If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) _
+      Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
 
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
@@ -2279,7 +2279,7 @@ Public Class clsInterview
 
     End If
 
-    If (alInterpolationScheme = 6) Then
+    If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2343,9 +2343,9 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     Else
 
-      If (alInterpolationScheme = 10) _
-          Or (alInterpolationScheme = 9) _
-          Or (alInterpolationScheme = 11) Then
+      If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2379,8 +2379,8 @@ Public Class clsInterview
       End If
 
 
-      If (alInterpolationScheme = 4) _
-          Or (alInterpolationScheme = 3) Then
+      If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2409,7 +2409,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If (alInterpolationScheme = 2) Then
+      If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2436,8 +2436,8 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       End If
 
-      If (alInterpolationScheme = 1) _
-          Or (alInterpolationScheme = 5) Then
+      If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) _
+          Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
 
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
@@ -2464,7 +2464,7 @@ Public Class clsInterview
 
       End If
 
-      If (alInterpolationScheme = 6) Then
+      If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3268,9 +3268,9 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
         If alDataType = 0 Then
-          If (alInterpolationScheme = 10) _
-          Or (alInterpolationScheme = 9) _
-          Or (alInterpolationScheme = 11) Then
+          If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3300,7 +3300,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If (alInterpolationScheme = 4) Or (alInterpolationScheme = 3) Then
+          If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
             If alDataType = 0 Then
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3350,7 +3350,7 @@ Public Class clsInterview
               lCurrentStep = lCurrentStep + 1
             End If
           End If
-          If (alInterpolationScheme = 2) Then
+          If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3374,7 +3374,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If (alInterpolationScheme = 1) Or (alInterpolationScheme = 5) Then
+          If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3396,7 +3396,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If (alInterpolationScheme = 6) Then
+          If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3558,9 +3558,9 @@ Public Class clsInterview
         If alDataType = 0 Then
 
           If alAnalysisType = 3 Then
-            If (alInterpolationScheme = 9) _
-            Or (alInterpolationScheme = 10) _
-            Or (alInterpolationScheme = 11) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3595,7 +3595,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 3) Or (alInterpolationScheme = 4) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Or (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3626,7 +3626,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 2) Then
+            If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3655,7 +3655,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 1) Or (alInterpolationScheme = 5) Then
+            If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3682,7 +3682,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 6) Then
+            If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3710,9 +3710,9 @@ Public Class clsInterview
           End If
 
           If alAnalysisType = 2 Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
-            If (alInterpolationScheme = 9) _
-            Or (alInterpolationScheme = 10) _
-            Or (alInterpolationScheme = 11) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3747,7 +3747,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 3) Or (alInterpolationScheme = 4) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Or (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3778,7 +3778,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 2) Then
+            If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3807,7 +3807,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 1) Or (alInterpolationScheme = 5) Then
+            If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3834,7 +3834,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 6) Then
+            If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3862,9 +3862,9 @@ Public Class clsInterview
           End If
 
           If alAnalysisType = 1 Then
-            If (alInterpolationScheme = 9) _
-            Or (alInterpolationScheme = 10) _
-            Or (alInterpolationScheme = 11) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3899,7 +3899,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 3) Or (alInterpolationScheme = 4) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Or (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3930,7 +3930,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 2) Then
+            If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3959,7 +3959,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 1) Or (alInterpolationScheme = 5) Then
+            If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -3986,7 +3986,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 6) Then
+            If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4014,9 +4014,9 @@ Public Class clsInterview
           End If
 
           If alAnalysisType = 4 Then
-            If (alInterpolationScheme = 9) _
-            Or (alInterpolationScheme = 10) _
-            Or (alInterpolationScheme = 11) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+            Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4055,7 +4055,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 3) Or (alInterpolationScheme = 4) Then
+            If (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Or (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4090,7 +4090,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 2) Then
+            If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4123,7 +4123,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 1) Or (alInterpolationScheme = 5) Then
+            If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4154,7 +4154,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If (alInterpolationScheme = 6) Then
+            If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
               lCurrentStep = 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
@@ -4240,9 +4240,9 @@ Public Class clsInterview
       ' Type 4 adds 31 and 33 between 26 and 15.
       If (alAnalysisType = 4) Then
 
-        If (alInterpolationScheme = 10) _
-          Or (alInterpolationScheme = 9) _
-          Or (alInterpolationScheme = 11) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4279,8 +4279,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 4) _
-          Or (alInterpolationScheme = 3) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4313,7 +4313,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 2) Then
+        If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4344,8 +4344,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 1) _
-          Or (alInterpolationScheme = 5) Then
+        If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) _
+          Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4374,7 +4374,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 6) Then
+        If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4406,9 +4406,9 @@ Public Class clsInterview
       ' Type 3 shares these lists with type 2 and custom types; it only inserts 34 before 26.
       If (alAnalysisType = 2) Or (alAnalysisType = 3) Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
 
-        If (alInterpolationScheme = 10) _
-          Or (alInterpolationScheme = 9) _
-          Or (alInterpolationScheme = 11) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4445,8 +4445,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 4) _
-          Or (alInterpolationScheme = 3) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4479,7 +4479,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 2) Then
+        If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4510,8 +4510,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 1) _
-          Or (alInterpolationScheme = 5) Then
+        If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) _
+          Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4540,7 +4540,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 6) Then
+        If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4572,9 +4572,9 @@ Public Class clsInterview
       ' Type 1 produces the same lists as type 2.
       If (alAnalysisType = 1) Then
 
-        If (alInterpolationScheme = 10) _
-          Or (alInterpolationScheme = 9) _
-          Or (alInterpolationScheme = 11) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4607,8 +4607,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 4) _
-          Or (alInterpolationScheme = 3) Then
+        If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) _
+          Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4637,7 +4637,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 2) Then
+        If (alInterpolationScheme = clsGeospatialConstants.InverseDistance) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4664,8 +4664,8 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 1) _
-          Or (alInterpolationScheme = 5) Then
+        If (alInterpolationScheme = clsGeospatialConstants.NearestNeighbor) _
+          Or (alInterpolationScheme = clsGeospatialConstants.NaturalNeighbor) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -4690,7 +4690,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
 
-        If (alInterpolationScheme = 6) Then
+        If (alInterpolationScheme = clsGeospatialConstants.UseStoredResult) Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -5281,10 +5281,10 @@ Public Class clsInterview
             If Not aclsSelectionState.interview = clsInterviewTypes.GeostatisticalSimulationInterview Then
               ' Schemes 10, 9, 4 and 3 show the IK parameter frame, placed 1 unit below the method
               ' combo. A combo at top 8 with a height of 21 puts the frame at 30.
-              If aclsSelectionState.GUISelectedInterpolationChoice = 10 _
-              Or aclsSelectionState.GUISelectedInterpolationChoice = 9 _
-              Or aclsSelectionState.GUISelectedInterpolationChoice = 4 _
-              Or aclsSelectionState.GUISelectedInterpolationChoice = 3 Then
+              If aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.IndicatorCokriging _
+              Or aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Cokriging _
+              Or aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.IndicatorKriging _
+              Or aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Ordinarykriging Then
                 bShowCombo = True
               End If
 
@@ -5296,12 +5296,12 @@ Public Class clsInterview
               ' Each group belongs to one scheme: 2 shows grpInversePower, 1 shows
               ' grpNNExaggerations, 6 shows the stored-results controls, and 9 shows the three
               ' co-kriging groups.
-              .grpInversePower.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 2)
-              .grpNNExaggerations.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 1)
+              .grpInversePower.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.InverseDistance)
+              .grpNNExaggerations.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.NearestNeighbor)
 
-              .grpStoredResults.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 6)
-              .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 6)
-              .lblStoredModel.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 6)
+              .grpStoredResults.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.UseStoredResult)
+              .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.UseStoredResult)
+              .lblStoredModel.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.UseStoredResult)
 
               .frameIKParameters.Visible = bShowCombo
               ._lblIKParameters_0.Visible = bShowCombo
@@ -5310,17 +5310,17 @@ Public Class clsInterview
               .txtPercentile.Visible = bShowCombo
 
               .chkUseForAllContaminants.Visible = bShowCombo
-              .grpTypeOfCoKriging.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 9)
-              .grpCokrigingTransform.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 9)
-              .grpIntrinisicOption.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = 9)
+              .grpTypeOfCoKriging.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Cokriging)
+              .grpCokrigingTransform.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Cokriging)
+              .grpIntrinisicOption.Visible = (aclsSelectionState.GUISelectedInterpolationChoice = clsGeospatialConstants.Cokriging)
 
             Else
-              .grpStoredResults.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
-              .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
-              .lblStoredModel.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
+              .grpStoredResults.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+              .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+              .lblStoredModel.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
               .frameIKParameters.Visible = False
               bShowNarrowStep = (aclsEnvironmentalPreferences.ShowAdvancedSimulationOptions) _
-                    And Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
+                    And Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
             End If
 
           End With
@@ -5331,25 +5331,25 @@ Public Class clsInterview
             .cmbInterpolationMethod.Visible = True
             bShowCombo = False
 
-            .grpStoredResults.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
-            .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
-            .lblStoredModel.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 6)
+            .grpStoredResults.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+            .cmbStoredModels.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+            .lblStoredModel.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
 
-            .grboxModelingOptions2.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
-            .lblNumberOfGeostatisticalSimulations.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
-            .txtNumberOfGeostatisticalSimulations.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
-            .cmdAdvanced.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
+            .grboxModelingOptions2.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+            .lblNumberOfGeostatisticalSimulations.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+            .txtNumberOfGeostatisticalSimulations.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
+            .cmdAdvanced.Visible = Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
 
             ' Advanced options need both the preference and a simulation choice other than 6.
             bShowNarrowStep = aclsEnvironmentalPreferences.ShowAdvancedSimulationOptions _
-                And Not (aclsSelectionState.GUISelectedSimulationChoice = 6)
+                And Not (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.UseStoredResult)
             .grpAdvanceSimulationOptions.Visible = bShowNarrowStep
 
 
             ' The minimum and maximum simulated values appear only for choice 7, and their labels
             ' follow the text boxes.
-            .txtMinimumSimulatedValue.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 7)
-            .txtMaximumSimulatedValue.Visible = (aclsSelectionState.GUISelectedSimulationChoice = 7)
+            .txtMinimumSimulatedValue.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.GaussianSimulation)
+            .txtMaximumSimulatedValue.Visible = (aclsSelectionState.GUISelectedSimulationChoice = clsGeospatialConstants.GaussianSimulation)
             .lblMinSimVal.Visible = .txtMinimumSimulatedValue.Visible
             .lblMaximumSimulatedValue.Visible = .lblMinSimVal.Visible
 
