@@ -58,7 +58,7 @@ Public Class clsInterview
           Case 4, 6
             ' Subtypes 4 and 6 also depend on SelectedAnalysis: 5 gives 42, and anything else
             ' gives 1.
-            If aclsAnalysisTypes.SelectedAnalysis = 5 Then
+            If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
               lReturnPicture = 42
             Else
               lReturnPicture = 1
@@ -882,7 +882,7 @@ Public Class clsInterview
 
     ' Each analysis block restarts at slot 1, so the chosen block always writes from the top of
     ' the list.
-    If alAnalysisType = 1 Then
+    If alAnalysisType = clsAnalysisTypeConstants.General Then
       lCurrentStep = 1
       If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -1037,7 +1037,7 @@ Public Class clsInterview
 
 
     ' These lists match the type 1 lists step for step, with 34 in the place of 47.
-    If alAnalysisType = 3 Then
+    If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
       lCurrentStep = 1
       If alInterpolationScheme = clsGeospatialConstants.UseStoredResult Then
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -1196,7 +1196,7 @@ Public Class clsInterview
     AddThreeDControlsStepIfNecessary(alStepIDs, lCurrentStep, aclsSADAConstants.InterviewSteps, abThreeDViewerIsVisible)
 
     ' This rebuilds the list from slot 1, overwriting what the 3D call above may have written.
-    If (alAnalysisType = 2) Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
+    If (alAnalysisType = clsAnalysisTypeConstants.HumanHealth) Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
       Call StandardInterpolationBasedInterviews(alStepIDs, alInterpolationScheme, aclsSADAConstants, abThreeDViewerIsVisible)
     End If
 
@@ -1351,7 +1351,7 @@ Public Class clsInterview
 
       ' For analysis type 4, 31 ("MARSSIM parameters") and 33 follow decision criteria in every
       ' scheme.
-      If alAnalysisType = 4 Then
+      If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
         If alInterpolationScheme = clsGeospatialConstants.Cokriging _
           Or alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging _
           Or alInterpolationScheme = clsGeospatialConstants.MarkovBayes Then
@@ -1525,7 +1525,7 @@ Public Class clsInterview
       End If
 
       ' Type 2 and custom types get the plain lists with no step between 26 and 4.
-      If alAnalysisType = 2 Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
+      If alAnalysisType = clsAnalysisTypeConstants.HumanHealth Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
         If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
           Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -1677,7 +1677,7 @@ Public Class clsInterview
       End If
 
       ' Type 1 puts 47 after 26 in each scheme.
-      If alAnalysisType = 1 Then
+      If alAnalysisType = clsAnalysisTypeConstants.General Then
         If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
           Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -1839,7 +1839,7 @@ Public Class clsInterview
       End If
 
       ' Type 3 puts 34 after 26 in each scheme.
-      If alAnalysisType = 3 Then
+      If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
         If alInterpolationScheme = clsGeospatialConstants.IndicatorKriging _
           Or alInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -2568,7 +2568,7 @@ Public Class clsInterview
 
     clsStepActivities = aclsSADAConstants.InterviewSteps
 
-    If alAnalysisType = 1 Then
+    If alAnalysisType = clsAnalysisTypeConstants.General Then
 
       lCurrentStep = 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -2589,7 +2589,7 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     End If
 
-    If alAnalysisType = 3 Or alAnalysisType = 2 Or _
+    If alAnalysisType = clsAnalysisTypeConstants.Ecological Or alAnalysisType = clsAnalysisTypeConstants.HumanHealth Or _
       clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
 
       lCurrentStep = 1
@@ -2609,7 +2609,7 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     End If
 
-    If alAnalysisType = 4 Then
+    If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
       lCurrentStep = 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
@@ -2650,7 +2650,7 @@ Public Class clsInterview
 
     clsStepActivities = aclsSADAConstants.InterviewSteps
 
-    If alAnalysisType = 1 Then
+    If alAnalysisType = clsAnalysisTypeConstants.General Then
 
       lCurrentStep = 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -2671,7 +2671,7 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     End If
 
-    If alAnalysisType = 3 Or alAnalysisType = 2 Or _
+    If alAnalysisType = clsAnalysisTypeConstants.Ecological Or alAnalysisType = clsAnalysisTypeConstants.HumanHealth Or _
       clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
 
       lCurrentStep = 1
@@ -2691,7 +2691,7 @@ Public Class clsInterview
       lCurrentStep = lCurrentStep + 1
     End If
 
-    If alAnalysisType = 4 Then
+    If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
       lCurrentStep = 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
@@ -2939,7 +2939,7 @@ Public Class clsInterview
       ' Analysis type 4 adds 31 and 33 after 16, type 1 adds 47, and every other type gets the
       ' short list.
       Case 9
-        If alAnalysisType = 4 Then
+        If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -2961,7 +2961,7 @@ Public Class clsInterview
           alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
           lCurrentStep = lCurrentStep + 1
         Else
-          If alAnalysisType = 1 Then
+          If alAnalysisType = clsAnalysisTypeConstants.General Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3557,7 +3557,7 @@ Public Class clsInterview
         ' 1.
         If alDataType = 0 Then
 
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
@@ -3709,7 +3709,7 @@ Public Class clsInterview
             End If
           End If
 
-          If alAnalysisType = 2 Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
+          If alAnalysisType = clsAnalysisTypeConstants.HumanHealth Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
             If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
@@ -3861,7 +3861,7 @@ Public Class clsInterview
             End If
           End If
 
-          If alAnalysisType = 1 Then
+          If alAnalysisType = clsAnalysisTypeConstants.General Then
             If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
@@ -4013,7 +4013,7 @@ Public Class clsInterview
             End If
           End If
 
-          If alAnalysisType = 4 Then
+          If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
             If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
             Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
@@ -4238,7 +4238,7 @@ Public Class clsInterview
     If alDataType = 0 Then
 
       ' Type 4 adds 31 and 33 between 26 and 15.
-      If (alAnalysisType = 4) Then
+      If (alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening) Then
 
         If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
           Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
@@ -4404,7 +4404,7 @@ Public Class clsInterview
       End If
 
       ' Type 3 shares these lists with type 2 and custom types; it only inserts 34 before 26.
-      If (alAnalysisType = 2) Or (alAnalysisType = 3) Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
+      If (alAnalysisType = clsAnalysisTypeConstants.HumanHealth) Or (alAnalysisType = clsAnalysisTypeConstants.Ecological) Or clsAnalysisTypes.ThisAnalysisIsCustom(alAnalysisType) Then
 
         If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
           Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
@@ -4427,7 +4427,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetSearchNeighborHood
           lCurrentStep = lCurrentStep + 1
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEcologicalFramework
             lCurrentStep = lCurrentStep + 1
           End If
@@ -4461,7 +4461,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetSearchNeighborHood
           lCurrentStep = lCurrentStep + 1
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEcologicalFramework
             lCurrentStep = lCurrentStep + 1
           End If
@@ -4492,7 +4492,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetSearchNeighborHood
           lCurrentStep = lCurrentStep + 1
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEcologicalFramework
             lCurrentStep = lCurrentStep + 1
           End If
@@ -4522,7 +4522,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseInterpolationScheme
           lCurrentStep = lCurrentStep + 1
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEcologicalFramework
             lCurrentStep = lCurrentStep + 1
           End If
@@ -4549,7 +4549,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseInterpolationScheme
           lCurrentStep = lCurrentStep + 1
-          If alAnalysisType = 3 Then
+          If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEcologicalFramework
             lCurrentStep = lCurrentStep + 1
           End If
@@ -4570,7 +4570,7 @@ Public Class clsInterview
       End If
 
       ' Type 1 produces the same lists as type 2.
-      If (alAnalysisType = 1) Then
+      If (alAnalysisType = clsAnalysisTypeConstants.General) Then
 
         If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
           Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
@@ -5430,7 +5430,7 @@ Public Class clsInterview
             ' choice 26 and a locked MARSSIM design. In those cases the stored site boundaries
             ' replace the extent frame.
             bShowCombo = aclsSelectionState.MediaType = 10 _
-            OrElse aclsSelectionState.AnalysisType = 5 _
+            OrElse aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
             OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                 AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)
 
@@ -5451,12 +5451,12 @@ Public Class clsInterview
             ' The click-to-edit hints appear with the stored polygons or layers, except for
             ' analysis type 5 and the locked MARSSIM case.
             ._lblClickToEdit_0.Visible = (bShowPolygonSummaries _
-                                        And Not (aclsSelectionState.AnalysisType = 5 _
+                                        And Not (aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
                                         OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             ._lblClickToEdit_3.Visible = (bHideFromList _
-                                        And Not (aclsSelectionState.AnalysisType = 5 _
+                                        And Not (aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
                                         OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
