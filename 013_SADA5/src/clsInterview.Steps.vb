@@ -53,9 +53,9 @@ Public Class clsInterview
         lReturnPicture = 11
       Case clsInterviewSteps.ChooseData
         Select Case alDataSubType
-          Case 10, 11
+          Case clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
             lReturnPicture = 15
-          Case 4, 6
+          Case clsDataSubTypes.Pooled, clsDataSubTypes.PointResults
             ' Subtypes 4 and 6 also depend on SelectedAnalysis: 5 gives 42, and anything else
             ' gives 1.
             If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
@@ -63,7 +63,7 @@ Public Class clsInterview
             Else
               lReturnPicture = 1
             End If
-          Case 1, 2, 3, 9
+          Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian, clsDataSubTypes.HabitatQuality
             lReturnPicture = 48
         End Select
       Case clsInterviewSteps.DrawStoredModel
@@ -72,9 +72,9 @@ Public Class clsInterview
         lReturnPicture = 16
       Case clsInterviewSteps.DrawUserDefinedModel
         Select Case alDataSubType
-          Case 1, 2, 9
+          Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
             lReturnPicture = 48
-          Case 3
+          Case clsDataSubTypes.Geobayesian
             ' Under first step 18 and subtype 3, interviews 14, 16 and 18 get 31 and all others
             ' get 30.
             Select Case alCurrentInterview
@@ -1231,7 +1231,7 @@ Public Class clsInterview
     lCurrentStep = 1
     ' Data type 2 skips interpolation and goes straight from grid specs (12) to decision criteria
     ' (26).
-    If alDataType = 2 Then
+    If alDataType = clsDataTypes.PooledSampleData Then
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
       alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1258,11 +1258,11 @@ Public Class clsInterview
     ' Subtype 9 starts at 18 ("See my model") and goes straight to correlation and search. Subtype
     ' 2 adds interpolation and helper data. Subtypes 1 and 10 start at 7 ("See the model") and add
     ' 26. Any other subtype adds nothing.
-    If alDataType = 1 Then
+    If alDataType = clsDataTypes.GriddedData Then
 
       Select Case alDataSubType
 
-        Case 9
+        Case clsDataSubTypes.HabitatQuality
           alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1286,7 +1286,7 @@ Public Class clsInterview
           alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
           lCurrentStep = lCurrentStep + 1
 
-        Case 2
+        Case clsDataSubTypes.StandardProbability
           alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1314,7 +1314,7 @@ Public Class clsInterview
           alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
           lCurrentStep = lCurrentStep + 1
 
-        Case 1, 10
+        Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StoredModel
           alStepIDs(lCurrentStep) = clsInterviewSteps.DrawStoredModel
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -1347,7 +1347,7 @@ Public Class clsInterview
 
     ' The analysis type blocks test disjoint values, and within each block the scheme blocks do
     ' too, so exactly one list or none is written.
-    If alDataType = 0 Then
+    If alDataType = clsDataTypes.SampledData Then
 
       ' For analysis type 4, 31 ("MARSSIM parameters") and 33 follow decision criteria in every
       ' scheme.
@@ -2024,7 +2024,7 @@ Public Class clsInterview
 
     Select Case alDataSubType
 
-      Case 1, 2, 9
+      Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
         lCurrentStep = 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
         lCurrentStep = lCurrentStep + 1
@@ -2049,7 +2049,7 @@ Public Class clsInterview
         alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
         lCurrentStep = lCurrentStep + 1
 
-      Case 10, 11
+      Case clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
         lCurrentStep = 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.DrawStoredModel
         lCurrentStep = lCurrentStep + 1
@@ -2095,7 +2095,7 @@ Public Class clsInterview
 
     Select Case alDataSubtype
 
-      Case 1, 2, 9
+      Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
         lCurrentStep = 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
         lCurrentStep = lCurrentStep + 1
@@ -2117,7 +2117,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
         lCurrentStep = lCurrentStep + 1
-      Case 10, 11
+      Case clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
         lCurrentStep = 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.DrawStoredModel
         lCurrentStep = lCurrentStep + 1
@@ -3006,7 +3006,7 @@ Public Class clsInterview
       Case 6, 7, 8, 11, 12, 18, 19, 25, 27, 29, 30
 
         If alChemicalID > 0 Then
-          If alDataType = 0 Then
+          If alDataType = clsDataTypes.SampledData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3024,7 +3024,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If alDataType = 2 Then
+          If alDataType = clsDataTypes.PooledSampleData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3042,10 +3042,10 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If alDataType = 1 Then
+          If alDataType = clsDataTypes.GriddedData Then
 
             Select Case alDataSubType
-              Case 1, 2, 9
+              Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
                 alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
                 lCurrentStep = lCurrentStep + 1
                 alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3064,7 +3064,7 @@ Public Class clsInterview
                 lCurrentStep = lCurrentStep + 1
                 alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
                 lCurrentStep = lCurrentStep + 1
-              Case 10, 11
+              Case clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
                 alStepIDs(lCurrentStep) = clsInterviewSteps.DrawStoredModel
                 lCurrentStep = lCurrentStep + 1
                 alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3151,7 +3151,7 @@ Public Class clsInterview
       ' Same shape as the 6 to 30 group, except that data type 1 starts at 18 for every subtype.
       Case 13, 1
         If alChemicalID > 0 Then
-          If alDataType = 0 Then
+          If alDataType = clsDataTypes.SampledData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3169,7 +3169,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If alDataType = 2 Then
+          If alDataType = clsDataTypes.PooledSampleData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3187,7 +3187,7 @@ Public Class clsInterview
             alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
             lCurrentStep = lCurrentStep + 1
           End If
-          If alDataType = 1 Then
+          If alDataType = clsDataTypes.GriddedData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3247,7 +3247,7 @@ Public Class clsInterview
       ' validation. Data type 1 with subtype 2 adds interpolation, helper data, correlation and
       ' search; other subtypes get the short list.
       Case 14
-        If alDataType = 2 Then
+        If alDataType = clsDataTypes.PooledSampleData Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3267,7 +3267,7 @@ Public Class clsInterview
           alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
           lCurrentStep = lCurrentStep + 1
         End If
-        If alDataType = 0 Then
+        If alDataType = clsDataTypes.SampledData Then
           If (alInterpolationScheme = clsGeospatialConstants.IndicatorCokriging) _
           Or (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
           Or (alInterpolationScheme = clsGeospatialConstants.MarkovBayes) Then
@@ -3301,7 +3301,7 @@ Public Class clsInterview
             lCurrentStep = lCurrentStep + 1
           End If
           If (alInterpolationScheme = clsGeospatialConstants.IndicatorKriging) Or (alInterpolationScheme = clsGeospatialConstants.Ordinarykriging) Then
-            If alDataType = 0 Then
+            If alDataType = clsDataTypes.SampledData Then
               alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
               lCurrentStep = lCurrentStep + 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3327,7 +3327,7 @@ Public Class clsInterview
               alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
               lCurrentStep = lCurrentStep + 1
             End If
-            If alDataType = 1 Then
+            If alDataType = clsDataTypes.GriddedData Then
               alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
               lCurrentStep = lCurrentStep + 1
               alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3417,8 +3417,8 @@ Public Class clsInterview
             lCurrentStep = lCurrentStep + 1
           End If
         End If
-        If alDataType = 1 Then
-          If alDataSubType = 2 Then
+        If alDataType = clsDataTypes.GriddedData Then
+          If alDataSubType = clsDataSubTypes.StandardProbability Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
             lCurrentStep = lCurrentStep + 1
             alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3468,10 +3468,10 @@ Public Class clsInterview
       ' starts the list at 23.
       Case 28
         Select Case alDataSubType
-          Case 1, 2, 9
+          Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
             alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
             lCurrentStep = lCurrentStep + 1
-          Case 10
+          Case clsDataSubTypes.StoredModel
             alStepIDs(lCurrentStep) = clsInterviewSteps.DrawStoredModel
             lCurrentStep = lCurrentStep + 1
         End Select
@@ -3496,7 +3496,7 @@ Public Class clsInterview
       ' Data type 2 adds 12 and 26. Data type 1 runs the full modeling path with 26, 47 and 36.
       ' Data type 0 follows analysis type and scheme.
       Case 3, 15
-        If alDataType = 2 Then
+        If alDataType = clsDataTypes.PooledSampleData Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3518,7 +3518,7 @@ Public Class clsInterview
           alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
           lCurrentStep = lCurrentStep + 1
         End If
-        If alDataType = 1 Then
+        If alDataType = clsDataTypes.GriddedData Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
           lCurrentStep = lCurrentStep + 1
           alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3555,7 +3555,7 @@ Public Class clsInterview
         ' Under data type 0, analysis type 3 adds 34 before 26, types 1, 2 and custom add 47 after
         ' 26, and type 4 adds 31, 33 before 26 and 47 after it. Each scheme block restarts at slot
         ' 1.
-        If alDataType = 0 Then
+        If alDataType = clsDataTypes.SampledData Then
 
           If alAnalysisType = clsAnalysisTypeConstants.Ecological Then
             If (alInterpolationScheme = clsGeospatialConstants.Cokriging) _
@@ -4210,7 +4210,7 @@ Public Class clsInterview
 
     lCurrentStep = 1
 
-    If alDataType = 2 Then
+    If alDataType = clsDataTypes.PooledSampleData Then
 
       alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
       lCurrentStep = lCurrentStep + 1
@@ -4235,7 +4235,7 @@ Public Class clsInterview
 
     End If
 
-    If alDataType = 0 Then
+    If alDataType = clsDataTypes.SampledData Then
 
       ' Type 4 adds 31 and 33 between 26 and 15.
       If (alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening) Then
@@ -4902,11 +4902,11 @@ Public Class clsInterview
         Case clsInterviewTypes.DrawGriddedModelInterview
           ' Subtype 11, and any subtype not listed, adds no steps.
           Select Case alDataSubType
-            Case 1, 2, 3, 9
+            Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian, clsDataSubTypes.HabitatQuality
               Call InterviewStringsForUserDefinedModelPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-            Case 10
+            Case clsDataSubTypes.StoredModel
               Call InterviewStringsForStoredModelPlots(mlSteps, mclsSADAConstants, abThreeDViewerIsVisible)
-            Case 11
+            Case clsDataSubTypes.Elevation
               'not a continuous plot
           End Select
         Case clsInterviewTypes.DrawGeobayesianVariance
