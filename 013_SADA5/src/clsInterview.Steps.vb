@@ -50,38 +50,38 @@ Public Class clsInterview
 
     Select Case alFirstInterviewStep
       Case clsInterviewSteps.DrawEmptyPlot
-        lReturnPicture = 11
+        lReturnPicture = clsPictureTypes.EmptyPlotMap
       Case clsInterviewSteps.ChooseData
         Select Case alDataSubType
           Case clsDataSubTypes.StoredModel, clsDataSubTypes.Elevation
-            lReturnPicture = 15
+            lReturnPicture = clsPictureTypes.StoredModelPlot
           Case clsDataSubTypes.Pooled, clsDataSubTypes.PointResults
             ' Subtypes 4 and 6 also depend on SelectedAnalysis: 5 gives 42, and anything else
             ' gives 1.
             If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
-              lReturnPicture = 42
+              lReturnPicture = clsPictureTypes.MARSSIMDataComboPlot
             Else
-              lReturnPicture = 1
+              lReturnPicture = clsPictureTypes.DataPlot
             End If
           Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.Geobayesian, clsDataSubTypes.HabitatQuality
-            lReturnPicture = 48
+            lReturnPicture = clsPictureTypes.UserDefinedModelPlot
         End Select
       Case clsInterviewSteps.DrawStoredModel
-        lReturnPicture = 15
+        lReturnPicture = clsPictureTypes.StoredModelPlot
       Case clsInterviewSteps.DrawElevationPlot
-        lReturnPicture = 16
+        lReturnPicture = clsPictureTypes.ElevationMap
       Case clsInterviewSteps.DrawUserDefinedModel
         Select Case alDataSubType
           Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
-            lReturnPicture = 48
+            lReturnPicture = clsPictureTypes.UserDefinedModelPlot
           Case clsDataSubTypes.Geobayesian
             ' Under first step 18 and subtype 3, interviews 14, 16 and 18 get 31 and all others
             ' get 30.
             Select Case alCurrentInterview
               Case clsInterviewTypes.DrawGeobayesianVariance, clsInterviewTypes.UpdateGeobayesianVarianceInterview, clsInterviewTypes.NewSampleInterview
-                lReturnPicture = 31
+                lReturnPicture = clsPictureTypes.NRCPriorSigmaMap
               Case Else
-                lReturnPicture = 30
+                lReturnPicture = clsPictureTypes.NRCPriorMuMap
             End Select
         End Select
       Case Else
