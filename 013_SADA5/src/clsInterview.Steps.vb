@@ -2931,14 +2931,14 @@ Public Class clsInterview
 
     Select Case alSamplingChoice
       ' Choice 26 takes its whole list from the MARSSIM sample design builder and returns at once.
-      Case 26
+      Case clsSampleDesigns.MarssimGridSampleDesign
         Call InterviewStringsForDevelopMARSSIMSampleDesignPlots(alStepIDs, aclsSADAConstants)
 
         Exit Sub
 
       ' Analysis type 4 adds 31 and 33 after 16, type 1 adds 47, and every other type gets the
       ' short list.
-      Case 9
+      Case clsSampleDesigns.RadialNested
         If alAnalysisType = clsAnalysisTypeConstants.NRCDCGLScreening Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
@@ -3003,7 +3003,7 @@ Public Class clsInterview
       ' With an analyte chosen, data types 0 and 2 share one list. Data type 1 starts at 18 with
       ' 41 ("Edit my model") for subtypes 1, 2 and 9, and at 7 for subtypes 10 and 11. Other
       ' subtypes add nothing.
-      Case 6, 7, 8, 11, 12, 18, 19, 25, 27, 29, 30
+      Case clsSampleDesigns.JudgementalDesign, clsSampleDesigns.SimpleRandomDesign, clsSampleDesigns.SimpleUnAlignedGrid, clsSampleDesigns.HotSpotSearchWithUnknownHotSpot, clsSampleDesigns.HotSpotSearchCalculateProbability, clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef, clsSampleDesigns.SimpleGrid, clsSampleDesigns.BayesianEllipgrid, clsSampleDesigns.EstimateRankSoftDataOnly, clsSampleDesigns.StandardGridSampleDesign, clsSampleDesigns.StandardUnalignedGridSampleDesign
 
         If alChemicalID > 0 Then
           If alDataType = clsDataTypes.SampledData Then
@@ -3104,7 +3104,7 @@ Public Class clsInterview
         End If
       ' Choices 22, 23 and 21 produce identical lists, with 12 and 29 ("Set LISA parameters")
       ' after 16.
-      Case 22, 23
+      Case clsSampleDesigns.MoransISampleDesign, clsSampleDesigns.GearysCSampleDesign
 
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
@@ -3126,7 +3126,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
         lCurrentStep = lCurrentStep + 1
-      Case 21
+      Case clsSampleDesigns.RipleysKSampleDesign
 
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
@@ -3149,7 +3149,7 @@ Public Class clsInterview
         alStepIDs(lCurrentStep) = clsInterviewSteps.ExportToFile
         lCurrentStep = lCurrentStep + 1
       ' Same shape as the 6 to 30 group, except that data type 1 starts at 18 for every subtype.
-      Case 13, 1
+      Case clsSampleDesigns.ThreeDimensionalEllipgrid, clsSampleDesigns.StoredSampleDesign
         If alChemicalID > 0 Then
           If alDataType = clsDataTypes.SampledData Then
             alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
@@ -3224,7 +3224,7 @@ Public Class clsInterview
           lCurrentStep = lCurrentStep + 1
         End If
       ' Choice 5 adds only grid specs (12) after 16.
-      Case 5
+      Case clsSampleDesigns.AdaptiveFill
         alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
         lCurrentStep = lCurrentStep + 1
         alStepIDs(lCurrentStep) = clsInterviewSteps.SetEmptyFileExtents
@@ -3246,7 +3246,7 @@ Public Class clsInterview
       ' Data type 2 adds grid specs. Data type 0 follows the interpolation scheme, without cross
       ' validation. Data type 1 with subtype 2 adds interpolation, helper data, correlation and
       ' search; other subtypes get the short list.
-      Case 14
+      Case clsSampleDesigns.SimpleEstimateRank
         If alDataType = clsDataTypes.PooledSampleData Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
@@ -3466,7 +3466,7 @@ Public Class clsInterview
         End If
       ' The first step depends on the subtype: 18 for 1, 2 and 9, and 7 for 10. Any other subtype
       ' starts the list at 23.
-      Case 28
+      Case clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
         Select Case alDataSubType
           Case clsDataSubTypes.StandardEstimates, clsDataSubTypes.StandardProbability, clsDataSubTypes.HabitatQuality
             alStepIDs(lCurrentStep) = clsInterviewSteps.DrawUserDefinedModel
@@ -3495,7 +3495,7 @@ Public Class clsInterview
         lCurrentStep = lCurrentStep + 1
       ' Data type 2 adds 12 and 26. Data type 1 runs the full modeling path with 26, 47 and 36.
       ' Data type 0 follows analysis type and scheme.
-      Case 3, 15
+      Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleAOCBoundaryDesign
         If alDataType = clsDataTypes.PooledSampleData Then
           alStepIDs(lCurrentStep) = clsInterviewSteps.ChooseData
           lCurrentStep = lCurrentStep + 1
@@ -5429,9 +5429,9 @@ Public Class clsInterview
             ' This is True for media type 10, for analysis type 5, or for interview 18 with sample
             ' choice 26 and a locked MARSSIM design. In those cases the stored site boundaries
             ' replace the extent frame.
-            bShowCombo = aclsSelectionState.MediaType = 10 _
+            bShowCombo = aclsSelectionState.MediaType = clsMediaTypes.ResultsGalleryMedia _
             OrElse aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
-            OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+            OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign _
                 AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)
 
             bHideFromList = aclsCurrentLayerDesign.HideFromList
@@ -5452,12 +5452,12 @@ Public Class clsInterview
             ' analysis type 5 and the locked MARSSIM case.
             ._lblClickToEdit_0.Visible = (bShowPolygonSummaries _
                                         And Not (aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
-                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             ._lblClickToEdit_3.Visible = (bHideFromList _
                                         And Not (aclsSelectionState.AnalysisType = clsAnalysisTypeConstants.MARSSIMDataAnalysis _
-                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = 26 _
+                                        OrElse (aclsSelectionState.interview = clsInterviewTypes.NewSampleInterview AndAlso aclsSelectionState.GUISelectedSampleChoice = clsSampleDesigns.MarssimGridSampleDesign _
                                         AndAlso aclsCurrentMARSSIMSampleDesign IsNot Nothing AndAlso aclsCurrentMARSSIMSampleDesign.MARSSIMDesignWasLocked)))
 
             .chkShowOnlyActivePolygons.Visible = True
