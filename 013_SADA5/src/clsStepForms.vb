@@ -153,7 +153,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepPostProcessSimulations)
       mfrmStepPostProcessSimulations = Value
-      AddFormToCollection(mfrmStepPostProcessSimulations, 45)
+      AddFormToCollection(mfrmStepPostProcessSimulations, clsInterviewSteps.PostProcessGeostatisticalSimulations)
     End Set
   End Property
 
@@ -208,7 +208,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSaveModelResult)
       mfrmStepSaveModelResult = Value
-      AddFormToCollection(mfrmStepSaveModelResult, 36)
+      AddFormToCollection(mfrmStepSaveModelResult, clsInterviewSteps.SaveModelResult)
     End Set
   End Property
 
@@ -219,7 +219,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepEditUserModel)
       mfrmStepEditUserModel = Value
-      AddFormToCollection(mfrmStepEditUserModel, 41)
+      AddFormToCollection(mfrmStepEditUserModel, clsInterviewSteps.EditUserDefinedModel)
     End Set
   End Property
 
@@ -229,7 +229,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepGridSpecs)
       Me.mfrmStepGridSpecs = Value
-      Me.AddFormToCollection(Me.mfrmStepGridSpecs, 12)
+      Me.AddFormToCollection(Me.mfrmStepGridSpecs, clsInterviewSteps.SetBlockDesign)
     End Set
   End Property
 
@@ -239,7 +239,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepAssessHelperData)
       mfrmStepAssessHelperData = Value
-      AddFormToCollection(mfrmStepAssessHelperData, 40)
+      AddFormToCollection(mfrmStepAssessHelperData, clsInterviewSteps.AssessHelperAnalytes)
     End Set
   End Property
 
@@ -249,7 +249,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepChooseHelperAnalytes)
       mfrmStepChooseHelperAnalytes = Value
-      AddFormToCollection(mfrmStepChooseHelperAnalytes, 39)
+      AddFormToCollection(mfrmStepChooseHelperAnalytes, clsInterviewSteps.ChooseHelperAnalytes)
     End Set
   End Property
 
@@ -259,7 +259,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDataEntry)
       mfrmStepDataEntry = Value
-      AddFormToCollection(mfrmStepDataEntry, 1)
+      AddFormToCollection(mfrmStepDataEntry, clsInterviewSteps.ChooseData)
     End Set
   End Property
 
@@ -269,7 +269,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepThreeDOptions)
       mfrmStepThreeDViewerOptions = Value
-      AddFormToCollection(mfrmStepThreeDViewerOptions, 32)
+      AddFormToCollection(mfrmStepThreeDViewerOptions, clsInterviewSteps.SetThreeDViewerOptions)
     End Set
   End Property
 
@@ -279,7 +279,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSetGISLayers)
       mfrmStepSetGISLayers = Value
-      AddFormToCollection(mfrmStepSetGISLayers, 21)
+      AddFormToCollection(mfrmStepSetGISLayers, clsInterviewSteps.SetGISLayers)
     End Set
   End Property
 
@@ -289,7 +289,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSimulationChoice)
       mfrmStepSimulationChoice = Value
-      AddFormToCollection(mfrmStepSimulationChoice, 37)
+      AddFormToCollection(mfrmStepSimulationChoice, clsInterviewSteps.ChooseSimulationScheme)
     End Set
   End Property
 
@@ -299,7 +299,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepChooseInterpolation)
       mfrmStepInterpolationChoice = Value
-      AddFormToCollection(mfrmStepInterpolationChoice, 14)
+      AddFormToCollection(mfrmStepInterpolationChoice, clsInterviewSteps.ChooseInterpolationScheme)
     End Set
   End Property
 
@@ -309,7 +309,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSampleDesign)
       mfrmStepSampleDesign = Value
-      AddFormToCollection(mfrmStepSampleDesign, 16)
+      AddFormToCollection(mfrmStepSampleDesign, clsInterviewSteps.ChooseSampleDesign)
     End Set
   End Property
 
@@ -319,7 +319,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSearchNeighborhood)
       mfrmStepSearchNeighborhood = Value
-      AddFormToCollection(mfrmStepSearchNeighborhood, 13)
+      AddFormToCollection(mfrmStepSearchNeighborhood, clsInterviewSteps.SetSearchNeighborHood)
     End Set
   End Property
 
@@ -329,7 +329,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepCrossValidation)
       mfrmStepCrossValidation = Value
-      AddFormToCollection(mfrmStepCrossValidation, 27)
+      AddFormToCollection(mfrmStepCrossValidation, clsInterviewSteps.CrossValidate)
     End Set
   End Property
 
@@ -339,7 +339,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepExportToFile)
       mfrmExportToFile = Value
-      Me.AddFormToCollection(mfrmExportToFile, 38)
+      Me.AddFormToCollection(mfrmExportToFile, clsInterviewSteps.ExportToFile)
     End Set
   End Property
 
@@ -351,7 +351,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepFormat)
       mfrmStepFormat = Value
-      Me.AddFormToCollection(mfrmStepFormat, 5)
+      Me.AddFormToCollection(mfrmStepFormat, clsInterviewSteps.FormatPicture)
     End Set
   End Property
 
@@ -361,7 +361,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDecisionFramework)
       mfrmStepDecisionFramework = Value
-      AddFormToCollection(mfrmStepDecisionFramework, 26)
+      AddFormToCollection(mfrmStepDecisionFramework, clsInterviewSteps.SetDecisionCriteria)
     End Set
   End Property
 
@@ -371,7 +371,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepCost)
       mfrmStepCost = Value
-      AddFormToCollection(mfrmStepCost, 15)
+      AddFormToCollection(mfrmStepCost, clsInterviewSteps.ChooseCostValues)
     End Set
   End Property
 
@@ -381,7 +381,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDrawGriddedData)
       mfrmDrawStoredModel = Value
-      Me.AddFormToCollection(mfrmDrawStoredModel, 7)
+      Me.AddFormToCollection(mfrmDrawStoredModel, clsInterviewSteps.DrawStoredModel)
     End Set
   End Property
 
@@ -391,7 +391,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDrawGriddedData)
       Me.mfrmDrawUserDefinedModel = Value
-      Me.AddFormToCollection(Me.mfrmDrawUserDefinedModel, 18)
+      Me.AddFormToCollection(Me.mfrmDrawUserDefinedModel, clsInterviewSteps.DrawUserDefinedModel)
     End Set
   End Property
 
@@ -401,7 +401,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepEmptyFileExtents)
       mfrmStepEmptyFileExtents = Value
-      Me.AddFormToCollection(mfrmStepEmptyFileExtents, 23)
+      Me.AddFormToCollection(mfrmStepEmptyFileExtents, clsInterviewSteps.SetEmptyFileExtents)
     End Set
   End Property
   Public Property SetLISAParameters() As frmStepLISAStepParameters
@@ -410,7 +410,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepLISAStepParameters)
       mfrmStepLISAStepParameters = Value
-      Me.AddFormToCollection(mfrmStepLISAStepParameters, 29)
+      Me.AddFormToCollection(mfrmStepLISAStepParameters, clsInterviewSteps.SetLISAParameters)
     End Set
   End Property
 
@@ -420,7 +420,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDummyForm)
       mfrmStepDrawEmpty = Value
-      Me.AddFormToCollection(mfrmStepDrawEmpty, 22)
+      Me.AddFormToCollection(mfrmStepDrawEmpty, clsInterviewSteps.DrawEmptyPlot)
     End Set
   End Property
 
@@ -430,7 +430,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDummyForm)
       mfrmStepSetupGeoBayesianModel = Value
-      Me.AddFormToCollection(mfrmStepSetupGeoBayesianModel, 25)
+      Me.AddFormToCollection(mfrmStepSetupGeoBayesianModel, clsInterviewSteps.SetupGeoBayesianModel)
     End Set
   End Property
 
@@ -440,7 +440,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDummyForm)
       mfrmStepSoftDataSupport = Value
-      Me.AddFormToCollection(mfrmStepSoftDataSupport, 19)
+      Me.AddFormToCollection(mfrmStepSoftDataSupport, clsInterviewSteps.SetSoftDataSupport)
     End Set
   End Property
 
@@ -450,7 +450,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDummyForm)
       mfrmStepDummyForm = Value
-      Me.AddFormToCollection(mfrmStepDummyForm, 17)
+      Me.AddFormToCollection(mfrmStepDummyForm, clsInterviewSteps.DummyForm)
     End Set
   End Property
 
@@ -460,7 +460,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepExecute)
       mfrmStepExecute = Value
-      Me.AddFormToCollection(Me.mfrmStepExecute, 4)
+      Me.AddFormToCollection(Me.mfrmStepExecute, clsInterviewSteps.Execute)
     End Set
   End Property
 
@@ -470,7 +470,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepDummyForm)
       mfrmStepShowResultsGallery = Value
-      Me.AddFormToCollection(mfrmStepShowResultsGallery, 30)
+      Me.AddFormToCollection(mfrmStepShowResultsGallery, clsInterviewSteps.ShowGalleryResultsStep)
     End Set
   End Property
 
@@ -480,7 +480,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepSetupMarssimSampling)
       mfrmStepSetupMarssimSampling = Value
-      Me.AddFormToCollection(mfrmStepSetupMarssimSampling, 31)
+      Me.AddFormToCollection(mfrmStepSetupMarssimSampling, clsInterviewSteps.SetMARSSIMSamplingParameters)
     End Set
   End Property
 
@@ -490,7 +490,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepEcologicalFramework)
       mfrmStepEcologicalFramework = Value
-      Me.AddFormToCollection(mfrmStepEcologicalFramework, 34)
+      Me.AddFormToCollection(mfrmStepEcologicalFramework, clsInterviewSteps.SetEcologicalFramework)
     End Set
   End Property
 
@@ -500,7 +500,7 @@ Public Class clsStepForms
     End Get
     Set(ByVal Value As frmStepCorrelationModeling)
       mfrmStepCorrelationParameters = Value
-      Me.AddFormToCollection(mfrmStepCorrelationParameters, 11)
+      Me.AddFormToCollection(mfrmStepCorrelationParameters, clsInterviewSteps.SetCorrelationModel)
     End Set
   End Property
 
@@ -515,81 +515,81 @@ Public Class clsStepForms
     mclsInterviewSteps = mclsSADAConstants.InterviewSteps
 
     mfrmStepGridSpecs = New frmStepGridSpecs
-    AddFormToCollection(mfrmStepGridSpecs, 12)
+    AddFormToCollection(mfrmStepGridSpecs, clsInterviewSteps.SetBlockDesign)
     mfrmStepDataEntry = New frmStepDataEntry
-    AddFormToCollection(mfrmStepDataEntry, 1)
+    AddFormToCollection(mfrmStepDataEntry, clsInterviewSteps.ChooseData)
     mfrmStepSetGISLayers = New frmStepSetGISLayers
-    AddFormToCollection(mfrmStepSetGISLayers, 21)
+    AddFormToCollection(mfrmStepSetGISLayers, clsInterviewSteps.SetGISLayers)
     mfrmStepInterpolationChoice = New frmStepChooseInterpolation
-    AddFormToCollection(mfrmStepInterpolationChoice, 14)
+    AddFormToCollection(mfrmStepInterpolationChoice, clsInterviewSteps.ChooseInterpolationScheme)
     mfrmStepSimulationChoice = New frmStepSimulationChoice
-    AddFormToCollection(mfrmStepSimulationChoice, 37)
+    AddFormToCollection(mfrmStepSimulationChoice, clsInterviewSteps.ChooseSimulationScheme)
     mfrmStepSampleDesign = New frmStepSampleDesign
-    AddFormToCollection(mfrmStepSampleDesign, 16)
+    AddFormToCollection(mfrmStepSampleDesign, clsInterviewSteps.ChooseSampleDesign)
     mfrmStepSearchNeighborhood = New frmStepSearchNeighborhood
-    AddFormToCollection(mfrmStepSearchNeighborhood, 13)
+    AddFormToCollection(mfrmStepSearchNeighborhood, clsInterviewSteps.SetSearchNeighborHood)
     mfrmStepCrossValidation = New frmStepCrossValidation
-    AddFormToCollection(mfrmStepCrossValidation, 27)
+    AddFormToCollection(mfrmStepCrossValidation, clsInterviewSteps.CrossValidate)
     mfrmStepFormat = New frmStepFormat
-    AddFormToCollection(mfrmStepFormat, 5)
+    AddFormToCollection(mfrmStepFormat, clsInterviewSteps.FormatPicture)
     mfrmExportToFile = New frmStepExportToFile
-    AddFormToCollection(mfrmExportToFile, 38)
+    AddFormToCollection(mfrmExportToFile, clsInterviewSteps.ExportToFile)
     mfrmStepDecisionFramework = New frmStepDecisionFramework
-    AddFormToCollection(mfrmStepDecisionFramework, 26)
+    AddFormToCollection(mfrmStepDecisionFramework, clsInterviewSteps.SetDecisionCriteria)
     mfrmStepCost = New frmStepCost
-    AddFormToCollection(mfrmStepCost, 15)
+    AddFormToCollection(mfrmStepCost, clsInterviewSteps.ChooseCostValues)
     ' frmStepDrawGriddedData is used for three steps (18, 7, 42), each with its own instance. Each
     ' step key therefore has its own form, and that form keeps its own state.
     mfrmDrawUserDefinedModel = New frmStepDrawGriddedData
-    AddFormToCollection(mfrmDrawUserDefinedModel, 18)
+    AddFormToCollection(mfrmDrawUserDefinedModel, clsInterviewSteps.DrawUserDefinedModel)
     mfrmStepEmptyFileExtents = New frmStepEmptyFileExtents
-    AddFormToCollection(mfrmStepEmptyFileExtents, 23)
+    AddFormToCollection(mfrmStepEmptyFileExtents, clsInterviewSteps.SetEmptyFileExtents)
     mfrmStepLISAStepParameters = New frmStepLISAStepParameters
-    AddFormToCollection(mfrmStepLISAStepParameters, 29)
+    AddFormToCollection(mfrmStepLISAStepParameters, clsInterviewSteps.SetLISAParameters)
     ' Steps 22, 25, 19, 17 and 30 each get a separate frmStepDummyForm instance, so hiding or
     ' sizing one of these steps does not affect the others.
     mfrmStepDrawEmpty = New frmStepDummyForm
-    AddFormToCollection(mfrmStepDrawEmpty, 22)
+    AddFormToCollection(mfrmStepDrawEmpty, clsInterviewSteps.DrawEmptyPlot)
     mfrmStepSetupGeoBayesianModel = New frmStepDummyForm
-    AddFormToCollection(mfrmStepSetupGeoBayesianModel, 25)
+    AddFormToCollection(mfrmStepSetupGeoBayesianModel, clsInterviewSteps.SetupGeoBayesianModel)
     mfrmStepSoftDataSupport = New frmStepDummyForm
-    AddFormToCollection(mfrmStepSoftDataSupport, 19)
+    AddFormToCollection(mfrmStepSoftDataSupport, clsInterviewSteps.SetSoftDataSupport)
     mfrmStepDummyForm = New frmStepDummyForm
-    AddFormToCollection(mfrmStepDummyForm, 17)
+    AddFormToCollection(mfrmStepDummyForm, clsInterviewSteps.DummyForm)
     mfrmStepExecute = New frmStepExecute
-    AddFormToCollection(mfrmStepExecute, 4)
+    AddFormToCollection(mfrmStepExecute, clsInterviewSteps.Execute)
     mfrmStepShowResultsGallery = New frmStepDummyForm
-    AddFormToCollection(mfrmStepShowResultsGallery, 30)
+    AddFormToCollection(mfrmStepShowResultsGallery, clsInterviewSteps.ShowGalleryResultsStep)
     mfrmStepSetupMarssimSampling = New frmStepSetupMarssimSampling
-    AddFormToCollection(mfrmStepSetupMarssimSampling, 31)
+    AddFormToCollection(mfrmStepSetupMarssimSampling, clsInterviewSteps.SetMARSSIMSamplingParameters)
     mfrmStepEcologicalFramework = New frmStepEcologicalFramework
-    AddFormToCollection(mfrmStepEcologicalFramework, 34)
+    AddFormToCollection(mfrmStepEcologicalFramework, clsInterviewSteps.SetEcologicalFramework)
     mfrmStepCorrelationParameters = New frmStepCorrelationModeling
-    AddFormToCollection(mfrmStepCorrelationParameters, 11)
+    AddFormToCollection(mfrmStepCorrelationParameters, clsInterviewSteps.SetCorrelationModel)
     mfrmStepSaveModelResult = New frmStepSaveModelResult
-    AddFormToCollection(mfrmStepSaveModelResult, 36)
+    AddFormToCollection(mfrmStepSaveModelResult, clsInterviewSteps.SaveModelResult)
     mfrmStepThreeDViewerOptions = New frmStepThreeDOptions
-    AddFormToCollection(mfrmStepThreeDViewerOptions, 32)
+    AddFormToCollection(mfrmStepThreeDViewerOptions, clsInterviewSteps.SetThreeDViewerOptions)
     mfrmStepChooseHelperAnalytes = New frmStepChooseHelperAnalytes
-    AddFormToCollection(mfrmStepChooseHelperAnalytes, 39)
+    AddFormToCollection(mfrmStepChooseHelperAnalytes, clsInterviewSteps.ChooseHelperAnalytes)
     mfrmStepAssessHelperData = New frmStepAssessHelperData
-    AddFormToCollection(mfrmStepAssessHelperData, 40)
+    AddFormToCollection(mfrmStepAssessHelperData, clsInterviewSteps.AssessHelperAnalytes)
     mfrmStepEditUserModel = New frmStepEditUserModel
-    AddFormToCollection(mfrmStepEditUserModel, 41)
+    AddFormToCollection(mfrmStepEditUserModel, clsInterviewSteps.EditUserDefinedModel)
     mfrmDrawStoredModel = New frmStepDrawGriddedData
-    Me.AddFormToCollection(mfrmDrawStoredModel, 7)
+    Me.AddFormToCollection(mfrmDrawStoredModel, clsInterviewSteps.DrawStoredModel)
     mfrmDrawElevationPlot = New frmStepDrawGriddedData
-    Me.AddFormToCollection(mfrmDrawElevationPlot, 42)
+    Me.AddFormToCollection(mfrmDrawElevationPlot, clsInterviewSteps.DrawElevationPlot)
     mfrmStepMapAlgebra = New frmStepMapAlgebra
-    Me.AddFormToCollection(mfrmStepMapAlgebra, 44)
+    Me.AddFormToCollection(mfrmStepMapAlgebra, clsInterviewSteps.MapAlgebra)
     mfrmStepPostProcessSimulations = New frmStepPostProcessSimulations
-    Me.AddFormToCollection(mfrmStepPostProcessSimulations, 45)
+    Me.AddFormToCollection(mfrmStepPostProcessSimulations, clsInterviewSteps.PostProcessGeostatisticalSimulations)
     mfrmStepSmoothingDataParameters = New frmStepBoreholeSmoothing
-    Me.AddFormToCollection(mfrmStepSmoothingDataParameters, 46)
+    Me.AddFormToCollection(mfrmStepSmoothingDataParameters, clsInterviewSteps.SmoothingDataParameters)
     mfrmStepSetDecisionThresholdType = New frmStepDecisionThreshold
-    Me.AddFormToCollection(mfrmStepSetDecisionThresholdType, 47)
+    Me.AddFormToCollection(mfrmStepSetDecisionThresholdType, clsInterviewSteps.SetDecisionThresholdType)
     mfrmStepResultDocumentation = New frmStepResultDocumentation
-    Me.AddFormToCollection(mfrmStepResultDocumentation, 48)
+    Me.AddFormToCollection(mfrmStepResultDocumentation, clsInterviewSteps.ResultDocumentation)
 
     mclsInterviewSteps = Nothing
 
