@@ -65,18 +65,18 @@ Public Class clsInformationSet
         IsPrimary = abIsPrimaryValue
     End Sub
     Public Function IsPooledSampleData() As Boolean
-        IsPooledSampleData = (DataType = 2)
+        IsPooledSampleData = (DataType = clsDataTypes.PooledSampleData)
     End Function
     Public Function IsSampledData() As Boolean
-        IsSampledData = (DataType = 0)
+        IsSampledData = (DataType = clsDataTypes.SampledData)
     End Function
     Public Function IsGriddedData() As Boolean
-        IsGriddedData = (DataType = 1)
+        IsGriddedData = (DataType = clsDataTypes.GriddedData)
     End Function
 
     Public Function IsPooledSampledOrIndividuallySampledData() As Boolean
         IsPooledSampledOrIndividuallySampledData = _
-            (DataType = 0) Or (DataType = 2)
+            (DataType = clsDataTypes.SampledData) Or (DataType = clsDataTypes.PooledSampleData)
     End Function
     ''' <summary>
     ''' Fills only the member that matches DataType and DataSubtype. Pooled sets (2) and gridded
@@ -85,17 +85,17 @@ Public Class clsInformationSet
     Public Sub PartialLoadOfTheInformationSet(ByRef aclsDataQueryTools As clsDataQueryTools, _
         ByRef aclsStoredModelResults As clsStoredModelResults)
         Dim llAutoNumberDataIndex() As Integer, llNumberOfNondetects As Integer
-        If DataType = 1 Then
+        If DataType = clsDataTypes.GriddedData Then
             Select Case DataSubtype
-                Case 10
+                Case clsDataSubTypes.SimpleSpatialModel
                     ' RecoverModelResults runs on the stored entry before it is assigned, so this
                     ' set picks up the entry after it has been filled from the SADA file.
                     aclsStoredModelResults.SimpleSpatialModelResults(ChemicalID).RecoverModelResults(aclsDataQueryTools.SADAFile)
                     SimpleSpatialModelResult = aclsStoredModelResults.SimpleSpatialModelResults(ChemicalID)
-                Case 11
+                Case clsDataSubTypes.ElevationModel
                     aclsStoredModelResults.ElevationModels(ChemicalID).RecoverModelResults(aclsDataQueryTools.SADAFile)
                     ElevationModel = aclsStoredModelResults.ElevationModels(ChemicalID)
-                Case 1, 2, 3
+                Case clsDataSubTypes.UserDefinedModel, clsDataSubTypes.UserDefinedModelCompletedByTemplate, clsDataSubTypes.GeoBayesianNetwork
                     ' No recovery call is made for this branch; the stored entry is assigned as it
                     ' stands.
                     UserDefinedModel = aclsStoredModelResults.UserDefinedModels(ChemicalID) ' good
@@ -103,7 +103,7 @@ Public Class clsInformationSet
         End If
         ' Sample data is read straight into the arrays of StandardSampledData, keyed by
         ' ChemicalID.
-        If DataType = 0 Then
+        If DataType = clsDataTypes.SampledData Then
             With StandardSampledData
                 LoadJustTheData(aclsDataQueryTools, ChemicalID, llAutoNumberDataIndex, .Easting, .Northing, .Depth, .SampledValue, .Detected, .Label, .NumberOfData, .ThreeDimensional, llNumberOfNondetects)
             End With
@@ -140,7 +140,7 @@ Public Class clsInformationSet
 
                 ' These subtypes take their extent from the actual point coordinates rather than
                 ' from a grid definition.
-                Case 4, 6
+                Case .Pooled, .PointResults
                     ReturnCoordinatesAsArrays(dEastings, dNorthings, dDepths)
                     DetermineDimensionAndExtent(dEastings, dNorthings, dDepths, True, True, newExtent)
             End Select
