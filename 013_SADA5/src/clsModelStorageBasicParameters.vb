@@ -82,7 +82,7 @@ Public Class clsModelStorageBasicParameters
 
         ' Subtype 5 rows live in the simulation results table; all others are in the model results
         ' table.
-        If Me.DataSubType = 5 Then
+        If Me.DataSubType = clsDataSubTypes.GeospatialSimulation Then
             mclsModelResultDatabaseSupport.DeleteSimulationResultsFromABasicParametersTable(adbDatabase, Me)
         Else
             mclsModelResultDatabaseSupport.DeleteModelResultsFromABasicParametersTable(adbDatabase, Me)
@@ -146,7 +146,7 @@ Public Class clsModelStorageBasicParameters
 
         ' DataSubType 5 goes to the simulation results table. This must match the test in
         ' DeleteMyselfFromDatabase, or the row cannot be deleted later.
-        If Me.DataSubType = 5 Then
+        If Me.DataSubType = clsDataSubTypes.GeospatialSimulation Then
             mclsModelResultDatabaseSupport.StoreSimulationResultsInBasicParametersTable(adbDatabase, lclsModelResults, aclsErrorReport)
         Else
             mclsModelResultDatabaseSupport.StoreModelResultsInBasicParametersTable(adbDatabase, lclsModelResults, aclsErrorReport)
@@ -266,7 +266,7 @@ Public Class clsModelStorageBasicParameters
 
 
         ' mlDataSubType was set above, so Me already carries the subtype being tested here.
-        If alDataSubtype = 5 Then
+        If alDataSubtype = clsDataSubTypes.GeospatialSimulation Then
             mclsModelResultDatabaseSupport.StoreSimulationResultsInBasicParametersTable(adbDatabase, Me, lclsErrorReport)
         Else
             mclsModelResultDatabaseSupport.StoreModelResultsInBasicParametersTable(adbDatabase, Me, lclsErrorReport)
