@@ -160,7 +160,7 @@ Public Class clsStandardUserGridModel
   ''' </summary>
   Public ReadOnly Property IsGeobayesian() As Boolean
     Get
-      IsGeobayesian = (Me.DataSubtype = 3)
+      IsGeobayesian = (Me.DataSubtype = clsDataSubTypes.Geobayesian)
     End Get
   End Property
 
@@ -306,7 +306,7 @@ Public Class clsStandardUserGridModel
   ''' </summary>
   Public ReadOnly Property DataType() As Integer
     Get
-      DataType = 1
+      DataType = clsDataTypes.GriddedData
     End Get
   End Property
 
