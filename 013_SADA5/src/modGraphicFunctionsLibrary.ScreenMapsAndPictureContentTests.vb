@@ -256,11 +256,11 @@ Partial Module modGraphicFunctionsLibrary
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
 				'Master List
-				Case 1, 4, 11, 18, 19, 20, 32, 42, 52, 54
+				Case clsPictureTypes.DataPlot, clsPictureTypes.SumOfFractions, clsPictureTypes.EmptyPlotMap, clsPictureTypes.PointRiskMap, clsPictureTypes.ScreenByAnalysis, clsPictureTypes.ScreenByConcentration, clsPictureTypes.PointDoseMap, clsPictureTypes.MARSSIMDataComboPlot, clsPictureTypes.SmoothedDataPlot, clsPictureTypes.RatioMap
 					IsaDataViewMap = True
-				Case 36
+				Case clsPictureTypes.CrossValidationMap
 					IsaDataViewMap = True
-				Case 13
+				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
 							Case 6, 7, 8, 9
@@ -273,14 +273,14 @@ Partial Module modGraphicFunctionsLibrary
 								IsaDataViewMap = True
 						End Select
 					End With
-				Case 55
+				Case clsPictureTypes.EmptyPictureTypeSlotT
 					IsaDataViewMap = True
-				Case 56, 57
+				Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 					IsaDataViewMap = True
-				Case 58, 59
+				Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 					IsaDataViewMap = True
-				Case 60
-				Case 61
+				Case clsPictureTypes.EmptyPictureTypeSlotY
+				Case clsPictureTypes.EmptyPictureTypeSlotZ
 				Case Else
 			End Select
 		End With
@@ -300,35 +300,35 @@ Partial Module modGraphicFunctionsLibrary
 		IsASpatialResult = True
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
-				Case 34
+				Case clsPictureTypes.RoseVariographyDiagram
 					IsASpatialResult = False
-				Case 5
+				Case clsPictureTypes.OrdinaryCorrelationPlot
 					IsASpatialResult = False
-				Case 12
+				Case clsPictureTypes.CostBenefitPlot
 					IsASpatialResult = False
-				Case 40
+				Case clsPictureTypes.SoftCostBenefitMap
 					IsASpatialResult = False
-				Case 2
+				Case clsPictureTypes.HistogramPlot
 					IsASpatialResult = False
-				Case 38
+				Case clsPictureTypes.BetaDistributionPlot
 					IsASpatialResult = False
-				Case 43
+				Case clsPictureTypes.CDFPictureForData
 					IsASpatialResult = False
-				Case 44
+				Case clsPictureTypes.CDFPictureForModeledValues
 					IsASpatialResult = False
-				Case 3
+				Case clsPictureTypes.CoreHoleScanPlot
 					IsASpatialResult = False
-				Case 47
+				Case clsPictureTypes.AnalyteAndCoAnalytePlot
 					IsASpatialResult = False
-				Case 53
+				Case clsPictureTypes.MultipleVerticalProfilePlot
 					IsASpatialResult = False
-				Case 55
+				Case clsPictureTypes.EmptyPictureTypeSlotT
 					IsASpatialResult = False
-				Case 56, 57
+				Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 					IsASpatialResult = False
-				Case 58, 59
+				Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 					IsASpatialResult = False
-				Case 60, 61
+				Case clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 					IsASpatialResult = False
 			End Select
 		End With
@@ -350,35 +350,35 @@ Partial Module modGraphicFunctionsLibrary
 		IsALineGraph = False
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
-				Case 5
+				Case clsPictureTypes.OrdinaryCorrelationPlot
 					IsALineGraph = True
-				Case 12
+				Case clsPictureTypes.CostBenefitPlot
 					IsALineGraph = True
-				Case 40
+				Case clsPictureTypes.SoftCostBenefitMap
 					IsALineGraph = True
-				Case 6
+				Case clsPictureTypes.HistogramOfModelResults
 					IsALineGraph = True
-				Case 2
+				Case clsPictureTypes.HistogramPlot
 					IsALineGraph = True
-				Case 38
+				Case clsPictureTypes.BetaDistributionPlot
 					IsALineGraph = True
-				Case 43
+				Case clsPictureTypes.CDFPictureForData
 					IsALineGraph = True
-				Case 44
+				Case clsPictureTypes.CDFPictureForModeledValues
 					IsALineGraph = True
-				Case 3
+				Case clsPictureTypes.CoreHoleScanPlot
 					IsALineGraph = True
-				Case 47
+				Case clsPictureTypes.AnalyteAndCoAnalytePlot
 					IsALineGraph = True
-				Case 53
+				Case clsPictureTypes.MultipleVerticalProfilePlot
 					IsALineGraph = True
-				Case 55
+				Case clsPictureTypes.EmptyPictureTypeSlotT
 					IsALineGraph = True
-				Case 56, 57
+				Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 					IsALineGraph = True
-				Case 58, 59
+				Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 					IsALineGraph = True
-				Case 60, 61
+				Case clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 					IsALineGraph = True
 				Case Else
 			End Select
@@ -400,27 +400,27 @@ Partial Module modGraphicFunctionsLibrary
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
 				'Master List
-				Case 8, 9, 14, 17, 23, 45, 46, 50, 51
+				Case clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.VarianceMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations
 					IsBasedOnAGridDefinition = True
-				Case 16, 48
+				Case clsPictureTypes.ElevationMap, clsPictureTypes.UserDefinedModelPlot
 					IsBasedOnAGridDefinition = True
-				Case 10, 24, 25, 27, 28
+				Case clsPictureTypes.RemedialMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCOrdinaryKrigingProbabilityMap, clsPictureTypes.NRCAlphaMap, clsPictureTypes.NRCBetaMap
 					IsBasedOnAGridDefinition = True
-				Case 12
+				Case clsPictureTypes.CostBenefitPlot
 					IsBasedOnAGridDefinition = True
-				Case 7, 26, 29, 30, 31
+				Case clsPictureTypes.GridMap, clsPictureTypes.NRCOrdinaryKrigingVarianceMap, clsPictureTypes.NRCPseudoSampleMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap
 					IsBasedOnAGridDefinition = True
-				Case 6, 15, 33, 37, 39, 49
+				Case clsPictureTypes.HistogramOfModelResults, clsPictureTypes.StoredModelPlot, clsPictureTypes.DoseMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.MapMath
 					IsBasedOnAGridDefinition = True
-				Case 55, 56
+				Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU
 					IsBasedOnAGridDefinition = True
-				Case 57, 58
+				Case clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW
 					IsBasedOnAGridDefinition = True
-				Case 59, 60
+				Case clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY
 					IsBasedOnAGridDefinition = True
-				Case 61
+				Case clsPictureTypes.EmptyPictureTypeSlotZ
 					IsBasedOnAGridDefinition = True
-				Case 13
+				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSampleDesign
 							Case 1
@@ -445,8 +445,8 @@ Partial Module modGraphicFunctionsLibrary
 			Select Case alMediaId
 				Case 8
 					Select Case alPictureContent
-						Case 40, 12
-						Case 5, 2, 34
+						Case clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.CostBenefitPlot
+						Case clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.HistogramPlot, clsPictureTypes.RoseVariographyDiagram
 						Case Else
 							IsBasedOnAGridDefinition = True
 					End Select
@@ -469,23 +469,23 @@ Partial Module modGraphicFunctionsLibrary
 		IsSpatialModelResult = False
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
-				Case 8, 9, 14, 17, 23, 45, 50, 51
+				Case clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.VarianceMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations
 					IsSpatialModelResult = True
-				Case 16, 46, 48
+				Case clsPictureTypes.ElevationMap, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.UserDefinedModelPlot
 					IsSpatialModelResult = True
-				Case 10, 24, 25, 27, 28
+				Case clsPictureTypes.RemedialMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCOrdinaryKrigingProbabilityMap, clsPictureTypes.NRCAlphaMap, clsPictureTypes.NRCBetaMap
 					IsSpatialModelResult = True
-				Case 26, 29, 30, 31
+				Case clsPictureTypes.NRCOrdinaryKrigingVarianceMap, clsPictureTypes.NRCPseudoSampleMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap
 					IsSpatialModelResult = True
-				Case 15, 33, 37, 39, 49
+				Case clsPictureTypes.StoredModelPlot, clsPictureTypes.DoseMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.MapMath
 					IsSpatialModelResult = True
-				Case 55, 56
+				Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU
 					IsSpatialModelResult = True
-				Case 57, 58
+				Case clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW
 					IsSpatialModelResult = True
-				Case 59, 60
+				Case clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY
 					IsSpatialModelResult = True
-				Case 61
+				Case clsPictureTypes.EmptyPictureTypeSlotZ
 					IsSpatialModelResult = True
 			End Select
 		End With
@@ -506,18 +506,18 @@ Partial Module modGraphicFunctionsLibrary
 		
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
-				Case 8, 9, 10, 14, 17, 33
+				Case clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.VarianceMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.DoseMap
 					bResults = True
-				Case 46
+				Case clsPictureTypes.GeostatisticalSimulationMap
 					bResults = True
-				Case 13
+				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSampleChoice
 							Case 3, 14, 15
 								bResults = True
 						End Select
 					End With
-				Case 55, 56, 57, 58, 59, 60, 61
+				Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 					bResults = True
 			End Select
 		End With
@@ -535,23 +535,23 @@ Partial Module modGraphicFunctionsLibrary
 		ContainsEstimatedValues = False
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
-				Case 8, 9, 10, 14, 16, 17, 45, 46, 50, 51
+				Case clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.VarianceMap, clsPictureTypes.ElevationMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.GeostatisticalSimulationMap, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations
 					ContainsEstimatedValues = True
-				Case 15, 24, 25, 27, 28, 48, 49
+				Case clsPictureTypes.StoredModelPlot, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCOrdinaryKrigingProbabilityMap, clsPictureTypes.NRCAlphaMap, clsPictureTypes.NRCBetaMap, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath
 					ContainsEstimatedValues = True
-				Case 26, 29, 30, 31
+				Case clsPictureTypes.NRCOrdinaryKrigingVarianceMap, clsPictureTypes.NRCPseudoSampleMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap
 					ContainsEstimatedValues = True
-				Case 23, 33, 37, 39
+				Case clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.DoseMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap
 					ContainsEstimatedValues = True
-				Case 55
+				Case clsPictureTypes.EmptyPictureTypeSlotT
 					ContainsEstimatedValues = True
-				Case 56, 57
+				Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 					ContainsEstimatedValues = True
-				Case 58, 59
+				Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 					ContainsEstimatedValues = True
-				Case 60, 61
+				Case clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 					ContainsEstimatedValues = True
-				Case 13
+				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
 							Case 14, 27
@@ -589,19 +589,19 @@ Partial Module modGraphicFunctionsLibrary
 		With aSADAConstants.PictureTypes
 			Select Case alPictureContent
 				'Master List
-				Case 8, 10, 17, 46
+				Case clsPictureTypes.EstimationMap, clsPictureTypes.RemedialMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.GeostatisticalSimulationMap
 					RequiresKrigingPostProcessingParameters = True
-				Case 33
+				Case clsPictureTypes.DoseMap
 					RequiresKrigingPostProcessingParameters = True
-				Case 55
+				Case clsPictureTypes.EmptyPictureTypeSlotT
 					RequiresKrigingPostProcessingParameters = True
-				Case 56, 57
+				Case clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV
 					RequiresKrigingPostProcessingParameters = True
-				Case 58, 59
+				Case clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX
 					RequiresKrigingPostProcessingParameters = True
-				Case 60, 61
+				Case clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
 					RequiresKrigingPostProcessingParameters = True
-				Case 13
+				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
 							Case 14, 3
