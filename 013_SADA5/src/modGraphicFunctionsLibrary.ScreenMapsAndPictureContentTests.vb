@@ -263,13 +263,13 @@ Partial Module modGraphicFunctionsLibrary
 				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
-							Case 6, 7, 8, 9
+							Case clsSampleDesigns.JudgementalDesign, clsSampleDesigns.SimpleRandomDesign, clsSampleDesigns.SimpleUnAlignedGrid, clsSampleDesigns.RadialNested
 								IsaDataViewMap = True
-							Case 11
+							Case clsSampleDesigns.HotSpotSearchWithUnknownHotSpot
 								IsaDataViewMap = True
-							Case 12, 18
+							Case clsSampleDesigns.HotSpotSearchCalculateProbability, clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef
 								IsaDataViewMap = True
-							Case 19, 26
+							Case clsSampleDesigns.SimpleGrid, clsSampleDesigns.MarssimGridSampleDesign
 								IsaDataViewMap = True
 						End Select
 					End With
@@ -389,8 +389,8 @@ Partial Module modGraphicFunctionsLibrary
 	End Function
 	
 	''' <summary>
-	''' Code 13 depends on the sampling design, and design 1 explicitly stays False. The cases match
-	''' literal codes, so the With blocks in these checks have no effect on which values match.
+	''' Code 13 depends on the sampling design, and design 1 explicitly stays False. The cases name
+	''' the constants with their class, so the With blocks in these checks play no part in them.
 	''' </summary>
 	Function IsBasedOnAGridDefinition(ByRef alPictureContent As Integer, ByRef alSampleDesign As Integer, ByRef alMediaId As Integer) As Boolean
 		
@@ -423,18 +423,18 @@ Partial Module modGraphicFunctionsLibrary
 				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSampleDesign
-							Case 1
-							Case 3, 5
+							Case clsSampleDesigns.StoredSampleDesign
+							Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.AdaptiveFill
 								IsBasedOnAGridDefinition = True
-							Case 13, 14, 15
+							Case clsSampleDesigns.ThreeDimensionalEllipgrid, clsSampleDesigns.SimpleEstimateRank, clsSampleDesigns.SimpleAOCBoundaryDesign
 								IsBasedOnAGridDefinition = True
-							Case 21
+							Case clsSampleDesigns.RipleysKSampleDesign
 								IsBasedOnAGridDefinition = True
-							Case 22, 23
+							Case clsSampleDesigns.MoransISampleDesign, clsSampleDesigns.GearysCSampleDesign
 								IsBasedOnAGridDefinition = True
-							Case 27, 28
+							Case clsSampleDesigns.EstimateRankSoftDataOnly, clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
 								IsBasedOnAGridDefinition = True
-							Case 29, 30
+							Case clsSampleDesigns.StandardGridSampleDesign, clsSampleDesigns.StandardUnalignedGridSampleDesign
 								IsBasedOnAGridDefinition = True
 						End Select
 					End With
@@ -513,7 +513,7 @@ Partial Module modGraphicFunctionsLibrary
 				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSampleChoice
-							Case 3, 14, 15
+							Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleEstimateRank, clsSampleDesigns.SimpleAOCBoundaryDesign
 								bResults = True
 						End Select
 					End With
@@ -554,11 +554,11 @@ Partial Module modGraphicFunctionsLibrary
 				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
-							Case 14, 27
+							Case clsSampleDesigns.SimpleEstimateRank, clsSampleDesigns.EstimateRankSoftDataOnly
 								ContainsEstimatedValues = True
-							Case 3, 15, 28
+							Case clsSampleDesigns.AOCBoundaryDesign, clsSampleDesigns.SimpleAOCBoundaryDesign, clsSampleDesigns.AOCBoundaryDesignSoftDataOnly
 								ContainsEstimatedValues = True
-							Case 21, 22, 23
+							Case clsSampleDesigns.RipleysKSampleDesign, clsSampleDesigns.MoransISampleDesign, clsSampleDesigns.GearysCSampleDesign
 								ContainsEstimatedValues = True
 						End Select
 					End With
@@ -604,7 +604,7 @@ Partial Module modGraphicFunctionsLibrary
 				Case clsPictureTypes.NewSampleMap
 					With aSADAConstants.SamplingDesigns
 						Select Case alSamplingChoice
-							Case 14, 3
+							Case clsSampleDesigns.SimpleEstimateRank, clsSampleDesigns.AOCBoundaryDesign
 								RequiresKrigingPostProcessingParameters = True
 						End Select
 					End With
