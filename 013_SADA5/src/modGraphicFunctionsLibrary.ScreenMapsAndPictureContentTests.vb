@@ -443,7 +443,7 @@ Partial Module modGraphicFunctionsLibrary
 			' For medium 8 every code becomes grid based except 2, 5, 12, 34 and 40, which keep
 			' the result from above; 12 is already True from the list.
 			Select Case alMediaId
-				Case 8
+				Case clsMediaTypes.UserDefinedModel
 					Select Case alPictureContent
 						Case clsPictureTypes.SoftCostBenefitMap, clsPictureTypes.CostBenefitPlot
 						Case clsPictureTypes.OrdinaryCorrelationPlot, clsPictureTypes.HistogramPlot, clsPictureTypes.RoseVariographyDiagram
@@ -566,7 +566,7 @@ Partial Module modGraphicFunctionsLibrary
 					' whatever the sampling design, and for every other picture content code the
 					' media is ignored.
 					Select Case alMediaId
-						Case 8, 12 'Sampling media has two associated media.  We will allow them all all.
+						Case clsMediaTypes.UserDefinedModel, clsMediaTypes.ImportedModel 'Sampling media has two associated media.  We will allow them all all.
 							ContainsEstimatedValues = True
 					End Select
 				Case Else
