@@ -179,7 +179,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 			aobjThePicture.DataPlotMaximum = -1.0E+20
 
 			' Content 9 always plots on a fixed 0 to 1 scale, whatever the data.
-			If alPictureContent = 9 Then
+			If alPictureContent = clsPictureTypes.ProbabilityMap Then
 				'UPGRADE_WARNING: Couldn't resolve default property of object aobjThePicture.DataPlotMinimum. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 				aobjThePicture.DataPlotMinimum = 0
 				'UPGRADE_WARNING: Couldn't resolve default property of object aobjThePicture.DataPlotMaximum. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -187,7 +187,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 				Exit Sub
 
 			End If
-			If alPictureContent <> 10 Then      'Anything but BRC
+			If alPictureContent <> clsPictureTypes.RemedialMap Then      'Anything but BRC
 
 				For i_Renamed = 1 To lEst
 					' -1E+20 marks a missing estimate and is skipped.
@@ -273,7 +273,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 		' Estimates are added for contents that hold them, or for content 13 when estimates are
 		' drawn behind new sample values. They are never added for contents 10 or 7, or for
 		' content 13 with sample design 3 or 15.
-		If (ContainsEstimatedValues(alPictureContent, alMediaId, modGlobalVariables.gclsNewSampleDesignParameters.NewSampleDesignID) Or (alPictureContent = 13 And abDrawEstimationResultsBehindNewSampleValues = True)) And Not (alPictureContent = 10) And Not (alPictureContent = 7) And Not (alPictureContent = 13 And (alSampleDesign = 3 Or alSampleDesign = 15)) Then
+		If (ContainsEstimatedValues(alPictureContent, alMediaId, modGlobalVariables.gclsNewSampleDesignParameters.NewSampleDesignID) Or (alPictureContent = clsPictureTypes.NewSampleMap And abDrawEstimationResultsBehindNewSampleValues = True)) And Not (alPictureContent = clsPictureTypes.RemedialMap) And Not (alPictureContent = clsPictureTypes.GridMap) And Not (alPictureContent = clsPictureTypes.NewSampleMap And (alSampleDesign = 3 Or alSampleDesign = 15)) Then
 			'UPGRADE_ISSUE: The On Error construct has a limited scope and may behave differently. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="8AFCB74B-4C29-43C0-B6C7-43346551F511"'
 			On Error Resume Next
 
@@ -303,7 +303,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 		End If
 
 		' Contents 9 and 23 replace whatever was gathered with a fixed 0 to 1 scale.
-		If alPictureContent = 9 Or alPictureContent = 23 Then
+		If alPictureContent = clsPictureTypes.ProbabilityMap Or alPictureContent = clsPictureTypes.BayesianBasedProbabilityMap Then
 			dDataMinimum = 0
 			dDataMaximum = 1
 		End If
