@@ -273,7 +273,7 @@ Partial Friend Module modGraphicFunctionsLibrary
 		' Estimates are added for contents that hold them, or for content 13 when estimates are
 		' drawn behind new sample values. They are never added for contents 10 or 7, or for
 		' content 13 with sample design 3 or 15.
-		If (ContainsEstimatedValues(alPictureContent, alMediaId, modGlobalVariables.gclsNewSampleDesignParameters.NewSampleDesignID) Or (alPictureContent = clsPictureTypes.NewSampleMap And abDrawEstimationResultsBehindNewSampleValues = True)) And Not (alPictureContent = clsPictureTypes.RemedialMap) And Not (alPictureContent = clsPictureTypes.GridMap) And Not (alPictureContent = clsPictureTypes.NewSampleMap And (alSampleDesign = 3 Or alSampleDesign = 15)) Then
+		If (ContainsEstimatedValues(alPictureContent, alMediaId, modGlobalVariables.gclsNewSampleDesignParameters.NewSampleDesignID) Or (alPictureContent = clsPictureTypes.NewSampleMap And abDrawEstimationResultsBehindNewSampleValues = True)) And Not (alPictureContent = clsPictureTypes.RemedialMap) And Not (alPictureContent = clsPictureTypes.GridMap) And Not (alPictureContent = clsPictureTypes.NewSampleMap And (alSampleDesign = clsSampleDesigns.AOCBoundaryDesign Or alSampleDesign = clsSampleDesigns.SimpleAOCBoundaryDesign)) Then
 			'UPGRADE_ISSUE: The On Error construct has a limited scope and may behave differently. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="8AFCB74B-4C29-43C0-B6C7-43346551F511"'
 			On Error Resume Next
 
