@@ -119,18 +119,18 @@ Partial Module modGraphicFunctionsLibrary
 
         ' Media 8 always takes the modeled-map setup, ahead of any check on the analysis type or
         ' on estimated values.
-        If aclsDataQueryTools.MediaData.MediaId = 8 Then 'soil problem
+        If aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel Then 'soil problem
             Call SetupThePictureStructureForModeledMaps(aclsResultDocumentation, aclsDataQueryTools, abSADAFileHasHardData, aTheMap, alPictureContent, alChemicalID, asContaminantName, asCasNumber, aclsNewSampleParameters.NewSampleDesignID, aclsRiskParameters, aclsEcologicalRiskParameters, aclsRemedialDesign, alEcologicalDecisionBasis, aclsSiteBoundaries, aclsDataExtent, aclsInformationSet.StandardSampledData.NumberOfData, aclsPictureProperties, aclsGeospatialParameters, acolLegends, asLegendKey, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.FinalMapValues, aclsResultDocumentation.MapResult.IncludeBlock, acolLayers, asLayerDesignCaption, acolAxisFormats, acolTitleFormats, aclsAnalysisTypes, alLabelFieldID, abThreeDimensional, aclsInformationSet)
         Else
 
-            If aclsAnalysisTypes.SelectedAnalysis = 5 Then
+            If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
                 Call SetupThePictureStructureForMARSSIMDATAComboViews(aclsResultDocumentation, aclsDataQueryTools, aclsNewSampleParameters.CurrentMARSSIMSampleDesign, asContaminantName, asCasNumber, aclsRiskParameters, aclsEcologicalRiskParameters, aclsRemedialDesign.SelectedCriteriaFieldName, aclsRemedialDesign.SelectedCriteriaValue, aclsRemedialDesign.DecisionFrameworkScale, aTheMap, alPictureContent, alChemicalID, aclsDataExtent, aclsSiteBoundaries, aclsInformationSet.StandardSampledData.NumberOfData, aclsResultDocumentation.MapResult.PointExceedsCriteria, aclsPictureProperties, acolLegends, asLegendKey, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.IncludePoint, acolLayers, asLayerDesignCaption, acolAxisFormats, acolTitleFormats, alEcologicalDecisionBasis, aclsAnalysisTypes, alLabelFieldID, abThreeDimensional, aclsInformationSet.StandardSampledData.Easting, aclsInformationSet.StandardSampledData.Northing, aclsInformationSet.StandardSampledData.Depth, aclsInformationSet.StandardSampledData.Label, aclsNewSampleParameters.NewSampleEasting, aclsNewSampleParameters.NewSampleNorthing, aclsNewSampleParameters.NewSampleDepth, dTransformedNumber, aclsNewSampleParameters.NewSampleDesignID, aclsGeospatialParameters)
             Else
                 If ContainsEstimatedValues(alPictureContent, aclsDataQueryTools.MediaData.MediaId, aclsNewSampleParameters.NewSampleDesignID) Then
                     Call SetupThePictureStructureForModeledMaps(aclsResultDocumentation, aclsDataQueryTools, abSADAFileHasHardData, aTheMap, alPictureContent, alChemicalID, asContaminantName, asCasNumber, aclsNewSampleParameters.NewSampleDesignID, aclsRiskParameters, aclsEcologicalRiskParameters, aclsRemedialDesign, alEcologicalDecisionBasis, aclsSiteBoundaries, aclsDataExtent, aclsInformationSet.StandardSampledData.NumberOfData, aclsPictureProperties, aclsGeospatialParameters, acolLegends, asLegendKey, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.FinalMapValues, aclsResultDocumentation.MapResult.IncludeBlock, acolLayers, asLayerDesignCaption, acolAxisFormats, acolTitleFormats, aclsAnalysisTypes, alLabelFieldID, abThreeDimensional, aclsInformationSet)
                 Else
                     Call SetupThePictureStructureForDataViews(aclsResultDocumentation, aclsDataQueryTools, asContaminantName, asCasNumber, aclsRiskParameters, aclsEcologicalRiskParameters, aclsRemedialDesign.SelectedCriteriaFieldName, aclsRemedialDesign.SelectedCriteriaValue, aclsRemedialDesign.DecisionFrameworkScale, aTheMap, alPictureContent, alChemicalID, aclsSiteBoundaries, aclsInformationSet.StandardSampledData.NumberOfData, aclsResultDocumentation.MapResult.PointExceedsCriteria, aclsPictureProperties, acolLegends, asLegendKey, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.IncludePoint, acolLayers, asLayerDesignCaption, acolAxisFormats, acolTitleFormats, alEcologicalDecisionBasis, aclsAnalysisTypes, alLabelFieldID, abThreeDimensional, aclsInformationSet.StandardSampledData.Easting, aclsInformationSet.StandardSampledData.Northing, aclsInformationSet.StandardSampledData.Depth, aclsInformationSet.StandardSampledData.Label, dTransformedNumber, aclsNewSampleParameters.NewSampleDesignID, Nothing)
-                    aTheMap.DataArePlottedWithLocationOnly = (aclsDataQueryTools.DataTypes(alChemicalID) = 2) And ((lDataTypeID = 3) Or (lDataTypeID = 14) Or (lDataTypeID = 15))
+                    aTheMap.DataArePlottedWithLocationOnly = (aclsDataQueryTools.DataTypes(alChemicalID) = clsDataTypes.PooledSampleData) And ((lDataTypeID = 3) Or (lDataTypeID = 14) Or (lDataTypeID = 15))
                 End If
             End If
         End If
@@ -150,15 +150,15 @@ Partial Module modGraphicFunctionsLibrary
 
         ' Analysis 5 always uses design number 26, whatever NewSampleDesignID holds. This matches
         ' the branch above that called the MARSSIM combo setup for the same analysis.
-        If aclsAnalysisTypes.SelectedAnalysis = 5 Then
-            lSampleDesignNumber = 26
+        If aclsAnalysisTypes.SelectedAnalysis = clsAnalysisTypeConstants.MARSSIMDataAnalysis Then
+            lSampleDesignNumber = clsSampleDesigns.MarssimGridSampleDesign
         Else
             lSampleDesignNumber = aclsNewSampleParameters.NewSampleDesignID
         End If
 
         ' Designs 11, 12 and 18 never show samples on other layers, regardless of
         ' ShowSamplesOnOtherLayers.
-        If (aclsNewSampleParameters.NewSampleDesignID = 12) Or (aclsNewSampleParameters.NewSampleDesignID = 18) Or (aclsNewSampleParameters.NewSampleDesignID = 11) Then
+        If (aclsNewSampleParameters.NewSampleDesignID = clsSampleDesigns.HotSpotSearchCalculateProbability) Or (aclsNewSampleParameters.NewSampleDesignID = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef) Or (aclsNewSampleParameters.NewSampleDesignID = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot) Then
             bAuxillaryLayerDisplayed = False
         Else
             bAuxillaryLayerDisplayed = aclsNewSampleParameters.ShowSamplesOnOtherLayers
