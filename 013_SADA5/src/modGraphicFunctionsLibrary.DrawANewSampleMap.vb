@@ -195,10 +195,10 @@ Partial Module modGraphicFunctionsLibrary
         ' Content 6 plots the map block values and content 2 plots the raw point values. Other
         ' contents select no data arrays.
         Select Case alPictureContent
-            Case 6 'plot of map data
+            Case clsPictureTypes.HistogramOfModelResults 'plot of map data
                 dTheData = aclsResultDocumentation.MapResult.FinalMapValues
                 bIncludeData = aclsResultDocumentation.MapResult.IncludeBlock
-            Case 2 'plot of raw data
+            Case clsPictureTypes.HistogramPlot 'plot of raw data
                 dTheData = aclsResultDocumentation.MapResult.PointValues
                 bIncludeData = aclsResultDocumentation.MapResult.IncludePoint
         End Select
@@ -208,7 +208,7 @@ Partial Module modGraphicFunctionsLibrary
         Dim lSGU As Integer
 
         ' The third argument is True only when the picture content is 36.
-        Call BuildTheHistogramGraph(dTheData, bIncludeData, (alPictureContent = 36), adHisto, alFreq, alNumberOfIncrements, aTheGraph)
+        Call BuildTheHistogramGraph(dTheData, bIncludeData, (alPictureContent = clsPictureTypes.CrossValidationMap), adHisto, alFreq, alNumberOfIncrements, aTheGraph)
 
         ' Title and axis formats are looked up by picture content number. They must be in place
         ' before SetTheTitleGraphInformation fills in the titles.
@@ -255,10 +255,10 @@ Partial Module modGraphicFunctionsLibrary
         ' For the CDF, 43 selects raw point values and 44 selects map block values. These are
         ' different numbers from the histogram's 2 and 6.
         Select Case alPictureContent
-            Case 43 'plot of raw data
+            Case clsPictureTypes.CDFPictureForData 'plot of raw data
                 dTheData = aclsResultDocumentation.MapResult.PointValues
                 bIncludeData = aclsResultDocumentation.MapResult.IncludePoint
-            Case 44 'plot of map data
+            Case clsPictureTypes.CDFPictureForModeledValues 'plot of map data
                 dTheData = aclsResultDocumentation.MapResult.FinalMapValues
                 bIncludeData = aclsResultDocumentation.MapResult.IncludeBlock
         End Select
