@@ -41,7 +41,7 @@ Partial Module modGraphicFunctionsLibrary
         If afrmTheForm Is Nothing Or apbxPictureBox Is Nothing Then Exit Sub
         ' The auxiliary form shows only the profiles; it is modal while glPictureContent holds
         ' one of them.
-        If TypeOf afrmTheForm Is frmAuxiliaryGraphics And Not (llPictureContent = 3 Or llPictureContent = 53) Then Exit Sub
+        If TypeOf afrmTheForm Is frmAuxiliaryGraphics And Not (llPictureContent = clsPictureTypes.CoreHoleScanPlot Or llPictureContent = clsPictureTypes.MultipleVerticalProfilePlot) Then Exit Sub
 
         If aStatusBar Is Nothing Then
             lStatusBar = gfrmTheMainForm.StatusBar1
@@ -150,7 +150,7 @@ Partial Module modGraphicFunctionsLibrary
             .TheStatusBar = lStatusBar
             .PictureContent = llPictureContent
             ' The profiles draw depth downward from the top, so their depth labels count down too.
-            .ReverseYAxis = (llPictureContent = 3 Or llPictureContent = 53)
+            .ReverseYAxis = (llPictureContent = clsPictureTypes.CoreHoleScanPlot Or llPictureContent = clsPictureTypes.MultipleVerticalProfilePlot)
         End With
 
         '------------------------------------------------------------------------------
@@ -158,11 +158,11 @@ Partial Module modGraphicFunctionsLibrary
         '------------------------------------------------------------------------------
         llDocumentPicture = llPictureContent
         Select Case llPictureContent
-            Case 2, 6, 43, 44
+            Case clsPictureTypes.HistogramPlot, clsPictureTypes.HistogramOfModelResults, clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues
                 ' Histograms and CDFs show the values of the picture they were switched from.
                 If glTypeOfPictureInHistogram > 0 Then llDocumentPicture = glTypeOfPictureInHistogram
-            Case 55, 56, 57, 58, 59, 60, 61
-                llDocumentPicture = 55
+            Case clsPictureTypes.EmptyPictureTypeSlotT, clsPictureTypes.EmptyPictureTypeSlotU, clsPictureTypes.EmptyPictureTypeSlotV, clsPictureTypes.EmptyPictureTypeSlotW, clsPictureTypes.EmptyPictureTypeSlotX, clsPictureTypes.EmptyPictureTypeSlotY, clsPictureTypes.EmptyPictureTypeSlotZ
+                llDocumentPicture = clsPictureTypes.EmptyPictureTypeSlotT
         End Select
         lclsResultDocumentation = gcolResultDocuments.Item(CStr(llDocumentPicture))
         If lclsResultDocumentation Is Nothing Then lclsResultDocumentation = gcolResultDocuments.Item(CStr(llPictureContent))
@@ -173,7 +173,7 @@ Partial Module modGraphicFunctionsLibrary
         ' its map arithmetic or a sample design over it: its Develop routine reads the data set's values)
         ' is drawn on the data set's grid and layers, not on the workspace's editable grid the steps
         ' window gave every chemical.
-        If (llPictureContent = 13 Or llPictureContent = 15 Or llPictureContent = 16 Or llPictureContent = 39 Or llPictureContent = 48 Or llPictureContent = 49) AndAlso Not lclsGeospatialParameters Is Nothing AndAlso Not lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult Is Nothing Then
+        If (llPictureContent = clsPictureTypes.NewSampleMap Or llPictureContent = clsPictureTypes.StoredModelPlot Or llPictureContent = clsPictureTypes.ElevationMap Or llPictureContent = clsPictureTypes.SoftAreaOfConcernMap Or llPictureContent = clsPictureTypes.UserDefinedModelPlot Or llPictureContent = clsPictureTypes.MapMath) AndAlso Not lclsGeospatialParameters Is Nothing AndAlso Not lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult Is Nothing Then
             lclsGeospatialParameters.GridDefinition = lclsInformationSet.GridDefinitionUsedWhenIAmAGriddedResult
             lclsGeospatialParameters.Layers = lclsInformationSet.LayerCollectionUsedWhenIAmAGriddedResult
         End If
@@ -196,76 +196,76 @@ Partial Module modGraphicFunctionsLibrary
         '------------------------------------------------------------------------------
         Select Case llPictureContent
 
-            Case 1                                              ' Data plot
+            Case clsPictureTypes.DataPlot                                              ' Data plot
                 Call DrawADataPlot(gclsDataQueryTools, lsContaminantName, lsCasNumber, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 2, 6                                           ' Histograms of data or map values
+            Case clsPictureTypes.HistogramPlot, clsPictureTypes.HistogramOfModelResults                                           ' Histograms of data or map values
                 Call DrawAHistogramPlot(llPictureContent, lsContaminantName, lsCasNumber, gclsDataQueryTools.MediaData, lcolLayers, aTheGraph, gcolTitleFormats, gcolAxisFormats, gclsAnalysisTypes, gclsPictureProperties, Histo, Freq, NumberofIncrements, lclsResultDocumentation, lclsSADAConstants)
 
-            Case 3, 53                                          ' Vertical profiles
+            Case clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.MultipleVerticalProfilePlot                                          ' Vertical profiles
                 Call DrawTheVerticalProfiles(llPictureContent, aTheGraph, afrmTheForm, lsContaminantName, lsCasNumber)
 
-            Case 4                                              ' Sum of fractions
+            Case clsPictureTypes.SumOfFractions                                              ' Sum of fractions
                 Call DrawASumOfFractionsPlot(gclsDataQueryTools, lsContaminantName, lsCasNumber, gclsRiskParameters, gclsEcologicalRiskParameters, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 5                                              ' Correlogram
+            Case clsPictureTypes.OrdinaryCorrelationPlot                                              ' Correlogram
                 Call DrawAnOrdinaryCorrelationPlot(llPictureContent, lsContaminantName, lsCasNumber, gclsDataQueryTools.MediaData, gcolVariographySets.Item(gclsStepForms.SetCorrelationModelingParameters.CurrentlySelectedPrimaryChemicalID, gclsStepForms.SetCorrelationModelingParameters.CurrentlySelectedSecondaryChemicalID, "").Item(glCutoffCounter), gdDistance, gdEstimate, NumberOfModelLines, gbShowNumberOfPairedPoints, True, True, aTheGraph, gcolTitleFormats, gcolAxisFormats, gclsPictureProperties, gclsAnalysisTypes, llEcologicalDecisionBasis)
 
-            Case 7                                              ' Grid map
+            Case clsPictureTypes.GridMap                                              ' Grid map
                 Call DrawAGridMap(gclsDataQueryTools, lsContaminantName, lsCasNumber, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, lclsGeospatialParameters, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 11                                             ' Site information, no data
+            Case clsPictureTypes.EmptyPlotMap                                             ' Site information, no data
                 Call DrawAnEmptyMap(aTheMap, llPictureContent, gclsSiteBoundaries, lcolLayers, gclsPictureProperties, gclsAnalysisTypes, gcolAxisFormats, gcolTitleFormats, gcolLegends, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 12, 40                                         ' Cost curves
+            Case clsPictureTypes.CostBenefitPlot, clsPictureTypes.SoftCostBenefitMap                                         ' Cost curves
                 Call DrawACostBenefitPlot(llPictureContent, lsContaminantName, lsCasNumber, gclsDataQueryTools.MediaData, lcolLayers, aTheGraph, gcolTitleFormats, gcolAxisFormats, gclsAnalysisTypes, gclsRiskParameters, gclsEcologicalRiskParameters, gclsRemedialDesign.DecisionFrameworkScale, gclsRemedialDesign.SelectedCriteriaFieldName, gclsRemedialDesign.SelectedCriteriaValue, lclsGeospatialParameters, gclsPictureProperties, gclsRemedialDesign, gclsColorPreferencesForVariousItems)
 
-            Case 13, 42                                         ' Sample designs over their background
+            Case clsPictureTypes.NewSampleMap, clsPictureTypes.MARSSIMDataComboPlot                                         ' Sample designs over their background
                 Call DrawANewSampleMap(gclsDataQueryTools, gbSADAFileHasHardData, aTheMap, llPictureContent, gclsRemedialDesign, gclsNewSampleDesignParameters, ChemicalID, lsContaminantName, lsCasNumber, gclsRiskParameters, gclsEcologicalRiskParameters, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, lsLayerDesignCaption, lclsGeospatialParameters, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation)
 
-            Case 18                                             ' Point risk
+            Case clsPictureTypes.PointRiskMap                                             ' Point risk
                 Call DrawAPointRiskMap(gclsDataQueryTools, lsContaminantName, lsCasNumber, gclsRiskParameters, gclsEcologicalRiskParameters, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 19                                             ' Data screen
+            Case clsPictureTypes.ScreenByAnalysis                                             ' Data screen
                 Call DrawAScreenByAnalysis(gclsDataQueryTools, lsContaminantName, lsCasNumber, gclsRiskParameters, gclsEcologicalRiskParameters, gclsRemedialDesign.SelectedCriteriaFieldName, gclsRemedialDesign.SelectedCriteriaValue, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 20                                             ' Data screen by value
+            Case clsPictureTypes.ScreenByConcentration                                             ' Data screen by value
                 Call DrawAScreenByConcentration(gclsDataQueryTools, lsContaminantName, lsCasNumber, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 32                                             ' Point dose
+            Case clsPictureTypes.PointDoseMap                                             ' Point dose
                 Call DrawAPointDoseMap(gclsDataQueryTools, lsContaminantName, lsCasNumber, gclsEcologicalRiskParameters, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 34                                             ' Rose diagram of the layer in the rose layer box
+            Case clsPictureTypes.RoseVariographyDiagram                                             ' Rose diagram of the layer in the rose layer box
                 Dim llRoseLayer As Integer
                 llRoseLayer = gfrmTheMainForm.cmbRoseLayers.SelectedIndex + 1
                 If llRoseLayer < 1 Then llRoseLayer = 1
                 Call DrawARoseDiagram(aTheGraph, gcolTitleFormats, gcolAxisFormats, gdRoseValues, lsContaminantName, lsCasNumber, gclsDataQueryTools.MediaData, lcolLayers, lclsErrorReport, gclsPictureProperties, gcolLegends, lsLegendKey, gclsAnalysisTypes, llRoseLayer, lbOk, gcolRoseParameters.CurrentRoseParameterSet)
 
-            Case 36                                             ' Cross validation
+            Case clsPictureTypes.CrossValidationMap                                             ' Cross validation
                 Call DrawACrossValidationPlot(gclsDataQueryTools, lsContaminantName, lsCasNumber, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, lclsInformationSet.StandardSampledData.NumberOfData, gclsPictureProperties, lclsGeospatialParameters, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 41                                             ' Results gallery graph of the current result
+            Case clsPictureTypes.PlotResultsGallery                                             ' Results gallery graph of the current result
                 lclsGeneralGrapher = New clsGeneralGrapher
                 Call SetupThePictureStructureForResultGraphPlots(gclsResult, gclsDataQueryTools.MediaData, aTheGraph, gcolTitleFormats, gcolAxisFormats, gclsAnalysisTypes, gclsPictureProperties, True, Nothing)
                 Call lclsGeneralGrapher.DrawLineGraph(aTheGraph)
                 lclsGeneralGrapher = Nothing
 
-            Case 43, 44                                         ' CDF of data or map values
+            Case clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues                                         ' CDF of data or map values
                 Call DrawACDFPicture(llPictureContent, lsContaminantName, lsCasNumber, gclsDataQueryTools.MediaData, lcolLayers, aTheGraph, gcolTitleFormats, gcolAxisFormats, gclsAnalysisTypes, gclsPictureProperties, gdCDFValue, gdCDFFreq, lclsResultDocumentation, lclsSADAConstants)
 
-            Case 46                                             ' Current realization of a simulation
+            Case clsPictureTypes.GeostatisticalSimulationMap                                             ' Current realization of a simulation
                 Call DrawASimulationMap(gclsDataQueryTools, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, lsContaminantName, lsCasNumber, gclsPictureProperties, lclsGeospatialParameters, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, lbDontDrawTheTrueThreeD, gbViewThreeDimensional, gclsStoredModelResults.SimulationResults.CurrentSimulationResult, lclsErrorReport, gclsStoredModelResults, lclsInformationSet, lcolLayers, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 47                                             ' Analyte against co-analyte
+            Case clsPictureTypes.AnalyteAndCoAnalytePlot                                             ' Analyte against co-analyte
                 Call DrawTheAnalyteAndCoAnalytePlot(aTheGraph, lclsGeospatialParameters, lsContaminantName, lsCasNumber, lcolLayers)
 
-            Case 52                                             ' Smoothed boreholes
+            Case clsPictureTypes.SmoothedDataPlot                                             ' Smoothed boreholes
                 Call DrawASmoothedDataPlot(gclsDataQueryTools, lsContaminantName, lsCasNumber, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, gbThreeDimensional, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsSmoothedDataSet.StandardSampledData, gclsStoredModelResults, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 54                                             ' Data ratios
+            Case clsPictureTypes.RatioMap                                             ' Data ratios
                 Call DrawARatioMap(gclsDataQueryTools, lsContaminantName, lsCasNumber, gclsRiskParameters, gclsEcologicalRiskParameters, gclsRemedialDesign.SelectedCriteriaFieldName, gclsRemedialDesign.SelectedCriteriaValue, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, gclsPictureProperties, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, llEcologicalDecisionBasis, gclsAnalysisTypes, glLabelFieldId, gbThreeDimensional, gdTheScreeningGoal, gbViewThreeDimensional, lbDontDrawTheTrueThreeD, gclsStoredModelResults, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption)
 
-            Case 8, 9, 10, 14, 15, 16, 17, 23, 24, 25, 26, 27, 28, 29, 30, 31, 33, 37, 39, 45, 48, 49, 50, 51
+            Case clsPictureTypes.EstimationMap, clsPictureTypes.ProbabilityMap, clsPictureTypes.RemedialMap, clsPictureTypes.VarianceMap, clsPictureTypes.StoredModelPlot, clsPictureTypes.ElevationMap, clsPictureTypes.ContouredRiskMap, clsPictureTypes.BayesianBasedProbabilityMap, clsPictureTypes.BayesianBasedVarianceMap, clsPictureTypes.NRCOrdinaryKrigingProbabilityMap, clsPictureTypes.NRCOrdinaryKrigingVarianceMap, clsPictureTypes.NRCAlphaMap, clsPictureTypes.NRCBetaMap, clsPictureTypes.NRCPseudoSampleMap, clsPictureTypes.NRCPriorMuMap, clsPictureTypes.NRCPriorSigmaMap, clsPictureTypes.DoseMap, clsPictureTypes.LISAMap, clsPictureTypes.SoftAreaOfConcernMap, clsPictureTypes.AverageOfSimulations, clsPictureTypes.UserDefinedModelPlot, clsPictureTypes.MapMath, clsPictureTypes.ProbabilityFromSimulations, clsPictureTypes.VarianceFromSimulations
                 ' Modeled and gridded results
                 Call DrawASpatialModelMap(gclsDataQueryTools, gbSADAFileHasHardData, aTheMap, llPictureContent, ChemicalID, gclsSiteBoundaries, gclsDataExtent, lsContaminantName, lsCasNumber, gclsPictureProperties, lclsGeospatialParameters, gcolLegends, lsLegendKey, lcolLayers, gcolAxisFormats, gcolTitleFormats, gclsAnalysisTypes, gclsRemedialDesign, glLabelFieldId, gbThreeDimensional, gclsStoredModelResults, lbDontDrawTheTrueThreeD, gbViewThreeDimensional, lclsInformationSet, lclsResultDocumentation, lsLayerDesignCaption, gclsRiskParameters, gclsEcologicalRiskParameters)
 
