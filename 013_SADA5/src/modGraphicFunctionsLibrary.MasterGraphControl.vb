@@ -360,7 +360,7 @@ MasterGraphControl_Error:
 
         With gclsCoreHoleInformation
             If .NumberOfCores < 1 Then Exit Sub
-            If alPictureContent = 3 Then
+            If alPictureContent = clsPictureTypes.CoreHoleScanPlot Then
                 llFirstCore = 1
                 llLastCore = 1
             Else
@@ -404,7 +404,7 @@ MasterGraphControl_Error:
                 llNumberOfPoints = gclsCoreHoleInformation.NumberOfResultsPerCore(llCore)
                 .NumberOfValues(llLine) = llNumberOfPoints
                 For llPoint = 1 To llNumberOfPoints
-                    If alPictureContent = 3 Then
+                    If alPictureContent = clsPictureTypes.CoreHoleScanPlot Then
                         .XValues(llLine, llPoint) = gclsCoreHoleInformation.VerticalResults(llCore, llPoint)
                     Else
                         .XValues(llLine, llPoint) = (llLine + llFirstCore - 1) + gclsCoreHoleInformation.VerticalResults(llCore, llPoint) / (.MultipleVerticalProfileFudgeFactor * ldValueMaximum)
@@ -417,9 +417,9 @@ MasterGraphControl_Error:
             .TitleInformation = gcolTitleFormats.Item(CStr(alPictureContent))
             .AxisFormat = gcolAxisFormats.Item(CStr(alPictureContent))
             ' The titles of both profile pictures resolve as those of the single profile.
-            Call SetTheTitleGraphInformation(CStr(alPictureContent), 3, asContaminantName, asCasNumber, gclsDataQueryTools.MediaData, gcolLayerDesigns.CurrentLayerDesign.Layers, aTheGraph, gcolTitleFormats, gclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0, 0, "")
+            Call SetTheTitleGraphInformation(CStr(alPictureContent), clsPictureTypes.CoreHoleScanPlot, asContaminantName, asCasNumber, gclsDataQueryTools.MediaData, gcolLayerDesigns.CurrentLayerDesign.Layers, aTheGraph, gcolTitleFormats, gclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0, 0, "")
 
-            If alPictureContent = 3 Then
+            If alPictureContent = clsPictureTypes.CoreHoleScanPlot Then
                 .HorizontalPlotMinimum = ldValueMinimum
                 .HorizontalPlotMaximum = ldValueMaximum
             Else
@@ -435,7 +435,7 @@ MasterGraphControl_Error:
 
             ' The points take the colors of the picture whose values are profiled.
             llLegendPicture = glPreviousPictureContent
-            If llLegendPicture <= 0 Then llLegendPicture = 1
+            If llLegendPicture <= 0 Then llLegendPicture = clsPictureTypes.DataPlot
             Call SetTheLegendForGraphStructures(aTheGraph, gcolLegends, LegendKeyOfAPicture(llLegendPicture, ChemicalID), True)
             .Legend.DataPlotMinimum = ldValueMinimum
             .Legend.DataPlotMaximum = ldValueMaximum
@@ -446,7 +446,7 @@ MasterGraphControl_Error:
             End If
         End With
 
-        If alPictureContent = 3 Then
+        If alPictureContent = clsPictureTypes.CoreHoleScanPlot Then
             Call lclsGeneralGrapher.DrawVerticalProfile(aTheGraph, gcolLayerDesigns)
         Else
             Call lclsGeneralGrapher.DrawAMultipleVerticalProfile(aTheGraph, gcolLayerDesigns)
@@ -454,7 +454,7 @@ MasterGraphControl_Error:
         lclsGeneralGrapher = Nothing
 
         If TypeOf afrmTheForm Is frmAuxiliaryGraphics Then
-            If alPictureContent = 53 And gclsCoreHoleInformation.IdCoreByMetaData And Not gclsCoreHoleInformation.CoreMetaID Is Nothing Then
+            If alPictureContent = clsPictureTypes.MultipleVerticalProfilePlot And gclsCoreHoleInformation.IdCoreByMetaData And Not gclsCoreHoleInformation.CoreMetaID Is Nothing Then
                 ReDim lsCoreIDs(llLastCore - llFirstCore)
                 For llCore = llFirstCore To llLastCore
                     If llCore <= UBound(gclsCoreHoleInformation.CoreMetaID) Then lsCoreIDs(llCore - llFirstCore) = gclsCoreHoleInformation.CoreMetaID(llCore)
