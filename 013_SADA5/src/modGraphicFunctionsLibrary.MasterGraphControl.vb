@@ -509,13 +509,13 @@ MasterGraphControl_Error:
 
             .TitleInformation = gcolTitleFormats.Item("47")
             .AxisFormat = gcolAxisFormats.Item("47")
-            Call SetTheTitleGraphInformation("47", 47, asContaminantName, asCasNumber, gclsDataQueryTools.MediaData, acolLayers, aTheGraph, gcolTitleFormats, gclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0, 0, lsCoAnalyteName)
-            Call DetermineGraphPlotMinAndPlotMax(aTheGraph, 47)
+            Call SetTheTitleGraphInformation("47", clsPictureTypes.AnalyteAndCoAnalytePlot, asContaminantName, asCasNumber, gclsDataQueryTools.MediaData, acolLayers, aTheGraph, gcolTitleFormats, gclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0, 0, lsCoAnalyteName)
+            Call DetermineGraphPlotMinAndPlotMax(aTheGraph, clsPictureTypes.AnalyteAndCoAnalytePlot)
             Call SetGraphXTickLabels(aTheGraph, True, Nothing)
-            Call SetTheGraphScaling(aTheGraph, 47)
+            Call SetTheGraphScaling(aTheGraph, clsPictureTypes.AnalyteAndCoAnalytePlot)
             .CircleRadius = gclsPictureProperties.SemivariogramCircleRadius
             .PaperStyle = gclsPictureProperties.PaperStyle
-            .PictureContent = 47
+            .PictureContent = clsPictureTypes.AnalyteAndCoAnalytePlot
         End With
 
         gclsPictureProperties.CurrentXAxisNumberFormat = aTheGraph.XAxisNumberFormat
