@@ -110,19 +110,18 @@ Partial Module modGraphicFunctionsLibrary
             aTheGraph.YValues(1, liCounter) = larrYValues(liCounter)
         Next liCounter
 
-        ' Picture content 38 is used as a number here and at 95, 97 and 100, and as the string key
-        ' "38" here, at 93 and in the title call. All of them must change together.
-        aTheGraph.TitleInformation = acolTitleFormats.Item(CStr(38))
-        aTheGraph.AxisFormat = acolAxisFormats.Item(CStr(38))
+        ' The title and axis formats are looked up by the picture content as a string key.
+        aTheGraph.TitleInformation = acolTitleFormats.Item(CStr(clsPictureTypes.BetaDistributionPlot))
+        aTheGraph.AxisFormat = acolAxisFormats.Item(CStr(clsPictureTypes.BetaDistributionPlot))
         aTheGraph.PaperStyle = aclsPictureProperties.PaperStyle()
-        aTheGraph.PictureContent = 38
+        aTheGraph.PictureContent = clsPictureTypes.BetaDistributionPlot
         ' A fresh clsAnalysisTypes and a zero decision basis are passed, so the beta plot titles
         ' never use the caller's analysis settings or decision basis.
-        Call SetTheTitleGraphInformation(CStr(38), 38, "", "", Nothing, Nothing, aTheGraph, acolTitleFormats, lclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0.0, 0.0, "")
-        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, 38)
+        Call SetTheTitleGraphInformation(CStr(clsPictureTypes.BetaDistributionPlot), clsPictureTypes.BetaDistributionPlot, "", "", Nothing, Nothing, aTheGraph, acolTitleFormats, lclsAnalysisTypes, 0, Nothing, Nothing, Nothing, 0, "", 0.0, 0.0, "")
+        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, clsPictureTypes.BetaDistributionPlot)
         aTheGraph.ScaleToUnity = True    ' A flag that makes the axies range from 0 to 1.
         Call SetGraphXTickLabels(aTheGraph, True, vTickLabels)
-        Call SetTheGraphScaling(aTheGraph, 38)
+        Call SetTheGraphScaling(aTheGraph, clsPictureTypes.BetaDistributionPlot)
         aclsPictureProperties.CurrentXAxisNumberFormat = aTheGraph.XAxisNumberFormat
         aclsPictureProperties.CurrentYAxisNumberFormat = aTheGraph.YAxisNumberFormat
         aclsPictureProperties.CurrentZAxisTitle = ""
