@@ -75,9 +75,9 @@ Partial Module modGraphicFunctionsLibrary
             Next lJ
         Next lI
 
-        Call SetTheTitleGraphInformation(CStr(34), 34, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aTheGraph, acolTitleFormats, aclsAnalysisTypes, lBandWithText, Nothing, Nothing, Nothing, 0, "", 0, 0, "")
+        Call SetTheTitleGraphInformation(CStr(clsPictureTypes.RoseVariographyDiagram), clsPictureTypes.RoseVariographyDiagram, asContaminantName, asCasNumber, aclsMediaData, acolCurrentLayers, aTheGraph, acolTitleFormats, aclsAnalysisTypes, lBandWithText, Nothing, Nothing, Nothing, 0, "", 0, 0, "")
 
-        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, 34)
+        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, clsPictureTypes.RoseVariographyDiagram)
 
         ' These overwrite the vertical range that DetermineGraphPlotMinAndPlotMax just set. They
         ' must stay after that call, or the rose parameters' range would be lost.
@@ -105,7 +105,7 @@ Partial Module modGraphicFunctionsLibrary
         End With
 
         aTheGraph.PaperStyle = aclsPictureProperties.PaperStyle
-        aTheGraph.PictureContent = 34
+        aTheGraph.PictureContent = clsPictureTypes.RoseVariographyDiagram
 
         aclsGraph.DrawRoseDiagram(aTheGraph, aclsErrorReport, abOk)
         aclsGraph = Nothing
