@@ -379,7 +379,7 @@ ERROR_HANDLER:
 
         Call SetupThePictureStructureForDataViews(aclsResultDocumentation, aclsDataQueryTools, asContaminantName, asCasNumber, aclsRiskParameters, aclsEcologicalRiskParameters, asTitle, adMin, adMax, aTheMap, alPictureContent, alChemicalID, aclsSiteBoundaries, aclsInformationSet.StandardSampledData.NumberOfData, aclsResultDocumentation.MapResult.PointExceedsCriteria, aclsPictureProperties, acolLegends, asLegendKey, aclsResultDocumentation.MapResult.PointValues, aclsResultDocumentation.MapResult.IncludePoint, acolLayers, asLayerDesignCaption, acolAxisFormats, acolTitleFormats, lDummy, aclsAnalysisTypes, alLabelFieldID, abThreeDimensional, aclsInformationSet.StandardSampledData.Easting, aclsInformationSet.StandardSampledData.Northing, aclsInformationSet.StandardSampledData.Depth, aclsInformationSet.StandardSampledData.Label, adScreeningValue, lLayer, aclsGeospatialParameters2)
 
-        aTheMap.DataArePlottedWithLocationOnly = aclsDataQueryTools.DataTypes(alChemicalID) = 2
+        aTheMap.DataArePlottedWithLocationOnly = aclsDataQueryTools.DataTypes(alChemicalID) = clsDataTypes.PooledSampleData
 
         ' Without a form nothing is drawn, but the picture structure has already been set up
         ' above.
