@@ -293,7 +293,7 @@ Module modGraphicFunctionsLibrary
         ' Only picture contents 43 and 44 count as cumulative distribution plots; any other value
         ' returns False.
         Select Case alPictureContent
-            Case 43, 44 'cumulative distribution pictures
+            Case clsPictureTypes.CDFPictureForData, clsPictureTypes.CDFPictureForModeledValues 'cumulative distribution pictures
                 IsACDFPicture = True
             Case Else
                 IsACDFPicture = False
@@ -308,9 +308,9 @@ Module modGraphicFunctionsLibrary
         ' Only 2 and 6 return True. Every other value, 3 and 5 included, leaves the default result
         ' of False.
         Select Case alPictureContent
-            Case 2, 6 'histogram pictures
+            Case clsPictureTypes.HistogramPlot, clsPictureTypes.HistogramOfModelResults 'histogram pictures
                 IsAHistogramPlot = True
-            Case 3, 5
+            Case clsPictureTypes.CoreHoleScanPlot, clsPictureTypes.OrdinaryCorrelationPlot
                 IsAHistogramPlot = False
         End Select
         clsSADAConstantsLocal = Nothing
