@@ -110,7 +110,7 @@ Module modGraphicFunctionsLibrary
                     ' Values other than 0 to 4 match no case and leave the boxes as they were set
                     ' above.
                     Select Case aclsEngineeringAnnotations.AnnotationOption
-                        Case 0  'lots of annotation and a memo Modified 9/14/05 'Modified 1/20/06 again
+                        Case clsGraphicalConstants.EngineeringAnnotations_UseAll  'lots of annotation and a memo Modified 9/14/05 'Modified 1/20/06 again
 
                             ' The viewer gives up the right legend column and the bottom band. For
                             ' example a 1000 x 600 client with 20% and 25% leaves 800 x 450.
@@ -160,7 +160,7 @@ Module modGraphicFunctionsLibrary
                             afrmMap.pbxLowerRightCorner.Width = afrmMap.pbxAnnotationRightLower.Width
                             afrmMap.pbxLowerRightCorner.SizeMode = aclsEngineeringAnnotations.LogoImageFitOption
                             'used to hardcode stretch image for both real and fake b/c the logo image properties were not set
-                        Case 1  'lots of annotation but no memo 'Modified 1/20/06
+                        Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyBottom  'lots of annotation but no memo 'Modified 1/20/06
 
                             afrmMap.pbxTwoDViewer.Width = (1 - aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
                             afrmMap.pbxTwoDViewer.Height = (1 - aclsEngineeringAnnotations.PercentHeightOfHorizontalLegend / 100) * afrmMap.ClientSize.Height    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
@@ -194,7 +194,7 @@ Module modGraphicFunctionsLibrary
                             afrmMap.pbxLowerRightCorner.Width = afrmMap.pbxAnnotationRightLower.Width
                             afrmMap.pbxLowerRightCorner.SizeMode = aclsEngineeringAnnotations.LogoImageFitOption
                             'used to hardcode stretch image for both real and fake b/c the logo image properties were not set
-                        Case 4  'only have annotation on the bottom of the picture 'Modified 1/20/06
+                        Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyBottomMinusLogoBox  'only have annotation on the bottom of the picture 'Modified 1/20/06
                             afrmMap.pbxTwoDViewer.Width = (1 - aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
                             afrmMap.pbxTwoDViewer.Height = (1 - aclsEngineeringAnnotations.PercentHeightOfHorizontalLegend / 100) * afrmMap.ClientSize.Height    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
                             afrmMap.pbxAnnotationBottom.Left = afrmMap.pbxTwoDViewer.Left
@@ -221,7 +221,7 @@ Module modGraphicFunctionsLibrary
                             afrmMap.pbxAnnotationRightLower.Top = afrmMap.pbxTwoDViewer.Top
                             afrmMap.pbxAnnotationRightLower.Width = (aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width
                             afrmMap.pbxAnnotationRightLower.Height = afrmMap.pbxTwoDViewer.Height
-                        Case 2  'RightUpper is for annotation no logo both boxes
+                        Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyRight  'RightUpper is for annotation no logo both boxes
                             afrmMap.pbxTwoDViewer.Width = (1 - aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
                             ' There is no bottom band in this option, so the viewer keeps the full
                             ' client height.
@@ -236,7 +236,7 @@ Module modGraphicFunctionsLibrary
                             afrmMap.pbxAnnotationRightLower.Top = afrmMap.pbxAnnotationRightUpper.Top + afrmMap.pbxAnnotationRightUpper.Height
                             afrmMap.pbxAnnotationRightLower.Width = (aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width
                             afrmMap.pbxAnnotationRightLower.Height = afrmMap.pbxTwoDViewer.Height - afrmMap.pbxAnnotationRightUpper.Height
-                        Case 3  'RightUpper is for annotation no logo, Right lower for the logo
+                        Case clsGraphicalConstants.EngineeringAnnotations_UseOnlyRightPlusLogoBox  'RightUpper is for annotation no logo, Right lower for the logo
                             afrmMap.pbxTwoDViewer.Width = (1 - aclsEngineeringAnnotations.PercentWidthOfVerticalLegend / 100) * afrmMap.ClientSize.Width    'would like to make these &*^%(%$ variable but they are now in the legend only module as private.  Boo 2007.11.29
                             afrmMap.pbxTwoDViewer.Height = afrmMap.ClientSize.Height
 
