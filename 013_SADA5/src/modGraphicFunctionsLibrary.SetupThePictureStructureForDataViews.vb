@@ -86,7 +86,7 @@ Partial Module modGraphicFunctionsLibrary
             End If
 
             ' Screening pictures report the value the points were screened against.
-            If (alPictureContent = 19 Or alPictureContent = 20) And adScreeningValue <> 0 Then
+            If (alPictureContent = clsPictureTypes.ScreenByAnalysis Or alPictureContent = clsPictureTypes.ScreenByConcentration) And adScreeningValue <> 0 Then
                 .StatusBarMessage = "Screening Value: " & CStr(adScreeningValue)
             Else
                 .StatusBarMessage = ""
@@ -216,9 +216,9 @@ Partial Module modGraphicFunctionsLibrary
         If alChemicalID <= 0 Then Exit Function
 
         Select Case alPictureContent
-            Case 11, 37
+            Case clsPictureTypes.EmptyPlotMap, clsPictureTypes.LISAMap
                 Exit Function
-            Case 1
+            Case clsPictureTypes.DataPlot
                 If alDataType = clsDataTypes.PooledSampleData Then Exit Function
         End Select
 
