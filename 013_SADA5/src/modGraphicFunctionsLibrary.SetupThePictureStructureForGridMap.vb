@@ -77,7 +77,7 @@ Partial Module modGraphicFunctionsLibrary
 		End If
 		
 		' Both minima become 0 whatever the data, while the maxima stay data-driven.
-		If alPictureContent = 5 Then 'This refers to a qq-plot
+		If alPictureContent = clsPictureTypes.OrdinaryCorrelationPlot Then 'This refers to a qq-plot
 			lMinY = 0
 			lMinX = 0
 		End If
