@@ -234,7 +234,7 @@ Partial Module modGraphicFunctionsLibrary
             aTheMap.TitleInformation = acolTitleFormats(CStr(alPictureContent))
 
             'set up the title info and legend title info
-            If aclsDataQueryTools.MediaData.MediaId = 8 Or aclsDataQueryTools.MediaData.MediaId = 13 Or aclsDataQueryTools.MediaData.MediaId = 12 Then
+            If aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel Or aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.Elevation Or aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.ImportedModel Then
                 ' On Error Resume Next covers only the title setup below for media 8, 12 and 13.
                 ' Error handling is reset once that title setup is done.
                 On Error Resume Next
@@ -358,7 +358,7 @@ Partial Module modGraphicFunctionsLibrary
                 SetTheDataStructure(alPictureContent, aclsDataQueryTools, aTheMap, alLabelFieldID, alNumberOfData, abThreeDimensional, lclsDataset.Easting, lclsDataset.Northing, lclsDataset.Depth, adThePointValues, lclsDataset.Include, lclsDataset.Label, alChemicalID, aclsResultDocumentation.MapResult.PointExceedsCriteria, aclsPictureProperties.DrawVerticalSamplesInOrder)
             End If
             'setting up the block structure for spatial maps
-            If alPictureContent <> 7 Then
+            If alPictureContent <> clsPictureTypes.GridMap Then
                 'If a data set probability map, then the grid need not be set
                 'since the map is drawn in the lab where only one grid point is present
                 SetTheBlockStructureForModeledResults(aTheMap, aclsGeospatialParameters.GridDefinition, aclsGeospatialParameters.Layers, aclsPictureProperties, acolLayers.CurrentLayerZOrder, abIncludeBlock, adTheEstimatedValues)
@@ -367,7 +367,7 @@ Partial Module modGraphicFunctionsLibrary
             'status line stuff
             aTheMap.StatusBarMessage = ""
             'decide whether to plot data with the location only.
-            If alPictureContent = 37 Then
+            If alPictureContent = clsPictureTypes.LISAMap Then
                 'only plot the locations of points.
                 aTheMap.DataArePlottedWithLocationOnly = True
             Else
@@ -375,7 +375,7 @@ Partial Module modGraphicFunctionsLibrary
                 aTheMap.DataArePlottedWithLocationOnly = False
             End If
             'setting the status bar display information
-            If alPictureContent = 10 Or alPictureContent = 9 Then
+            If alPictureContent = clsPictureTypes.RemedialMap Or alPictureContent = clsPictureTypes.ProbabilityMap Then
                 ' Picture contents 9 and 10 show the cleanup goal in the status bar. All other
                 ' types leave it empty.
                 aTheMap.StatusBarMessage = "Cleanup Goal: " & aclsRemedialDesign.DecisionGoalDescription
@@ -383,7 +383,7 @@ Partial Module modGraphicFunctionsLibrary
 
             ' This sets DataPlotMinimum and DataPlotMaximum on the map. The legend copies and the
             ' legend scaling below depend on it running first.
-            DetermineRangeOfPlottedValuesForModeledMaps(aTheMap, alPictureContent, adThePointValues, adTheEstimatedValues, abSADAFileHasHardData, aclsDataQueryTools.MediaData.MediaId, alNewSamplingChoice, aclsDataQueryTools.MediaData.MediaId = 8 And alPictureContent = 13, alChemicalID, aclsInformationSet)
+            DetermineRangeOfPlottedValuesForModeledMaps(aTheMap, alPictureContent, adThePointValues, adTheEstimatedValues, abSADAFileHasHardData, aclsDataQueryTools.MediaData.MediaId, alNewSamplingChoice, aclsDataQueryTools.MediaData.MediaId = clsMediaTypes.UserDefinedModel And alPictureContent = clsPictureTypes.NewSampleMap, alChemicalID, aclsInformationSet)
             'graph generalities
             .Legend.DataPlotMaximum = .DataPlotMaximum
             .Legend.DataPlotMinimum = .DataPlotMinimum
