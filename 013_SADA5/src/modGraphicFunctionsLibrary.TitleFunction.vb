@@ -362,19 +362,19 @@ Partial Module modGraphicFunctionsLibrary
                 ' Chemical IDs beyond the number of contaminants get the NA text instead of a
                 ' scheme name. An unknown scheme number leaves the result unassigned.
                 If ChemicalID <= gclsDataQueryTools.NumberOfContaminants Then
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 3 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.Ordinarykriging Then
                         lsTempString = "Ordinary Kriging"
                     End If
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 4 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.IndicatorKriging Then
                         lsTempString = "Indicator Kriging"
                     End If
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 2 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.InverseDistance Then
                         lsTempString = "Inverse Distance"
                     End If
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 1 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NearestNeighbor Then
                         lsTempString = "Nearest Neighbor"
                     End If
-                    If aclsGeospatialParameters.ChosenInterpolationScheme = 5 Then
+                    If aclsGeospatialParameters.ChosenInterpolationScheme = clsGeospatialConstants.NaturalNeighbor Then
                         lsTempString = "Natural Neighbor"
                     End If
                 Else
