@@ -388,34 +388,34 @@ Partial Module modGraphicFunctionsLibrary
 
             ' Only the design codes listed here produce text. Any other code leaves the result
             ' unassigned.
-            If alNewSamplingChoice = 27 Then
+            If alNewSamplingChoice = clsSampleDesigns.EstimateRankSoftDataOnly Then
                 lsTempString = "Highest Values (simple)"
             End If
-            If alNewSamplingChoice = 3 Then
+            If alNewSamplingChoice = clsSampleDesigns.AOCBoundaryDesign Then
                 lsTempString = "AOC Boundary"
             End If
-            If alNewSamplingChoice = 28 Then
+            If alNewSamplingChoice = clsSampleDesigns.AOCBoundaryDesignSoftDataOnly Then
                 lsTempString = "Area Of Concern Boundary (simple)"
             End If
-            If alNewSamplingChoice = 1 Then lsTempString = "Stored Result"
-            If alNewSamplingChoice = 5 Then lsTempString = "Adaptive Fill"
-            If alNewSamplingChoice = 6 Then lsTempString = "Judgemental"
-            If alNewSamplingChoice = 22 Then lsTempString = "Moran's I"
-            If alNewSamplingChoice = 23 Then lsTempString = "Geary's C"
-            If alNewSamplingChoice = 21 Then lsTempString = "Ripley's K"
-            If alNewSamplingChoice = 19 Then lsTempString = "Simple Grid"
-            If alNewSamplingChoice = 7 Then lsTempString = "Simple Random"
-            If alNewSamplingChoice = 8 Then lsTempString = "Simple Unaligned Grid"
-            If alNewSamplingChoice = 9 Then lsTempString = "Threshold Radial"
-            If alNewSamplingChoice = 11 Then lsTempString = "Hot Spot Search: Unknown Hot Spot"
-            If alNewSamplingChoice = 12 Then lsTempString = "Hot Spot Search: Probability"
-            If alNewSamplingChoice = 13 Then lsTempString = "Three Dimensional Hot Spot Search"
-            If alNewSamplingChoice = 14 Then lsTempString = "High Value (unsimulated)" ' old Densest
-            If alNewSamplingChoice = 15 Then lsTempString = "AOC Boundary (unsimulated)" ' old  No clusters
-            If alNewSamplingChoice = 18 Then lsTempString = "Hot Spot Search: Hot spot def"
-            If alNewSamplingChoice = 26 Then lsTempString = "MARSSIM Sample Design"
-            If alNewSamplingChoice = 29 Then lsTempString = "Standard Grid"
-            If alNewSamplingChoice = 30 Then lsTempString = "Standard Unaligned Grid"
+            If alNewSamplingChoice = clsSampleDesigns.StoredSampleDesign Then lsTempString = "Stored Result"
+            If alNewSamplingChoice = clsSampleDesigns.AdaptiveFill Then lsTempString = "Adaptive Fill"
+            If alNewSamplingChoice = clsSampleDesigns.JudgementalDesign Then lsTempString = "Judgemental"
+            If alNewSamplingChoice = clsSampleDesigns.MoransISampleDesign Then lsTempString = "Moran's I"
+            If alNewSamplingChoice = clsSampleDesigns.GearysCSampleDesign Then lsTempString = "Geary's C"
+            If alNewSamplingChoice = clsSampleDesigns.RipleysKSampleDesign Then lsTempString = "Ripley's K"
+            If alNewSamplingChoice = clsSampleDesigns.SimpleGrid Then lsTempString = "Simple Grid"
+            If alNewSamplingChoice = clsSampleDesigns.SimpleRandomDesign Then lsTempString = "Simple Random"
+            If alNewSamplingChoice = clsSampleDesigns.SimpleUnAlignedGrid Then lsTempString = "Simple Unaligned Grid"
+            If alNewSamplingChoice = clsSampleDesigns.RadialNested Then lsTempString = "Threshold Radial"
+            If alNewSamplingChoice = clsSampleDesigns.HotSpotSearchWithUnknownHotSpot Then lsTempString = "Hot Spot Search: Unknown Hot Spot"
+            If alNewSamplingChoice = clsSampleDesigns.HotSpotSearchCalculateProbability Then lsTempString = "Hot Spot Search: Probability"
+            If alNewSamplingChoice = clsSampleDesigns.ThreeDimensionalEllipgrid Then lsTempString = "Three Dimensional Hot Spot Search"
+            If alNewSamplingChoice = clsSampleDesigns.SimpleEstimateRank Then lsTempString = "High Value (unsimulated)" ' old Densest
+            If alNewSamplingChoice = clsSampleDesigns.SimpleAOCBoundaryDesign Then lsTempString = "AOC Boundary (unsimulated)" ' old  No clusters
+            If alNewSamplingChoice = clsSampleDesigns.HotSpotSearchMinimizeNumberOfSamplesByHotSpotDef Then lsTempString = "Hot Spot Search: Hot spot def"
+            If alNewSamplingChoice = clsSampleDesigns.MarssimGridSampleDesign Then lsTempString = "MARSSIM Sample Design"
+            If alNewSamplingChoice = clsSampleDesigns.StandardGridSampleDesign Then lsTempString = "Standard Grid"
+            If alNewSamplingChoice = clsSampleDesigns.StandardUnalignedGridSampleDesign Then lsTempString = "Standard Unaligned Grid"
 
             lclsSampleDesigns = Nothing
 
