@@ -297,10 +297,10 @@ Partial Module modGraphicFunctionsLibrary
             End If
         End If
         If StringsAreTheSame(TheExpressionString, "Decision Scale") Then
-            If alDecisionFrameworkScale = 1 Then
+            If alDecisionFrameworkScale = clsGeospatialConstants.BlockScale Then
                 lsTempString = "Block Scale"
             End If
-            If alDecisionFrameworkScale = 2 Then
+            If alDecisionFrameworkScale = clsGeospatialConstants.SiteScale Then
                 lsTempString = "Site Scale"
             End If
         End If
