@@ -496,9 +496,9 @@ Partial Module modGraphicFunctionsLibrary
             If IsNothing(aclsGeospatialParameters) Then
                 lsTempString = ""
             Else
-                If aclsGeospatialParameters.LISAModelChoice = 1 Then lsTempString = "Moran's I"
-                If aclsGeospatialParameters.LISAModelChoice = 2 Then lsTempString = "Ripley's K"
-                If aclsGeospatialParameters.LISAModelChoice = 3 Then lsTempString = "Geary's C"
+                If aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseMoransI Then lsTempString = "Moran's I"
+                If aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseRipleysK Then lsTempString = "Ripley's K"
+                If aclsGeospatialParameters.LISAModelChoice = clsGeospatialConstants.UseGearysC Then lsTempString = "Geary's C"
             End If
         End If
 
