@@ -292,7 +292,7 @@ Partial Module modGraphicFunctionsLibrary
         If StringsAreTheSame(TheExpressionString, "IK Cutoff Value") Then
             ' The IK cutoff is only filled in when the picture content is 5. Otherwise the result
             ' stays unassigned.
-            If alPictureContent = 5 Then
+            If alPictureContent = clsPictureTypes.OrdinaryCorrelationPlot Then
                 lsTempString = CStr(adIKCutoffValue)
             End If
         End If
