@@ -315,7 +315,7 @@ Partial Module modGraphicFunctionsLibrary
 
         ' Pictures without formats of their own (the progress views) borrow the data histogram's.
         llTitlePicture = alPictureContent
-        If acolTitleFormats Is Nothing OrElse acolTitleFormats.Item(CStr(llTitlePicture)) Is Nothing Then llTitlePicture = 2
+        If acolTitleFormats Is Nothing OrElse acolTitleFormats.Item(CStr(llTitlePicture)) Is Nothing Then llTitlePicture = clsPictureTypes.HistogramPlot
 
         If acolTitleFormats Is Nothing OrElse acolTitleFormats.Item(CStr(llTitlePicture)) Is Nothing Then
             aTheGraph.TitleInformation = New clsTitles
@@ -333,7 +333,7 @@ Partial Module modGraphicFunctionsLibrary
         End If
 
         ' Picture 2 counts as a histogram, so the bars stand on zero.
-        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, 2)
+        Call DetermineGraphPlotMinAndPlotMax(aTheGraph, clsPictureTypes.HistogramPlot)
         Call SetGraphXTickLabels(aTheGraph, True, Nothing)
         Call SetTheGraphScaling(aTheGraph, alPictureContent)
 
