@@ -21,7 +21,7 @@ Module modGraphicFunctionsLibrary
                     lbShowTwoDimensional = Not (lbShowThreeDimensional)
                     ' Data subtype 4 never gets the default 2-D view, even when the viewer state
                     ' is 1.
-                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault And (Not (alDataSubType = 4))
+                    lbShowDefaultTwoDimensionalView = aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault And (Not (alDataSubType = clsDataSubTypes.Pooled))
                     ' Annotations and the default 2-D view are mutually exclusive, since both
                     ' depend on the viewer state being 1 or not.
                     lbAnnotationShouldBeShown = Not (aclsPictureProperties.TwoDimensionalViewerState = clsGraphicalConstants.TwoDimensionalViewerDefault)
