@@ -418,7 +418,7 @@ InterfaceErr:
                         'Was the sample cluster designed?
                         'Note: It is only flagged for a gridding whose first sampling location
                         'was not at a existing sampling location.
-                        If alSampleDesign = 6 Then
+                        If alSampleDesign = clsSampleDesigns.JudgementalDesign Then
                             .NewDataStructure(lnCounter, 4) = 2
                         Else
                             .NewDataStructure(lnCounter, 4) = -1
