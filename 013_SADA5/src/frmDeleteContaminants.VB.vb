@@ -124,16 +124,16 @@ Public Class frmDeleteContaminants
                     mclsDataQueryTools.ContaminantMayBeIncluded(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = False
                     mclsDataQueryTools.MediaType(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 0
 
-                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 10 Then
+                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = clsDataSubTypes.StoredModel Then
                         DeleteAGriddedExternalModel(gclsStoredModelResults.SimpleSpatialModelResults, mlIDAssociatedWithListBoxSelection(lCounter + 1), gclsDataQueryTools, gcolLayerDesigns)
                     End If
-                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 11 Then
+                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = clsDataSubTypes.Elevation Then
                         DeleteAGriddedExternalModel(gclsStoredModelResults.ElevationModels, mlIDAssociatedWithListBoxSelection(lCounter + 1), gclsDataQueryTools, gcolLayerDesigns)
                     End If
-                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 1 Or mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 2 Then
+                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = clsDataSubTypes.StandardEstimates Or mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = clsDataSubTypes.StandardProbability Then
                         DeleteAUserDefinedResult(gclsStoredModelResults.UserDefinedModels, mlIDAssociatedWithListBoxSelection(lCounter + 1), gclsDataQueryTools, gcolLayerDesigns)
                     End If
-                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = 6 Then
+                    If mclsDataQueryTools.DataSubTypes(mlIDAssociatedWithListBoxSelection(lCounter + 1)) = clsDataSubTypes.PointResults Then
                         DeleteAllSampledValuesForAGivenContamainant(gclsDataQueryTools.SADAFile, mlIDAssociatedWithListBoxSelection(lCounter + 1))
                     End If
                     ' The subtype is reset only after the dispatch above, because each branch
