@@ -501,8 +501,8 @@ Partial Friend Class frmTheMainForm
             ' Only data types 0 and 2 of the selected contaminant allow a hotspot search
             ' efficiency run.
             .mnuHotspotSearchEfficiency.Enabled = CanvasEventNow And ChemicalID > 0 And
-                (gclsDataQueryTools.DataTypes(ChemicalID) = 2 Or
-                gclsDataQueryTools.DataTypes(ChemicalID) = 0)
+                (gclsDataQueryTools.DataTypes(ChemicalID) = clsDataTypes.PooledSampleData Or
+                gclsDataQueryTools.DataTypes(ChemicalID) = clsDataTypes.SampledData)
 
             .ToolsMenu.Visible = True
             .InformationMenu.Visible = True
