@@ -60,7 +60,7 @@ Partial Friend Class frmMap
         Call SetTheNewDataStructure(aclsThePicture, _
         acolUserSamples.Count, True, _
                  aclsPictureProperties, adNewX, adNewY, adNewZ, _
-         lNewSamplesIDCorrespondingToSelected, abPrintlayerWithNewSampleLocation, abShowGhostSamples, 6)
+         lNewSamplesIDCorrespondingToSelected, abPrintlayerWithNewSampleLocation, abShowGhostSamples, clsSampleDesigns.JudgementalDesign)
 
         ' The base bitmap is cloned so that each call redraws the new samples on a clean copy and
         ' never marks the static base.
