@@ -264,7 +264,7 @@ Partial Friend Class frmControlPanel
             lExportParameterFile = FreeFile
             FileOpen(lExportParameterFile, asParameterFile, OpenMode.Output)
             PrintLine(lExportParameterFile, CStr(aclsGridDefinition.Xbegin) & "," & CStr(aclsGridDefinition.NumberOfX) & "," & CStr(aclsGridDefinition.XSize))
-            PrintLine(lExportParameterFile, CStr(aclsGridDefinition.Ybegin) & "," & CStr(aclsGridDefinition.NumberOfY) & "," & CStr(aclsGridDefinition.XSize))
+            PrintLine(lExportParameterFile, CStr(aclsGridDefinition.Ybegin) & "," & CStr(aclsGridDefinition.NumberOfY) & "," & CStr(aclsGridDefinition.YSize))
             'start at the offset of the current layer
             lLayerOffset = ((aclsCurrentLayerID - 1) * aclsGridDefinition.NumberOfX * aclsGridDefinition.NumberOfY)
             For lPoint = 1 To lTotalNumberOfPoints

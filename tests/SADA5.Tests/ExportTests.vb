@@ -73,4 +73,17 @@ Public Class ExportTests
             Assert.Equal("18", CStr(lInfo.Grid.Array.Value(1, 6)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ARasterExportWritesTheGridsOwnYCellSize()
+        Dim lsFile As String = Path.Combine(Path.GetTempPath(), "sada5raster-" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim lGrid As New SADA5.clsGridDefinition
+        With lGrid
+            .NumberOfX = 2 : .NumberOfY = 1 : .Xbegin = 0 : .Ybegin = 100 : .XSize = 10 : .YSize = 5
+        End With
+        Using lPanel As New SADA5.frmControlPanel
+            lPanel.ExportToRaster(lGrid, 1, New Double() {0, 7, 8}, -999, "", lsFile, New SADA5.clsErrorReport)
+        End Using
+        Assert.Equal(New String() {"0,2,10", "100,1,5"}, File.ReadAllLines(lsFile).Take(2).ToArray())
+    End Sub
 End Class
