@@ -18,4 +18,17 @@ Public Class StepsWindowTests
         Assert.Equal(2, SADA5.modGlobalVariables.glCurrentStep)
         Assert.Equal(SADA5.modGlobalVariables.gclsInterview.StepID(2), SADA5.modGlobalVariables.gclsSelectionState.CurrentStep)
     End Sub
+
+    <Fact>
+    Public Sub ASavedStepMissingFromTheListReturnsToTheExecuteStep()
+        Dim lsFile As String = Path.Combine(Path.GetTempPath(), "sada5return-" & Guid.NewGuid().ToString("N") & ".sda")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
+        With SADA5.modGlobalVariables.gclsInterview
+            Dim liExecute As Integer = Enumerable.Range(1, .NumberOfSteps).First(Function(i) .StepID(i) = SADA5.clsInterviewSteps.Execute)
+            SADA5.modGlobalVariables.gclsSelectionState.CurrentStep = 999
+            SADA5.modGlobalVariables.gfrmStepsWindow.AttemptToReturnToStep(SADA5.modGlobalVariables.gclsSelectionState, SADA5.modGlobalVariables.gclsInterview, SADA5.modGlobalVariables.gclsEventSupression)
+            Assert.Equal(liExecute, SADA5.modGlobalVariables.glCurrentStep)
+        End With
+    End Sub
 End Class
