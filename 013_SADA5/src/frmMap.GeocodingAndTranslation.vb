@@ -171,9 +171,10 @@ ErrorHandler:
             aclsCurrentGISLayer.OrthoQuadData.ThreePointTranslationData.TranslateNewPoint(lclsOrignalUpperRightCoordinate, lclsTranslatedUpperRightCoordinate, lclsErrorReport)
             aclsCurrentGISLayer.OrthoQuadData.ThreePointTranslationData.TranslateNewPoint(lclsOrignalLowerRightCoordinate, lclsTranslatedLowerRightCoordinate, lclsErrorReport)
             '=============================================================================================
-            'find the lower left corner
+            'find the point level with the upper left corner, under or over the upper right one:
+            ' the rotation is the top edge's angle from it
             With lclsTranslatedLowerLeftCoordinate
-                .X = lclsTranslatedLowerRightCoordinate.X
+                .X = lclsTranslatedUpperRightCoordinate.X
                 .Y = lclsTranslatedUpperLeftCoordinate.Y
             End With
 

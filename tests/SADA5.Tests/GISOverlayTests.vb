@@ -64,6 +64,28 @@ Public Class GISOverlayTests
     End Sub
 
     <Fact>
+    Public Sub ThreePointGeoreferencingTurnsThePhotoByItsTopEdge()
+        ' An 800 x 800 photo with its upper left at (0, 800): its corners are sent 60 degrees
+        ' clockwise about that corner, so it turns 60 degrees (positive, as the spin buttons count).
+        Dim lLayer As New SADA5.clsGISInternal
+        With lLayer.OrthoQuadData
+            .CoordinateOfPictureUpperLeft.X = 0
+            .CoordinateOfPictureUpperLeft.Y = 800
+            .Dimension.X = 800
+            .Dimension.Y = 800
+            With .ThreePointTranslationData
+                .FirstOriginalPoint.X = 0 : .FirstOriginalPoint.Y = 800 : .FirstTranslationPoint.X = 0 : .FirstTranslationPoint.Y = 800
+                .SecondOriginalPoint.X = 800 : .SecondOriginalPoint.Y = 800 : .SecondTranslationPoint.X = 400 : .SecondTranslationPoint.Y = 800 - 800 * Math.Sin(Math.PI / 3)
+                .ThirdOriginalPoint.X = 0 : .ThirdOriginalPoint.Y = 0 : .ThirdTranslationPoint.X = -800 * Math.Sin(Math.PI / 3) : .ThirdTranslationPoint.Y = 400
+            End With
+        End With
+        Using lMap As New SADA5.frmMap
+            lMap.PerformThreePointGeocode(lLayer, New SADA5.clsErrorReport)
+        End Using
+        Assert.Equal(60.0, lLayer.OrthoQuadData.Rotation, 2)
+    End Sub
+
+    <Fact>
     Public Sub APhotoTallerThanTheSiteHasTheExtentItIsDrawnIn()
         ' A 20 x 40 photo over an 800 x 800 site is drawn 800 wide and 1600 high, down from the
         ' site's top (northing 900): its extent runs from northing -700 up to 900.
