@@ -358,7 +358,7 @@ Partial Public Class frmStepSampleDesign
                 cmbSampleDesigns.Items.Add(asSampleDesignComboBoxStrings(aclsSADAConstants.JUDGMENT))
                 cmbSampleDesigns.Items.Add(asSampleDesignComboBoxStrings(aclsSADAConstants.SIMPLE_AOC))
                 alIndexToSampleIDMapping(0) = aclsSADAConstants.JUDGMENT
-                alIndexToSampleIDMapping(1) = aclsSADAConstants.PREVIOUSDESIGN
+                alIndexToSampleIDMapping(1) = aclsSADAConstants.SIMPLE_AOC
             End If
 
         End If

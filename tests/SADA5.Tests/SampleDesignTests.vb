@@ -111,4 +111,16 @@ Public Class SampleDesignTests
         lDocumentation.AddSamplingDesignParameters(lParameters)
         Assert.Contains("<td>Y Length</td>" & ChrW(13) & "<td>10</td>", lDocumentation.SampleDesign)
     End Sub
+
+    <Fact>
+    Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
+        ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
+        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
+        Dim lsFile As String = ImportedWorkspace(lsFolder, "soil.sda", New String() {"Name,Easting,Northing,Value,Media", "Lead,10,10,20,SO", "Lead,90,90,100,SO"})
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Dim lStep As SADA5.frmStepSampleDesign = SADA5.modGlobalVariables.gclsStepForms.ChooseSampleDesign
+        lStep.PopulateSampleDesignComboBox(False, SADA5.modGlobalVariables.glComboIndexToSampleDesignIDMapping, SADA5.clsSADAConstants.NONDETECT, 0, 0, 1, New SADA5.clsSADAConstants)
+        Assert.Equal(SADA5.clsSampleDesigns.SimpleAOCBoundaryDesign, SADA5.modGlobalVariables.glComboIndexToSampleDesignIDMapping(lStep.cmbSampleDesigns.Items.IndexOf("Area of Concern Boundary (simple)")))
+    End Sub
 End Class
