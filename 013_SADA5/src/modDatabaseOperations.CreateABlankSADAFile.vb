@@ -276,11 +276,17 @@ Partial Module modDatabaseOperations
 		' The Construct routines read TableName, so changing the names before the second call
 		' makes it create a separate table rather than rebuild the first one.
 		aclsSignTestPara1.TableName = "MARSSIM Sign Test Parameters"
-		aclsWilcoxonRankSumParameters.TableName = "MARSSIM Sign Test Parameters"
+		aclsWilcoxonRankSumParameters.TableName = "MARSSIM Wilcoxon Rank Sum Parameters"
 		aclsQuantileTestParameters.TableName = "MARSSIM Quantile Test Parameters"
 		
 		If abOk Then
 			Call ConstructWilcoxonRankSumParametersTable(oDataQueryTools.SADAFile, aclsWilcoxonRankSumParameters, abOk)
+		Else
+			GoTo CreateSADAFileError
+		End If
+		
+		If abOk Then
+			Call ConstructSignTestParametersTable(oDataQueryTools.SADAFile, aclsSignTestPara1, abOk)
 		Else
 			GoTo CreateSADAFileError
 		End If

@@ -823,7 +823,7 @@ Module modGlobalVariables
         gclsWilcoxonRankSumTestParameters.TableName = "Wilcoxon Rank Sum Parameters"
         gclsQuantileTestParameters.TableName = "Quantile Test Parameters"
         gclsNewSampleDesignParameters.SignTestParameters.TableName = "MARSSIM Sign Test Parameters"
-        gclsNewSampleDesignParameters.WilcoxonRankSumParameters.TableName = "MARSSIM Sign Test Parameters"
+        gclsNewSampleDesignParameters.WilcoxonRankSumParameters.TableName = "MARSSIM Wilcoxon Rank Sum Parameters"
 
         gbSADAFileHasHardData = False
         gclsSelectionState.Interview = 0

@@ -398,9 +398,13 @@ OpenError:
         Call ReadContinuousToCategoryConversionCharts(gclsDataQueryTools.SADAFile, gcolContinuousToCategory, lbRoseTest)
 
         ' The same readers as above, now filling the sample-design copies of the parameters; the
-        ' quantile parameters are read only once.
+        ' quantile parameters are read only once. A file saved while the rank-sum copy shared the
+        ' sign test's table has no rank-sum table of its own, and keeps the default parameters.
+        On Error Resume Next
         Call ReadWilcoxonRankSumParametersTable(gclsDataQueryTools.SADAFile, _
                 gclsNewSampleDesignParameters.WilcoxonRankSumParameters, lbRoseTest)
+        Err.Clear()
+        On Error GoTo 0
         Call ReadSignTestParametersTable(gclsDataQueryTools.SADAFile, _
                  gclsNewSampleDesignParameters.SignTestParameters, lbRoseTest)
         Call ReadPolygonLevelsTable(gclsDataQueryTools.SADAFile, gcolPolygonLevels, liTemp)

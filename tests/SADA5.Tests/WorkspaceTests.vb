@@ -67,6 +67,19 @@ Public Class WorkspaceTests
     End Sub
 
     <Fact>
+    Public Sub TheSampleDesignsWilcoxonAndSignTestParametersOpenAgainAsSaved()
+        Dim lsFile As String = Path.Combine(msFolder, "wrs.sda")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
+        ' The alpha the WRS sample size form leaves; the sign test keeps its 0.05.
+        SADA5.modGlobalVariables.gclsNewSampleDesignParameters.WilcoxonRankSumParameters.alpha = 0.1
+        SADA5.modGlobalizedRoutines.SaveTheWorkspace()
+        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
+        Assert.Equal(0.1, SADA5.modGlobalVariables.gclsNewSampleDesignParameters.WilcoxonRankSumParameters.alpha)
+        Assert.Equal(0.05, SADA5.modGlobalVariables.gclsNewSampleDesignParameters.SignTestParameters.alpha)
+    End Sub
+
+    <Fact>
     Public Sub AWorkspaceWithDxfAndShapeOverlaysOpensAgainWithThem()
         Dim lsFile As String = Path.Combine(msFolder, "overlays.sda")
         Dim lStart As New ProcessStartInfo("mono", """" & GetType(SADA5.frmTheMainForm).Assembly.Location & """ """ & lsFile & " efc""")
