@@ -80,6 +80,19 @@ Public Class WorkspaceTests
     End Sub
 
     <Fact>
+    Public Sub AWorkspaceWithoutEnvironmentSettingsOrLegendKeysOpensAgain()
+        Dim lsFile As String = Path.Combine(msFolder, "older.sda")
+        Dim lMain As New SADA5.frmTheMainForm
+        SADA5.modGlobalVariables.gfrmTheMainForm.SetUpNewBlankFile(lsFile)
+        Dim ldb As DAO.Database = New DAO.DBEngine().Workspaces(0).OpenDatabase(lsFile)
+        ldb.TableDefs.Delete("Environment Settings")
+        ldb.TableDefs.Delete("Legend Keys")
+        ldb.Close()
+        Assert.Equal("", CloseMessageBoxes(Sub() SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)))
+        Assert.Contains("Environment Settings", TableNames(SADA5.modGlobalVariables.gclsDataQueryTools.SADAFile))
+    End Sub
+
+    <Fact>
     Public Sub AWorkspaceWithDxfAndShapeOverlaysOpensAgainWithThem()
         Dim lsFile As String = Path.Combine(msFolder, "overlays.sda")
         Dim lStart As New ProcessStartInfo("mono", """" & GetType(SADA5.frmTheMainForm).Assembly.Location & """ """ & lsFile & " efc""")
