@@ -5,7 +5,7 @@ namespace ThreeD
     /// <summary>
     /// CoClass lets new IStatusLogger() create IStatusLoggerClass through COM.
     /// </summary>
-    [Guid("272E242B-EB89-4D73-B681-4D2CF0D05B96")]
+    [Guid("B812126C-97B1-4EEB-A429-ED52FBAFCE98")]
     [ComImport]
     [CoClass(typeof(IStatusLoggerClass))]
     public interface IStatusLogger : _IStatusLogger

@@ -4,8 +4,8 @@ namespace ThreeD
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// This class carries the same Guid as the IStatusLogger interface above, so both resolve to
-    /// one identifier.
+    /// This class carries the status logger's class ID; the IStatusLogger interface carries the
+    /// identifier of _IStatusLogger, the interface the class implements.
     /// </summary>
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
