@@ -1232,18 +1232,18 @@ Public Class clsGraphStructure
         ' The clamps run before the interpolation, so picture-box values outside the two locations
         ' never reach the division.
         If adYFromPictureBox < mdYLocationOfMinimumYValue Then
-            BackTransformYUnderScaleToUnity = mdHorizontalPlotMinimum
+            BackTransformYUnderScaleToUnity = mdVerticalPlotMinimum
             Exit Function
         End If
 
         If adYFromPictureBox > mdYLocationOfMaximumYValue Then
-            BackTransformYUnderScaleToUnity = mdHorizontalPlotMaximum
+            BackTransformYUnderScaleToUnity = mdVerticalPlotMaximum
             Exit Function
         End If
 
         ' Without ScaleToUnity the picture-box value is returned unchanged, as in the X version.
         If mbScaleToUnity Then 'users may wish to find the value of x from the picture box once the picture has been zoomed in on.
-            BackTransformYUnderScaleToUnity = mdHorizontalPlotMinimum + ((adYFromPictureBox - mdYLocationOfMinimumYValue) / (mdYLocationOfMaximumYValue - mdYLocationOfMinimumYValue)) * (mdHorizontalPlotMaximum - mdHorizontalPlotMinimum)
+            BackTransformYUnderScaleToUnity = mdVerticalPlotMinimum + ((adYFromPictureBox - mdYLocationOfMinimumYValue) / (mdYLocationOfMaximumYValue - mdYLocationOfMinimumYValue)) * (mdVerticalPlotMaximum - mdVerticalPlotMinimum)
         Else
             BackTransformYUnderScaleToUnity = adYFromPictureBox
         End If

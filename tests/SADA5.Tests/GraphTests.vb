@@ -160,4 +160,19 @@ Public Class GraphTests
         Assert.Equal(3, lParameters.BivariateAssessment.NumberOfRealDataPairsForCoAnalyteUnderAssessment)
         Assert.Equal(1.0, lParameters.BivariateAssessment.PearsonR, 6)
     End Sub
+
+    <Fact>
+    Public Sub AVerticalPictureBoxValueTurnsBackOverTheVerticalRange()
+        ' Under scale to unity the vertical range 0 to 20 lies on the locations 40 to 340, the
+        ' horizontal range 100 to 200: location 115 turns back to 5, below 40 to 0.
+        Dim lGraph As New SADA5.clsGraphStructure
+        With lGraph
+            .VerticalPlotMinimum = 0 : .VerticalPlotMaximum = 20
+            .HorizontalPlotMinimum = 100 : .HorizontalPlotMaximum = 200
+            .YLocationOfMinimumYValue = 40 : .YLocationOfMaximumYValue = 340
+            .ScaleToUnity = True
+            Assert.Equal(5.0, .BackTransformYUnderScaleToUnity(115.0), 6)
+            Assert.Equal(0.0, .BackTransformYUnderScaleToUnity(10.0))
+        End With
+    End Sub
 End Class
