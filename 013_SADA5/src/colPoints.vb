@@ -27,7 +27,7 @@ Public Class colPoints
 		mCol = New Collection
 	End Sub
 	
-	Default Public ReadOnly Property Item(ByVal vntIndexKey As Object) As clsLine
+	Default Public ReadOnly Property Item(ByVal vntIndexKey As Object) As clsPoint
 		Get 
 			On Error Resume Next
 			Item = mCol.Item(vntIndexKey)

@@ -109,4 +109,14 @@ Public Class GISOverlayTests
         Assert.Equal(-700.0, lLayers.Item("1").MinimumExtent.Y, 6)
         Assert.Equal(900.0, lLayers.Item("1").MaximumExtent.Y, 6)
     End Sub
+
+    <Fact>
+    Public Sub ALayersPointIsFoundByItsKey()
+        ' A point added to a layer under index 3 comes back by the key "3".
+        Dim lMain As New SADA5.frmTheMainForm
+        Dim lLayer As New SADA5.clsGISInternal
+        Dim lPoint As New SADA5.clsPoint
+        lLayer.AddPoint(lPoint, 3)
+        Assert.Same(lPoint, lLayer.Point("3"))
+    End Sub
 End Class
