@@ -131,8 +131,8 @@ Partial Module modGeneralModeling
                         dXbegin = aclsGeospatialParameters.GridDefinition.Xbegin + (((lXorder - 1) * alBlocksPerSuperBlock) * aclsGeospatialParameters.GridDefinition.XSize)
 
                         ' The name carries the layer, then the Y and X tile numbers. For example,
-                        ' layer 2, Y tile 1 and X tile 3 give "ik3dSuperYSuperX2_13.out".
-                        sOutputFileName = "ik3dSuperYSuperX" & lLayerCounter & "_" & lYorder & lXorder & ".out"
+                        ' layer 2, Y tile 1 and X tile 3 give "ik3dSuperYSuperX2_1_3.out".
+                        sOutputFileName = "ik3dSuperYSuperX" & lLayerCounter & "_" & lYorder & "_" & lXorder & ".out"
 
                         lBlockCounter = lBlockCounter + 1
 

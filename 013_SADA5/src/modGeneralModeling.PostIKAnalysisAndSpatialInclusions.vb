@@ -55,10 +55,10 @@ Partial Module modGeneralModeling
                     llNYb = alBlocksPerSuperBlock
                     For llXb = 1 To alNumXSuperBlocks
                         llNXb = alBlocksPerSuperBlock
-                        ' The file name is the layer number, an underscore, then the Y and X tile
-                        ' numbers joined directly. Layer 2 with Y tile 1 and X tile 3 gives
-                        ' ik3dSuperYSuperX2_13.out.
-                        lsFileName = "ik3dSuperYSuperX" & CStr(llLay) & "_" & CStr(llYb) & CStr(llXb) & ".out"
+                        ' The file name is the layer number, then the Y and X tile numbers, each
+                        ' after an underscore. Layer 2 with Y tile 1 and X tile 3 gives
+                        ' ik3dSuperYSuperX2_1_3.out.
+                        lsFileName = "ik3dSuperYSuperX" & CStr(llLay) & "_" & CStr(llYb) & "_" & CStr(llXb) & ".out"
 
                         CalculatePostIKValues(alNumberOfCutoffs, adICutoffs, adDataMin, adDataMax, llNXb, llNYb, 1, abThreeDimensional, alIKOption, ldLocalAlpha, lsFileName, aclsErrorReport)
                         If aclsErrorReport.ErrorID <> 0 Then

@@ -47,4 +47,39 @@ Public Class InterpolationTests
         Assert.InRange(lEstimates(2), 1.5, 3.0)
         Assert.InRange(lVariances(2), 0.5, 5.5)
     End Sub
+
+    <Fact>
+    Public Sub IndicatorKrigingKeepsEachTileOfAWideGridApart()
+        ' 550 x 550 unit blocks are 11 x 11 tiles of 50: tile row 1, column 11 and row 11, column 1
+        ' must not share a file. Low data (1) in the west, high (10) in the east; one cutoff at 5.
+        Dim lValues() As Double = {0, 10, 1, 1, 10}
+        Dim lEastings() As Double = {0, 525.5, 25.5, 25.5, 525.5}
+        Dim lNorthings() As Double = {0, 25.5, 525.5, 25.5, 525.5}
+        Dim lDepths(4) As Double
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 550 : .NumberOfY = 550 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 1 : .YSize = 1
+        End With
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1 : lLayer.Interpolate = True
+        lParameters.Layers.AddExistingLayer(lLayer)
+        lParameters.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.IndicatorKriging
+        lParameters.MinimumData = 1 : lParameters.MaximumData = 4 : lParameters.SearchRadiusAlongMajorAxis = 2000
+        lParameters.MajorAxisHorizontalSearchAngle = 0 : lParameters.MajorAxisVerticalSearchAngle = 0 : lParameters.RotationAngleAboutMajorAxis = 0
+        Dim lSet As New SADA5.clsVariographySet
+        Dim lCutoff As New SADA5.clsVariographyCutoff
+        lCutoff.Cutoff = 5 : lCutoff.Nugget = 0
+        With lCutoff.CorrelationFirst
+            .StructureID = SADA5.clsGeospatialConstants.SphericalModel : .MajorRange = 300 : .MinorRange = 300 : .Contribution = 0.25 : .HorizontalAngle = 0
+        End With
+        lCutoff.CorrelationSecond.StructureID = SADA5.clsSADAConstants.MissingParameterValue
+        lSet.AddIndicatorCutoff(lCutoff)
+        Dim lInclude(550 * 550) As Boolean, lEstimates() As Double, lLower() As Double, lUpper() As Double
+        Dim lErrorReport As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.IndicatorKrigingMethod(New SADA5.clsResultDocumentation("", ""), lValues, lEastings, lNorthings, lDepths, True, lParameters, lInclude, lSet, False, 1, 0.5, False, 0, 0, 0, 0, 0, lEstimates, False, lErrorReport, New SADA5.frmAdvancedProgress, False, 0, 0, lLower, lUpper)
+        Assert.Equal(0, lErrorReport.ErrorID)
+        ' E-type at a datum's block: (5 + 10) / 2 = 7.5 above the cutoff, (1 + 5) / 2 = 3 below it.
+        Assert.Equal(7.5, lEstimates(25 * 550 + 526), 6)
+        Assert.Equal(3.0, lEstimates(525 * 550 + 26), 6)
+    End Sub
 End Class
