@@ -113,6 +113,19 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub ASampleSixFromTheCentreOfA10By10By5EllipsoidIsMostlyHit()
+        ' The 3D hot spot search about the origin: the sample is outside only when the short axis
+        ' turns to within |cos| 0.77 of it, about 16 runs in 100.
+        Dim lLayers As New SADA5.colLayer
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1 : lLayer.ZMinimum = -10 : lLayer.ZMaximum = 10 : lLayer.Interpolate = True
+        lLayers.AddExistingLayer(lLayer)
+        Dim ldProbability, ldAverage As Double
+        SADA5.modGeneralModeling.Simulate3DEllipses(New Double() {0, 0}, New Double() {0, 0}, New Double() {0, 6}, 400, 10, 10, 5, 0, 0, 0, 0, 0, 0, ldProbability, ldAverage, lLayers, 0)
+        Assert.InRange(ldProbability, 0.7, 1.0)
+    End Sub
+
+    <Fact>
     Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
         ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
