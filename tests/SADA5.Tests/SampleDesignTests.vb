@@ -126,6 +126,23 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub TwoNewSamplesNearOneNodeLowerTheQualifyingCountOnce()
+        ' Nodes centred at x = 5, 15 and 25; new samples at x = 4 and 6 are within 3 of the first.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 3 : .NumberOfY = 1 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 10 : .YSize = 10
+        End With
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1 : lLayer.ZMaximum = 10
+        lParameters.Layers.AddExistingLayer(lLayer)
+        Dim lbQualified() As Boolean = {False, True, True, True}
+        Dim liCount As Integer = 3
+        SADA5.modGeneralModeling.IdentifyNewlyDisqualifiedNodes(lParameters, lbQualified, New Double() {0, 4, 6}, New Double() {0, 5, 5}, New Double() {0, 5, 5}, True, 3, liCount, New SADA5.clsErrorReport)
+        Assert.Equal(2, liCount)
+        Assert.Equal(New Boolean() {False, False, True, True}, lbQualified)
+    End Sub
+
+    <Fact>
     Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
         ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
