@@ -143,6 +143,22 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub DrawingFiveNodesFromTwoDrawsBothAndEnds()
+        ' Two nodes with estimates and five asked for: both are drawn, then the draw stops.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 2 : .NumberOfY = 1 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 10 : .YSize = 10
+        End With
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1 : lLayer.ZMaximum = 10
+        lParameters.Layers.AddExistingLayer(lLayer)
+        Dim ldX(0), ldY(0), ldZ(0), ldV(0) As Double
+        Dim lDraw As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() SADA5.modGeneralModeling.RandomlyDrawNodesFromAGrid(5, New Double() {0, 7, 9}, New Boolean() {False, True, True}, lParameters, ldX, ldY, ldZ, ldV, New SADA5.clsErrorReport))
+        Assert.True(lDraw.Wait(20000), "the draw does not end")
+        Assert.Equal(New Double() {0, 7, 9}, ldV.OrderBy(Function(d) d).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
         ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
