@@ -1013,10 +1013,10 @@ Public Class clsGraphStructure
         ' CInt rounds to whole pixels with halves going to the even number, so 150.5 becomes 150
         ' and 151.5 becomes 152.
         lTemporaryPoint.X = CInt(lGraphicX)
-        lTemporaryPoint.Y = CInt(lGraphicY)
+        lTemporaryPoint.Y = PictureBox.Height - CInt(lGraphicY)
         aScreenCoordinates = New System.Drawing.Point
-        ' The rounded graph point is handed to PointToScreen as a position relative to the picture
-        ' box.
+        ' The rounded graph point, its Y turned to grow downward from the top as the flip matrix
+        ' turns it, is handed to PointToScreen as a position relative to the picture box.
         aScreenCoordinates = PictureBox.PointToScreen(lTemporaryPoint)
     End Sub
 

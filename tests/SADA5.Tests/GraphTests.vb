@@ -175,4 +175,18 @@ Public Class GraphTests
             Assert.Equal(0.0, .BackTransformYUnderScaleToUnity(10.0))
         End With
     End Sub
+
+    <Fact>
+    Public Sub ARealPointGoesToTheScreenWhereTheMouseReadsItBack()
+        ' A 400 pixel high box, the plot 0 to 10 across 50 to 450 and 0 to 30 up 40 to 340: real
+        ' (5, 20) stands at graph (250, 240), 160 pixels below the box's top, and reads back.
+        Dim lBox As New PictureBox With {.Size = New Size(500, 400)}
+        Dim lGraph As New SADA5.clsGraphStructure With {.PictureBox = lBox, .HorizontalPlotMaximum = 10, .YAxisHorizontalPosition = 50, .MaximumXInGraphicsCoordinates = 450, .VerticalPlotMaximum = 30, .XAxisVerticalPosition = 40, .MaximumYInGraphicsCoordinates = 340}
+        Dim lScreen As Point
+        Dim lBack As PointF
+        lGraph.TranslateRealWorldCoordinatesIntoScreenCoordinates(New PointF(5, 20), lScreen)
+        Assert.Equal(lBox.PointToScreen(New Point(250, 160)), lScreen)
+        lGraph.TranslateScreenCoordinatesIntoRealWorldCoordinates(lScreen, lBack)
+        Assert.Equal(New PointF(5, 20), lBack)
+    End Sub
 End Class
