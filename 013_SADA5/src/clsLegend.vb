@@ -1354,7 +1354,7 @@ Public Class clsLegend
                 lfNewLeft = ThePicture.Legend.LegendPositionData.LegendTickLabelLeft
                 lfNewBottom = ThePicture.Legend.LegendPositionData.LegendFixedUpperLimitTop
                 laStringSizeF = lCanvas.MeasureString(lsDisplayString, laLegendTickLabelFont)
-                lsDisplayString = Format(ldCategoryValue, ThePicture.ResolvedLegendNumberFormat)
+                lsDisplayString = Format(ThePicture.VerticalPlotMaximum, ThePicture.ResolvedLegendNumberFormat)
                 'Following statements will draw a string on the canvas.
                 laInterimMatrix = New System.Drawing.Drawing2D.Matrix(1, 0, 0, -1, lfNewLeft, lfNewBottom + laStringSizeF.Height / 2)
                 laGraphicsPath = ThePicture.MatrixUsedToFlipAndScaleLegendGraphicsCanvas.Clone

@@ -189,4 +189,30 @@ Public Class GraphTests
         lGraph.TranslateScreenCoordinatesIntoRealWorldCoordinates(lScreen, lBack)
         Assert.Equal(New PointF(5, 20), lBack)
     End Sub
+
+    <Fact>
+    Public Sub AFixedGraphLegendLabelsItsTooHighBoxWithThePlotMaximum()
+        ' A legend fixed at 0 to 5 on a plot that runs to 10, then to 20: the too-high box is
+        ' labelled 10, then 20, so the two legends differ.
+        Dim lDrawn(1) As Bitmap
+        For i As Integer = 0 To 1
+            lDrawn(i) = New Bitmap(100, 200)
+            Dim lLegend As New SADA5.clsLegend With {.LegendPictureBox = New PictureBox With {.Size = New Size(100, 200)}, .LegendCanvas = Graphics.FromImage(lDrawn(i)), .FixedContinuousLegend = True, .FixedContinuousLegendMaximum = 5}
+            With lLegend.LegendPositionData
+                .LegendBorderLeft = 5 : .LegendBorderRight = 30 : .LegendGradientBottom = 10 : .LegendGradientTop = 130
+                .LegendTickLabelLeft = 40 : .LegendFixedUpperLimitBottom = 130 : .LegendFixedUpperLimitTop = 170
+            End With
+            Dim lGraph As New SADA5.clsGraphStructure With {.Legend = lLegend, .LegendCanvas = lLegend.LegendCanvas, .AxisFormat = New SADA5.clsAxisFormats, .DrawLegendTickMarks = True, .VerticalPlotMaximum = 10 * (i + 1)}
+            lGraph.AxisFormat.CreateLegendAxisFontByPropertyValues("Arial", 10, 0)
+            lGraph.MatrixUsedToFlipAndScaleLegendGraphicsCanvas = New Drawing2D.Matrix(1, 0, 0, -1, 0, 200)
+            lLegend.DrawLegendForGraphStructures(lGraph)
+        Next
+        Dim lbSame As Boolean = True
+        For lY As Integer = 0 To 199
+            For lX As Integer = 0 To 99
+                If lDrawn(0).GetPixel(lX, lY) <> lDrawn(1).GetPixel(lX, lY) Then lbSame = False
+            Next
+        Next
+        Assert.False(lbSame)
+    End Sub
 End Class
