@@ -84,7 +84,7 @@ Module modTwoDEllipGridFunctions
 		
 		If frmStepSampleDesign.DefInstance.txtbxYLength.Text <> "" Then
 			If IsNumeric(frmStepSampleDesign.DefInstance.txtbxYLength.Text) Then
-				If CDbl(frmStepSampleDesign.DefInstance.cmbxGridType.Text) = lclsSADAConstants.TRIANGULAR_GRID Then
+				If frmStepSampleDesign.DefInstance.cmbxGridType.SelectedIndex = lclsSADAConstants.TRIANGULAR_GRID Then
 					If CDbl(frmStepSampleDesign.DefInstance.txtbxYLength.Text) <= 0 Then
 						MsgBox("The Y Length must be greater than 0.")
 						abProceed = False

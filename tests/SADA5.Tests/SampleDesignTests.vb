@@ -159,6 +159,20 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub TheEllipticalGridCheckPassesAYLengthBesideASquareGrid()
+        ' A square grid and a Y length of 5: the check passes, reading the grid type by its place
+        ' in the list, not the word Square as a number.
+        With SADA5.frmStepSampleDesign.DefInstance
+            .cmbxGridType.Items.AddRange(New Object() {"Square", "Triangle", "Rectangle"})
+            .cmbxGridType.SelectedIndex = 0
+            .txtbxYLength.Text = "5"
+        End With
+        Dim lbProceed As Boolean = True
+        SADA5.modTwoDEllipGridFunctions.CheckForm(lbProceed)
+        Assert.True(lbProceed)
+    End Sub
+
+    <Fact>
     Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
         ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
