@@ -101,7 +101,7 @@ Module modTwoDEllipGridFunctions
 		
 		If frmStepSampleDesign.DefInstance.txtbxRatio.Text <> "" Then
 			If IsNumeric(frmStepSampleDesign.DefInstance.txtbxRatio.Text) Then
-				If frmStepSampleDesign.DefInstance.txtbxRatio.Text < CStr(0.01) Or CDbl(frmStepSampleDesign.DefInstance.txtbxRatio.Text) > 100 Then
+				If CDbl(frmStepSampleDesign.DefInstance.txtbxRatio.Text) < 0.01 Or CDbl(frmStepSampleDesign.DefInstance.txtbxRatio.Text) > 100 Then
 					MsgBox("The Ratio value must be greater than 0.01 and less than 100")
 					abProceed = False
 				End If

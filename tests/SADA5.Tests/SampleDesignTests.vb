@@ -159,16 +159,17 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
-    Public Sub TheEllipticalGridCheckPassesAYLengthBesideASquareGrid()
-        ' A square grid and a Y length of 5: the check passes, reading the grid type by its place
-        ' in the list, not the word Square as a number.
+    Public Sub TheEllipticalGridCheckPassesAYLengthAndARatioBesideASquareGrid()
+        ' A square grid, a Y length of 5 and a ratio of .5: the check passes, reading the grid
+        ' type by its place in the list, not the word Square as a number, and the ratio as 0.5.
         With SADA5.frmStepSampleDesign.DefInstance
             .cmbxGridType.Items.AddRange(New Object() {"Square", "Triangle", "Rectangle"})
             .cmbxGridType.SelectedIndex = 0
             .txtbxYLength.Text = "5"
+            .txtbxRatio.Text = ".5"
         End With
         Dim lbProceed As Boolean = True
-        SADA5.modTwoDEllipGridFunctions.CheckForm(lbProceed)
+        Assert.Equal("", CloseMessageBoxes(Sub() SADA5.modTwoDEllipGridFunctions.CheckForm(lbProceed)))
         Assert.True(lbProceed)
     End Sub
 
