@@ -3,6 +3,7 @@ Option Explicit On
 ''' <summary>
 ''' Ordinary kriging (Interpolate my data, Ordinary Kriging): the program's routine writes the data
 ''' and kriging parameter files, runs the native kriging and reads its estimates and variances back.
+''' Indicator kriging's post-processed results are read back from postik.out.
 ''' </summary>
 Public Class InterpolationTests
     <Fact>
@@ -81,5 +82,22 @@ Public Class InterpolationTests
         ' E-type at a datum's block: (5 + 10) / 2 = 7.5 above the cutoff, (1 + 5) / 2 = 3 below it.
         Assert.Equal(7.5, lEstimates(25 * 550 + 526), 6)
         Assert.Equal(3.0, lEstimates(525 * 550 + 26), 6)
+    End Sub
+
+    <Fact>
+    Public Sub AShortIndicatorKrigingResultsFileLeavesTheNextOneReadable()
+        ' A 2 x 2 grid reads four values, x fastest; the first file holds only two.
+        Dim lsFile As String = Path.Combine(SADA5.modMiscellaneousCode.SADADirectoryLocation(), "postik.out")
+        Dim ldResults(4) As Double
+        Dim lShort As New SADA5.clsErrorReport, lFull As New SADA5.clsErrorReport
+        CloseMessageBoxes(Sub()
+                              File.WriteAllLines(lsFile, New String() {"0.1", "0.2"})
+                              SADA5.modGeneralModeling.ReadPostIKResults(2, 2, 1, 2, 2, 1, 1, 2, 1, 1, ldResults, lShort)
+                              File.WriteAllLines(lsFile, New String() {"0.1", "0.2", "0.3", "0.4"})
+                              SADA5.modGeneralModeling.ReadPostIKResults(2, 2, 1, 2, 2, 1, 1, 2, 1, 1, ldResults, lFull)
+                          End Sub)
+        Assert.NotEqual(0, lShort.ErrorID)
+        Assert.Equal(0, lFull.ErrorID)
+        Assert.Equal(0.4, ldResults(4))
     End Sub
 End Class
