@@ -4,7 +4,8 @@ Option Explicit On
 ''' Geostatistical simulation (the simulation maps' ProduceRawSimulationMaps): sequential Gaussian
 ''' and sequential indicator realizations of a few points on a 10 x 10 grid, each one honouring the
 ''' data in the data's blocks (a datum on the grid's outer corner in the corner block) and keeping
-''' near the data's mean.
+''' near the data's mean. A sequential indicator parameter file that fails leaves the next one
+''' writable.
 ''' </summary>
 Public Class SimulationTests
     <Theory>
@@ -53,5 +54,26 @@ Public Class SimulationTests
             lRealizations.Add(ldBlocks)
         Next
         Assert.NotEqual(lRealizations(0), lRealizations(1))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedIndicatorParameterFileLeavesTheNextOneWritable()
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1
+        lParameters.Layers.AddExistingLayer(lLayer)
+        Dim lSet As New SADA5.clsVariographySet
+        For Each ldCutoff As Double In New Double() {4.5, 7.5}
+            Dim lCutoff As New SADA5.clsVariographyCutoff
+            lCutoff.Cutoff = ldCutoff
+            lSet.AddIndicatorCutoff(lCutoff)
+        Next
+        ' The cumulative probabilities are one-based, one for each cutoff; the first set lacks the second.
+        Dim lShort As New SADA5.clsErrorReport, lFull As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.WriteIndicatorSimulationParametersToFile(False, lParameters, lSet, New Double() {0, 0.4}, 0, 10, 1, 100, 1, lShort)
+        SADA5.modGeneralModeling.WriteIndicatorSimulationParametersToFile(False, lParameters, lSet, New Double() {0, 0.4, 0.8}, 0, 10, 1, 100, 1, lFull)
+        Assert.NotEqual(0, lShort.ErrorID)
+        Assert.Equal(0, lFull.ErrorID)
+        Assert.Contains("7.5 0.8 ", File.ReadAllText(Path.Combine(SADA5.modMiscellaneousCode.SADADirectoryLocation(), "sisimmodified.par")))
     End Sub
 End Class
