@@ -668,7 +668,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        CorrelationModel = ""
+        Variography = ""
     End Sub
 
     ''' <summary>

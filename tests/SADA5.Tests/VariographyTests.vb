@@ -3,7 +3,7 @@ Option Explicit On
 ''' <summary>
 ''' Correlation modeling's autofit: the spherical, exponential and Gaussian models are fitted to
 ''' the experimental semivariogram and the best fit is kept as the first correlation structure;
-''' the indicator cutoff editor.
+''' the variography parameters of the result documentation; the indicator cutoff editor.
 ''' </summary>
 Public Class VariographyTests
     <Fact>
@@ -20,6 +20,21 @@ Public Class VariographyTests
         Assert.InRange(lCutoff.CorrelationFirst.MajorRange, 25.0, 40.0)
         Assert.Equal(lCutoff.CorrelationFirst.MajorRange, lCutoff.CorrelationFirst.MinorRange)
         Assert.InRange(lCutoff.Nugget, 1.5, 2.5)
+    End Sub
+
+    <Fact>
+    Public Sub AVariographyTableThatFailsLeavesTheCorrelationModelInTheDocumentation()
+        ' The major direction is set up for contaminant 2, which the documentation has no name for.
+        Dim lDocumentation As New SADA5.clsResultDocumentation("", "")
+        lDocumentation.ContaminantNames = New String() {"", "Zinc"}
+        lDocumentation.CorrelationModel = "Zinc Correlation Model"
+        Dim lCutoff As New SADA5.clsVariographyCutoff With {.PrimaryVariableID = 2, .SecondaryVariableID = 2}
+        With lCutoff.Major
+            .HorizontalAngle = 0 : .HorizontalAngleTolerance = 22.5 : .HorizontalBandwidth = 100
+            .LagNumber = 10 : .LagLength = 20 : .LagTolerance = 10
+        End With
+        lDocumentation.AddVariographyParameters(lCutoff, True)
+        Assert.Equal("Zinc Correlation Model", lDocumentation.CorrelationModel)
     End Sub
 
     <Fact>
