@@ -66,11 +66,13 @@ Public Class clsSpaceDefinition
 
         Dim lIndex As Integer
         Dim clsPolygonLevel As clsPolygonLevel
+        Dim clsClonedPolygonLevel As clsPolygonLevel
         Dim clsPolygon As clsPolygonStructure
         Dim clsClonedPolygon As clsPolygonStructure
         Dim colPolygons As colPolygons
 
         aclsSpaceDefinition = New clsSpaceDefinition
+        aclsSpaceDefinition.Name = msName
 
         For Each clsPolygonLevel In mcolPolygonLevels
             colPolygons = New colPolygons
@@ -78,6 +80,13 @@ Public Class clsSpaceDefinition
                 clsPolygon.Clone(clsClonedPolygon)
                 colPolygons.AddAnExistingPolygonStructureToTheCollection(clsClonedPolygon)
             Next
+            ' Each level keeps its name, the key of the level collection.
+            clsClonedPolygonLevel = New clsPolygonLevel
+            clsClonedPolygonLevel.Name = clsPolygonLevel.Name
+            clsClonedPolygonLevel.ZValue = clsPolygonLevel.ZValue
+            clsClonedPolygonLevel.NumberOfLocks = clsPolygonLevel.NumberOfLocks
+            clsClonedPolygonLevel.CollectionOfPolygonsAtThisLevel = colPolygons
+            aclsSpaceDefinition.PolygonLevels.AddExistingPolygonLevel(clsClonedPolygonLevel)
         Next clsPolygonLevel
 
     End Sub
