@@ -22,8 +22,8 @@ Public Class frmDataViewer2
 
     Public Sub ErrorMessageLabelControl(ByRef alRowID As Integer, ByRef alColumnId As Integer, ByRef aGrid As AxBeeGrid10.AxSGGrid, ByRef alblErrorLabel As System.Windows.Forms.Label)
 
-        ' Data cells start at row 1 and column 1. Anywhere else, the label keeps its last text.
-        If alRowID > 0 And alColumnId > 0 Then
+        ' Data cells start at row 1 and column 0. Anywhere else, the label keeps its last text.
+        If alRowID > 0 And alColumnId >= 0 Then
 
             alblErrorLabel.Text = aGrid.CellAt(alRowID, alColumnId).Tag
 
@@ -32,8 +32,8 @@ Public Class frmDataViewer2
     End Sub
 
     ''' <summary>
-    ''' The grid's Array is zero-based, while Columns and CellAt are one-based. Row n and field l go
-    ''' to Array(n, l - 1) and CellAt(n + 1, l).
+    ''' The grid's Array and CellAt's columns are zero-based, while Columns and CellAt's rows are
+    ''' one-based. Row n and field l go to Array(n, l - 1) and CellAt(n + 1, l - 1).
     ''' </summary>
     Public Sub ManuallyFillInTheGridWithTheRecordSet(ByRef aclsDataQueryTools As clsDataQueryTools, ByRef arsTable As DAO.Recordset, ByRef aGrid As AxBeeGrid10.AxSGGrid, ByRef alMaximumToShow As Integer, ByRef abShowErrors As Boolean, ByRef aclsDataManagementConstants As clsDataManagmentConstants)
 
@@ -147,14 +147,20 @@ Public Class frmDataViewer2
 
                     If abShowErrors = True Then
 
+                        ' A primary column's value is checked against its import requirement; an
+                        ' empty message means it passes.
+                        MsgColor = ""
+                        aclsDataQueryTools.ColumnIsAPrimaryDataColumn(l, bIsPrimary, lPrimaryID)
+                        If bIsPrimary = True Then aclsDataQueryTools.DataImportRequirementsCollection(CStr(lPrimaryID)).ValuePassesRequirements(msValue, MsgColor)
+
                         If MsgColor = "" Then
 
-                            aGrid.CellAt(n + 1, l).Tag = "Cell is ok."
+                            aGrid.CellAt(n + 1, l - 1).Tag = "Cell is ok."
                         Else
 
-                            aGrid.CellAt(n + 1, l).Tag = MsgColor
-                            aGrid.CellAt(n + 1, l).Style.BkgStyle = BeeGrid10.sgCellBkgStyle.ebkSolid
-                            aGrid.CellAt(n + 1, l).Style.BackColor = RGB(255, 0, 0)
+                            aGrid.CellAt(n + 1, l - 1).Tag = MsgColor
+                            aGrid.CellAt(n + 1, l - 1).Style.BkgStyle = BeeGrid10.sgCellBkgStyle.ebkSolid
+                            aGrid.CellAt(n + 1, l - 1).Style.BackColor = RGB(255, 0, 0)
 
                         End If
 

@@ -3,7 +3,8 @@ Option Explicit On
 ''' <summary>
 ''' Data into a workspace that holds data: Data > Import Sampled Data appends a second data set, and
 ''' Data > Data Set Management > Edit sampled data table marks a bad value in its own cell and writes
-''' the edited rows back. The dialogs are answered by a timer, as a user would.
+''' the edited rows back; the data viewer showing errors marks a bad value. The dialogs are
+''' answered by a timer, as a user would.
 ''' </summary>
 Public Class DataIntoWorkspaceTests
     Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5data-" & Guid.NewGuid().ToString("N"))
@@ -140,5 +141,19 @@ Public Class DataIntoWorkspaceTests
         Assert.Equal(3, liStage)
         Assert.True(lbMarked, "the bad value in the last column was not marked")
         Assert.Equal(New String() {"10", "20", "30"}, SelectedValues("Lead"))
+    End Sub
+
+    <Fact>
+    Public Sub TheDataViewerShowingErrorsMarksABadValueInItsOwnCell()
+        ' Name and Value (the measurement column) of two samples, the first value "xyz".
+        Directory.CreateDirectory(msFolder)
+        Dim lDatabase As DAO.Database = New DAO.DBEngine().Workspaces(0).CreateDatabase(Path.Combine(msFolder, "view.sda"), "")
+        lDatabase.Execute("Create Table Samples (Name Text, Value Text)")
+        lDatabase.Execute("Insert Into Samples Values ('Lead', 'xyz'), ('Lead', '20')")
+        Dim lTools As New SADA5.clsDataQueryTools With {.ColumnNames = New String() {"", "Name", "Value"}}
+        lTools.PrimaryDataColumn(0) = 1 : lTools.PrimaryDataColumn(5) = 2
+        Dim lViewer As New SADA5.frmDataViewer2
+        lViewer.ManuallyFillInTheGridWithTheRecordSet(lTools, lDatabase.OpenRecordset("Samples"), lViewer.Grid, 1000, True, New SADA5.clsSADAConstants().DataManagementConstants)
+        Assert.Equal({"Cell is ok.", "Value is not numeric.", "Cell is ok."}, {CStr(lViewer.Grid.CellAt(1, 0).Tag), CStr(lViewer.Grid.CellAt(1, 1).Tag), CStr(lViewer.Grid.CellAt(2, 1).Tag)})
     End Sub
 End Class
