@@ -533,11 +533,11 @@ Public Class frmStepChooseInterpolation
 		' never remain.
 		acmbStoredModelComboBox.Items.Clear()
 		
-		If lNumberOfResults > 0 Then
+		If lTempArrayIndex > 0 Then
 			
 			AlphabetizeAListOfNamesContaminantNamesSimpleForm(adbSADAFile, sTempResultNames, lTempStoredResultChemicalId, sResultNames, alStoredResultComboBoxIndexToChemicalID)
 			
-			For lArrayIndex = 1 To lNumberOfResults
+			For lArrayIndex = 1 To lTempArrayIndex
 				acmbStoredModelComboBox.Items.Add(sResultNames(lArrayIndex))
 			Next lArrayIndex
 			

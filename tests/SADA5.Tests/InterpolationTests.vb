@@ -3,7 +3,8 @@ Option Explicit On
 ''' <summary>
 ''' Ordinary kriging (Interpolate my data, Ordinary Kriging): the program's routine writes the data
 ''' and kriging parameter files, runs the native kriging and reads its estimates and variances back.
-''' Indicator kriging's post-processed results are read back from postik.out.
+''' Indicator kriging's post-processed results are read back from postik.out. The step offers only
+''' stored results of chemicals that may be included.
 ''' </summary>
 Public Class InterpolationTests
     <Fact>
@@ -99,5 +100,20 @@ Public Class InterpolationTests
         Assert.NotEqual(0, lShort.ErrorID)
         Assert.Equal(0, lFull.ErrorID)
         Assert.Equal(0.4, ldResults(4))
+    End Sub
+
+    <Fact>
+    Public Sub AStoredResultOfAChemicalLeftOutIsNotOffered()
+        ' The only stored result belongs to chemical 2, which may not be included.
+        Dim lResults As New SADA5.clsStoredModelResults
+        Dim lResult As New SADA5.clsSimpleSpatialModelResult
+        lResult.BasicParameters.ChemicalId = 2
+        lResult.BasicParameters.ModelResultsName = "Copper grid"
+        lResults.SimpleSpatialModelResults.Add(lResult)
+        Dim lBox As New ComboBox
+        Dim lMap() As Integer = Nothing
+        Dim lStep As New SADA5.frmStepChooseInterpolation
+        lStep.FillInTheStoredResultsComboBox(Nothing, lResults, lBox, lMap, New SADA5.clsSADAConstants, New Boolean() {False, True, False})
+        Assert.Equal(0, lBox.Items.Count)
     End Sub
 End Class
