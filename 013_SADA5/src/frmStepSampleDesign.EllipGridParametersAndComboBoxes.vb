@@ -445,13 +445,15 @@ Partial Public Class frmStepSampleDesign
             aclsElipGrid.UserSpecifiedAngle = adMissingVal
         End If
         aclsElipGrid.EllipseIsRandomlyLocated = rbtnRandom.Checked
+        ' Set after the angle, whose box a randomly placed hot spot leaves blank, and before the
+        ' shape and size, so a blank one of those leaves the hot spot undefined.
+        aclsElipGrid.HotSpotDef = True
         If txtbxHotSpotShape.Text <> "" Then
             aclsElipGrid.Shape = CDbl(txtbxHotSpotShape.Text)
         Else
             aclsElipGrid.HotSpotDef = False
             aclsElipGrid.Shape = adMissingVal
         End If
-        aclsElipGrid.HotSpotDef = True
         If rbtnShapeArea.Checked Then
             If txtbxHotSpotArea.Text <> "" Then
                 aclsElipGrid.HotSpotArea = CDbl(txtbxHotSpotArea.Text)

@@ -174,6 +174,20 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub ABlankHotSpotShapeLeavesTheHotSpotUndefined()
+        ' A randomly placed hot spot of area 100 whose shape box is left blank.
+        Dim lGrid As New SADA5.clsElipGrid
+        With SADA5.frmStepSampleDesign.DefInstance
+            .rbtnRandom.Checked = True
+            .rbtnShapeArea.Checked = True
+            .txtbxHotSpotArea.Text = "100"
+            .txtbxHotSpotShape.Text = ""
+            .HalfwayLoadTwoDEllipgridParameters(lGrid, -999)
+        End With
+        Assert.False(lGrid.HotSpotDef)
+    End Sub
+
+    <Fact>
     Public Sub EachNonDetectDesignInTheListRunsTheDesignItNames()
         ' Non-detect data are offered Judgmental and the simple Area of Concern Boundary.
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
