@@ -9,6 +9,10 @@ Option Explicit On
 ''' </summary>
 Public Class clsPaintBucketFills
 	
+	' Cells the directional routines have still to fill: direction (1 east, 2 south, 3 west, 4
+	' north), column and row.
+	Private mPendingFills As New Stack(Of Integer())
+	
 	''' <summary>
 	''' Flood fill starting at the cell under the point (adX, adY). The value found there on the
 	''' current layer becomes the value the fill replaces.
@@ -218,6 +222,7 @@ Public Class clsPaintBucketFills
 		Dim lCurrentAddress As Integer
 		Dim lCurrentLayer As Integer
 		Dim larCurrentBlock As System.Drawing.RectangleF
+		Dim laPendingFill() As Integer
 		
 		On Error Resume Next
 		
@@ -225,7 +230,7 @@ Public Class clsPaintBucketFills
 		Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		
 		' Stopping when the old value equals the new one is required. Neighbours are matched
-		' against the old value, so painted cells would still match and the recursion would never
+		' against the old value, so painted cells would still match and the fill would never
 		' end. Only the upper bounds are checked for the start cell.
 		If alColumnIndex > alMaximumColumns Or alRowIndex > alMaximumRows Or alOldColorIndex = alNewColorIndex Then
 			Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -248,11 +253,21 @@ Public Class clsPaintBucketFills
 		'draw the current block
 		larCurrentBlock = aclsGridDefinition.BlockDefinitionOfSingleBlockGivenRowAndColumnID(alRowIndex, alColumnIndex)
 		aclsSpatialMapper.DrawARectangleOnACurrentBitmapWithItsAssociatedGraphicsCanvas(aTwoDViewerBitmap, aTwoDViewerGraphics, larCurrentBlock, apbxPictureBox, aNewColor)
-		'repeat calling the fillfast for each of the four directions
-		FillEast(aclsGridDefinition, alColumnIndex + 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillSouth(aclsGridDefinition, alColumnIndex, alRowIndex - 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillWest(aclsGridDefinition, alColumnIndex - 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillNorth(aclsGridDefinition, alColumnIndex, alRowIndex + 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+		'repeat the fill for each of the four directions: the cells to fill wait on a list, the last
+		'added taken first, so a large region does not deepen the call stack
+		mPendingFills.Push(New Integer() {4, alColumnIndex, alRowIndex + 1})
+		mPendingFills.Push(New Integer() {3, alColumnIndex - 1, alRowIndex})
+		mPendingFills.Push(New Integer() {2, alColumnIndex, alRowIndex - 1})
+		mPendingFills.Push(New Integer() {1, alColumnIndex + 1, alRowIndex})
+		Do While mPendingFills.Count > 0
+			laPendingFill = mPendingFills.Pop()
+			Select Case laPendingFill(0)
+				Case 1 : FillEast(aclsGridDefinition, laPendingFill(1), laPendingFill(2), alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+				Case 2 : FillSouth(aclsGridDefinition, laPendingFill(1), laPendingFill(2), alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+				Case 3 : FillWest(aclsGridDefinition, laPendingFill(1), laPendingFill(2), alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+				Case 4 : FillNorth(aclsGridDefinition, laPendingFill(1), laPendingFill(2), alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+			End Select
+		Loop
 		
 		Cursor.Current = System.Windows.Forms.Cursors.Default
 		
@@ -289,9 +304,9 @@ Public Class clsPaintBucketFills
 			alColorIndexes(lCurrentAddress) = alNewColorIndex
 		End If
 		aclsSpatialMapper.DrawARectangleOnACurrentBitmapWithItsAssociatedGraphicsCanvas(aTwoDViewerBitmap, aTwoDViewerGraphics, larCurrentBlock, apbxPictureBox, aNewColor)
-		FillEast(aclsGridDefinition, alColumnIndex + 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillSouth(aclsGridDefinition, alColumnIndex, alRowIndex - 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillNorth(aclsGridDefinition, alColumnIndex, alRowIndex + 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+		mPendingFills.Push(New Integer() {4, alColumnIndex, alRowIndex + 1})
+		mPendingFills.Push(New Integer() {2, alColumnIndex, alRowIndex - 1})
+		mPendingFills.Push(New Integer() {1, alColumnIndex + 1, alRowIndex})
 	End Sub
 	
 	''' <summary>
@@ -322,9 +337,9 @@ Public Class clsPaintBucketFills
 			alColorIndexes(lCurrentAddress) = alNewColorIndex
 		End If
 		aclsSpatialMapper.DrawARectangleOnACurrentBitmapWithItsAssociatedGraphicsCanvas(aTwoDViewerBitmap, aTwoDViewerGraphics, larCurrentBlock, apbxPictureBox, aNewColor)
-		FillSouth(aclsGridDefinition, alColumnIndex, alRowIndex - 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillWest(aclsGridDefinition, alColumnIndex - 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillNorth(aclsGridDefinition, alColumnIndex, alRowIndex + 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+		mPendingFills.Push(New Integer() {4, alColumnIndex, alRowIndex + 1})
+		mPendingFills.Push(New Integer() {3, alColumnIndex - 1, alRowIndex})
+		mPendingFills.Push(New Integer() {2, alColumnIndex, alRowIndex - 1})
 		
 	End Sub
 	
@@ -355,9 +370,9 @@ Public Class clsPaintBucketFills
 			alColorIndexes(lCurrentAddress) = alNewColorIndex
 		End If
 		aclsSpatialMapper.DrawARectangleOnACurrentBitmapWithItsAssociatedGraphicsCanvas(aTwoDViewerBitmap, aTwoDViewerGraphics, larCurrentBlock, apbxPictureBox, aNewColor)
-		FillEast(aclsGridDefinition, alColumnIndex + 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillWest(aclsGridDefinition, alColumnIndex - 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillNorth(aclsGridDefinition, alColumnIndex, alRowIndex + 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+		mPendingFills.Push(New Integer() {4, alColumnIndex, alRowIndex + 1})
+		mPendingFills.Push(New Integer() {3, alColumnIndex - 1, alRowIndex})
+		mPendingFills.Push(New Integer() {1, alColumnIndex + 1, alRowIndex})
 	End Sub
 	
 	''' <summary>
@@ -388,9 +403,9 @@ Public Class clsPaintBucketFills
 			alColorIndexes(lCurrentAddress) = alNewColorIndex
 		End If
 		aclsSpatialMapper.DrawARectangleOnACurrentBitmapWithItsAssociatedGraphicsCanvas(aTwoDViewerBitmap, aTwoDViewerGraphics, larCurrentBlock, apbxPictureBox, aNewColor)
-		FillEast(aclsGridDefinition, alColumnIndex + 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillSouth(aclsGridDefinition, alColumnIndex, alRowIndex - 1, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
-		FillWest(aclsGridDefinition, alColumnIndex - 1, alRowIndex, alMaximumColumns, alMaximumRows, alNewColorIndex, alOldColorIndex, alColorIndexes, acolCurrentLayers, aclsSpatialMapper, aTwoDViewerBitmap, aTwoDViewerGraphics, apbxPictureBox, aNewColor, abPaintThroughLayers)
+		mPendingFills.Push(New Integer() {3, alColumnIndex - 1, alRowIndex})
+		mPendingFills.Push(New Integer() {2, alColumnIndex, alRowIndex - 1})
+		mPendingFills.Push(New Integer() {1, alColumnIndex + 1, alRowIndex})
 	End Sub
 	
 	
