@@ -306,11 +306,11 @@ Partial Module modDatabaseOperations
 
       tdfNewResultsTable = aWorkingBase.CreateTableDef("Results Table")
       ' for each of the contaminants add a column onto the table for holding data
-      If alNumberOfContaminants > 255 Then
+      If alNumberOfContaminants > 254 Then
          ' The check comes before any field is appended or the table is added, so an early exit
          ' stores nothing and abOk stays False. The wait cursor set above is not restored on this
          ' path.
-         MsgBox("Too many contaminants.  A limit of 255 contaminants may be spatially estimated at once.")
+         MsgBox("Too many contaminants.  A limit of 254 contaminants may be spatially estimated at once.")
          Exit Sub
       End If
       For iTableIndex = 1 To alNumberOfContaminants
