@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' Calculate cost vs cleanup (General analysis, sampled data, block scale): the cost map routine
-''' estimates the contaminant on the grid and prices the blocks above each cleanup goal.
+''' estimates the contaminant on the grid and prices the blocks above each cleanup goal. At site
+''' scale the blocks are cleaned highest first while the site average falls.
 ''' </summary>
 Public Class CostCurveTests
     <Fact>
@@ -46,5 +47,22 @@ Public Class CostCurveTests
             Assert.Equal(2000.0, .TotalCost(3), 6)
             Assert.Equal(0.0, .TotalCost(5), 6)
         End With
+    End Sub
+
+    <Fact>
+    Public Sub TheSiteScaleCleanupStopsOnceTheSiteAverageRisesAgain()
+        ' Four 10-unit blocks of 10, 8, 3 and 1, each cleaned to 4, goal 3.1: the site average falls
+        ' from 5.5 to 4 and 3 as the 10, 8 and 3 are judged; cleaning the 3 as well would raise it to
+        ' 3.25, so the 1 is left, though 3.25 is still below the first 5.5.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 4 : .NumberOfY = 1 : .XSize = 10 : .YSize = 10
+        End With
+        lParameters.Layers.AddExistingLayer(New SADA5.clsLayer With {.ZOrder = 1, .ZMaximum = 1, .Interpolate = True})
+        Dim ldMap(4) As Double
+        Dim lbOk As Boolean
+        SADA5.modGeneralModeling.DetermineSiteScaleCleanupZonesForSubsetOfLayers(lParameters.Layers, New Boolean() {False, True, True, True, True}, New Double() {0, 10, 8, 3, 1}, ldMap, 3.1, lParameters, New Double() {0, 4, 4, 4, 4}, lbOk, New Integer() {0, 1}, False, 0, 0, False, False)
+        Assert.True(lbOk)
+        Assert.Equal(New Double() {0, 1, 1, 3, 3}, ldMap)
     End Sub
 End Class
