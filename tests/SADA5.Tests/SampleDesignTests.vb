@@ -126,6 +126,20 @@ Public Class SampleDesignTests
     End Sub
 
     <Fact>
+    Public Sub ALayerWithThicknessReportsItsTotalsAsVolumes()
+        ' One layer 2 thick over a 10 by 5 site.
+        Dim lLayers As New SADA5.colLayer
+        lLayers.Create(New Double() {0, 0}, New Double() {0, 2}, New SADA5.clsPolygonLevel(1) {}, New Boolean() {False, False}, 1)
+        lLayers.SiteBoundary.EastingMaximum = 10 : lLayers.SiteBoundary.NorthingMaximum = 5
+        Dim ldIncluded(), ldExcluded(), ldTotal() As Double
+        Dim ldTotalExcluded, ldSite, ldTotalIncluded As Double
+        Dim lbBoth, lbArea, lbVolume As Boolean
+        SADA5.modGeneralModeling.GenerateAreaAndVolumeEstimatesForAllPolygonsAndLayers(lLayers, ldIncluded, ldExcluded, ldTotal, ldTotalExcluded, ldSite, ldTotalIncluded, lbBoth, lbArea, lbVolume, 0.001)
+        Assert.True(lbVolume)
+        Assert.Equal(100.0, ldSite)
+    End Sub
+
+    <Fact>
     Public Sub TwoNewSamplesNearOneNodeLowerTheQualifyingCountOnce()
         ' Nodes centred at x = 5, 15 and 25; new samples at x = 4 and 6 are within 3 of the first.
         Dim lParameters As New SADA5.clsGeospatialParameters
