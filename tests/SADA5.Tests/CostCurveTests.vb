@@ -3,7 +3,8 @@ Option Explicit On
 ''' <summary>
 ''' Calculate cost vs cleanup (General analysis, sampled data, block scale): the cost map routine
 ''' estimates the contaminant on the grid and prices the blocks above each cleanup goal. At site
-''' scale the blocks are cleaned highest first while the site average falls.
+''' scale the blocks are cleaned highest first while the site average falls; on a stored model the
+''' goals span the model's own blocks.
 ''' </summary>
 Public Class CostCurveTests
     <Fact>
@@ -64,5 +65,28 @@ Public Class CostCurveTests
         SADA5.modGeneralModeling.DetermineSiteScaleCleanupZonesForSubsetOfLayers(lParameters.Layers, New Boolean() {False, True, True, True, True}, New Double() {0, 10, 8, 3, 1}, ldMap, 3.1, lParameters, New Double() {0, 4, 4, 4, 4}, lbOk, New Integer() {0, 1}, False, 0, 0, False, False)
         Assert.True(lbOk)
         Assert.Equal(New Double() {0, 1, 1, 3, 3}, ldMap)
+    End Sub
+
+    <Fact>
+    Public Sub TheCostIntervalsOfAStoredModelSpanTheModelsOwnLayers()
+        ' A stored model of two layers of 2 x 1 blocks holding 5, 6, 1 and 9; the site has one layer.
+        Dim lSet As New SADA5.clsInformationSet With {.DataSubtype = SADA5.clsDataSubTypes.StoredModel}
+        With lSet.SimpleSpatialModelResult
+            .ModelResults = New Double() {0, 5, 6, 1, 9}
+            With .BasicParameters.GridDefinition
+                .NumberOfX = 2 : .NumberOfY = 1 : .Xbegin = 0 : .Ybegin = 0 : .XSize = 10 : .YSize = 10
+            End With
+            .BasicParameters.Layers.Create(New Double() {0, 0, 1}, New Double() {0, 1, 2}, New SADA5.clsPolygonLevel(2) {}, New Boolean() {False, True, True}, 1)
+            .BasicParameters.Layers.SiteBoundary.EastingMaximum = 20 : .BasicParameters.Layers.SiteBoundary.NorthingMaximum = 10
+        End With
+        Dim lSite As New SADA5.colLayer
+        lSite.Create(New Double() {0, 0}, New Double() {0, 2}, New SADA5.clsPolygonLevel(1) {}, New Boolean() {False, True}, 1)
+        Dim lDesign As New SADA5.clsRemedialDesign
+        lDesign.CostingInformation.CostLineResolution = 5
+        Dim lErrorReport As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.DevelopSoftCostMap(New SADA5.clsDataQueryTools, lDesign, lSite, Nothing, lErrorReport, lSet, New SADA5.clsResultDocumentation("", ""))
+        Assert.Equal(0, lErrorReport.ErrorID)
+        ' From the model's lowest block, 1, to its highest, 9, in four steps.
+        Assert.Equal(New Double() {0, 1, 3, 5, 7, 9}, lDesign.CostingInformation.CostIntervals)
     End Sub
 End Class
