@@ -282,8 +282,7 @@ Partial Module modGraphicFunctionsLibrary
         On Error Resume Next
 
         ' Errors are skipped from here on. A token that reads from an absent object, such as
-        ' Scenario or Decision Basis with Nothing passed, leaves the result unchanged instead of
-        ' raising.
+        ' Decision Basis with Nothing passed, leaves the result unchanged instead of raising.
         If TitleId = 7 Then
             If StringsAreTheSame(TheExpressionString, "SADA Direction") Then lsTempString = "Depth"
             If StringsAreTheSame(TheExpressionString, "Database Direction") Then lsTempString = asPrimaryVerticalColumnName
@@ -444,14 +443,16 @@ Partial Module modGraphicFunctionsLibrary
             lsTempString = CStr(adSelectedCriteriaValue)
         End If
 
-        ' This branch has no Nothing check. It relies on the error skipping above when no risk
-        ' parameters are passed.
         If StringsAreTheSame(TheExpressionString, "Scenario") Then
-            If aclsRiskParameters.ScenarioId = 1 Then lsTempString = "Res"
-            If aclsRiskParameters.ScenarioId = 2 Then lsTempString = "Ind"
-            If aclsRiskParameters.ScenarioId = 3 Then lsTempString = "Ag"
-            If aclsRiskParameters.ScenarioId = 4 Then lsTempString = "Rec"
-            If aclsRiskParameters.ScenarioId = 5 Then lsTempString = "Exc"
+            If IsNothing(aclsRiskParameters) Then
+                lsTempString = ""
+            Else
+                If aclsRiskParameters.ScenarioId = 1 Then lsTempString = "Res"
+                If aclsRiskParameters.ScenarioId = 2 Then lsTempString = "Ind"
+                If aclsRiskParameters.ScenarioId = 3 Then lsTempString = "Ag"
+                If aclsRiskParameters.ScenarioId = 4 Then lsTempString = "Rec"
+                If aclsRiskParameters.ScenarioId = 5 Then lsTempString = "Exc"
+            End If
         End If
         If StringsAreTheSame(TheExpressionString, "Pathway") Then
             If IsNothing(aclsRiskParameters) Then

@@ -215,4 +215,11 @@ Public Class GraphTests
         Next
         Assert.False(lbSame)
     End Sub
+
+    <Fact>
+    Public Sub AScenarioInATitleWithNoRiskParametersIsLeftEmpty()
+        ' A main title "Risk |Scenario|" on a graph drawn without a human health scenario reads
+        ' "Risk ", as the other risk tokens do.
+        Assert.Equal("Risk ", SADA5.modGraphicFunctionsLibrary.ResultingTitle("Risk |Scenario|", 6, SADA5.clsPictureTypes.HistogramPlot, False))
+    End Sub
 End Class
