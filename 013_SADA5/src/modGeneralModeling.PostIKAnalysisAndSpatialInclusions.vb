@@ -186,7 +186,8 @@ ErrorHandler:
                             If lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel Is Nothing Then
                                 lsLayerPolygonNames(llLayerLoop) = ""
                             Else
-                                lcolPolyLevels.AddExistingPolygonLevel(lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel)
+                                ' Layers may share one level; it is kept once.
+                                If lcolPolyLevels.Item(lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel.Name) Is Nothing Then lcolPolyLevels.AddExistingPolygonLevel(lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel)
                                 lsLayerPolygonNames(llLayerLoop) = lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel.Name
                             End If
                             'Beware using Item(i) property, which is based on internalID, and NOT layerID
@@ -209,9 +210,9 @@ ErrorHandler:
                         'Reset layercollections:
 
                         For llLayerLoop = 1 To lcolLayerCollection.NumberOfLayers
-                            ' Levels are restored by Name, so this assumes the original polygon
-                            ' levels of different layers have different names. An empty name means
-                            ' the layer had none.
+                            ' Levels are restored by Name, so this assumes that original polygon
+                            ' levels with one name are one level. An empty name means the layer had
+                            ' none.
                             If lsLayerPolygonNames(llLayerLoop) = "" Then
                                 lcolLayerCollection.Item(CStr(llLayerLoop)).PolygonLevel = Nothing
                             Else

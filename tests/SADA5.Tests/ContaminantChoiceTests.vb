@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' The data sets a workspace offers: opening it fills the step forms for the opening contaminant,
-''' and that must leave the workspace's inclusion flags (which a save writes back) as they were.
+''' and that must leave the workspace's inclusion flags (which a save writes back) as they were. A
+''' gridded set configured under another layer design keeps its own layers' polygon levels.
 ''' </summary>
 Public Class ContaminantChoiceTests
     <Fact>
@@ -16,6 +17,26 @@ Public Class ContaminantChoiceTests
             Assert.Equal(2, .NumberOfContaminants)
             Assert.True(.ContaminantMayBeIncluded(1) And .ContaminantMayBeIncluded(2), "opening the workspace marked its data sets as excluded")
         End With
+    End Sub
+
+    <Fact>
+    Public Sub AGriddedSetWhoseLayersShareALevelIsConfiguredUnderAnotherDesign()
+        ' The set's two layers share the level "Pond" (one choice applied to all layers); the current design has one layer.
+        Dim lPond As New SADA5.clsPolygonLevel
+        lPond.Name = "Pond"
+        Dim lSet As New SADA5.clsInformationSet
+        lSet.DataType = SADA5.clsDataTypes.GriddedData : lSet.DataSubtype = SADA5.clsDataSubTypes.SimpleSpatialModel
+        With lSet.SimpleSpatialModelResult.BasicParameters
+            .Layers.Create(New Double() {0, 0, 10}, New Double() {0, 10, 20}, New SADA5.clsPolygonLevel() {Nothing, lPond, lPond}, New Boolean() {False, True, True}, 1)
+            .GridDefinition.NumberOfX = 2 : .GridDefinition.NumberOfY = 2 : .GridDefinition.XSize = 5 : .GridDefinition.YSize = 5
+        End With
+        Dim lDesign As New SADA5.colLayer
+        lDesign.Create(New Double() {0, 0}, New Double() {0, 20}, New SADA5.clsPolygonLevel(1) {}, New Boolean() {False, True}, 1)
+        Dim lErrorReport As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.ConfigureSpatialInclusionsForAnyInformationSet(lSet, lDesign, lErrorReport, New SADA5.clsSADAConstants)
+        Assert.Equal(0, lErrorReport.ErrorID)
+        Assert.Same(lPond, lSet.SimpleSpatialModelResult.BasicParameters.Layers.Item("1").PolygonLevel)
+        Assert.Same(lPond, lSet.SimpleSpatialModelResult.BasicParameters.Layers.Item("2").PolygonLevel)
     End Sub
 
     <Fact>
