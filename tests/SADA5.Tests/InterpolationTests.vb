@@ -3,8 +3,8 @@ Option Explicit On
 ''' <summary>
 ''' Ordinary kriging (Interpolate my data, Ordinary Kriging): the program's routine writes the data
 ''' and kriging parameter files, runs the native kriging and reads its estimates and variances back.
-''' Indicator kriging's post-processed results are read back from postik.out. The step offers only
-''' stored results of chemicals that may be included.
+''' Indicator kriging's post-processed results are read back from postik.out, and its parameter file
+''' is written to ik3d.par. The step offers only stored results of chemicals that may be included.
 ''' </summary>
 Public Class InterpolationTests
     <Fact>
@@ -115,5 +115,27 @@ Public Class InterpolationTests
         Dim lStep As New SADA5.frmStepChooseInterpolation
         lStep.FillInTheStoredResultsComboBox(Nothing, lResults, lBox, lMap, New SADA5.clsSADAConstants, New Boolean() {False, True, False})
         Assert.Equal(0, lBox.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedIndicatorKrigingParameterFileLeavesTheNextOneWritable()
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        Dim lLayer As New SADA5.clsLayer
+        lLayer.ZOrder = 1
+        lParameters.Layers.AddExistingLayer(lLayer)
+        lParameters.Layers.LayerBeingInterpolatedID = 1
+        Dim lSet As New SADA5.clsVariographySet
+        For Each ldCutoff As Double In New Double() {4.5, 7.5}
+            Dim lCutoff As New SADA5.clsVariographyCutoff
+            lCutoff.Cutoff = ldCutoff
+            lSet.AddIndicatorCutoff(lCutoff)
+        Next
+        ' The cumulative probabilities are one-based, one for each cutoff; the first set lacks the second.
+        Dim lShort As New SADA5.clsErrorReport, lFull As New SADA5.clsErrorReport
+        SADA5.modGeneralModeling.WriteIndicatorKrigingParametersToFile(False, lParameters, lSet, New Double() {0, 0.4}, 10, 10, 0, 0, "'ik3d.out'", lShort)
+        SADA5.modGeneralModeling.WriteIndicatorKrigingParametersToFile(False, lParameters, lSet, New Double() {0, 0.4, 0.8}, 10, 10, 0, 0, "'ik3d.out'", lFull)
+        Assert.NotEqual(0, lShort.ErrorID)
+        Assert.Equal(0, lFull.ErrorID)
+        Assert.Contains("7.5 0.8 ", File.ReadAllText(Path.Combine(SADA5.modMiscellaneousCode.SADADirectoryLocation(), "ik3d.par")))
     End Sub
 End Class
