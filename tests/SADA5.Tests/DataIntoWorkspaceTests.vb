@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' Data into a workspace that holds data: Data > Import Sampled Data appends a second data set, and
-''' Data > Data Set Management > Edit sampled data table marks a bad value in its own cell and writes
-''' the edited rows back; the data viewer showing errors marks a bad value. The dialogs are
-''' answered by a timer, as a user would.
+''' reads the next file chosen after an empty one; Data > Data Set Management > Edit sampled data
+''' table marks a bad value in its own cell and writes the edited rows back; the data viewer showing
+''' errors marks a bad value. The dialogs are answered by a timer, as a user would.
 ''' </summary>
 Public Class DataIntoWorkspaceTests
     Private ReadOnly msFolder As String = Path.Combine(Path.GetTempPath(), "sada5data-" & Guid.NewGuid().ToString("N"))
@@ -155,5 +155,22 @@ Public Class DataIntoWorkspaceTests
         Dim lViewer As New SADA5.frmDataViewer2
         lViewer.ManuallyFillInTheGridWithTheRecordSet(lTools, lDatabase.OpenRecordset("Samples"), lViewer.Grid, 1000, True, New SADA5.clsSADAConstants().DataManagementConstants)
         Assert.Equal({"Cell is ok.", "Value is not numeric.", "Cell is ok."}, {CStr(lViewer.Grid.CellAt(1, 0).Tag), CStr(lViewer.Grid.CellAt(1, 1).Tag), CStr(lViewer.Grid.CellAt(2, 1).Tag)})
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyImportFileLeavesTheNextFileReadable()
+        ' An empty file has no header line; the next file chosen, with the eight columns, is read.
+        Directory.CreateDirectory(msFolder)
+        Dim lsEmpty As String = Path.Combine(msFolder, "empty.csv")
+        Dim lsLead As String = Path.Combine(msFolder, "lead.csv")
+        File.WriteAllText(lsEmpty, "")
+        File.WriteAllLines(lsLead, New String() {Header, "Lead,100,500,0,10,1,SO,1/15/2020"})
+        Dim lFileType As Integer, lsTable As String = "", lbOk As Boolean, lNumberOfColumns As Integer
+        Dim lsNames(0) As String
+        Dim lsMessage As String = CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsEmpty, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
+        Assert.False(lbOk)
+        lsMessage = CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsLead, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
+        Assert.True(lbOk, lsMessage)
+        Assert.Equal(8, lNumberOfColumns)
     End Sub
 End Class
