@@ -68,6 +68,30 @@ Public Class CostCurveTests
     End Sub
 
     <Fact>
+    Public Sub TheSiteScaleCostGoalsRunToTheAverageOfTheLastCleanupStep()
+        ' Three 10 x 10 x 1 blocks estimated 9, 1 and 5, cleaned to 1, 0 and 2. Cleaned highest first
+        ' (9, 5, 1) the site average is 15 / 3 = 5, then (1 + 5 + 1) / 3 = 7/3 with the 9 cleaned,
+        ' then (1 + 2 + 1) / 3 = 4/3 with the 5 cleaned too; none is below the cleaned value of the
+        ' block ranked at that step (1, 2, 0), so the goals run from 4/3 to 5. Held against the third
+        ' block on the grid (cleaned to 2) instead, the last average would be raised to 2.
+        Dim lParameters As New SADA5.clsGeospatialParameters
+        With lParameters.GridDefinition
+            .NumberOfX = 3 : .NumberOfY = 1 : .XSize = 10 : .YSize = 10
+        End With
+        lParameters.Layers.AddExistingLayer(New SADA5.clsLayer With {.ZOrder = 1, .ZMaximum = 1, .Interpolate = True})
+        Dim lDesign As New SADA5.clsRemedialDesign
+        With lDesign
+            .CostingInformation.CostLineResolution = 2
+            ReDim .LowerRemedialValue(1) : ReDim .UpperRemedialValue(1) : ReDim .CostingInformation.CostPerContaminatedUnit(1) : ReDim .CostingInformation.CostPerOverBurdenUnit(1)
+        End With
+        Dim lbOk As Boolean
+        SADA5.modCostFunctions.ReturnSiteScaleCurve(lDesign, 1, lParameters.GridDefinition, lParameters.Layers, New Double() {0, 9, 1, 5}, Nothing, Nothing, New Boolean() {False, True, True, True}, New Double() {0, 1, 0, 2}, lbOk, New SADA5.frmAdvancedProgress, lParameters, New SADA5.clsSADAConstants)
+        Assert.True(lbOk)
+        Assert.Equal(4 / 3, lDesign.CostingInformation.CostIntervals(1), 9)
+        Assert.Equal(5.0, lDesign.CostingInformation.CostIntervals(2), 9)
+    End Sub
+
+    <Fact>
     Public Sub TheCostIntervalsOfAStoredModelSpanTheModelsOwnLayers()
         ' A stored model of two layers of 2 x 1 blocks holding 5, 6, 1 and 9; the site has one layer.
         Dim lSet As New SADA5.clsInformationSet With {.DataSubtype = SADA5.clsDataSubTypes.StoredModel}
