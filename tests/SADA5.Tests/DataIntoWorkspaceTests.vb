@@ -167,9 +167,9 @@ Public Class DataIntoWorkspaceTests
         File.WriteAllLines(lsLead, New String() {Header, "Lead,100,500,0,10,1,SO,1/15/2020"})
         Dim lFileType As Integer, lsTable As String = "", lbOk As Boolean, lNumberOfColumns As Integer
         Dim lsNames(0) As String
-        Dim lsMessage As String = CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsEmpty, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
+        CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsEmpty, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
         Assert.False(lbOk)
-        lsMessage = CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsLead, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
+        Dim lsMessage As String = CloseMessageBoxes(Sub() SADA5.modImportData.AnalyzeDataFileUserHasSelected(lsLead, lFileType, lsTable, lbOk, New SADA5.clsSADAConstants, lNumberOfColumns, lsNames, True, ""))
         Assert.True(lbOk, lsMessage)
         Assert.Equal(8, lNumberOfColumns)
     End Sub

@@ -5,31 +5,38 @@ Option Explicit On
 ''' of the area whose nearest-neighbour map exceeds the decision goal.
 ''' </summary>
 Public Class SampleDesignTests
-    <Fact>
-    Public Sub AreaOfConcernBoundarySamplesLieOnThePlantedBoundary()
-        ' Lead = 10 + easting on 6 x 5 locations: above the goal 60 east of x = 50.
+    ''' <summary>
+    ''' The Area of Concern Boundary design as the program runs it: Lead = 10 + easting on 6 x 5
+    ''' locations, a row at each depth given ("" for none, else the depth and its comma), mapped on
+    ''' 16 x 16 blocks of 5 from (10, 10) with the scheme and layers aSetUp chooses. The decision goal
+    ''' is asked for; 60 is typed and OK pressed once the dialog is up. The error report comes back.
+    ''' </summary>
+    Private Function DesignAreaOfConcernBoundary(ByVal asHeader As String, ByVal asDepths() As String, ByVal alSamples As Integer, ByVal abCore As Boolean, ByVal aSetUp As Action(Of SADA5.clsGeospatialParameters)) As SADA5.clsErrorReport
         Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
-        Dim lRows As New List(Of String) From {"Name,Easting,Northing,Value,Media"}
+        Dim lRows As New List(Of String) From {asHeader}
         For Each liX As Integer In New Integer() {10, 26, 42, 58, 74, 90}
             For Each liY As Integer In New Integer() {10, 30, 50, 70, 90}
-                lRows.Add("Lead," & liX & "," & liY & "," & (10 + liX) & ",SO")
+                For Each lsDepth As String In asDepths
+                    lRows.Add("Lead," & liX & "," & liY & "," & lsDepth & (10 + liX) & ",SO")
+                Next
             Next
         Next
         Dim lsFile As String = ImportedWorkspace(lsFolder, "soil.sda", lRows)
         Dim lMain As New SADA5.frmTheMainForm
         SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
 
-        With SADA5.modGlobalVariables.gcolGeospatialParameters.Item(CStr(SADA5.modGlobalVariables.ChemicalID))
-            .ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NearestNeighbor
-            .GridDefinition.Xbegin = 10 : .GridDefinition.Ybegin = 10 : .GridDefinition.XSize = 5 : .GridDefinition.YSize = 5
-            .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
+        Dim lParameters As SADA5.clsGeospatialParameters = SADA5.modGlobalVariables.gcolGeospatialParameters.Item(CStr(SADA5.modGlobalVariables.ChemicalID))
+        aSetUp(lParameters)
+        With lParameters.GridDefinition
+            .Xbegin = 10 : .Ybegin = 10 : .XSize = 5 : .YSize = 5
+            .NumberOfX = 16 : .NumberOfY = 16
         End With
         With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
             .NewSampleDesignID = SADA5.clsSampleDesigns.AOCBoundaryDesign
-            .NumberOfNewSamples = 5
+            .NumberOfNewSamples = alSamples
             .TieBreaker = SADA5.clsSampleDesigns.BreakTieWithAdaptiveFill
+            .CoreSample = abCore
         End With
-        ' The decision goal is asked for; 60 is typed and OK pressed once the dialog is up.
         Dim lTimer As New Timer With {.Interval = 200}
         AddHandler lTimer.Tick, Sub()
                                     For Each lForm As Form In Application.OpenForms
@@ -47,7 +54,16 @@ Public Class SampleDesignTests
             SADA5.modGeneralModeling.DevelopNewSampleMap(SADA5.modGlobalVariables.gclsStoredModelResults, SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gbSADAFileHasHardData, SADA5.modGlobalVariables.gclsNewSampleDesignParameters, SADA5.modGlobalVariables.gcolGeospatialParameters, SADA5.modGlobalVariables.gclsRiskParameters, SADA5.modGlobalVariables.gcolVariographySets, SADA5.modGlobalVariables.gclsRemedialDesign, SADA5.modGlobalVariables.ChemicalID, SADA5.modGlobalVariables.gclsSiteBoundaries, False, False, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, SADA5.modGlobalVariables.glAnalysisIndexes, SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers, SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, SADA5.modGlobalVariables.gclsDataQueryTools.LogTransformed,
                 .NumberOfSuccessfulNewSamples, .NewSampleEasting, .NewSampleNorthing, .NewSampleDepth, .CoreID, SADA5.modGlobalVariables.gclsAnalysisTypes, SADA5.modGlobalVariables.gclsEcologicalRiskParameters,
                 lMain.StatusBar1, .CurrentMARSSIMSampleDesign, lErrorReport, SADA5.modGlobalVariables.gcolHTMLReports.CurrentHtmlReport(), New SADA5.frmAdvancedProgress, New SADA5.clsSADAConstants, False, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, SADA5.modGlobalVariables.gcolResultDocuments.Item("13"), SADA5.modGlobalVariables.gclsColorPreferencesForVariousItems)
-            lTimer.Stop()
+        End With
+        lTimer.Stop()
+        Return lErrorReport
+    End Function
+
+    <Fact>
+    Public Sub AreaOfConcernBoundarySamplesLieOnThePlantedBoundary()
+        ' Lead = 10 + easting on 6 x 5 locations: above the goal 60 east of x = 50.
+        Dim lErrorReport As SADA5.clsErrorReport = DesignAreaOfConcernBoundary("Name,Easting,Northing,Value,Media", New String() {""}, 5, False, Sub(p) p.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NearestNeighbor)
+        With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
             Assert.Equal(0, lErrorReport.ErrorID)
             Assert.Equal(5, .NumberOfSuccessfulNewSamples)
             ' Blocks of 5 from x = 10: the last block west of the edge is centred at 47.5, the
@@ -63,50 +79,15 @@ Public Class SampleDesignTests
     Public Sub AnAreaOfConcernBoundaryCoreOnANaturalNeighbourMapTakesEachLayer()
         ' The boundary design above on two layers (Lead = 10 + easting at depths 5 and 15) mapped by
         ' natural neighbour, scheme 5, which is not estimated again: one core, a location per layer.
-        Dim lsFolder As String = Path.Combine(Path.GetTempPath(), "sada5design-" & Guid.NewGuid().ToString("N"))
-        Dim lRows As New List(Of String) From {"Name,Easting,Northing,Depth,Value,Media"}
-        For Each liX As Integer In New Integer() {10, 26, 42, 58, 74, 90}
-            For Each liY As Integer In New Integer() {10, 30, 50, 70, 90}
-                lRows.Add("Lead," & liX & "," & liY & ",5," & (10 + liX) & ",SO")
-                lRows.Add("Lead," & liX & "," & liY & ",15," & (10 + liX) & ",SO")
-            Next
-        Next
-        Dim lsFile As String = ImportedWorkspace(lsFolder, "soil.sda", lRows)
-        Dim lMain As New SADA5.frmTheMainForm
-        SADA5.modGlobalizedRoutines.OpenTheWorkspace(lsFile, True)
-
-        Dim lLayers As SADA5.colLayer = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
-        lLayers.Create(New Double() {0, 0, 10}, New Double() {0, 10, 20}, New SADA5.clsPolygonLevel(2) {}, New Boolean() {False, True, True}, 1)
-        With SADA5.modGlobalVariables.gcolGeospatialParameters.Item(CStr(SADA5.modGlobalVariables.ChemicalID))
-            .Layers = lLayers
-            .ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NaturalNeighbor
-            .GridDefinition.Xbegin = 10 : .GridDefinition.Ybegin = 10 : .GridDefinition.XSize = 5 : .GridDefinition.YSize = 5
-            .GridDefinition.NumberOfX = 16 : .GridDefinition.NumberOfY = 16
-        End With
+        Dim lLayers As SADA5.colLayer = Nothing
+        Dim lErrorReport As SADA5.clsErrorReport = DesignAreaOfConcernBoundary("Name,Easting,Northing,Depth,Value,Media", New String() {"5,", "15,"}, 1, True,
+            Sub(p)
+                lLayers = SADA5.modGlobalVariables.gcolLayerDesigns.CurrentLayerDesign.Layers
+                lLayers.Create(New Double() {0, 0, 10}, New Double() {0, 10, 20}, New SADA5.clsPolygonLevel(2) {}, New Boolean() {False, True, True}, 1)
+                p.Layers = lLayers
+                p.ChosenInterpolationScheme = SADA5.clsGeospatialConstants.NaturalNeighbor
+            End Sub)
         With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
-            .NewSampleDesignID = SADA5.clsSampleDesigns.AOCBoundaryDesign
-            .NumberOfNewSamples = 1
-            .TieBreaker = SADA5.clsSampleDesigns.BreakTieWithAdaptiveFill
-            .CoreSample = True
-        End With
-        Dim lTimer As New Timer With {.Interval = 200}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms
-                                        If TypeOf lForm Is SADA5.frmUserDefinedDecisionCriteria AndAlso lForm.Visible Then
-                                            lTimer.Stop()
-                                            CType(lForm, SADA5.frmUserDefinedDecisionCriteria).txtUserDefinedDecisionCriteria.Text = "60"
-                                            CType(lForm, SADA5.frmUserDefinedDecisionCriteria).cmdOK.PerformClick()
-                                            Exit For
-                                        End If
-                                    Next
-                                End Sub
-        lTimer.Start()
-        Dim lErrorReport As New SADA5.clsErrorReport
-        With SADA5.modGlobalVariables.gclsNewSampleDesignParameters
-            SADA5.modGeneralModeling.DevelopNewSampleMap(SADA5.modGlobalVariables.gclsStoredModelResults, SADA5.modGlobalVariables.gclsDataQueryTools, SADA5.modGlobalVariables.gbSADAFileHasHardData, SADA5.modGlobalVariables.gclsNewSampleDesignParameters, SADA5.modGlobalVariables.gcolGeospatialParameters, SADA5.modGlobalVariables.gclsRiskParameters, SADA5.modGlobalVariables.gcolVariographySets, SADA5.modGlobalVariables.gclsRemedialDesign, SADA5.modGlobalVariables.ChemicalID, SADA5.modGlobalVariables.gclsSiteBoundaries, False, False, SADA5.modGlobalVariables.gbContaminantIsRegisteredForCurrentAnalysis, SADA5.modGlobalVariables.glAnalysisIndexes, lLayers, SADA5.modGlobalVariables.gclsDataQueryTools.ContaminantNames, SADA5.modGlobalVariables.gclsDataQueryTools.LogTransformed,
-                .NumberOfSuccessfulNewSamples, .NewSampleEasting, .NewSampleNorthing, .NewSampleDepth, .CoreID, SADA5.modGlobalVariables.gclsAnalysisTypes, SADA5.modGlobalVariables.gclsEcologicalRiskParameters,
-                lMain.StatusBar1, .CurrentMARSSIMSampleDesign, lErrorReport, SADA5.modGlobalVariables.gcolHTMLReports.CurrentHtmlReport(), New SADA5.frmAdvancedProgress, New SADA5.clsSADAConstants, False, SADA5.modGlobalVariables.gcolInformationSets.PrimaryInformationSet, SADA5.modGlobalVariables.gcolResultDocuments.Item("13"), SADA5.modGlobalVariables.gclsColorPreferencesForVariousItems)
-            lTimer.Stop()
             Assert.True(lErrorReport.ErrorID = 0, lErrorReport.ErrorDescription)
             Assert.Equal(1, .NumberOfSuccessfulNewSamples)
             Assert.Equal(New Double() {0, lLayers.Item("1").VerticalInterpolationPoint, lLayers.Item("2").VerticalInterpolationPoint}, .NewSampleDepth)
